@@ -1,0 +1,185 @@
+/*
+ * Describes the 6416dio unit: sixteen input and sixteen output channels, with every input channel
+ * flagged as digital I/O, plus a fixed set of clock-source, sample-rate and VDC port capabilities.
+ * The constructor enables the data-changed flag indices this type accepts, and Init stamps the
+ * type identity. InitComplete fills in capabilities and per-channel slots after the base class's
+ * completion. ValidateData checks reported data against the expected profile and throws on the
+ * first mismatch. IsChanCurrentClockSource reports whether an input channel of this device is
+ * feeding its clock.
+ */
+using System;
+using System.Text;
+using Pro64ANetUtil;
+using Pro64ANetCom;
+using Pro64ANetCom.Handlers;
+using Pro64ANetCom.CtrlBusMsg;
+
+namespace Pro64AnetNim
+{
+    public class DT6416dioData : DeviceData
+    {
+        public DT6416dioData()
+        {
+            validDataChangedFlags[10] = true;
+            validDataChangedFlags[14] = true;
+            validDataChangedFlags[17] = true;
+            validDataChangedFlags[12] = true;
+            validDataChangedFlags[11] = true;
+            validDataChangedFlags[13] = true;
+            validDataChangedFlags[15] = true;
+            validDataChangedFlags[16] = true;
+            validDataChangedFlags[4] = true;
+            validDataChangedFlags[9] = true;
+            validDataChangedFlags[6] = true;
+            validDataChangedFlags[21] = true;
+            validDataChangedFlags[22] = true;
+            validDataChangedFlags[3] = true;
+            validDataChangedFlags[19] = true;
+            validDataChangedFlags[18] = true;
+            validDataChangedFlags[33] = true;
+            validDataChangedFlags[34] = true;
+            validDataChangedFlags[42] = true;
+        }
+
+        public override void Init(IDataStore parent)
+        {
+            base.Init(parent);
+            Standard.TypeId.CurrentValue = DeviceTypeId.DT6416dio;
+            Standard.TypeDescription.CurrentValue = "6416dio";
+        }
+
+
+        /// <summary>
+        /// Inputs and outputs both start at base slot 0, so input channel i and output channel i
+        /// each take A-Net slot i. Unlike the 6416o, only VDC functional ports 0 and 2 are set, and
+        /// only the types of ports 1 and 2 are assigned here.
+        /// </summary>
+        public override void InitComplete()
+        {
+            base.InitComplete();
+            this.AudioInput.BaseSlotCapableFlag.CurrentValue = true;
+            this.AudioInput.ChannelCt.CurrentValue = 16;
+            this.AudioInput.BaseSlot.CurrentValue = 0;
+            this.AudioOutput.BaseSlotCapableFlag.CurrentValue = true;
+            this.AudioOutput.ChannelCt.CurrentValue = 16;
+            this.AudioOutput.BaseSlot.CurrentValue = 0;
+            this.Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.CTRL_CLK_MASTER_OPTIONAL;
+            // Clock source capability bits 0, 16 and 32 are set one at a time; every other bit
+            // keeps whatever value it already held.
+            this.Clock.ClkSourceCapableFlags.Set(0, true);
+            this.Clock.ClkSourceCapableFlags.Set(32, true);
+            this.Clock.ClkSourceCapableFlags.Set(16, true);
+            this.Clock.SampleRateCapableFlags.SetAll(true);
+            Vdc.VdcFunctionalPortFlags.Set(2, true);
+            Vdc.VdcFunctionalPortFlags.Set(0, true);
+            Clock.ClkMasterAllowedFlag.CurrentValue = true;
+
+            // Every input channel is marked present, given slot i and flagged with DioFlag. The
+            // cast assumes Channels holds AudioInputChanData entries.
+            for (byte i = 0; i < this.AudioInput.ChannelCt.CurrentValue; i++)
+            {
+                DT6416dioData.AudioInputChanData ch = (AudioInputChanData)this.AudioInput.Channels[i];
+                ch.PresentFlag.CurrentValue = true;
+                ch.AnetSlot.CurrentValue = i;
+                ch.DioFlag.CurrentValue = true;
+
+            }
+
+            for (byte i = 0; i < this.AudioOutput.ChannelCt.CurrentValue; i++)
+            {
+                DT6416dioData.AudioOutputChanData ch = (AudioOutputChanData)this.AudioOutput.Channels[i];
+                ch.PresentFlag.CurrentValue = true;
+                ch.AnetSlot.CurrentValue = i;
+            }
+
+            ((VDCPortData)Vdc.PortList[2]).PortType.CurrentValue = VDCDataType.VDC_NO_PORT_TYPE;
+            ((VDCPortData)Vdc.PortList[1]).PortType.CurrentValue = VDCDataType.VDC_AES_TYPE;
+
+
+
+        }
+
+        /// <summary>
+        /// Each check throws DeviceDataValidationException carrying the offending data item. A
+        /// normal return therefore means every check passed, and it carries base.ValidateData's
+        /// result.
+        /// </summary>
+        public override bool ValidateData()
+        {
+            bool retFlag = base.ValidateData();
+
+            if (Standard.AnetPortCt.CurrentValue != 2)
+            {
+                retFlag = false;
+                throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.INCORRECT_NUMBER_OF_ANET_PORTS));
+            }
+            if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.CTRL_CLK_MASTER_OPTIONAL)
+            {
+                retFlag = false;
+                throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.INCORRECT_CTRL_CLK_MASTER_CAP));
+            }
+            if (Standard.TypeId.CurrentValue != DeviceTypeId.DT6416dio)
+            {
+                retFlag = false;
+                throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.INCORRECT_ID_FOR_DEVICE_TYPE));
+            }
+            if (AudioInput.ChannelCt.CurrentValue != 16)
+            {
+                retFlag = false;
+                throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.INCORRECT_NUMBER_OF_AUDIO_INPUT_CHANS));
+            }
+            if (AudioOutput.ChannelCt.CurrentValue != 16)
+            {
+                retFlag = false;
+                throw new DeviceDataValidationException(AudioOutput.ChannelCt, StringTable.GetString(StringId.INCORRECT_NUMBER_OF_AUDIO_OUTPUT_CHANS));
+            }
+            // The reported clock source flags must equal this exact 64-bit pattern, with only bits
+            // 1 and 2 set. A device reporting any extra or missing bit fails.
+            CustomBitArray validClkSources = new CustomBitArray(64);
+            validClkSources[1] = true;
+            validClkSources[2] = true;
+            if (!validClkSources.Equals(Clock.ClkSourceCapableFlags.CurrentValue))
+            {
+                retFlag = false;
+                throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.INCORRECT_DEVICE_CLK_SOURCE_CAP_SET)); 
+            }
+            CustomBitArray validSampleRates = new CustomBitArray(6);
+            validSampleRates.SetAll(true);
+            if (!validSampleRates.Equals(Clock.SampleRateCapableFlags.CurrentValue))
+            {
+                retFlag = false;
+                throw new DeviceDataValidationException(Clock.SampleRateCapableFlags, StringTable.GetString(StringId.INCORRECT_DEVICE_SAMPLE_RATE_CAP_SET)); 
+            }
+            // The VDC functional ports must be exactly bits 0 and 2 of a three-bit set, the same
+            // bits InitComplete sets.
+            CustomBitArray validFlags = new CustomBitArray(3);
+            validFlags[2] = true;
+            validFlags[0] = true;
+            if (!validFlags.Equals(Vdc.VdcFunctionalPortFlags.CurrentValue))
+            {
+                retFlag = false;
+                throw new DeviceDataValidationException(Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.INCORRECT_VDC_FUNC_PORT_CAP_SET)); 
+            }
+            return retFlag;
+        }
+
+        /// <summary>
+        /// Returns true only for a channel of this device, only while the desired clock source is
+        /// DIO_CLK, and only for channel ids 0 and 1. For example, with DIO_CLK selected, channel 1
+        /// of this device gives true and channel 2 gives false. A channel from another device
+        /// always gives false.
+        /// </summary>
+        internal override bool IsChanCurrentClockSource(AudioInputChanData chan)
+        {
+            if (chan.Device == this && Clock.DesiredClkSource.CurrentValue == DeviceClkSource.DIO_CLK)
+            {
+                if (chan.Id == 0 || chan.Id == 1)
+                {
+                    return true;
+                }
+            }
+
+            return false;
+        }
+    }
+}

@@ -1,0 +1,127 @@
+/*
+ * Device data for the DTM_h_10 type, with 10 Anet ports and no audio channels. The constructor
+ * marks the audio and serial slot list notifications as valid. Init sets the type, description and
+ * port count, and adds one merger port per port. InitComplete sets the clock capabilities.
+ * ValidateData checks the same fixed shape and throws on the first mismatch.
+ */
+using System;
+using Pro64ANetUtil;
+
+namespace Pro64AnetNim
+{
+    public class DTMh10Data : DeviceData
+    {
+         public DTMh10Data()
+            : base()
+        {
+            // validDataChangedFlags is indexed by DeviceNtfyMsgTypeId values.
+            validDataChangedFlags[(int)DeviceNtfyMsgTypeId.AudioSlotListValid] = true;
+            validDataChangedFlags[(int)DeviceNtfyMsgTypeId.SerialSlotListValid] = true;
+        }
+        /// <summary>
+        /// Build Device structure for dev type
+        /// </summary>
+        /// <param name="parent">The parent.</param>
+        public override void Init(IDataStore parent)
+        {
+            base.Init(parent);
+            Standard.TypeId.CurrentValue = DeviceTypeId.DTM_h_10;
+            Standard.TypeDescription.CurrentValue = "MH10";
+
+            //ANet ports
+            Standard.AnetPortCt.CurrentValue = 10;
+            // Merger ports are created with ids 0 to 9, one for each Anet port.
+            for (int i = 0; i < Standard.AnetPortCt.CurrentValue; i++)
+            {
+                Merger.PortList.Add(new MergerPortData(i));
+            }
+        }
+
+        /// <summary>
+        /// Final init step for device where DTM Config and device specific data info is set.
+        /// </summary>
+        public override void InitComplete()
+        {
+            base.InitComplete();
+
+            //specific to this device type
+            Clock.SampleRateCapableFlags.SetAll(true);
+            // This device is set to be clock master only, which ValidateData later requires.
+            Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.MasterOnly;
+            Clock.SampleRateCapableFlags.SetAll(true);
+        }
+
+
+        /// <summary>
+        /// Handles device regeneration of type id data
+        /// not referenced in firmware but a step in firing manager data new device event
+        /// </summary>
+        public override bool ValidateData()
+        {
+            // Each failed check throws DeviceDataValidationException, naming the offending item
+            // and a message string. A normal return means every check passed, and the base result
+            // is what is returned.
+            bool ret = base.ValidateData();
+
+
+            // devcie type specifics
+            if (Standard.AnetPortCt.CurrentValue != 10)
+            {
+                ret = false;
+                throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.DtmAnetPortCtInvalid));
+            }
+
+            if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.MasterOnly)
+            {
+                ret = false;
+                throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.DtmClkMstrSettingInvalid));
+            }
+
+            if (Standard.TypeId.CurrentValue != DeviceTypeId.DTM_h_10)
+            {
+                ret = false;
+                throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.DtmDevTypeInvalid));
+            }
+
+            if (AudioInput.ChannelCt.CurrentValue != 0)
+            {
+                ret = false;
+                throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.DtmAudInCtInvalid));
+            }
+
+            if (AudioOutput.ChannelCt.CurrentValue != 0)
+            {
+                ret = false;
+                throw new DeviceDataValidationException(AudioOutput.ChannelCt, StringTable.GetString(StringId.DtmAudOutCtInvalid));
+            }
+
+            // The clock source flags must equal a newly created 64-bit CustomBitArray.
+            var objCk1 = new CustomBitArray(64);
+            if (!(objCk1.Equals(Clock.ClkSourceCapableFlags.CurrentValue)))
+            {
+                ret = false;
+                throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.DtmSampleRateFlagsInvalid));
+            }
+
+            // The sample rate flags must equal 6 bits all set, which matches what InitComplete
+            // applies.
+            var objCk2 = new CustomBitArray(6);
+            objCk2.SetAll(true);
+            if (!(objCk2.Equals(Clock.SampleRateCapableFlags.CurrentValue)))
+            {
+                ret = false;
+                throw new DeviceDataValidationException(Clock.SampleRateCapableFlags, StringTable.GetString(StringId.DtmSampleRate2FlagsInvalid));
+            }
+
+            // The VDC port flags must equal a newly created 3-bit CustomBitArray.
+            var objVdc = new CustomBitArray(3);
+            if (!(objVdc.Equals(Vdc.VdcFunctionalPortFlags.CurrentValue)))
+            {
+                ret = false;
+                throw new DeviceDataValidationException(Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.AslVdcPortFlagInvalid));
+            }
+
+            return ret;
+        }
+    }
+}

@@ -1,0 +1,335 @@
+/*
+ * Bridges the data store and the serial port layer in ComInterface. Initialize registers handlers
+ * by data item name. Pending handlers take requested values for the port-open and test flags and
+ * set the current value themselves. Current handlers react to outgoing messages, update state,
+ * compatibility, CRC and the one-second CurrentTime tick. Control messages are held back while an
+ * update runs and replayed when it ends, and GET status requests are remembered and resent on the
+ * tick. Port callbacks carry the root store's handle and are mapped back to that store's local
+ * data.
+ */
+#region Using directives
+
+using System;
+using Pro64ANetCom;
+using Pro64ANetCom.CtrlBusMsg;
+using Pro64ANetCom.CodeUpdateMsg;
+using Pro64ANetUtil;
+using Pro64AnetNim;
+
+#endregion
+
+namespace Pro64AnetNim.NetworkMode {
+  public class ComPortMgr : DataStoreChangeProcessor {
+    /// <summary>
+    /// Age in seconds after which an unanswered status request is resent; it also limits which GET
+    /// messages are tracked for retry in txCtrlBusMsgChanged.
+    /// </summary>
+    const int MSG_RETRY_TIMETOUT_SECONDS = 3;
+
+    public override void Initialize(Pro64AnetNimApi apiObj) {
+      base.Initialize(apiObj);
+
+      // Subscribes to change events of the whole root store; the handler tables below choose which
+      // item names this class acts on.
+      apiObj.DS.DataItemChangedEvent.AddEventHandler(this);
+
+      _pendingChangeHandler.Add("ComPortOpenFlag", ComPortOpenFlag_PendingChanged);
+      _pendingChangeHandler.Add("ComTestActive", ComTestActive_PendingChanged);
+      _currentChangedHandler.Add("TxCodeUpdateMsg", txCodeUpdateMsgChanged);
+      _currentChangedHandler.Add("TxCtrlBusMsg", txCtrlBusMsgChanged);
+      _currentChangedHandler.Add("NetworkManagerCompatible", networkManagerCompatibleChanged);
+      _currentChangedHandler.Add("UpdateInProgress", updateInProgressChanged);
+      _currentChangedHandler.Add("CurrentTime", oneSecondTickHandler);
+      _currentChangedHandler.Add("ComPortCrcEnableFlag", comPortCrcEnableFlagChanged);
+    }
+
+    public override void StartProcessing( ) {
+      base.StartProcessing();
+
+      // Opens the port library; StopProcessing closes it again with CloseDll.
+      ComInterface.OpenDll();
+    }
+
+    public override void StopProcessing() {
+      base.StartProcessing();
+
+      ComInterface.CloseDll();
+
+      // Clears the test flag and drops parked control messages so updateInProgressChanged cannot
+      // replay anything from this session later.
+      Root.Local.ComTestActive.CurrentValue = false;
+      Root.Local.PendingTxCtrlBusMsgs.Clear();
+    }
+
+    private static void ComPortOpenFlag_PendingChanged(IDataItem di, IDataItemChangeEventArgs e) {
+      bool pendingValue = (bool) e.PendingValue;
+      LocalData momData  = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
+      string portName    = momData.ComPortName.CurrentValue;
+
+      // A true request opens the port; the open flag only becomes true when OpenPort does not
+      // return -1, so a failed open leaves it false.
+      if (pendingValue ) {
+        // The root store's Handle is passed so that processComPortEventData and
+        // processComPortLoggingEvent can find this store again through RootDataStore.DataStores.
+        int result = ComInterface.OpenPort(portName,
+                                           ((RootDataStore) ((IDataNode) di).Parent.Root).Handle,
+                                           processComPortEventData,
+                                           processComPortLoggingEvent);
+        if (result != -1 ) {
+          ComInterface.SetComPortEchoSettings(portName,
+                                              new PortEchoSettingsData (
+                                              momData.ComPortDataEchoToUdpFlag.CurrentValue,
+                                              momData.ComPortRxDataEchoUdpPort.CurrentValue,
+                                              momData.ComPortTxDataEchoUdpPort.CurrentValue));
+          // The open flag must be true before configureTxInterPktDelay runs, because that method
+          // only pushes the delay to a port while the flag is set.
+          momData.ComPortOpenFlag.CurrentValue             = true;
+
+          configureTxInterPktDelay(((RootDataStore) ((IDataNode) di).Parent.Root));
+
+          // Restarts the count of far-end resets that processComPortEventData increments on
+          // CommOtherDevRst.
+          momData.ComPortFarEndConnectionResetCt.CurrentValue = 0;
+
+          // Each newly opened port starts with network CRC off; comPortCrcEnableFlagChanged
+          // switches it later.
+          ComInterface.SetNetworkCrcComFlag(portName, false);
+        } else
+          momData.ComPortOpenFlag.CurrentValue = false;
+	  } else {
+        // Closing also marks the connection type invalid so no stale connection state remains.
+        ComInterface.ClosePort(portName);
+        momData.ComPortConnectionType.CurrentValue = ConnectionType.Invalid;
+        momData.ComPortOpenFlag.CurrentValue       = false;
+      }
+    }
+
+    private static void ComTestActive_PendingChanged(IDataItem di, IDataItemChangeEventArgs e) {
+      bool pendingValue = (bool) e.PendingValue;
+
+      // The port layer is told first, then the current value mirrors the request;
+      // oneSecondTickHandler polls statistics only while it is true.
+      ComInterface.SetComTestActiveStatus(((RootDataStore) ((IDataNode) di).Parent.Root).Local.ComPortName.CurrentValue, 
+        pendingValue);
+
+      ((RootDataStore) ((IDataNode) di).Parent.Root).Local.ComTestActive.CurrentValue = pendingValue;
+    }
+
+    private static void txCodeUpdateMsgChanged(IDataItem di, IDataItemChangeEventArgs e) {
+      CodeUpdateMsgBase msg = (CodeUpdateMsgBase) e.CurrentValue;
+      LocalData momData     = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
+
+      if (momData.ComPortOpenFlag.CurrentValue) {
+        // Code update messages are always sent with relative addressing.
+        bool absoluteAddress = false;
+
+
+        // In effect a code update goes out for broadcast id 65535 or any id that indexes
+        // DeviceConnectionList; other ids are logged and dropped.
+        if (msg.SrcDestId == 65535 ||
+            ((RootDataStore) ((IDataNode) di).Parent.Root).Network.DeviceConnectionList.Count > msg.SrcDestId ||
+            (((RootDataStore) ((IDataNode) di).Parent.Root).Network.DeviceConnectionList.Count > msg.SrcDestId
+              && ((RootDataStore) ((IDataNode) di).Parent.Root).Network.DeviceConnectionList[msg.SrcDestId].Present 
+              && !((RootDataStore) ((IDataNode) di).Parent.Root).Network.DeviceConnectionList[msg.SrcDestId].Functional)  )  {
+
+          ComInterface.SendCodeUpdateMsg(momData.ComPortName.CurrentValue, msg, absoluteAddress);
+        } else
+          momData.LogDebugMsg.CurrentValue = "Dropping tx code update message - target not valid.";
+      }
+    }
+
+    private static void txCtrlBusMsgChanged(IDataItem di, IDataItemChangeEventArgs e) {
+      CtrlBusMsgBase msg = (CtrlBusMsgBase) e.CurrentValue;
+      LocalData momData  = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
+
+      if (momData.ComPortOpenFlag.CurrentValue) {
+        bool absoluteAddress = false;
+
+        // Only a broadcast SET of SET_ABSOLUTE_ADDRESS uses absolute addressing; all other
+        // messages, including those whose upcast is null, stay relative.
+        CoreCtrlBusMsg coreCtrlBusMsg = msg.CoreCtrlBusMsgUpcast;
+        if (coreCtrlBusMsg != null && coreCtrlBusMsg.SrcDestId == 65535 
+          && coreCtrlBusMsg.CmdId == CtrlBusMsgCmdId.SET && coreCtrlBusMsg.CoreParamId ==  CoreCtrlBusMsgParamId.SET_ABSOLUTE_ADDRESS)  {
+          absoluteAddress = true;
+        }
+
+
+        // Because && binds tighter than ||, ids 0 and 65535 pass outright, while any other id
+        // needs a listed device that is present, functional and free of communication errors.
+        if (msg.SrcDestId == 0 ||
+            msg.SrcDestId == 65535 ||
+            ((RootDataStore) ((IDataNode) di).Parent.Root).Network.DeviceConnectionList.Count > msg.SrcDestId 
+            && ((RootDataStore) ((IDataNode) di).Parent.Root).Network.DeviceConnectionList[msg.SrcDestId].Present 
+            && ((RootDataStore) ((IDataNode) di).Parent.Root).Network.DeviceConnectionList[msg.SrcDestId].Functional
+            && !((RootDataStore) ((IDataNode) di).Parent.Root).Network.DeviceConnectionList[msg.SrcDestId].CommError )  {
+
+          // While a code update runs, messages are parked in PendingTxCtrlBusMsgs instead of sent;
+          // updateInProgressChanged replays them when the update ends.
+          if (!((RootDataStore) ((IDataNode) di).Parent.Root).CodeUpdate.UpdateInProgress.CurrentValue ) {
+            ComInterface.SendCtrlBusMsg(momData.ComPortName.CurrentValue, msg, absoluteAddress);
+
+            // Sent status requests are kept for retry: GET_VERBOSE always, GET only while its age
+            // is within MSG_RETRY_TIMETOUT_SECONDS, so a GET resent at age 4 is not tracked again.
+            if ((msg.MessageAge.Seconds <= MSG_RETRY_TIMETOUT_SECONDS
+                && msg.CmdId == CtrlBusMsgCmdId.GET)
+                  || msg.CmdId == CtrlBusMsgCmdId.GET_VERBOSE )  {
+              momData.OutstandingStatusRequestMsgs.EnqueueCurrentUnique(msg);
+            }
+          } else {
+            momData.PendingTxCtrlBusMsgs.EnqueueCurrent(msg);
+          }
+        } else
+          momData.LogDebugMsg.CurrentValue = "Dropping outstanding status request - target not valid. (Dest: " 
+            + msg.SrcDestId.ToString("X2") + ", Cmd Id: " + msg.CmdId + ", Param Id: " + msg.ParamId.ToString("X2") + ")";
+      }
+    }
+
+    private static void updateInProgressChanged(IDataItem di, IDataItemChangeEventArgs e) {
+      LocalData momData  = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
+
+      // The delay is recomputed first, so messages drained below go out with the delay for the new
+      // state.
+      configureTxInterPktDelay(((RootDataStore) ((IDataNode) di).Parent.Root));
+
+      if ((bool) e.CurrentValue == false) {
+        // Each dequeued message is assigned to TxCtrlBusMsg, which runs txCtrlBusMsgChanged again;
+        // with UpdateInProgress now false it is sent rather than parked.
+        while (momData.PendingTxCtrlBusMsgs.CurrentValue.Count > 0) {
+          ((RootDataStore) ((IDataNode) di).Parent.Root).Local.TxCtrlBusMsg.CurrentValue = momData.PendingTxCtrlBusMsgs.DequeueCurrent();
+        }
+      }
+    }
+
+    private static void networkManagerCompatibleChanged(IDataItem di, IDataItemChangeEventArgs e) {
+      configureTxInterPktDelay(((RootDataStore) ((IDataNode) di).Parent.Root));
+    }
+
+    private static void comPortCrcEnableFlagChanged(IDataItem di, IDataItemChangeEventArgs e) {
+      LocalData momData     = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
+
+      ComInterface.SetNetworkCrcComFlag(momData.ComPortName.CurrentValue, (bool) e.CurrentValue);
+    }
+
+    private static void oneSecondTickHandler(IDataItem di, IDataItemChangeEventArgs e) {
+      LocalData momData  = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
+
+      if (momData.ComTestActive.CurrentValue) {
+        PortTestStats testStats = ComInterface.GetComTestStats(momData.ComPortName.CurrentValue);
+        momData.ComTestDuration.CurrentValue          = testStats.ComTestDuration;
+        momData.ComTestPacketsFarEndRxError.CurrentValue = testStats.ComTestPktsFarEndRxErrors;
+        momData.ComTestPacketsNearEndRxError.CurrentValue = testStats.ComTestPktsNearEndRxErrors;
+        momData.ComTestPacketsReceived.CurrentValue   = testStats.ComTestPktsReceived;
+        momData.ComTestPacketsSent.CurrentValue       = testStats.ComTestPktsSent;
+        momData.ComTestStartTime.CurrentValue         = testStats.ComTestStartTime;
+      }
+
+      if (momData.ComPortOpenFlag.CurrentValue) {
+
+        // Example with the 3-second limit: on a tick with an empty transmit queue, a request aged
+        // 4 seconds is resent and one aged 2 seconds waits.
+        if (ComInterface.GetQueuedTxComPacketCt(momData.ComPortName.CurrentValue) == 0) { // nothing to send right now, check to retry outstanding updates.
+          // Walking from the end keeps RemoveAt from shifting entries not yet visited; each resend
+          // passes through txCtrlBusMsgChanged before the old entry is removed.
+          for (int outStatusRequestIndex = momData.OutstandingStatusRequestMsgs.Value.Count - 1; outStatusRequestIndex >= 0; outStatusRequestIndex--) {
+            CtrlBusMsgBase msg = momData.OutstandingStatusRequestMsgs.Value[outStatusRequestIndex];
+
+            if (msg.MessageAge.Seconds > MSG_RETRY_TIMETOUT_SECONDS) {
+              momData.TxCtrlBusMsg.CurrentValue = msg;
+              momData.OutstandingStatusRequestMsgs.Value.RemoveAt(outStatusRequestIndex);
+
+              momData.LogDebugMsg.CurrentValue = "Re-try outstanding status request. (Dest: " + msg.SrcDestId.ToString("X2") 
+                + ", Cmd Id: " + msg.CmdId + ", Param Id: " + msg.ParamId.ToString("X2") + ")";
+            }
+          }
+        } else { // port is busy, be patient.
+		  // Every tracked request gets a fresh timestamp, so time spent behind queued packets does
+		  // not count toward the retry limit.
+		  int outStatusRequestIndex = 0;
+		  while (outStatusRequestIndex < momData.OutstandingStatusRequestMsgs.Value.Count) {
+			momData.OutstandingStatusRequestMsgs.Value[outStatusRequestIndex].RefreshCreationTimeStamp();
+            outStatusRequestIndex++;
+		  }
+        }
+      }
+    }
+
+    /// <summary>
+    /// Runs as the port layer's callback; the handle is the root store Handle given to OpenPort,
+    /// and any exception while handling is caught and discarded.
+    /// </summary>
+    private static void processComPortEventData(object handle, PortEventData eventData) {
+      try {
+        LocalData momData = ((RootDataStore) RootDataStore.DataStores[handle]).Local;
+
+        // A communication error on an open port clears the open flag; an error during an update is
+        // reported on that flag as UpdateCommError.
+        if (momData.ComPortOpenFlag.CurrentValue && eventData.ConnectionType == ConnectionType.CommError) {
+          momData.ComPortOpenFlag.CurrentValue = false;
+
+          if (eventData.ErrorId == ApiErrorId.UpdateInProgCommError) {
+            momData.ComPortOpenFlag.OnError(ApiErrorId.UpdateCommError);
+          }
+        }
+
+
+        momData.ComPortConnectionType.CurrentValue = eventData.ConnectionType;
+
+        // At most one received message is published per event, and a code update message takes
+        // precedence over a control bus message.
+        if (eventData.RxCodeUpdateMsg != null) {
+          momData.RxCodeUpdateMsg.CurrentValue = eventData.RxCodeUpdateMsg;
+        } else if (eventData.RxCtrlBusMsg != null) {
+          momData.RxCtrlBusMsg.CurrentValue = eventData.RxCtrlBusMsg;
+        }
+        if (eventData.ErrorId == ApiErrorId.CommOtherDevRst) {
+          momData.ComPortFarEndConnectionResetCt.CurrentValue++;
+        }
+      } catch {
+      }
+    }
+
+    /// <summary>
+    /// Copies each log text to the log item matching its severity; other severities are ignored and
+    /// exceptions are discarded.
+    /// </summary>
+    private static void processComPortLoggingEvent(object handle, PortLogData logData) {
+      try {
+        LocalData momData  = ((RootDataStore) RootDataStore.DataStores[handle]).Local;
+
+        switch (logData.Severity) {
+          case LogInfoSeverity.DEBUG:
+            momData.LogDebugMsg.CurrentValue = logData.Info;
+            break;
+          case LogInfoSeverity.ERROR:
+            momData.LogErrMsg.CurrentValue   = logData.Info;
+            break;
+          case LogInfoSeverity.INFO:
+            momData.LogInfoMsg.CurrentValue  = logData.Info;
+            break;
+          case LogInfoSeverity.WARNING:
+            momData.LogWarnMsg.CurrentValue  = logData.Info;
+            break;
+        }
+      } catch {
+      }
+    }
+
+    /// <summary>
+    /// The 150 ms inter-packet delay applies only when the network is not manager compatible and no
+    /// update runs: both false gives 150, either true gives 0.
+    /// </summary>
+    private static void configureTxInterPktDelay(RootDataStore root) {
+      if (!root.Network.NetworkManagerCompatible.CurrentValue && !root.CodeUpdate.UpdateInProgress.CurrentValue) {
+        root.Local.ComPortTxInterPktDelayMsec.CurrentValue = 150;
+      } else {
+        root.Local.ComPortTxInterPktDelayMsec.CurrentValue = 0;
+      }
+
+      // The value is always stored but only sent to an open port; opening the port calls this
+      // again to apply it.
+      if (root.Local.ComPortOpenFlag.CurrentValue) {
+        ComInterface.SetInterPacketDelay(root.Local.ComPortName.CurrentValue, root.Local.ComPortTxInterPktDelayMsec.CurrentValue);
+      }
+    }
+  }
+}

@@ -1,0 +1,1214 @@
+/*
+ * Keeps one device on the audio network in step with its data store, using control-bus messages
+ * that are each addressed to the device's network id and assigned to root.Local.TxCtrlBusMsg.
+ * Initialize registers five change handlers by data item name. When the device's data-changed bit
+ * array changes, one status request goes out for each set bit, but only while the network, device
+ * and code-update gates allow it; the bits are cleared afterwards. When CommitChanges fires while
+ * AllowUserChangeProcessing is false, pending edits are packed into update messages. Turning
+ * AllowUserChangeProcessing on, or a firmware revision change, re-runs the request path.
+ */
+#region
+
+using Pro64ANetCom.CtrlBusMsg;
+using Pro64ANetUtil;
+
+#endregion
+
+namespace Pro64AnetNim.NetworkMode
+{
+    /// <summary>
+    /// All handlers are static. Each one finds its device and root store through the changed item's
+    /// Parent, so the only per-instance state is what Initialize writes into the inherited fields.
+    /// </summary>
+    public class DeviceDataMgr : DeviceDataStoreChangeProcessor
+    {
+        #region Public methods
+
+        /// <summary>
+        /// Must run before any change events are routed, because the handler table it fills is
+        /// empty until then.
+        /// </summary>
+        public override void Initialize(Pro64AnetNimApi apiObj)
+        {
+            // The base setup runs first, so the filter and handler entries below are added to
+            // whatever the base class has prepared, not overwritten by it.
+            base.Initialize(apiObj);
+
+            // set filters
+            _excludeAnyFilter = new[] {"/AudioOut/"};
+
+            // Each entry ties a data item name to the handler run when that item's current value
+            // changes. "CommitChanges" drives the update path and "DataChangedFlags" drives the
+            // request path.
+            _currentChangedHandler.Add("CommitChanges", dev_CommitChanges);
+            _currentChangedHandler.Add("DataChangedFlags", dataChangedFlagsChanged);
+            _currentChangedHandler.Add("AllowUserChangeProcessing", allowUserChangeProcessing_CurrentChanged);
+            // "ChannelCt" re-queues the audio input label request when the channel count changes.
+            _currentChangedHandler.Add("ChannelCt", AudioInChannelCt_CurrentChanged);
+            // A new firmware revision list can unlock requests gated on revision 4.0 or 5.0
+            // further down, so this handler re-raises the data-changed flags.
+            _currentChangedHandler.Add("FirmwareRevList", firmwareVersionChanged);
+        }
+
+        #endregion
+
+        #region Private methods
+
+        // builds the status request messages for every data changed flag that is set
+        private static void dataChangedFlagsChanged(IDataItem di, IDataItemChangeEventArgs e)
+        {
+            // The device and root store come from the changed item's Parent, because the handler
+            // is static and holds no device of its own.
+            var dev = (DeviceData) di.Parent.Device;
+            var root = (RootDataStore) di.Parent.Root;
+            // The flags arrive as the event's new value. Requests go out only if six things hold:
+            // the network is manager-compatible, the device allows user change processing and is
+            // functional, network changes are not ignored, no code update is running, and at least
+            // one bit is set. If any of these fails, the bits stay set and are seen again on the
+            // next run. Clearing them at the end can re-enter this handler, but IsAnySet is then
+            // false and nothing more is sent.
+            var flags = (CustomBitArray) e.CurrentValue;
+
+            // request any data we might need from the device
+            // BUT only send them under certain conditions
+            if (root.Network.NetworkManagerCompatible.CurrentValue &&
+                dev.AllowUserChangeProcessing.CurrentValue &&
+                dev.Standard.DeviceFunctionalFlag.CurrentValue &&
+                !root.Network.IgnoreNetworkChanges.CurrentValue &&
+                !root.CodeUpdate.UpdateInProgress.CurrentValue &&
+                flags.IsAnySet())
+            {
+                // request device status and capability flags
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_CAPABILITIES_MSG])
+                {
+                    // Every request block follows one pattern: when its flag bit is set, it builds
+                    // a new SEND-type message, addresses it to dev.Standard.NetworkId and assigns
+                    // it to TxCtrlBusMsg. The blocks run in source order, so requests leave in
+                    // that order.
+                    var ctrlmsg = new AppDeviceCapabilitiesMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request device type
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_TYPE_MSG])
+                {
+                    // Device type request; the later frame module request sends nothing for a
+                    // device whose TypeId is not DIGIMAX_A_NET.
+                    var ctrlmsg = new AppDeviceTypeMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request all frame status
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_ALL_FRAME_STATUS_MSG])
+                {
+                    // All-frame status request, sent unconditionally whenever its bit is set.
+                    var ctrlmsg = new AppAllFrameStatusMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request all frame module settings
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_ALL_FRAME_MODULE_TYPE_SETTINGS_MSG])
+                {
+                    // The message is always built, but it is sent only when the device type is
+                    // DIGIMAX_A_NET. For any other type the bit is still cleared at the end, so no
+                    // request is ever made.
+                    var ctrlmsg = new AppAllFrameModuleTypeSettingsMsg(CtrlBusMsgCmdId.SEND);
+
+                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DIGIMAX_A_NET)
+                    {
+                        ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                        // NumModuleSlots is fixed at 6 for this device type.
+                        ctrlmsg.NumModuleSlots = 6;
+                        root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                    }
+                }
+
+                // request device managed mode flag
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_MANAGED_APP_CONNECTED_FLAG_MSG])
+                {
+                    // Requests the managed-app-connected flag; addressed like the others.
+                    var ctrlmsg = new AppDeviceManagedAppConnectedFlagMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request edit lock status
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_EDIT_LOCK_FLAG_MSG])
+                {
+                    // Edit lock status request; the edit lock value is later written back through
+                    // the bulk configuration message on commit.
+                    var ctrlmsg = new AppDeviceEditLockFlagMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request clock master id
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_CLK_MASTER_ID_MSG])
+                {
+                    // Unlike every other request here, this one goes to SrcDestId 0, not to the
+                    // device's network id. The next line also reaches the root store through a
+                    // fresh cast instead of the root local, which refers to the same object.
+                    var ctrlmsg = new AppClkMasterIdMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = 0;
+                    ((RootDataStore) di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request  A-Net Port Status
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_PORT_STATUS_MSG])
+                {
+                    // A-Net port status request.
+                    var ctrlmsg = new AppDeviceAnetPortStatusMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request clock source
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_CLK_SOURCE_MSG])
+                {
+                    // Clock source request; the commit path sends the same message type with
+                    // UPDATE when the desired clock source changes.
+                    var ctrlmsg = new AppDeviceClkSourceMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request beacon flag status
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_MIC_CTRL_CAP_BEACON_MODE_FLAGS_MSG])
+                {
+                    // Requests the mic-control, capability and beacon mode flags.
+                    var ctrlmsg = new AppDeviceBeaconFlagMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request app id
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_APP_ID_MSG])
+                {
+                    // App id request; on commit the app id travels in the device config part of
+                    // the bulk message.
+                    var ctrlmsg = new AppDeviceAppIdMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request manual mode Rx/Tx Port Cfg
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_MANUAL_MODE_RX_TX_PORT_CFG_INDEX_MSG])
+                {
+                    // Manual mode Rx/Tx port configuration request.
+                    var ctrlmsg = new AppDeviceManualModeRxTxMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request device tx/rx base slot
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_BASE_AUDIO_SLOT_MSG])
+                {
+                    // Base audio slot request, covering both transmit and receive base slots.
+                    var ctrlmsg = new AppDeviceBaseAudioSlotMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request device audio input slot map
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_AUDIO_INPUT_SLOT_MAP_MSG])
+                {
+                    // Audio input slot map request.
+                    var ctrlmsg = new AppDeviceAudioInputSlotMapMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request ActiveAudioInputFlags
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_ACTIVE_AUDIO_INPUT_FLAGS_MSG])
+                {
+                    // Active audio input flags request.
+                    var ctrlmsg = new AppDeviceActiveAudioInputChansMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request AudioInputMuteFlags
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_AUDIO_INPUT_MUTE_FLAGS_MSG])
+                {
+                    // Audio input mute flags request.
+                    var ctrlmsg = new AppDeviceAudioInputMutesMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request AudioInputStereoLinkFlags
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_AUDIO_INPUT_STEREO_LINK_FLAGS_MSG])
+                {
+                    // Audio input stereo link flags request.
+                    var ctrlmsg = new AppDeviceAudioInputStereoLinkFlagsMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request device base audio output slot
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_AUDIO_OUTPUT_BASE_SLOT_MSG])
+                {
+                    // The bit is named for the output base slot, but the message requested is the
+                    // audio output channel map.
+                    var ctrlmsg = new AppDeviceAudioOutputChanMapMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request ActiveAudioOutputFlags
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_ACTIVE_AUDIO_OUTPUT_FLAGS_MSG])
+                {
+                    // Active audio output flags request.
+                    var ctrlmsg = new AppDeviceActiveAudioOutputChansMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request AudioOutputStereLinkFlags
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_AUDIO_OUTPUT_STEREO_LINK_FLAGS_MSG])
+                {
+                    // Audio output stereo link flags request.
+                    var ctrlmsg = new AppDeviceAudioOutputStereoLinkFlagsMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request VDC status
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_VDC_PORT_STATUS_MSG])
+                {
+                    // VDC port status request.
+                    var ctrlmsg = new AppDeviceVDCPortStatusMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    // Only the first status entry is touched, with its portId set to
+                    // VDCPortId.UNUSED before sending.
+                    ctrlmsg.VdcPortStatus[0].portId = VDCPortId.UNUSED;
+
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request UART configs
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_UART_CONFIG_MSG])
+                {
+                    // Walks the enum from FIRST_VDC_PORT_ID through SECOND_VDC_PORT_ID inclusive
+                    // (hence the + 1), sending one UART config request per port id.
+                    for (var x = VDCPortId.FIRST_VDC_PORT_ID; x < VDCPortId.SECOND_VDC_PORT_ID + 1; x++)
+                    {
+                        // A new message is built on every pass, so each request carries its own
+                        // PortId.
+                        var ctrlmsg = new AppDeviceUartConfigMsg(CtrlBusMsgCmdId.SEND);
+
+                        ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                        ctrlmsg.PortId = x;
+                        root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                    }
+                }
+
+                // request Y2 settings
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_Y2_SETTINGS_MSG])
+                {
+                    // Y2 settings request; the commit path writes the same settings back only for
+                    // DIGIMAX_Y2 and HYDREMAX devices.
+                    var ctrlmsg = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request Y2 switch status
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_Y2_SWITCH_POSITIONS_MSG])
+                {
+                    // Y2 switch positions request.
+                    var ctrlmsg = new AppDeviceY2SwitchPositionsMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request remote mic control group
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_MIC_PRE_REMOTE_CTRL_GRP_ID_MSG] &&
+                    dev.Standard.MicCtrlCapableFlag.CurrentValue)
+                {
+                    // Sent only when the device reports MicCtrlCapableFlag; otherwise the bit is
+                    // cleared without a request.
+                    var ctrlmsg = new AppMicPreRemoteCtrlGroupMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    // The group is always RemoteCtrlGroupId.DEFAULT, whatever
+                    // dev.Standard.RemoteCtrlGroup holds.
+                    ctrlmsg.RemoteCtrlGroup = RemoteCtrlGroupId.DEFAULT;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request mic settings
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_MIC_PRE_AUDIO_SETTINGS_MSG] &&
+                    dev.Standard.MicCtrlCapableFlag.CurrentValue)
+                {
+                    // The channel count is cast to byte for the message size; the constant 3 is
+                    // passed exactly as in the commit path.
+                    var ctrlmsg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.SEND, 3, (byte) dev.AudioInput.ChannelCt.CurrentValue);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    ctrlmsg.RemoteGroup = RemoteCtrlGroupId.DEFAULT;
+                    ctrlmsg.AudioType = (byte) RemoteMicAudioTypeId.MIC_INPUT;
+                    // Asks for the status of every channel rather than chosen ones.
+                    ctrlmsg.StatusRequestAllChans();
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request remote output gain settings
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_OUTPUT_GAIN_MSG] &&
+                    dev.Standard.TypeId.CurrentValue == DeviceTypeId.DIGIMAX_A_NET)
+                {
+                    // Only DIGIMAX_A_NET devices get this request. It is sized by the output
+                    // channel count cast to byte, with 0 as the last argument, matching the commit
+                    // path.
+                    var ctrlmsg = new AppDeviceOutputGainSettingsMsg(CtrlBusMsgCmdId.SEND, (byte) dev.AudioOutput.ChannelCt.CurrentValue, 0);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request A-Net merger port config
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_ANET_MERGER_INPUTS_EXPECTED_PRESENT_MSG])
+                {
+                    // A-Net merger port configuration request.
+                    var ctrlmsg = new AppAnetMergerPortConfigMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request RCI Monitor Output slot
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_RCI_MONITOR_OUTPUT_SLOT_MSG])
+                {
+                    // RCI monitor output slot request; the commit path updates it only for AMP_NET
+                    // devices.
+                    var ctrlmsg = new AppDeviceRciMonitorOutputSlotMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request device user labels
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_USER_LABEL_MSG])
+                {
+                    // One message object serves both label requests: it is sent with USER_LABEL,
+                    // then its LabelId is changed to LOCATION_LABEL and it is assigned again.
+                    var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    ctrlmsg.LabelId = DeviceLabelId.USER_LABEL;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    ctrlmsg.LabelId = DeviceLabelId.LOCATION_LABEL;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request vdc user labels
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_VDC_USER_LABELS_MSG])
+                {
+                    // The three VDC channel label requests reuse one message object, changing only
+                    // LabelId between assignments. The count is fixed at three, however many VDC
+                    // ports the device lists.
+                    var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    ctrlmsg.LabelId = DeviceLabelId.VDC_CHAN_0_LABEL;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    ctrlmsg.LabelId = DeviceLabelId.VDC_CHAN_1_LABEL;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    ctrlmsg.LabelId = DeviceLabelId.VDC_CHAN_2_LABEL;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request audio in user labels
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_AUDIO_IN_USER_LABELS_MSG])
+                {
+                    // One request per audio input channel. Label ids are consecutive from
+                    // AUDIO_IN_CHAN_0_LABEL, so with 16 channels ids base+0 through base+15 are
+                    // requested. With a count of 0 nothing is sent.
+                    var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.SEND);
+
+                    for (byte i = 0; i < dev.AudioInput.ChannelCt.CurrentValue; ++i)
+                    {
+                        ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                        // The byte loop index is added to the enum base and cast back to
+                        // DeviceLabelId; channel 5 asks for AUDIO_IN_CHAN_0_LABEL + 5.
+                        ctrlmsg.LabelId = (DeviceLabelId) (DeviceLabelId.AUDIO_IN_CHAN_0_LABEL + i);
+                        root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                    }
+                }
+
+                // request A-Net port user labels
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_A_NET_PORT_USER_LABELS_MSG] &&
+                    dev.Standard.AnetPortCt.CurrentValue > 2)
+                {
+                    // Port labels are requested only when the device has more than two A-Net
+                    // ports. With 4 ports, ids A_NET_PORT_0_LABEL + 0 through + 3 go out.
+                    var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    // SrcDestId is set once before the loop, since only LabelId changes between
+                    // sends.
+                    for (byte i = 0; i < dev.Standard.AnetPortCt.CurrentValue; i++)
+                    {
+                        ctrlmsg.LabelId = (DeviceLabelId) (DeviceLabelId.A_NET_PORT_0_LABEL + i);
+                        root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                    }
+                }
+
+                // request asi port user labels
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_ASI_USER_LABELS_MSG] &&
+                    dev.Standard.TypeId.CurrentValue == DeviceTypeId.BRIDGEMAX)
+                {
+                    // Only BRIDGEMAX devices get ASI label requests, always four: ASI_PORT_0_LABEL
+                    // + 0 to + 3.
+                    var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    for (byte i = 0; i < 4; i++)
+                    {
+                        ctrlmsg.LabelId = (DeviceLabelId) (DeviceLabelId.ASI_PORT_0_LABEL + i);
+                        root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                    }
+                }
+
+                // request managed mode status
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_MANAGED_MODE_FLAG_MSG])
+                {
+                    // Managed mode flag request.
+                    var ctrlmsg = new AppDeviceManagedModeFlagMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request DIGIMAX or BRIDGEMAX meter values
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_REMOTE_AUDIO_METER_VALUES_MSG] &&
+                    ByteArrayUtil.UnicodeToFloat(dev.Standard.FirmwareRevList[(int) FirmwareRevId.APP_FIRMWARE_REV])
+                    >= 4.0)
+                {
+                    // Meter config is requested only when the application firmware revision
+                    // string, converted with UnicodeToFloat, is 4.0 or higher.
+                    var ctrlmsg = new AppDeviceRemoteAudioMeterConfigMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request input signal level configuration
+                if (flags[(int) DeviceDataChangedFlagId.APP_DEVICE_SIGNAL_LEVEL_CONFIG_MSG_ID] &&
+                    ByteArrayUtil.UnicodeToFloat(dev.Standard.FirmwareRevList[(int) FirmwareRevId.APP_FIRMWARE_REV])
+                    >= 4.0)
+                {
+                    // The same firmware check applies. DIGIMAX_2 gets one request with MeterFlag
+                    // false; DIGIMAX_A_NET passes both tests below and gets two, first with
+                    // MeterFlag false and then true, from the same message object. Other types get
+                    // none.
+                    var ctrlmsg = new AppDeviceSignalLevelConfigMsg(CtrlBusMsgCmdId.SEND);
+
+                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DIGIMAX_2 ||
+                        dev.Standard.TypeId.CurrentValue == DeviceTypeId.DIGIMAX_A_NET)
+                    {
+                        ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                        ctrlmsg.MeterFlag = false;
+                        root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                    }
+                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DIGIMAX_A_NET)
+                    {
+                        ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                        ctrlmsg.MeterFlag = true;
+                        root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                    }
+                }
+
+                // request all frame routing information
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_ALL_FRAME_MODULE_ROUTING_MSG])
+                {
+                    // All-frame module routing request.
+                    var ctrlmsg = new AppAllFrameModuleRoutingMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request sample rate converter settings
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_SAMPLE_RATE_CONV_SETTINGS_MSG] &&
+                    dev.Standard.GetFirmwareRev(FirmwareRevId.APP_FIRMWARE_REV) >= 5.0f)
+                {
+                    // Here the revision comes from GetFirmwareRev and the threshold is 5.0, so
+                    // devices below it get no sample rate converter request even when the bit is
+                    // set.
+                    var ctrlmsg = new AppDeviceSRConvSettingsMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request AES clock slip error status
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_AES_CLOCK_SLIP_STATUS] &&
+                    dev.Standard.GetFirmwareRev(FirmwareRevId.APP_FIRMWARE_REV) >= 5.0f)
+                {
+                    // AES clock slip status shares the 5.0 revision gate with the converter
+                    // settings.
+                    var ctrlmsg = new AppDeviceAesClockSlipErrorStatusMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // request unique id
+                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_UNIQUE_ID_MSG])
+                {
+                    // Unique id request, the last request before all flags are cleared.
+                    var ctrlmsg = new AppDeviceUniqueIdMsg(CtrlBusMsgCmdId.SEND);
+
+                    ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                    root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                }
+
+                // clear all requests
+                dev.DataChangedFlags.SetAll(false);
+            }
+        }
+
+        /// <summary>
+        /// Queues the audio input label request when the input channel count changes.
+        /// </summary>
+        private static void AudioInChannelCt_CurrentChanged(IDataItem di, IDataItemChangeEventArgs e)
+        {
+            // Skipped only when the count stays at or below zero and was 0 before. 0→16 and 16→0
+            // both queue the request, so labels are re-read on growth and on shrink, while 0→0
+            // does nothing.
+            if ((int) e.CurrentValue > 0 || (int) e.PreviousValue != 0)
+            {
+                ((DeviceData) di.Parent.Device).ValidateAndSetDataChangedFlag(DeviceDataChangedFlagId.PROCESS_AUDIO_IN_USER_LABELS_MSG);
+            }
+        }
+
+        // if user code changes allowuserchangeprocessing, process change if needed
+
+        private static void allowUserChangeProcessing_CurrentChanged(IDataItem di, IDataItemChangeEventArgs e)
+        {
+            // This flag chooses between the two paths: while true, device-reported changes are
+            // requested; while false, CommitChanges sends local edits.
+            var dev = (DeviceData) di.Parent.Device;
+            var newValue = (bool) e.CurrentValue;
+            var prevValue = (bool) e.PreviousValue;
+
+
+            // An event that repeats the previous value does nothing.
+            if (newValue != prevValue)
+            {
+                // On false→true, forcing DataChangedFlags to report a change makes
+                // dataChangedFlagsChanged re-run with any bits that built up while its gate was
+                // closed.
+                if (newValue)
+                {
+                    // if user is changing allowuserchangeprocessing from false to true,
+                    // trigger change processing flags to send any changed settings that come from device
+                    dev.DataChangedFlags.ForceCurrentChanged();
+                }
+                else
+                {
+                    // if user is changing allowuserchangeprocessing from true to false,
+                    // clear out all local changes, so any changes they made subsequent to turning if off are ignored
+                    dev.ClearPendingChange();
+                }
+            }
+        }
+
+        /// <summary>
+        /// Sends pending local edits to the device. The order is fixed: mic deactivate, mic preamp,
+        /// bulk configuration (with a separate clock message ahead of it), RCI, Y2, merger, labels,
+        /// gain and converter, then mic activate. Each part is sent only when it has something
+        /// pending.
+        /// </summary>
+        private static void dev_CommitChanges(IDataItem di, IDataItemChangeEventArgs e)
+        {
+            // Device and root store come from the changed item's Parent, as in the other handlers.
+            var dev = (DeviceData) di.Parent.Device;
+            var root = (RootDataStore) di.Parent.Root;
+
+            // commit changes, if we are configured to
+            if (!dev.AllowUserChangeProcessing.CurrentValue)
+            {
+                // Nothing is sent unless the device reports a pending change and user change
+                // processing is off. AllowUserChangeProcessing true suppresses commits entirely.
+                if (dev.IsChangePending)
+                {
+                    // Declared once here so the same variable holds the deactivate message now and
+                    // the activate message at the end.
+                    AppParamIdOnlyMsg ctrlmsg;
+
+                    // handle mute all state
+                    if (!root.Network.MuteAllFlag.CurrentValue)
+                    {
+                        // Unless mute-all is already on, mic inputs are deactivated before any
+                        // settings are sent; the matching activate at the end restores them after
+                        // the last update.
+                        ctrlmsg = new AppParamIdOnlyMsg(CtrlBusMsgCmdId.UPDATE, AppCtrlBusMsgParamId.DEACTIVATE_MIC_INPUTS);
+                        ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                        root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                    }
+
+                    // True when any mic preamp item on any input channel has a pending change; the
+                    // name is kept as it stands.
+                    var micPreFirmwarePresent = dev.AudioInput.IsAnyMicPreChanDataItemChangePending();
+
+                    if (micPreFirmwarePresent)
+                    {
+                        // Built with the same constant 3 and byte channel count as the status
+                        // request.
+                        var micpremsg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.UPDATE, 3,
+                            (byte) dev.AudioInput.ChannelCt.CurrentValue);
+                        // A device takes at most 32 mic settings, so channels beyond that are
+                        // never written; with 40 channels only 0–31 are filled.
+                        const int MIC_PRE_MAX_SETTING_CT = 32; // max number of mic settings that can be passed to device
+
+                        micpremsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                        micpremsg.RemoteGroup = RemoteCtrlGroupId.DEFAULT;
+                        micpremsg.AudioType = (byte) RemoteMicAudioTypeId.MIC_INPUT;
+                        for (ushort i = 0; i < dev.AudioInput.ChannelCt.CurrentValue; i++)
+                        {
+                            // Stops the loop at the settings limit rather than writing past the
+                            // message's settings array.
+                            if (i >= MIC_PRE_MAX_SETTING_CT)
+                            {
+                                break;
+                            }
+                            // Each entry is keyed by the channel index as its slot id.
+                            micpremsg.MicPreAudioSettings[i].slotId = i;
+                            // Every setting bit is first turned on. The five bits below then take
+                            // the channel's values, so any other bit in the field is sent as true.
+                            micpremsg.MicPreAudioSettings[i].audioSettingFlags.SetAll(true);
+                            // Each value is looked up by path AudioIn/Channels/<index>/<item>,
+                            // using the channel index as a string, and its bulk value is unboxed
+                            // as bool.
+                            micpremsg.MicPreAudioSettings[i].audioSettingFlags.Set(
+                                (int) MicPreAudioSettingStatusBitId.ENABLE_MIC_POLARITY_FLIP, (bool) dev.GetChildDataItem("AudioIn", "Channels",
+                                    i + "", "MicPhaseFlag").GetBulkValue());
+                            micpremsg.MicPreAudioSettings[i].audioSettingFlags.Set(
+                                (int) MicPreAudioSettingStatusBitId.ENABLE_MIC_LOW_CUT, (bool) dev.GetChildDataItem("AudioIn", "Channels",
+                                    i + "", "MicLowCutFlag").GetBulkValue());
+                            micpremsg.MicPreAudioSettings[i].audioSettingFlags.Set((int) MicPreAudioSettingStatusBitId.ENABLE_MIC_PAD, (bool) dev
+                                .GetChildDataItem("AudioIn", "Channels", i + "", "MicPadFlag").GetBulkValue());
+                            micpremsg.MicPreAudioSettings[i].audioSettingFlags.Set((int) MicPreAudioSettingStatusBitId.ENABLE_MIC_48V, (bool) dev
+                                .GetChildDataItem("AudioIn", "Channels", i + "", "Mic48VFlag").GetBulkValue());
+                            micpremsg.MicPreAudioSettings[i].audioSettingFlags.Set((int) MicPreAudioSettingStatusBitId.MUTE_MIC_PRE, (bool) dev
+                                .GetChildDataItem("AudioIn", "Channels", i + "", "MuteFlag").GetBulkValue());
+                            // The stored gain is sent one higher: a stored 10 goes out as 11.
+                            micpremsg.MicPreAudioSettings[i].gain = (byte) ((byte) dev.GetChildDataItem("AudioIn", "Channels", i + "", "MicGain")
+                                                                                      .GetBulkValue() + 1);
+                        }
+                        // The mic preamp update goes out before the bulk configuration message.
+                        root.Local.TxCtrlBusMsg.CurrentValue = micpremsg;
+                    }
+
+                    // The bulk message gathers several sections. Each section sets its own
+                    // applicability bit, and the message is sent only if at least one bit ends up
+                    // set.
+                    var bulkmsg = new AppDeviceBulkConfigurationMsg(CtrlBusMsgCmdId.UPDATE);
+
+                    bulkmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+
+                    // Every section starts marked not applicable, so a section with no pending
+                    // change adds nothing to what the device applies.
+                    bulkmsg.ApplicabilityFlags.SetAll(false);
+
+                    // send device config part of bulk config msg, if needed
+                    if (dev.Standard.EditLockFlag.IsChangePending || dev.Standard.AppId.IsChangePending || dev.Clock.DesiredClkSource.IsChangePending ||
+                        dev.Standard.RemoteCtrlGroup.IsChangePending || dev.AudioOutput.ManualAnetRxCfg.IsChangePending ||
+                        dev.AudioInput.ManualAnetTxCfg.IsChangePending)
+                    {
+                        // If any one of the six device config items is pending, all six are filled
+                        // from their bulk values, not only the changed one.
+                        bulkmsg.ApplicabilityFlags.Set((int) DeviceBulkAppMsgHeaderId.FRAME_DEVICE_CONFIG, true);
+                        bulkmsg.EditLockFlag = dev.Standard.EditLockFlag.BulkValue;
+                        bulkmsg.AppId = dev.Standard.AppId.BulkValue;
+                        bulkmsg.ClkSource = dev.Clock.DesiredClkSource.BulkValue;
+                        bulkmsg.RemoteCtrlGroup = dev.Standard.RemoteCtrlGroup.BulkValue;
+                        bulkmsg.ManualModeRxPortCfg = dev.AudioOutput.ManualAnetRxCfg.BulkValue;
+                        bulkmsg.ManualModeTxPortCfg = dev.AudioInput.ManualAnetTxCfg.BulkValue;
+
+                        // handle Device Clock, if it is changing
+                        if (dev.Clock.DesiredClkSource.IsChangePending)
+                        {
+                            // A changed clock source also goes out as its own clock source UPDATE
+                            // message. It is assigned here, before the bulk message that also
+                            // carries it.
+                            var devclkfg = new AppDeviceClkSourceMsg(CtrlBusMsgCmdId.UPDATE);
+
+                            devclkfg.ActualClkSource = dev.Clock.DesiredClkSource.BulkValue;
+                            devclkfg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                            root.Local.TxCtrlBusMsg.CurrentValue = devclkfg;
+                        }
+                    }
+
+                    // send audio in config part of bulk config msg, if needed
+                    var audioInCfgNeedsUpdate = false;
+
+                    // A pending base slot alone is enough to resend the whole input section;
+                    // otherwise the channels are scanned.
+                    if (dev.AudioInput.BaseSlot.IsChangePending)
+                    {
+                        audioInCfgNeedsUpdate = true;
+                    }
+                    else
+                    {
+                        // Stops at the first channel with a pending active, mute, stereo link or
+                        // slot change.
+                        foreach (AudioInputChanData chan in dev.AudioInput.Channels)
+                        {
+                            if (chan.ActiveFlag.IsChangePending || chan.MuteFlag.IsChangePending || chan.StereoLinkFlag.IsChangePending ||
+                                chan.AnetSlot.IsChangePending)
+                            {
+                                audioInCfgNeedsUpdate = true;
+                                break;
+                            }
+                        }
+                    }
+                    // The input section always covers 64 channel positions. Positions past the
+                    // device's channel count are sent as inactive, unmuted and unlinked.
+                    if (audioInCfgNeedsUpdate)
+                    {
+                        bulkmsg.ApplicabilityFlags.Set((int) DeviceBulkAppMsgHeaderId.AUDIO_IN_CONFIG, true);
+                        bulkmsg.AudioInputBaseSlot = dev.AudioInput.BaseSlot.BulkValue;
+                        for (byte i = 0; i < 64; i++)
+                        {
+                            if (i < dev.AudioInput.ChannelCt.CurrentValue)
+                            {
+                                // Channels are read by position, so Channels must hold at least
+                                // ChannelCt entries.
+                                var chan = (AudioInputChanData) dev.AudioInput.Channels[i];
+
+                                // When both the slot and the active flag pass ValidateData, all of
+                                // this channel's fields use bulk values; otherwise all use current
+                                // values. The mute and stereo link flags follow that choice
+                                // without being checked themselves.
+                                if (chan.AnetSlot.ValidateData() && chan.ActiveFlag.ValidateData())
+                                {
+                                    // The input map is indexed by A-Net slot and holds the channel
+                                    // id. Channel 3 on slot 10 writes map[10] = 3, and a slot of
+                                    // 64 or more is left out of the map.
+                                    if (chan.AnetSlot.BulkValue < 64)
+                                    {
+                                        bulkmsg.AudioInputSlotMap[chan.AnetSlot.BulkValue] = (byte) chan.Id;
+                                    }
+                                    bulkmsg.AudioInputActiveFlags.Set(i, chan.ActiveFlag.BulkValue);
+                                    bulkmsg.AudioInputMuteFlags.Set(i, chan.MuteFlag.BulkValue);
+                                    // Only even channels carry a stereo link bit, at index i >> 1.
+                                    // Channel 6 sets bit 3, and channel 7's own flag is never
+                                    // sent.
+                                    if ((i & 1) == 0) // every other channel
+                                    {
+                                        bulkmsg.StereoLinkFlags.Set(i >> 1, chan.StereoLinkFlag.BulkValue);
+                                    }
+                                }
+                                else
+                                {
+                                    // Same layout as the branch above, but built from current
+                                    // values.
+                                    if (chan.AnetSlot.CurrentValue < 64)
+                                    {
+                                        bulkmsg.AudioInputSlotMap[chan.AnetSlot.CurrentValue] = (byte) chan.Id;
+                                    }
+                                    bulkmsg.AudioInputActiveFlags.Set(i, chan.ActiveFlag.CurrentValue);
+                                    bulkmsg.AudioInputMuteFlags.Set(i, chan.MuteFlag.CurrentValue);
+                                    if ((i & 1) == 0) // every other channel
+                                    {
+                                        bulkmsg.StereoLinkFlags.Set(i >> 1, chan.StereoLinkFlag.CurrentValue);
+                                    }
+                                }
+                            }
+                            else
+                            {
+                                // Unused positions are cleared so nothing from a channel the
+                                // device does not have is sent as active.
+                                bulkmsg.AudioInputActiveFlags.Set(i, false);
+                                bulkmsg.AudioInputMuteFlags.Set(i, false);
+                                if ((i & 1) == 0) // every other channel
+                                {
+                                    bulkmsg.StereoLinkFlags.Set(i >> 1, false);
+                                }
+                            }
+                        }
+                    }
+
+                    // send audio out config part of bulk config msg, if needed
+                    {
+                        // The output section is resent when the base slot, any ASI port base slot,
+                        // or any output channel's active flag or slot is pending.
+                        var audioOutCfgNeedsUpdate = false;
+
+                        if (dev.AudioOutput.BaseSlot.IsChangePending)
+                        {
+                            audioOutCfgNeedsUpdate = true;
+                        }
+                        else
+                        {
+                            // Checks the ASI port base slots, which are sent through the base slot
+                            // extension below.
+                            if (dev.Asi.PortList.Count > 0)
+                            {
+                                for (var i = 0; i < dev.Asi.PortList.Count; i++)
+                                {
+                                    if (((AsiPortData) dev.Asi.PortList[i]).BaseSlot.IsChangePending)
+                                    {
+                                        audioOutCfgNeedsUpdate = true;
+                                        break;
+                                    }
+                                }
+                            }
+                            if (!audioOutCfgNeedsUpdate)
+                            {
+                                // Scans output channels by position up to ChannelCt, stopping at
+                                // the first pending active flag or slot.
+                                for (byte i = 0; i < dev.AudioOutput.ChannelCt.CurrentValue; i++)
+                                {
+                                    if (((AudioOutputChanData) dev.AudioOutput.Channels[i]).ActiveFlag.IsChangePending ||
+                                        ((AudioOutputChanData) dev.AudioOutput.Channels[i]).AnetSlot.IsChangePending)
+                                    {
+                                        audioOutCfgNeedsUpdate = true;
+                                        break;
+                                    }
+                                }
+                            }
+                        }
+
+                        if (audioOutCfgNeedsUpdate)
+                        {
+                            bulkmsg.ApplicabilityFlags.Set((int) DeviceBulkAppMsgHeaderId.AUDIO_OUT_CONFIG, true);
+                            // The base slot and its extension go together, and the extension is
+                            // taken from the ASI data.
+                            bulkmsg.AudioOutputBaseSlot = dev.AudioOutput.BaseSlot.BulkValue;
+                            bulkmsg.AudioOutputBaseSlotExtension = dev.Asi.EncodedOutputBaseSlotExtension;
+                            // Unlike the input map, the output map is indexed by channel and holds
+                            // the slot: channel 2 on slot 20 writes map[2] = 20.
+                            for (byte i = 0; i < 64; i++)
+                            {
+                                if (i < dev.AudioOutput.ChannelCt.CurrentValue)
+                                {
+                                    var chan = (AudioOutputChanData) dev.AudioOutput.Channels[i];
+
+                                    // Bulk or current values are chosen here exactly as in the
+                                    // input section.
+                                    if (chan.AnetSlot.ValidateData() && chan.ActiveFlag.ValidateData())
+                                    {
+                                        bulkmsg.AudioOutputActiveFlags.Set(i, chan.ActiveFlag.BulkValue);
+                                        bulkmsg.AudioOutputChanMap[i] = (byte) chan.AnetSlot.BulkValue;
+                                    }
+                                    else
+                                    {
+                                        bulkmsg.AudioOutputActiveFlags.Set(i, chan.ActiveFlag.CurrentValue);
+                                        bulkmsg.AudioOutputChanMap[i] = (byte) chan.AnetSlot.CurrentValue;
+                                    }
+                                }
+                                else
+                                {
+                                    bulkmsg.AudioOutputActiveFlags.Set(i, false);
+                                    // Output positions past the channel count are sent inactive
+                                    // with map value 255.
+                                    bulkmsg.AudioOutputChanMap[i] = 255;
+                                }
+                            }
+                        }
+
+                        // send VDC config part of bulk config msg, if needed
+                        var vdcCfgNeedsUpdate = false;
+
+                        // Any VDC port with a pending transmit/receive active flag or slot marks
+                        // the section for sending.
+                        for (var i = 0; i < dev.Vdc.PortList.Count; i++)
+                        {
+                            if (((VDCPortData) dev.Vdc.PortList[i]).TxActiveFlag.IsChangePending ||
+                                ((VDCPortData) dev.Vdc.PortList[i]).RxActiveFlag.IsChangePending ||
+                                ((VDCPortData) dev.Vdc.PortList[i]).TxSlot.IsChangePending ||
+                                ((VDCPortData) dev.Vdc.PortList[i]).RxSlot.IsChangePending)
+                            {
+                                vdcCfgNeedsUpdate = true;
+                                break;
+                            }
+                        }
+                        if (vdcCfgNeedsUpdate)
+                        {
+                            bulkmsg.ApplicabilityFlags.Set((int) DeviceBulkAppMsgHeaderId.VDC_CONFIG, true);
+                            // The section always covers three ports. Ports the device lists use
+                            // their bulk values; missing ones are sent inactive with both slots at
+                            // 255.
+                            for (var i = 0; i < 3; i++)
+                            {
+                                if (dev.Vdc.PortList.Count > i)
+                                {
+                                    bulkmsg.VdcTxPortActiveFlags.Set(i, ((VDCPortData) dev.Vdc.PortList[i]).TxActiveFlag.BulkValue);
+                                    bulkmsg.VdcRxPortActiveFlags.Set(i, ((VDCPortData) dev.Vdc.PortList[i]).RxActiveFlag.BulkValue);
+                                    bulkmsg.VdcTxSlotMap[i] = ((VDCPortData) dev.Vdc.PortList[i]).TxSlot.BulkValue;
+                                    bulkmsg.VdcRxSlotMap[i] = ((VDCPortData) dev.Vdc.PortList[i]).RxSlot.BulkValue;
+                                }
+                                else
+                                {
+                                    bulkmsg.VdcTxPortActiveFlags.Set(i, false);
+                                    bulkmsg.VdcRxPortActiveFlags.Set(i, false);
+                                    bulkmsg.VdcTxSlotMap[i] = 255;
+                                    bulkmsg.VdcRxSlotMap[i] = 255;
+                                }
+                            }
+                        }
+                    }
+
+                    // only send message if something to update
+                    if (bulkmsg.ApplicabilityFlags.Get((int) DeviceBulkAppMsgHeaderId.AUDIO_IN_CONFIG) ||
+                        bulkmsg.ApplicabilityFlags.Get((int) DeviceBulkAppMsgHeaderId.AUDIO_OUT_CONFIG) ||
+                        bulkmsg.ApplicabilityFlags.Get((int) DeviceBulkAppMsgHeaderId.VDC_CONFIG) ||
+                        bulkmsg.ApplicabilityFlags.Get((int) DeviceBulkAppMsgHeaderId.FRAME_DEVICE_CONFIG))
+                    {
+                        // BRIDGEMAX devices get bulk message VERSION_2 and all other types
+                        // VERSION_1; this is set only when the message is actually sent.
+                        if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.BRIDGEMAX)
+                        {
+                            bulkmsg.MessageVersion = BmBulkConfigMsgVersionId.VERSION_2;
+                        }
+                        else
+                        {
+                            bulkmsg.MessageVersion = BmBulkConfigMsgVersionId.VERSION_1;
+                        }
+                        root.Local.TxCtrlBusMsg.CurrentValue = bulkmsg;
+                    }
+
+                    // update RCI monitor output slot if needed
+                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.AMP_NET)
+                    {
+                        // Only AMP_NET devices send this. The slot and the sync mode flag always
+                        // go out together, even when only one of them changed.
+                        if (dev.Standard.RciMonitorOutputSlot.IsChangePending || dev.Standard.McsSyncModeFlag.IsChangePending)
+                        {
+                            var monitormsg = new AppDeviceRciMonitorOutputSlotMsg(CtrlBusMsgCmdId.UPDATE);
+
+                            monitormsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                            monitormsg.RciMonitorOutputSlot = dev.Standard.RciMonitorOutputSlot.BulkValue;
+                            monitormsg.McsSyncModeFlag = dev.Standard.McsSyncModeFlag.BulkValue;
+                            root.Local.TxCtrlBusMsg.CurrentValue = monitormsg;
+                        }
+                    }
+
+                    // update Y2 settings if changed and device supports it
+                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DIGIMAX_Y2 ||
+                        dev.Standard.TypeId.CurrentValue == DeviceTypeId.HYDREMAX)
+                    {
+                        if (dev.Standard.Y2DB9CtrlFlag.IsChangePending || dev.Standard.Y2Ctrl01To16Flag.IsChangePending ||
+                            dev.Standard.Y2Ctrl17To32Flag.IsChangePending || dev.Standard.Y2Ctrl33To48Flag.IsChangePending ||
+                            dev.Standard.Y2Ctrl49To64Flag.IsChangePending)
+                        {
+                            // Only DIGIMAX_Y2 and HYDREMAX devices send this. Every write flag is
+                            // set, so all five switch values are sent even if only one changed.
+                            var y2msg = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.UPDATE);
+
+                            y2msg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                            y2msg.Y2SettingWriteFlags.SetAll(true);
+                            y2msg.Y2SettingValueFlags.Set((int) AnetTxControlSwitchId.DB9_CONNECTOR, dev.Standard.Y2DB9CtrlFlag.BulkValue);
+                            y2msg.Y2SettingValueFlags.Set((int) AnetTxControlSwitchId.MULTIFUNCTION_1_TO_16, dev.Standard.Y2Ctrl01To16Flag.BulkValue);
+                            y2msg.Y2SettingValueFlags.Set((int) AnetTxControlSwitchId.MULTIFUNCTION_17_TO_32, dev.Standard.Y2Ctrl17To32Flag.BulkValue);
+                            y2msg.Y2SettingValueFlags.Set((int) AnetTxControlSwitchId.MULTIFUNCTION_33_TO_48, dev.Standard.Y2Ctrl33To48Flag.BulkValue);
+                            y2msg.Y2SettingValueFlags.Set((int) AnetTxControlSwitchId.MULTIFUNCTION_49_TO_64, dev.Standard.Y2Ctrl49To64Flag.BulkValue);
+                            root.Local.TxCtrlBusMsg.CurrentValue = y2msg;
+                        }
+                    }
+
+                    // update anet merger port config if needed and device supports it
+                    if (dev.Merger.PortList.Count > 0 && dev.Merger.MergerPortCfg.IsChangePending)
+                    {
+                        // Sent only if the device has merger ports and their configuration has a
+                        // pending change.
+                        var mergermsg = new AppAnetMergerPortConfigMsg(CtrlBusMsgCmdId.UPDATE);
+
+                        mergermsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                        mergermsg.MergerPortCfg = dev.Merger.MergerPortCfg.BulkValue;
+                        root.Local.TxCtrlBusMsg.CurrentValue = mergermsg;
+                    }
+
+                    // update user labels if needed
+                    if (dev.Standard.UserLabel.IsChangePending)
+                    {
+                        // Device user label update, with its text converted from the bulk string
+                        // using UnicodeToByteArray.
+                        var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.UPDATE);
+
+                        labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                        labelmsg.LabelId = DeviceLabelId.USER_LABEL;
+                        labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) dev.Standard.UserLabel.BulkValue);
+                        root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
+                    }
+
+                    // update location labels if needed
+                    if (dev.Standard.LocationLabel.IsChangePending)
+                    {
+                        // Location label update, built the same way as the user label.
+                        var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.UPDATE);
+
+                        labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                        labelmsg.LabelId = DeviceLabelId.LOCATION_LABEL;
+                        labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) dev.Standard.LocationLabel.BulkValue);
+                        root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
+                    }
+
+                    // update audio in labels if needed
+                    for (byte i = 0; i < dev.AudioInput.ChannelCt.CurrentValue; ++i)
+                    {
+                        // One UPDATE per input channel with a pending label. The label id follows
+                        // the request path's numbering, so channel 5 is AUDIO_IN_CHAN_0_LABEL + 5.
+                        if (((AudioInputChanData) dev.AudioInput.Channels[i]).Label.IsChangePending)
+                        {
+                            var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.UPDATE);
+
+                            labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                            labelmsg.LabelId = (DeviceLabelId) (DeviceLabelId.AUDIO_IN_CHAN_0_LABEL + i);
+                            labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) ((AudioInputChanData) dev.AudioInput.Channels[i])
+                                                                                               .Label.BulkValue);
+                            root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
+                        }
+                    }
+
+                    // update VDC labels if needed
+                    for (byte i = 0; i < dev.Vdc.PortList.Count; ++i)
+                    {
+                        // VDC labels are numbered from VDC_CHAN_0_LABEL by position in PortList.
+                        if (((VDCPortData) dev.Vdc.PortList[i]).Label.IsChangePending)
+                        {
+                            var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.UPDATE);
+
+                            labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                            labelmsg.LabelId = (DeviceLabelId) (DeviceLabelId.VDC_CHAN_0_LABEL + i);
+                            labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) ((VDCPortData) dev.Vdc.PortList[i]).Label.BulkValue);
+                            root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
+                        }
+                    }
+
+                    // update A-Net port labels if needed
+                    if (dev.Standard.AnetPortCt.CurrentValue > 2)
+                    {
+                        // For devices with more than two A-Net ports, labels are read from
+                        // Merger.PortList by position. That list must hold at least AnetPortCt
+                        // entries.
+                        for (byte i = 0; i < dev.Standard.AnetPortCt.CurrentValue; i++)
+                        {
+                            if (((MergerPortData) dev.Merger.PortList[i]).Label.IsChangePending)
+                            {
+                                var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.UPDATE);
+
+                                labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                                labelmsg.LabelId = (DeviceLabelId) (DeviceLabelId.A_NET_PORT_0_LABEL + i);
+                                labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) ((MergerPortData) dev.Merger.PortList[i]).Label.BulkValue);
+                                root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
+                            }
+                        }
+                    }
+
+                    // update ASI port labels if needed
+                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.BRIDGEMAX)
+                    {
+                        // For BRIDGEMAX, exactly four ASI ports are checked, so Asi.PortList must
+                        // hold at least four entries.
+                        for (byte i = 0; i < 4; i++)
+                        {
+                            if (((AsiPortData) dev.Asi.PortList[i]).Label.IsChangePending)
+                            {
+                                var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.UPDATE);
+
+                                labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                                labelmsg.LabelId = (DeviceLabelId) (DeviceLabelId.ASI_PORT_0_LABEL + i);
+                                labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) ((AsiPortData) dev.Asi.PortList[i]).Label.BulkValue);
+                                root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
+                            }
+                        }
+                    }
+
+                    // handle Digimax output gain if needed
+                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DIGIMAX_A_NET)
+                    {
+                        // Only DIGIMAX_A_NET devices send output gain and converter updates.
+                        if (dev.AudioOutput.IsAnyOutputGainChanDataItemChangePending())
+                        {
+                            // When any output gain item is pending, the message carries level and
+                            // attenuation for every channel, bounded by gainmsg.NumChans.
+                            var gainmsg = new AppDeviceOutputGainSettingsMsg(CtrlBusMsgCmdId.UPDATE, (byte) dev.AudioOutput.ChannelCt.CurrentValue, 0);
+
+                            gainmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                            for (byte i = 0; i < gainmsg.NumChans; i++)
+                            {
+                                gainmsg.OutputGainSettings[i].levelVal = ((AudioOutputChanData) dev.AudioOutput.Channels[i]).GainLevelVal.BulkValue;
+                                gainmsg.OutputGainSettings[i].attenVal = ((AudioOutputChanData) dev.AudioOutput.Channels[i]).AttenVal.BulkValue;
+                            }
+                            root.Local.TxCtrlBusMsg.CurrentValue = gainmsg;
+                        }
+
+                        // update sample rate converter settings
+                        if (dev.AudioInput.IsAnySRCChangePending())
+                        {
+                            // Converter settings go by channel pair: the loop steps by 2 and
+                            // writes index i / 2 from the even channel's flag. Channel 4 sets
+                            // entry 2, and odd channels' flags are not read.
+                            var srcmsg = new AppDeviceSRConvSettingsMsg(CtrlBusMsgCmdId.UPDATE);
+
+                            srcmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                            for (byte i = 0; i < dev.AudioInput.ChannelCt.CurrentValue; i += 2)
+                            {
+                                srcmsg.MaskFlags[i / 2] = true;
+                                srcmsg.ValueFlags[i / 2] = ((AudioInputChanData) dev.AudioInput.Channels[i]).SampleRateConverterFlag.BulkValue;
+                            }
+                            root.Local.TxCtrlBusMsg.CurrentValue = srcmsg;
+                        }
+                    }
+
+                    // handle mute all state
+                    if (!root.Network.MuteAllFlag.CurrentValue)
+                    {
+                        // Reads mute-all again and, if it is off, reactivates the mic inputs
+                        // deactivated at the start, after every update has been assigned.
+                        ctrlmsg = new AppParamIdOnlyMsg(CtrlBusMsgCmdId.UPDATE, AppCtrlBusMsgParamId.ACTIVATE_MIC_INPUTS);
+                        ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
+                        root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
+                    }
+                }
+            }
+        }
+
+        // if the local firmware version list changed, trigger auto configuration logic
+
+        private static void firmwareVersionChanged(IDataItem di, IDataItemChangeEventArgs e)
+        {
+            // Runs whenever the firmware revision list changes.
+            var dev = (DeviceData) di.Parent.Device;
+
+            // Forcing DataChangedFlags to report a change re-runs the request path, so bits held
+            // back by the 4.0 and 5.0 revision gates are tested again against the new list.
+            dev.DataChangedFlags.ForceCurrentChanged();
+        }
+
+        #endregion
+    }
+}

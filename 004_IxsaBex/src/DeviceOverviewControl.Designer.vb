@@ -1,0 +1,17 @@
+Partial Class DeviceOverviewControl
+    Inherits System.Windows.Forms.UserControl
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    Private Sub InitializeComponent()
+        Me.SuspendLayout()
+        '
+        'DeviceOverviewControl
+        '
+        Me.Name = "DeviceOverviewControl"
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

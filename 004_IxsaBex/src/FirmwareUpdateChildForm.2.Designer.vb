@@ -1,0 +1,51 @@
+Partial Class FirmwareUpdateChildForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents FirmwareOverviewMenuToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents firmwareUpdateUpdateOptionsToolStripDropDownButton As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents firmwareUpdateUpdateSelectedDevicesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents firmwareUpdateUpdateAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents firmwareUpdateCheckForFirmwareUpdatesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents firmwareUpdateLocateUpdateFilesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents firmwareUpdateFileToolStripDropDownButton As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents firmwareUpdateShowDeviceDetailsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents firmwareUpdateSwitchToNetworkModeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents firmwareUpdatePrintReportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents firmwareUpdateExportReportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents firmwareUpdatePrintLogToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents firmwareUpdateCloseWindowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents firmwareupdateDeviceColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents firmwareUpdateCurrentFirmwareColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents _DoneButton As System.Windows.Forms.Button
+    Friend WithEvents _UpdateSelectedButton As System.Windows.Forms.Button
+    Friend WithEvents firmwareUpdatePrintToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NMIDeviceListBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents NetworkManagerInterfaceBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents firmwareUpdatePrintForm As Microsoft.VisualBasic.PowerPacks.Printing.PrintForm
+    Friend WithEvents firmwareUpdatePrintDialog As System.Windows.Forms.PrintDialog
+    Friend WithEvents firmwareUpdateManuallyUpdateDeviceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents firmwareUpdateOpenFileDialog As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents _UpdateAllButton As System.Windows.Forms.Button
+    Friend WithEvents firmwareUpdateDataGridView As IxsaBex.NetworkManagerDataGridView
+    Friend WithEvents firmwareUpdateUseDefaultUpdateFilesMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents firmwareUpdateFolderBrowserDialog As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents firmwareUpdateRefreshUpdateFilesMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents _WorkOfflineButton As System.Windows.Forms.Button
+    Friend WithEvents _FirmwareNotCompatibleColorLabel As System.Windows.Forms.Label
+    Friend WithEvents _FirmwareNotCompatibleTextLabel As System.Windows.Forms.Label
+    Friend WithEvents _MinVersionLabel As System.Windows.Forms.Label
+    Friend WithEvents LaunchAutoUpdaterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents firmwareUpdateDeviceTypeColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents firmwareUpdateDeviceLocationLabelColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents firmwareUpdateDeviceLocationUserLabelColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents firmwareUpdateCurrentFirmwareVersionColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents firmwareUpdateCRCColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents firmwareUpdateAvailableColumn As System.Windows.Forms.DataGridViewComboBoxColumn
+    Friend WithEvents firmwareUpdateSelectColumn As System.Windows.Forms.DataGridViewCheckBoxColumn
+End Class
