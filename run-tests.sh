@@ -1,0 +1,20 @@
+#!/usr/bin/env bash
+# Builds every project of the solution, then runs the xunit tests under Mono (forms need a display).
+set -u
+cd "$(dirname "$0")"
+dotnet build Pro64ANet.sln -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
+packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
+runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+passed=0; failed=0; status=0
+for dll in tests/*/bin/Debug/*Tests.dll; do
+  [ -f "$dll" ] || continue
+  xml="$(dirname "$dll")/result.xml"
+  rm -f "$xml"
+  xvfb-run -a mono "$runner" "$dll" -noshadow -xml "$xml" || status=1
+  [ -f "$xml" ] || { status=1; failed=$((failed + 1)); continue; }
+  p=$(grep -o '<assembly [^>]*' "$xml" | grep -o ' passed="[0-9]*"' | grep -o '[0-9]*')
+  f=$(grep -o '<assembly [^>]*' "$xml" | grep -o ' failed="[0-9]*"' | grep -o '[0-9]*')
+  passed=$((passed + ${p:-0})); failed=$((failed + ${f:-0}))
+done
+echo "$passed passed, $failed failed"
+[ "$failed" -eq 0 ] && [ "$status" -eq 0 ]

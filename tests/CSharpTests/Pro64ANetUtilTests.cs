@@ -1,0 +1,86 @@
+using System;
+using System.IO;
+using System.Text;
+using System.Threading;
+using System.Windows.Threading;
+using Pro64ANetUtil;
+using Xunit;
+
+public class Pro64ANetUtilTests
+{
+    // Version 0 update file: 16 hex characters of header (format 0, device type 1, version 2.05,
+    // CRC 1A03, checksum), then the image as hex text; the checksum is the 16-bit sum of the
+    // characters after the header.
+    private static string writeUpd(int checksumDelta)
+    {
+        string body = "0102030405060708090A";
+        int sum = 0;
+        foreach (char c in body)
+            sum += c;
+        string header = "000102051A03" + ((sum + checksumDelta) & 0xFFFF).ToString("X4");
+        string path = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".UPD");
+        File.WriteAllText(path, header + body, Encoding.ASCII);
+        return path;
+    }
+
+    [Fact]
+    public void UpdFile_GoodChecksum_HeaderAccepted()
+    {
+        string path = writeUpd(0);
+        UpdFileInfo upd = new UpdFileInfo();
+        upd.Path = path;
+        File.Delete(path);
+
+        Assert.True(upd.IsFileValid);
+        Assert.Equal(path, upd.Path);
+        Assert.Equal((DeviceTypeId)1, upd.SwDeviceType);
+        Assert.Equal("2.05", upd.SwVersion);
+        Assert.Equal("1A03", upd.SwCrc);
+        Assert.True(upd.IsImagePresent(UpdFileInfo.IMAGE_ID_APP0));
+    }
+
+    [Fact]
+    public void UpdFile_BadChecksum_Refused()
+    {
+        string path = writeUpd(1);
+        UpdFileInfo upd = new UpdFileInfo();
+        upd.Path = path;
+        File.Delete(path);
+
+        Assert.False(upd.IsFileValid);
+        Assert.Equal("", upd.Path);
+        Assert.Equal(DeviceTypeId.DEVICE_TYPE_UNDEFINED, upd.SwDeviceType);
+        Assert.False(upd.IsImagePresent(UpdFileInfo.IMAGE_ID_APP0));
+    }
+
+    [Fact]
+    public void OneShotTimer_FiresOnCreatingDispatcherThread()
+    {
+        int firedOn = 0;
+        object firedHandle = null;
+        ManualResetEvent fired = new ManualResetEvent(false);
+        Dispatcher dispatcher = null;
+        OneShotTimer timer = null;
+        Thread worker = new Thread(() =>
+        {
+            dispatcher = Dispatcher.CurrentDispatcher;
+            timer = new OneShotTimer(20, (t, handle) =>
+            {
+                firedOn = Thread.CurrentThread.ManagedThreadId;
+                firedHandle = handle;
+                fired.Set();
+            });
+            timer.Start("tick");
+            Dispatcher.Run();
+        });
+        worker.Start();
+
+        Assert.True(fired.WaitOne(5000));
+        Assert.Equal(worker.ManagedThreadId, firedOn);
+        Assert.Equal("tick", firedHandle);
+
+        timer.Dispose();
+        dispatcher.InvokeShutdown();
+        Assert.True(worker.Join(5000));
+    }
+}
