@@ -1,7 +1,7 @@
 /*
  * Indexes the messages the tool reports: event kinds, connection state, code image updates,
- * validation of device capability data, and slot resource conflicts. Values run from 0 to 24, so
- * MAX_STRING_ID (25) equals the message count.
+ * validation of device capability data, slot resource conflicts, and versions of an image that is
+ * not running. Values run from 0 to 25, so MAX_STRING_ID (26) equals the message count.
  */
 namespace Pro64ANetUtil
 {
@@ -35,6 +35,7 @@ namespace Pro64ANetUtil
         /// STRING_INFO_EVENT is 24, apart from the other event kinds at 0 to 2.
         /// </summary>
         STRING_INFO_EVENT,
+        STRING_VERSION_NOT_RUNNING,
         MAX_STRING_ID
     }
 }

@@ -92,13 +92,14 @@ namespace Pro64ANetUtil
             strings[StringId.STRING_FIRMWARE_REV_INVALID] =
                 "n/a";
             strings[StringId.STRING_INFO_EVENT] = "Info> ";
+            strings[StringId.STRING_VERSION_NOT_RUNNING] = "Not Running";
         }
 
         /// <summary>
-        /// The initial capacity of 25 equals the number of entries written in initStringTable.
+        /// The initial capacity of 26 equals the number of entries written in initStringTable.
         /// </summary>
         private static Dictionary<StringId, string> strings =
-            new Dictionary<StringId, string>(25);
+            new Dictionary<StringId, string>(26);
 
         #endregion
     }

@@ -458,7 +458,7 @@ namespace Pro64ANetCom
 
         public static ConnectionType GetComPortConnectionType(string portName)
         {
-            ConnectionType connType = ConnectionType.ConnectionTypeNotConnected;
+            ConnectionType connType = ConnectionType.NO_CONNECTION;
 
             if (_running)
             {
@@ -467,7 +467,7 @@ namespace Pro64ANetCom
                     NetworkComStateMachine port = resolvePort(name);
 
                     // An unknown port reports not connected, the same as a stopped thread.
-                    ConnectionType connTypeCur = ConnectionType.ConnectionTypeNotConnected;
+                    ConnectionType connTypeCur = ConnectionType.NO_CONNECTION;
 
                     if (port != null)
                     {
@@ -501,7 +501,7 @@ namespace Pro64ANetCom
 
                     // Returns -1 unless the port is in control bus message mode. The message is
                     // wrapped in a TxPacketData when queued, and KickTx follows every enqueue.
-                    if (port != null && port.ConnectionType == ConnectionType.ConnectionTypeControlBusMsg)  // Only send if we are actually in control bus msg com
+                    if (port != null && port.ConnectionType == ConnectionType.NETWORK_DEVICE_CONNECTED)  // Only send if we are actually in control bus msg com
                     {                        
                         port.PendingTxData.Enqueue(new TxPacketData(cbMsg, reSync));
                         port.KickTx();
@@ -540,14 +540,14 @@ namespace Pro64ANetCom
                         // packet. In dedicated serial mode it is serialized here into a raw buffer
                         // of SerialMsgLength bytes and queued as raw data. Any other connection
                         // type returns -1.
-                        if (port.ConnectionType == ConnectionType.ConnectionTypeControlBusMsg)  // Only send if we are actually in control bus msg com
+                        if (port.ConnectionType == ConnectionType.NETWORK_DEVICE_CONNECTED)  // Only send if we are actually in control bus msg com
                         {
                             port.PendingTxData.Enqueue(new TxPacketData(cuMsg, reSync));
                             port.KickTx();
 
                             ret = 0;
                         }
-                        else if (port.ConnectionType == ConnectionType.ConnectionTypeDedicatedSerial)
+                        else if (port.ConnectionType == ConnectionType.LOCAL_UPDATE_DEVICE_CONNECTED)
                         {
                             // Have to call it with cmd type when using ComInterface (it is not serialized internally so cannot tell dedicated serial source by this class)
                             byte[] serialMsg = new byte[msg.SerialMsgLength];

@@ -52,7 +52,7 @@ namespace Pro64ANetCom
             get { return _portName; }
         }
 
-        Pro64ANetUtil.ConnectionType _connectionType = Pro64ANetUtil.ConnectionType.CONNECTION_TYPE_INVALID;
+        Pro64ANetUtil.ConnectionType _connectionType = Pro64ANetUtil.ConnectionType.INVALID_CONNECTION;
         public Pro64ANetUtil.ConnectionType ConnectionType
         {
             get { return _connectionType; }

@@ -30,15 +30,15 @@ namespace Pro64ANetCom.CodeUpdateMsg
 		/// Every version and CRC starts as the not-running text; appVer and appCrc keep it whenever
 		/// the reply marks the application image bad.
 		/// </summary>
-		private string bootLoaderVer = StringTable.GetString(StringId.VERSION_NOT_RUNNING);
-		private string bootLoaderCrc = StringTable.GetString(StringId.VERSION_NOT_RUNNING);
-		private string appVer = StringTable.GetString(StringId.VERSION_NOT_RUNNING);
-		private string appCrc = StringTable.GetString(StringId.VERSION_NOT_RUNNING);
-		private string chip0Ver = StringTable.GetString(StringId.VERSION_NOT_RUNNING);
-		private string chip1Ver = StringTable.GetString(StringId.VERSION_NOT_RUNNING);
-		private string chip2Ver = StringTable.GetString(StringId.VERSION_NOT_RUNNING);
-		private string chip3Ver = StringTable.GetString(StringId.VERSION_NOT_RUNNING);
-		private string chip4Ver = StringTable.GetString(StringId.VERSION_NOT_RUNNING);
+		private string bootLoaderVer = StringTable.GetString(StringId.STRING_VERSION_NOT_RUNNING);
+		private string bootLoaderCrc = StringTable.GetString(StringId.STRING_VERSION_NOT_RUNNING);
+		private string appVer = StringTable.GetString(StringId.STRING_VERSION_NOT_RUNNING);
+		private string appCrc = StringTable.GetString(StringId.STRING_VERSION_NOT_RUNNING);
+		private string chip0Ver = StringTable.GetString(StringId.STRING_VERSION_NOT_RUNNING);
+		private string chip1Ver = StringTable.GetString(StringId.STRING_VERSION_NOT_RUNNING);
+		private string chip2Ver = StringTable.GetString(StringId.STRING_VERSION_NOT_RUNNING);
+		private string chip3Ver = StringTable.GetString(StringId.STRING_VERSION_NOT_RUNNING);
+		private string chip4Ver = StringTable.GetString(StringId.STRING_VERSION_NOT_RUNNING);
 
 		public DeviceInfoStatusCodeUpdateMsg()
 			: base(CodeUpdateMsgId.DEVICE_INFO_STATUS)

@@ -13,25 +13,25 @@ namespace Pro64ANetCom.CtrlBusMsg
         // There are two formats for this message
 
         public const ushort UART0_SRC_SLOT_LENGTH = 1;
-        public const ushort UART0_SRC_SLOT_OFFSET = CTRL_BUS_MSG_HDR_LENGTH + 2;
+        public const ushort UART0_SRC_SLOT_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 2;
         public const ushort UART1_SRC_SLOT_LENGTH = 1;
-        public const ushort UART1_SRC_SLOT_OFFSET = CTRL_BUS_MSG_HDR_LENGTH + 3;
+        public const ushort UART1_SRC_SLOT_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 3;
         public const ushort GPIO_SRC_SLOT_LENGTH = 1;
-        public const ushort GPIO_SRC_SLOT_OFFSET = CTRL_BUS_MSG_HDR_LENGTH + 4;
+        public const ushort GPIO_SRC_SLOT_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 4;
         public const ushort EXT_CLK_SRC_SLOT_LENGTH = 1;
         /// <summary>
         /// EXT_CLK_SRC_SLOT_OFFSET and UART0_SRC_SLOT_OFFSET are both header + 2, so each layout
         /// uses that byte for a different module.
         /// </summary>
-        public const ushort EXT_CLK_SRC_SLOT_OFFSET = CTRL_BUS_MSG_HDR_LENGTH + 2;
+        public const ushort EXT_CLK_SRC_SLOT_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 2;
 
         /// <summary>
         /// The _OLD offsets are the new ones moved one byte later, which leaves room for the
         /// external clock byte.
         /// </summary>
-        public const ushort UART0_SRC_SLOT_OFFSET_OLD = CTRL_BUS_MSG_HDR_LENGTH + 3;
-        public const ushort UART1_SRC_SLOT_OFFSET_OLD = CTRL_BUS_MSG_HDR_LENGTH + 4;
-        public const ushort GPIO_SRC_SLOT_OFFSET_OLD = CTRL_BUS_MSG_HDR_LENGTH + 5;
+        public const ushort UART0_SRC_SLOT_OFFSET_OLD = CTRL_BUS_MSG_HDR_SIZE + 3;
+        public const ushort UART1_SRC_SLOT_OFFSET_OLD = CTRL_BUS_MSG_HDR_SIZE + 4;
+        public const ushort GPIO_SRC_SLOT_OFFSET_OLD = CTRL_BUS_MSG_HDR_SIZE + 5;
 
         /// <summary>
         /// Besides slot numbers 0 to 16, these two byte values also pass SourceSlotValid.

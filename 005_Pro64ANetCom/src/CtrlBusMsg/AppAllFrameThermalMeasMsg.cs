@@ -1,10 +1,10 @@
 /*
  * Requests thermistor readings and decodes the reply, which holds a count byte followed by one
- * byte per measurement. Setting NumMeas reallocates MeasVals to that size and resets Length to
- * HEADER_LENGTH plus the count, so the count, array and length stay tied together. The constructor
- * sets the count to 1 and then overrides Length to 2 for the outgoing request. No Serialize
- * override exists in this class. DeSerialize accepts only status replies, reads the count, refuses
- * counts above MAX_MEAS and fills the array.
+ * byte per measurement. Setting NumMeas reallocates MeasVals to that size and resets Length to the
+ * param id and count lengths plus the count, so the count, array and length stay tied together.
+ * The constructor sets the count to 1 and then overrides Length to 2 for the outgoing request. No
+ * Serialize override exists in this class. DeSerialize accepts only status replies, reads the
+ * count, refuses counts above MAX_MEAS and fills the array.
  */
 using System;
 
@@ -13,7 +13,7 @@ namespace Pro64ANetCom.CtrlBusMsg
     public class AppAllFrameThermalMeasMsg : AppCtrlBusMsg
     {
         public const UInt16 NUM_MEAS_LENGTH = 1;
-        public const UInt16 NUM_MEAS_OFFSET = MSG_DATA_OFFSET;
+        public const UInt16 NUM_MEAS_OFFSET = APP_PARAM_DATA_OFFSET;
 
         public const UInt16 MEAS_VAL_LENGTH = 1;
         public const UInt16 MEAS_VAL_OFFSET = NUM_MEAS_OFFSET + NUM_MEAS_LENGTH;
@@ -36,7 +36,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                 // Assigning NumMeas throws away any earlier values, so set the count before
                 // filling MeasVals.
                 this.measVals = new byte[(int)numMeas];
-                this.Length = (UInt16)(HEADER_LENGTH + (UInt16)numMeas);
+                this.Length = (UInt16)(APP_PARAM_ID_LENGTH + NUM_MEAS_LENGTH + (UInt16)numMeas);
             }
         }
 
@@ -83,7 +83,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                 // Going through the setter allocates measVals at the new size before the loop
                 // writes into it.
                 NumMeas = Pro64ANetUtil.ByteArrayUtil.Get1ByteInt(data, NUM_MEAS_OFFSET + offset);
-                this.Length = (UInt16)(HEADER_LENGTH + numMeas);
+                this.Length = (UInt16)(APP_PARAM_ID_LENGTH + NUM_MEAS_LENGTH + numMeas);
 
                 // The count is checked after the array is allocated. A count of 25 throws. A count
                 // of 3 reads the bytes at MEAS_VAL_OFFSET + 0, 1 and 2. A count of 0 leaves an

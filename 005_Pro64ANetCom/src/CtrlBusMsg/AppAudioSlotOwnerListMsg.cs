@@ -15,7 +15,7 @@ namespace Pro64ANetCom.CtrlBusMsg
     {
 
         public const UInt16 SLOT_START_LENGTH = 2;
-        public const UInt16 SLOT_START_OFFSET = MSG_DATA_OFFSET;
+        public const UInt16 SLOT_START_OFFSET = APP_PARAM_DATA_OFFSET;
 
         /// <summary>
         /// The owner list begins right after the 2-byte slot start field.

@@ -50,11 +50,11 @@ namespace Pro64ANetCom.CtrlBusMsg
             switch (cmdId)
             {
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ:
-                    Length = AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + 
+                    Length = APP_PARAM_ID_LENGTH + 
                                     ENUM_ID_START_LENGTH;
                     break;
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP:
-                    Length = AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + 
+                    Length = APP_PARAM_ID_LENGTH + 
                                     ENUM_ID_START_LENGTH;
                     break;
                 default:
@@ -129,7 +129,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                 this.enumIdStart = ByteArrayUtil.Get2ByteInt(data, ENUM_ID_START_OFFSET + offset);
 
                 // Deserialize Communication Err Device list
-                byte[] devList = new byte[Length - (AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + ENUM_ID_START_LENGTH)];
+                byte[] devList = new byte[Length - (APP_PARAM_ID_LENGTH + ENUM_ID_START_LENGTH)];
                 Array.Copy(data, COMMUNICATION_ERR_DEVICE_OFFSET + offset, devList, 0,
                             devList.Length);
                 this.communicationErrDeviceList = new CustomBitArray(devList);

@@ -138,91 +138,91 @@ namespace Pro64ANetCom.CtrlBusMsg
 
             // Every entry follows the same pattern: a lambda that constructs the message subtype
             // with the packet's command id and nothing else.
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceAutoModeFlag, (pkt) => { return new AppDeviceAutoModeFlagMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceTypeList, (pkt) => { return new AppDeviceTypeListMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceUniqueId, (pkt) => { return new AppDeviceUniqueIdMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceLabels, (pkt) => { return new AppDeviceLabelsMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceCapabilities, (pkt) => { return new AppDeviceCapabilitiesMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_ParentDeviceEnumIdList, (pkt) => { return new AppParentDeviceEnumIdListMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_ParentDevicePortList, (pkt) => { return new AppParentDevicePortListMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_CommunicationErrDeviceList, (pkt) => { return new AppCommunicationErrDeviceListMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_NonFunctionalDeviceList, (pkt) => { return new AppNonFunctionalDeviceListMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_AnetMergerPortConfig, (pkt) => { return new AppAnetMergerPortConfigMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceDataChangedFlags, (pkt) => { return new AppDeviceDataChangedFlagsMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_NetworkDataChangedFlags, (pkt) => { return new AppNetworkDataChangedFlagsMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_ClkMasterId, (pkt) => { return new AppClkMasterIdMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceClkSource, (pkt) => { return new AppDeviceClkSourceMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_AUTO_MODE_FLAG, (pkt) => { return new AppDeviceAutoModeFlagMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_TYPE_LIST, (pkt) => { return new AppDeviceTypeListMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_UNIQUE_ID, (pkt) => { return new AppDeviceUniqueIdMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_LABELS, (pkt) => { return new AppDeviceLabelsMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_CAPABILITIES, (pkt) => { return new AppDeviceCapabilitiesMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_PARENT_DEVICE_ENUM_ID_LIST, (pkt) => { return new AppParentDeviceEnumIdListMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_PARENT_DEVICE_PORT_LIST, (pkt) => { return new AppParentDevicePortListMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_COMMUNICATION_ERR_DEVICE_LIST, (pkt) => { return new AppCommunicationErrDeviceListMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_NONFUNCTIONAL_DEVICE_LIST, (pkt) => { return new AppNonFunctionalDeviceListMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_ANET_MERGER_PORT_CFG, (pkt) => { return new AppAnetMergerPortConfigMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_DATA_CHANGED_FLAGS, (pkt) => { return new AppDeviceDataChangedFlagsMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_NETWORK_DATA_CHANGED_FLAGS, (pkt) => { return new AppNetworkDataChangedFlagsMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_CLK_MASTER_ID, (pkt) => { return new AppClkMasterIdMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_CLK_SOURCE, (pkt) => { return new AppDeviceClkSourceMsg(pkt.MsgCmdId); });
             // This id and the DeviceSampleRate id on the next line both build the same
             // AppDeviceSampleRateMsg type. The two keys are distinct, so Add accepts both.
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_SampleRate, (pkt) => { return new AppDeviceSampleRateMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceSampleRate, (pkt) => { return new AppDeviceSampleRateMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_BaseAudioSlot, (pkt) => { return new AppDeviceBaseAudioSlotMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceBeaconFlag, (pkt) => { return new AppDeviceBeaconFlagMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceAppId, (pkt) => { return new AppDeviceAppIdMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_ActiveAudioInputChans, (pkt) => { return new AppDeviceActiveAudioInputChansMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_ActiveAudioInputChan, (pkt) => { return new AppDeviceActiveAudioInputChanMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_AudioInputMutes, (pkt) => { return new AppDeviceAudioInputMutesMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_AudioInputMute, (pkt) => { return new AppDeviceAudioInputMuteMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_AudioInputSlotMap, (pkt) => { return new AppDeviceAudioInputSlotMapMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_AudioInputSlot, (pkt) => { return new AppDeviceAudioInputSlotMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_AudioInputStereoLinkFlag, (pkt) => { return new AppDeviceAudioInputStereoLinkFlagMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_AudioInputStereoLinkFlags, (pkt) => { return new AppDeviceAudioInputStereoLinkFlagsMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_ActiveAudioOutputChans, (pkt) => { return new AppDeviceActiveAudioOutputChansMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_ActiveAudioOutputChan, (pkt) => { return new AppDeviceActiveAudioOutputChanMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_AudioOutputStereoLinkFlags, (pkt) => { return new AppDeviceAudioOutputStereoLinkFlagsMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_AudioOutputChanMap, (pkt) => { return new AppDeviceAudioOutputChanMapMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_AudioOutputChan, (pkt) => { return new AppDeviceAudioOutputChanMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceManualModeRxTx, (pkt) => { return new AppDeviceManualModeRxTxMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceClkMasterFlag, (pkt) => { return new AppDeviceClkMasterFlagMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceManagedModeFlag, (pkt) => { return new AppDeviceManagedModeFlagMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_UserNetworkMuteFlag, (pkt) => { return new AppUserNetworkMuteFlagMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_SerialSlotDataType, (pkt) => { return new AppSerialSlotDataTypeMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_SerialSlotOwnerList, (pkt) => { return new AppSerialSlotOwnerListMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_AudioSlotOwnerList, (pkt) => { return new AppAudioSlotOwnerListMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceVDCPortStatus, (pkt) => { return new AppDeviceVDCPortStatusMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceVDCPortConfig, (pkt) => { return new AppDeviceVDCPortConfigMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceUartConfig, (pkt) => { return new AppDeviceUartConfigMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_MicPreRemoteCtrlGroup, (pkt) => { return new AppMicPreRemoteCtrlGroupMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_SAMPLE_RATE, (pkt) => { return new AppDeviceSampleRateMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_SAMPLE_RATE, (pkt) => { return new AppDeviceSampleRateMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_BASE_AUDIO_SLOT, (pkt) => { return new AppDeviceBaseAudioSlotMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_BEACON, (pkt) => { return new AppDeviceBeaconFlagMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_APP_DEVICE_ID, (pkt) => { return new AppDeviceAppIdMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_ACTIVE_AUDIO_INPUT_CHANNELS, (pkt) => { return new AppDeviceActiveAudioInputChansMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_ACTIVE_AUDIO_INPUT_CHANNEL_SINGLE, (pkt) => { return new AppDeviceActiveAudioInputChanMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_AUDIO_INPUT_MUTE_SETTINGS, (pkt) => { return new AppDeviceAudioInputMutesMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_AUDIO_INPUT_MUTE_SINGLE, (pkt) => { return new AppDeviceAudioInputMuteMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_AUDIO_INPUT_SLOT_MAP, (pkt) => { return new AppDeviceAudioInputSlotMapMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_AUDIO_INPUT_SLOT_MAP_SINGLE, (pkt) => { return new AppDeviceAudioInputSlotMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_AUDIO_INPUT_STEREO_LINK_SINGLE, (pkt) => { return new AppDeviceAudioInputStereoLinkFlagMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_AUDIO_INPUT_STEREO_LINK_SETTINGS, (pkt) => { return new AppDeviceAudioInputStereoLinkFlagsMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_ACTIVE_AUDIO_OUTPUT_CHANNELS, (pkt) => { return new AppDeviceActiveAudioOutputChansMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_ACTIVE_AUDIO_OUTPUT_CHANNEL_SINGLE, (pkt) => { return new AppDeviceActiveAudioOutputChanMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_AUDIO_OUTPUT_STEREO_LINK_STATUS, (pkt) => { return new AppDeviceAudioOutputStereoLinkFlagsMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_AUDIO_OUTPUT_CHANNEL_MAP, (pkt) => { return new AppDeviceAudioOutputChanMapMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_AUDIO_OUTPUT_CHANNEL_MAP_SINGLE, (pkt) => { return new AppDeviceAudioOutputChanMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_MANUAL_MODE_RX_TX, (pkt) => { return new AppDeviceManualModeRxTxMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_CLK_MASTER_FLAG, (pkt) => { return new AppDeviceClkMasterFlagMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_MANAGED_MODE_FLAG, (pkt) => { return new AppDeviceManagedModeFlagMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_USER_NETWORK_MUTE, (pkt) => { return new AppUserNetworkMuteFlagMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_SERIAL_SLOT_DATA_TYPE, (pkt) => { return new AppSerialSlotDataTypeMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_SERIAL_SLOT_OWNER_LIST, (pkt) => { return new AppSerialSlotOwnerListMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_AUDIO_SLOT_OWNER_LIST, (pkt) => { return new AppAudioSlotOwnerListMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_VDC_PORT_STATUS, (pkt) => { return new AppDeviceVDCPortStatusMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_VDC_PORT_SETTINGS, (pkt) => { return new AppDeviceVDCPortConfigMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_UART_CONFIGURATION_SETTINGS, (pkt) => { return new AppDeviceUartConfigMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_MIC_PRE_REMOTE_GROUP_CFG, (pkt) => { return new AppMicPreRemoteCtrlGroupMsg(pkt.MsgCmdId); });
             // This constructor takes two more arguments, which are passed as zero here. Only the
             // command id comes from the packet at creation time.
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_MicPreAudioSettings, (pkt) => { return new AppMicPreAudioSettingsMsg(pkt.MsgCmdId, 0, 0); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_MicPreAudioPresetSave, (pkt) => { return new AppMicPreAudioPresetSaveMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_MicPreAudioPresetRecall, (pkt) => { return new AppMicPreAudioPresetRecallMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_MIC_PRE_AUDIO_CHAN_SETTINGS_CFG, (pkt) => { return new AppMicPreAudioSettingsMsg(pkt.MsgCmdId, 0, 0); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_MIC_PRE_AUDIO_CHAN_SETTINGS_SAVE, (pkt) => { return new AppMicPreAudioPresetSaveMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_MIC_PRE_AUDIO_CHAN_SETTINGS_RECALL, (pkt) => { return new AppMicPreAudioPresetRecallMsg(pkt.MsgCmdId); });
             // Like the mic-pre audio settings entry, this is constructed with two extra zero
             // arguments before its payload is read.
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceOutputGainSettings, (pkt) => { return new AppDeviceOutputGainSettingsMsg(pkt.MsgCmdId, 0, 0); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_OUTPUT_GAIN_SETTINGS_CFG, (pkt) => { return new AppDeviceOutputGainSettingsMsg(pkt.MsgCmdId, 0, 0); });
             // The parameter id and the class name differ: a DeviceAppConnectedFlag id builds an
             // AppDeviceManagedAppConnectedFlagMsg.
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceAppConnectedFlag, (pkt) => { return new AppDeviceManagedAppConnectedFlagMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceEditLockFlag, (pkt) => { return new AppDeviceEditLockFlagMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceRciMonitorOutputSlot, (pkt) => { return new AppDeviceRciMonitorOutputSlotMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceAnetPortStatus, (pkt) => { return new AppDeviceAnetPortStatusMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceRestoreFactoryDefaults, (pkt) => { return new AppDeviceRestoreFactoryDefaultsMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceY2Settings, (pkt) => { return new AppDeviceY2SettingsMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceY2SwitchPositions, (pkt) => { return new AppDeviceY2SwitchPositionsMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_CalcSAValues, (pkt) => { return new AppCalcSAValuesMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_SAValueSelect, (pkt) => { return new AppSAValueSelectMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceBulkConfiguration, (pkt) => { return new AppDeviceBulkConfigurationMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_MANAGED_APP_CONNECTED_FLAG, (pkt) => { return new AppDeviceManagedAppConnectedFlagMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_EDIT_LOCK_FLAG, (pkt) => { return new AppDeviceEditLockFlagMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_RCI_MONITOR_OUTPUT_SLOT, (pkt) => { return new AppDeviceRciMonitorOutputSlotMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_ANET_PORT_STATUS, (pkt) => { return new AppDeviceAnetPortStatusMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_RESTORE_FACTORY_DEFAULTS, (pkt) => { return new AppDeviceRestoreFactoryDefaultsMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_Y2_SETTINGS, (pkt) => { return new AppDeviceY2SettingsMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_Y2_SWITCH_POSITIONS, (pkt) => { return new AppDeviceY2SwitchPositionsMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_CALC_SA_VALUES, (pkt) => { return new AppCalcSAValuesMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_SA_VALUE_SELECT, (pkt) => { return new AppSAValueSelectMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_BULK_CONFIGURATION, (pkt) => { return new AppDeviceBulkConfigurationMsg(pkt.MsgCmdId); });
             // A firmware revision parameter builds an AppRevisionMsg, whose name does not follow
             // the id's name.
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceFirmwareRevision, (pkt) => { return new AppRevisionMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceType, (pkt) => { return new AppDeviceTypeMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceRemoteAudioMeterConfig, (pkt) => { return new AppDeviceRemoteAudioMeterConfigMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceSignalLevelConfig, (pkt) => { return new AppDeviceSignalLevelConfigMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceSignalLevelData, (pkt) => { return new AppDeviceSignalLevelDataMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_AllFrameModuleTypeSettings, (pkt) => { return new AppAllFrameModuleTypeSettingsMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_AllFrameStatus, (pkt) => { return new AppAllFrameStatusMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_REVISION, (pkt) => { return new AppRevisionMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_TYPE, (pkt) => { return new AppDeviceTypeMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_REMOTE_AUDIO_METER_CONFIG, (pkt) => { return new AppDeviceRemoteAudioMeterConfigMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_SIGNAL_LEVEL_CONFIG, (pkt) => { return new AppDeviceSignalLevelConfigMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_SIGNAL_LEVEL_DATA, (pkt) => { return new AppDeviceSignalLevelDataMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_ALLFRAME_MODULE_TYPE_SETTINGS, (pkt) => { return new AppAllFrameModuleTypeSettingsMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_ALLFRAME_STATUS, (pkt) => { return new AppAllFrameStatusMsg(pkt.MsgCmdId); });
             // The fan and thermal measurement ids build the shortened AppAllFrameFanMeasMsg and
             // AppAllFrameThermalMeasMsg classes.
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_AllFrameFanMeasurements, (pkt) => { return new AppAllFrameFanMeasMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_AllFrameThermalMeasurements, (pkt) => { return new AppAllFrameThermalMeasMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceSRConvSettings, (pkt) => { return new AppDeviceSRConvSettingsMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_DeviceAesClockSlipErrorStatus, (pkt) => { return new AppDeviceAesClockSlipErrorStatusMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_AllFrameModuleRouting, (pkt) => { return new AppAllFrameModuleRoutingMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_ALLFRAME_FAN_MEAS, (pkt) => { return new AppAllFrameFanMeasMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_ALLFRAME_THERMAL_MEAS, (pkt) => { return new AppAllFrameThermalMeasMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_SR_CONV_SETTINGS, (pkt) => { return new AppDeviceSRConvSettingsMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_AES_CLOCK_SLIP_ERROR_STATUS, (pkt) => { return new AppDeviceAesClockSlipErrorStatusMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_ALLFRAME_MODULE_ROUTING, (pkt) => { return new AppAllFrameModuleRoutingMsg(pkt.MsgCmdId); });
             // This ClkMasterFlag id is a separate key from DeviceClkMasterFlag, registered
             // earlier, and it builds a different class. Any parameter id not listed in this method
             // returns null from CreateAppCtrlBusMsg.
-            creatorDictionary.Add(AppCtrlBusMsgParamId.CbParam_ClkMasterFlag, (pkt) => { return new AppClkMasterFlagMsg(pkt.MsgCmdId); });
+            creatorDictionary.Add(AppCtrlBusMsgParamId.PARAM_ID_APP_CLK_MASTER_FLAG, (pkt) => { return new AppClkMasterFlagMsg(pkt.MsgCmdId); });
         }
 
         #endregion

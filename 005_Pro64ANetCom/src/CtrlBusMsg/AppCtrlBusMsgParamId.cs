@@ -1,6 +1,6 @@
 /*
  * Names every application parameter ID that a control-bus message can carry, as 16-bit values
- * running without a gap from 0x0000 to 0x0060, then an end marker and an invalid marker. A message
+ * running without a gap from 0x0000 to 0x0062, then an end marker and an invalid marker. A message
  * class fixes its ID by passing one of these to its base constructor:
  * AppAllFrameModuleTypeSettingsMsg uses 0x0058 and AppAllFrameFanMeasMsg uses 0x005B. Every entry
  * has an explicit value, so moving or deleting a line leaves the other numbers unchanged, and it
@@ -140,11 +140,17 @@ namespace Pro64ANetCom.CtrlBusMsg
         PARAM_ID_APP_UNUSED_5F = 0x005F,	/* Obsolete - XACT Only */
         PARAM_ID_APP_DEVICE_BULK_CONFIGURATION = 0X0060,	/* Obsolete - XACT Only */
         /// <summary>
-        /// Sits one above the last defined ID, so it marks the end of the range rather than naming
-        /// a parameter. A parameter added after 0x0060 has to take this value and move
-        /// PARAM_ID_APP_MAX up by one, or both names would share 0x0061.
+        /// Used only by AppDeviceLabelInstanceMsg and AppDeviceMeterDataMsg, which the factory does
+        /// not register; they take the numbers after 0x0060 as described at PARAM_ID_APP_MAX.
         /// </summary>
-        PARAM_ID_APP_MAX = 0x0061,
+        PARAM_ID_APP_DEVICE_LABEL_INSTANCE = 0x0061,
+        PARAM_ID_APP_DEVICE_METER_VALUES = 0x0062,
+        /// <summary>
+        /// Sits one above the last defined ID, so it marks the end of the range rather than naming
+        /// a parameter. A parameter added after 0x0062 has to take this value and move
+        /// PARAM_ID_APP_MAX up by one, or both names would share 0x0063.
+        /// </summary>
+        PARAM_ID_APP_MAX = 0x0063,
         /// <summary>
         /// 0xffff is the largest ushort, well above PARAM_ID_APP_MAX, so it stays apart from the
         /// defined IDs as long as the list ends below it.

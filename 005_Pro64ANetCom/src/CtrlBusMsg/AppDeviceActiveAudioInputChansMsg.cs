@@ -20,7 +20,7 @@ namespace Pro64ANetCom.CtrlBusMsg
         /// <summary>
         /// The flags take the whole payload, starting at the first data byte.
         /// </summary>
-        public const UInt16 ACTIVE_FLAGS_OFFSET = MSG_DATA_OFFSET;
+        public const UInt16 ACTIVE_FLAGS_OFFSET = APP_PARAM_DATA_OFFSET;
 
         CustomBitArray activeFlags;
         public CustomBitArray ActiveFlags

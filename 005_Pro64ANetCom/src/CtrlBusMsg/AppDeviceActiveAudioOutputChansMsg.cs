@@ -38,11 +38,11 @@ namespace Pro64ANetCom.CtrlBusMsg
             switch (cmdId)
             {
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ:
-                    Length = AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH;
+                    Length = APP_PARAM_ID_LENGTH;
                     break;
 
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP:
-					Length = AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + ACTIVE_FLAGS_LENGTH;
+					Length = APP_PARAM_ID_LENGTH + ACTIVE_FLAGS_LENGTH;
                     break;
 
                 // Only writes start with a flag set, built from eight zero bytes, so a new write
@@ -51,7 +51,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                 case CtrlBusMsgCmdId.CMD_ID_APP_WRITE:
                     byte[] flags = new byte[ACTIVE_FLAGS_LENGTH];
                     activeFlags = new CustomBitArray(flags);
-					Length = AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + ACTIVE_FLAGS_LENGTH;
+					Length = APP_PARAM_ID_LENGTH + ACTIVE_FLAGS_LENGTH;
                     break;
 
                 default:

@@ -13,7 +13,7 @@ namespace Pro64ANetCom.CtrlBusMsg
     public class AppDeviceAesClockSlipErrorStatusMsg : AppCtrlBusMsg
     {
         public const UInt16 CLOCK_SLIP_ERROR_FLAG_LENGTH = 4;
-        public const UInt16 CLOCK_SLIP_ERROR_FLAG_OFFSET = HEADER_LENGTH;
+        public const UInt16 CLOCK_SLIP_ERROR_FLAG_OFFSET = APP_PARAM_DATA_OFFSET;
 
         private CustomBitArray clockSlipErrorFlags;
 
@@ -23,11 +23,11 @@ namespace Pro64ANetCom.CtrlBusMsg
             switch (cmdId)
             {
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ:
-                    Length = OFFSET;
+                    Length = APP_PARAM_ID_LENGTH;
                     break;
 
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP:
-                    Length = (UInt16)(OFFSET + CLOCK_SLIP_ERROR_FLAG_LENGTH);
+                    Length = (UInt16)(APP_PARAM_ID_LENGTH + CLOCK_SLIP_ERROR_FLAG_LENGTH);
                     break;
 
                 default:

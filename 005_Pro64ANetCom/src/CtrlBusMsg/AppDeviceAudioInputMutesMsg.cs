@@ -12,7 +12,7 @@ namespace Pro64ANetCom.CtrlBusMsg
     public class AppDeviceAudioInputMutesMsg : AppCtrlBusMsg
     {
         public const UInt16 MUTE_FLAGS_LENGTH = 8;
-        public const UInt16 MUTE_FLAGS_OFFSET = HEADER_LENGTH;
+        public const UInt16 MUTE_FLAGS_OFFSET = APP_PARAM_DATA_OFFSET;
 
         private CustomBitArray muteFlags;
 
@@ -23,11 +23,11 @@ namespace Pro64ANetCom.CtrlBusMsg
             {
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ:
                     // A status request carries no payload, so the length stops at the header.
-                    Length = OFFSET;
+                    Length = APP_PARAM_ID_LENGTH;
                     break;
 
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP:
-                    Length = (UInt16)(OFFSET + MUTE_FLAGS_LENGTH);
+                    Length = (UInt16)(APP_PARAM_ID_LENGTH + MUTE_FLAGS_LENGTH);
                     break;
 
                 case CtrlBusMsgCmdId.CMD_ID_APP_WRITE:
@@ -35,7 +35,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                     // one.
                     byte[] muteFlagArray = new byte[MUTE_FLAGS_LENGTH];
                     muteFlags = new CustomBitArray(muteFlagArray);
-                    Length = (UInt16)(OFFSET + MUTE_FLAGS_LENGTH);
+                    Length = (UInt16)(APP_PARAM_ID_LENGTH + MUTE_FLAGS_LENGTH);
                     break;
 
                 default:

@@ -13,9 +13,9 @@ namespace Pro64ANetCom.CtrlBusMsg
     public class AppDeviceAudioInputSlotMsg : AppCtrlBusMsg
     {
         public const ushort SLOT_LENGTH = 1;
-        public const ushort SLOT_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 2;
+        public const ushort SLOT_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 2;
         public const ushort CHANNEL_LENGTH = 1;
-        public const ushort CHANNEL_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 3;
+        public const ushort CHANNEL_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 3;
 
         byte channel;
         byte slot;

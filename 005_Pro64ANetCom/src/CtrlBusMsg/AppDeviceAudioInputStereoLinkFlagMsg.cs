@@ -16,10 +16,10 @@ namespace Pro64ANetCom.CtrlBusMsg
         //
 
         public const ushort CHANNEL_LENGTH = 1;
-        public const ushort CHANNEL_OFFSET = CtrlBusMsgBase.CMD_ID_LENGTH + CtrlBusMsgBase.PARAM_ID_LENGTH;
+        public const ushort CHANNEL_OFFSET = APP_PARAM_DATA_OFFSET;
 
         public const ushort STEREO_LINK_FLAG_LENGTH = 1;
-        public const ushort STEREO_LINK_FLAG_OFFSET = CtrlBusMsgBase.CMD_ID_LENGTH + CtrlBusMsgBase.PARAM_ID_LENGTH + CHANNEL_LENGTH;
+        public const ushort STEREO_LINK_FLAG_OFFSET = APP_PARAM_DATA_OFFSET + CHANNEL_LENGTH;
 
         //
         // Instance variables
@@ -37,11 +37,11 @@ namespace Pro64ANetCom.CtrlBusMsg
             {
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ:
                     // A request names the channel it asks about, so its body is one byte.
-                    Length = CmdId_PramId_Length + CHANNEL_LENGTH;
+                    Length = APP_PARAM_ID_LENGTH + CHANNEL_LENGTH;
                     break;
                 default:
                     // Other commands add the flag byte after the channel.
-                    Length = CmdId_PramId_Length + CHANNEL_LENGTH + STEREO_LINK_FLAG_LENGTH;
+                    Length = APP_PARAM_ID_LENGTH + CHANNEL_LENGTH + STEREO_LINK_FLAG_LENGTH;
                     break;
             }
         }

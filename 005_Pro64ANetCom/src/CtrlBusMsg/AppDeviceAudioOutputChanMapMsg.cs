@@ -41,10 +41,10 @@ namespace Pro64ANetCom.CtrlBusMsg
             switch (cmdId)
             {
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ:
-                    Length = AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH;
+                    Length = APP_PARAM_ID_LENGTH;
                     break;
                 default:
-                    Length = AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + CHAN_MAP_LENGTH;
+                    Length = APP_PARAM_ID_LENGTH + CHAN_MAP_LENGTH;
                     break;
             }
         }

@@ -44,10 +44,10 @@ namespace Pro64ANetCom.CtrlBusMsg
             switch (cmdId)
             {
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ:
-                    Length = AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + CHANNEL_LENGTH;
+                    Length = APP_PARAM_ID_LENGTH + CHANNEL_LENGTH;
                     break;
                 default:
-                    Length = AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + CHANNEL_LENGTH + 
+                    Length = APP_PARAM_ID_LENGTH + CHANNEL_LENGTH + 
                             SLOT_LENGTH;
                     break;
             }

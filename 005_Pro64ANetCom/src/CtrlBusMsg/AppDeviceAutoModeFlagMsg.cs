@@ -12,7 +12,7 @@ namespace Pro64ANetCom.CtrlBusMsg
     public class AppDeviceAutoModeFlagMsg : AppCtrlBusMsg
     {
         public const UInt16 AUTO_MODE_FLAG_LENGTH = 1;
-        public const UInt16 AUTO_MODE_FLAG_OFFSET = HEADER_LENGTH;
+        public const UInt16 AUTO_MODE_FLAG_OFFSET = APP_PARAM_DATA_OFFSET;
 
         private bool autoModeFlag;
 
@@ -22,13 +22,13 @@ namespace Pro64ANetCom.CtrlBusMsg
             switch (cmdId)
             {
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ:
-                    Length = OFFSET;
+                    Length = APP_PARAM_ID_LENGTH;
                     break;
 
                 default:
                     // Any command that is not a request, such as a reply or a write, carries the
                     // single flag byte.
-                    Length = OFFSET + 1;
+                    Length = APP_PARAM_ID_LENGTH + 1;
                     break;
             }
         }

@@ -16,20 +16,20 @@ namespace Pro64ANetCom.CtrlBusMsg
         //
 
         public const ushort INPUT_SLOT_LENGTH = 1;
-        public const ushort INPUT_SLOT_OFFSET = CtrlBusMsgBase.CMD_ID_LENGTH + CtrlBusMsgBase.PARAM_ID_LENGTH;
+        public const ushort INPUT_SLOT_OFFSET = APP_PARAM_DATA_OFFSET;
 
         public const ushort OUTPUT_SLOT_LENGTH = 1;
-        public const ushort OUTPUT_SLOT_OFFSET = CtrlBusMsgBase.CMD_ID_LENGTH + CtrlBusMsgBase.PARAM_ID_LENGTH + INPUT_SLOT_LENGTH;
+        public const ushort OUTPUT_SLOT_OFFSET = APP_PARAM_DATA_OFFSET + INPUT_SLOT_LENGTH;
 
         public const ushort INPUT_SLOT_EXTENSION_LENGTH = 8;
         /// <summary>
         /// Layout after the ids: input slot (1), output slot (1), input extension (8), output
         /// extension (8), so the output extension starts 10 bytes after the ids.
         /// </summary>
-        public const ushort INPUT_SLOT_EXTENSION_OFFSET = CtrlBusMsgBase.CMD_ID_LENGTH + CtrlBusMsgBase.PARAM_ID_LENGTH + INPUT_SLOT_LENGTH + OUTPUT_SLOT_LENGTH;
+        public const ushort INPUT_SLOT_EXTENSION_OFFSET = APP_PARAM_DATA_OFFSET + INPUT_SLOT_LENGTH + OUTPUT_SLOT_LENGTH;
 
         public const ushort OUTPUT_SLOT_EXTENSION_LENGTH = 8;
-        public const ushort OUTPUT_SLOT_EXTENSION_OFFSET = CtrlBusMsgBase.CMD_ID_LENGTH + CtrlBusMsgBase.PARAM_ID_LENGTH + INPUT_SLOT_LENGTH + OUTPUT_SLOT_LENGTH + INPUT_SLOT_EXTENSION_LENGTH;
+        public const ushort OUTPUT_SLOT_EXTENSION_OFFSET = APP_PARAM_DATA_OFFSET + INPUT_SLOT_LENGTH + OUTPUT_SLOT_LENGTH + INPUT_SLOT_EXTENSION_LENGTH;
 
         //
         // Instance variables
@@ -52,12 +52,12 @@ namespace Pro64ANetCom.CtrlBusMsg
             switch (cmdId)
             {
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ:
-                    Length = CmdId_PramId_Length;
+                    Length = APP_PARAM_ID_LENGTH;
                     break;
 
                 default:
                     // Body of 1 + 1 + 8 + 8 = 18 bytes after the ids.
-                    Length = CmdId_PramId_Length + INPUT_SLOT_LENGTH + OUTPUT_SLOT_LENGTH + INPUT_SLOT_EXTENSION_LENGTH + OUTPUT_SLOT_EXTENSION_LENGTH;
+                    Length = APP_PARAM_ID_LENGTH + INPUT_SLOT_LENGTH + OUTPUT_SLOT_LENGTH + INPUT_SLOT_EXTENSION_LENGTH + OUTPUT_SLOT_EXTENSION_LENGTH;
                     break;
             }
         }

@@ -25,63 +25,63 @@ namespace Pro64ANetCom.CtrlBusMsg
         /// mute flags begin.
         /// </summary>
         public const ushort MESSAGE_VERSION_LENGTH = 1;
-        public const ushort MESSAGE_VERSION_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 2;
+        public const ushort MESSAGE_VERSION_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 2;
         public const ushort APPLICABILITY_FLAGS_LENGTH = 1;
-        public const ushort APPLICABILITY_FLAGS_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 3;
+        public const ushort APPLICABILITY_FLAGS_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 3;
         public const ushort MISC_DATA_FLAGS_LENGTH = 1;
-        public const ushort MISC_DATA_FLAGS_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 4;
+        public const ushort MISC_DATA_FLAGS_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 4;
         public const ushort APP_DEVICE_ID_LENGTH = 2;
-        public const ushort APP_DEVICE_ID_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 5;
+        public const ushort APP_DEVICE_ID_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 5;
         public const ushort CLK_SOURCE_CFG_LENGTH = 1;
-        public const ushort CLK_SOURCE_CFG_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 7;
+        public const ushort CLK_SOURCE_CFG_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 7;
         public const ushort REMOTE_CTRL_GROUP_LENGTH = 1;
-        public const ushort REMOTE_CTRL_GROUP_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 8;
+        public const ushort REMOTE_CTRL_GROUP_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 8;
         public const ushort MANUAL_MODE_TX_PORT_CFG_LENGTH = 1;
-        public const ushort MANUAL_MODE_TX_PORT_CFG_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 9;
+        public const ushort MANUAL_MODE_TX_PORT_CFG_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 9;
 
         public const ushort AUDIO_INPUT_BASE_SLOT_LENGTH = 1;
-        public const ushort AUDIO_INPUT_BASE_SLOT_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 10;
+        public const ushort AUDIO_INPUT_BASE_SLOT_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 10;
         public const ushort AUDIO_INPUT_ACTIVE_FLAGS_LENGTH = 8;
-        public const ushort AUDIO_INPUT_ACTIVE_FLAGS_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 11;
+        public const ushort AUDIO_INPUT_ACTIVE_FLAGS_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 11;
         public const ushort AUDIO_INPUT_SLOT_MAP_LENGTH = 64;
-        public const ushort AUDIO_INPUT_SLOT_MAP_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 19;
+        public const ushort AUDIO_INPUT_SLOT_MAP_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 19;
         public const ushort AUDIO_INPUT_MUTE_FLAGS_LENGTH = 8;
-        public const ushort AUDIO_INPUT_MUTE_FLAGS_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 83;
+        public const ushort AUDIO_INPUT_MUTE_FLAGS_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 83;
         public const ushort STEREO_LINK_FLAGS_LENGTH = 4;
-        public const ushort STEREO_LINK_FLAGS_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 91;
+        public const ushort STEREO_LINK_FLAGS_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 91;
         
         public const ushort MANUAL_MODE_RX_PORT_CFG_LENGTH = 1;
-        public const ushort MANUAL_MODE_RX_PORT_CFG_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 95;
+        public const ushort MANUAL_MODE_RX_PORT_CFG_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 95;
 
         public const ushort AUDIO_OUTPUT_BASE_SLOT_LENGTH = 1;
-        public const ushort AUDIO_OUTPUT_BASE_SLOT_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 96;
+        public const ushort AUDIO_OUTPUT_BASE_SLOT_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 96;
         public const ushort AUDIO_OUTPUT_ACTIVE_FLAGS_LENGTH = 8;
-        public const ushort AUDIO_OUTPUT_ACTIVE_FLAGS_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 97;
+        public const ushort AUDIO_OUTPUT_ACTIVE_FLAGS_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 97;
         public const ushort AUDIO_OUTPUT_CHANNEL_MAP_LENGTH = 64;
-        public const ushort AUDIO_OUTPUT_CHANNEL_MAP_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 105;
+        public const ushort AUDIO_OUTPUT_CHANNEL_MAP_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 105;
 
         public const ushort VDC_TX_PORT_ACTIVE_FLAGS_LENGTH = 1;
         /// <summary>
         /// The VDC transmit and receive port flags take one byte each and are followed by two
         /// 3-byte slot maps.
         /// </summary>
-        public const ushort VDC_TX_PORT_ACTIVE_FLAGS_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 169;
+        public const ushort VDC_TX_PORT_ACTIVE_FLAGS_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 169;
         public const ushort VDC_RX_PORT_ACTIVE_FLAGS_LENGTH = 1;
-        public const ushort VDC_RX_PORT_ACTIVE_FLAGS_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 170;
+        public const ushort VDC_RX_PORT_ACTIVE_FLAGS_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 170;
         public const ushort VDC_TX_SLOT_LENGTH = 3;
-        public const ushort VDC_TX_SLOT_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 171;
+        public const ushort VDC_TX_SLOT_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 171;
         public const ushort VDC_RX_SLOT_LENGTH = 3;
-        public const ushort VDC_RX_SLOT_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 174;
+        public const ushort VDC_RX_SLOT_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 174;
 
         /// <summary>
         /// The two extensions come last, at header + 177 and header + 185, so the final byte ends
         /// at header + 193, which matches the Length of 193 set in the constructor.
         /// </summary>
         public const ushort AUDIO_INPUT_BASE_SLOT_EXTENSION_LENGTH = 8;
-        public const ushort AUDIO_INPUT_BASE_SLOT_EXTENSION_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 177;
+        public const ushort AUDIO_INPUT_BASE_SLOT_EXTENSION_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 177;
         
         public const ushort AUDIO_OUTPUT_BASE_SLOT_EXTENSION_LENGTH = 8;
-        public const ushort AUDIO_OUTPUT_BASE_SLOT_EXTENSION_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 185;
+        public const ushort AUDIO_OUTPUT_BASE_SLOT_EXTENSION_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 185;
 
 
         // Serialized Variables
@@ -200,7 +200,7 @@ namespace Pro64ANetCom.CtrlBusMsg
             {
                 case CtrlBusMsgCmdId.CMD_ID_APP_WRITE:
                     // Each literal position below equals its _OFFSET constant when
-                    // CTRL_BUS_MSG_HDR_LENGTH is 3: 5 is MESSAGE_VERSION_OFFSET (header + 2) and
+                    // CTRL_BUS_MSG_HDR_SIZE is 3: 5 is MESSAGE_VERSION_OFFSET (header + 2) and
                     // 180 is AUDIO_INPUT_BASE_SLOT_EXTENSION_OFFSET (header + 177). Moving a field
                     // means changing both the constant and the literal.
                     Pro64ANetUtil.ByteArrayUtil.Set1ByteInt(buffer, 5 + offset, this.messageVersion);

@@ -9,7 +9,7 @@ namespace Pro64ANetCom.CtrlBusMsg
     public class AppDeviceClkMasterFlagMsg : AppCtrlBusMsg
     {
         public const ushort CLK_MASTER_FLAG_LENGTH = 1;
-        public const ushort CLK_MASTER_FLAG_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 2;
+        public const ushort CLK_MASTER_FLAG_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 2;
         bool clkMasterFlag;
 
 

@@ -10,8 +10,8 @@ namespace Pro64ANetCom.CtrlBusMsg
     public class AppDeviceClkSourceMsg : AppCtrlBusMsg
     {
         public const ushort CLK_SOURCE_CFG_LENGTH = 1;
-        public const ushort CLK_SOURCE_CFG_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 2;
-        public const ushort DESIRED_CLK_SOURCE_CFG_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 3;
+        public const ushort CLK_SOURCE_CFG_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 2;
+        public const ushort DESIRED_CLK_SOURCE_CFG_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 3;
         Pro64ANetUtil.DeviceClkSource actualClkSource;
         Pro64ANetUtil.DeviceClkSource desiredClkSource;
 
@@ -78,7 +78,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                     // The two reply bytes sit back to back and are cast straight to
                     // DeviceClkSource, so a byte that matches no enum name still gives a value
                     // rather than an error.
-                    this.ActualClkSource = (Pro64ANetUtil.DeviceClkSource)Pro64ANetUtil.ByteArrayUtil.Get1ByteInt(data, CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + AppCtrlBusMsg.APP_CMD_LENGTH + AppCtrlBusMsg.APP_PARAM_ID_LENGTH + offset);
+                    this.ActualClkSource = (Pro64ANetUtil.DeviceClkSource)Pro64ANetUtil.ByteArrayUtil.Get1ByteInt(data, CLK_SOURCE_CFG_OFFSET + offset);
                     this.DesiredClkSource = (Pro64ANetUtil.DeviceClkSource)Pro64ANetUtil.ByteArrayUtil.Get1ByteInt(data, DESIRED_CLK_SOURCE_CFG_OFFSET + offset);
                     break;
                 default:

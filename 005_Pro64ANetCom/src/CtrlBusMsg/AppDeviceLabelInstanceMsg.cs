@@ -3,7 +3,7 @@
  * have Length = label ID length + instance length + command and parameter fields. Requests have
  * only the command and parameter fields. Serialize writes the instance byte for everything except
  * a request. DeSerialize reads it only for replies and does not throw on other commands. Process
- * routes to ProcessAppDeviceLabelMsg.
+ * does nothing, as the processor has no method for it.
  */
 using System;
 using Pro64ANetUtil;
@@ -24,7 +24,7 @@ namespace Pro64ANetCom.CtrlBusMsg
         /// <summary>
         /// The instance byte is the first payload byte.
         /// </summary>
-        public const UInt16 LABEL_INST_OFFSET = MSG_DATA_OFFSET;
+        public const UInt16 LABEL_INST_OFFSET = APP_PARAM_DATA_OFFSET;
 
         DeviceLabelId labelId;
         public DeviceLabelId LabelId
@@ -58,11 +58,11 @@ namespace Pro64ANetCom.CtrlBusMsg
                 case CtrlBusMsgCmdId.CMD_ID_APP_WRITE:
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP:
                     // 1 label ID byte + 1 instance byte + the command ID and parameter ID fields.
-                    Length = LABEL_ID_LENGTH + LABEL_INST_LENGTH + CMD_ID_MSG_LENGTH + PARAM_ID_MSG_LENGTH;
+                    Length = LABEL_ID_LENGTH + LABEL_INST_LENGTH + APP_PARAM_ID_LENGTH;
                     break;
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ:
                     // A request holds only the command ID and parameter ID fields.
-                    Length = CMD_ID_MSG_LENGTH + PARAM_ID_MSG_LENGTH;
+                    Length = APP_PARAM_ID_LENGTH;
                     break;
                 // Any other command leaves Length unset here.
                 default:
@@ -78,7 +78,7 @@ namespace Pro64ANetCom.CtrlBusMsg
         /// <param name="processor">object to perform type-specific callback</param>
         public override void Process(AppCtrlBusMsgProcessor processor)
         {
-            processor.ProcessAppDeviceLabelMsg(this);
+            // The processor has no method for this message, and the factory never builds it.
         }
 
         /// <summary>

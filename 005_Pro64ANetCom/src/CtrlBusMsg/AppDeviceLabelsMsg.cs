@@ -18,7 +18,7 @@ namespace Pro64ANetCom.CtrlBusMsg
         /// The label ID is the first payload byte, and the text starts right after it at
         /// LABEL_TEXT_OFFSET.
         /// </summary>
-        public const UInt16 LABEL_ID_OFFSET         = MSG_DATA_OFFSET;
+        public const UInt16 LABEL_ID_OFFSET         = APP_PARAM_DATA_OFFSET;
 
         public const UInt16 LABEL_TEXT_LENGTH_SHORT = 16;
         public const UInt16 LABEL_TEXT_OFFSET       = LABEL_ID_OFFSET + LABEL_ID_LENGTH;
@@ -119,10 +119,10 @@ namespace Pro64ANetCom.CtrlBusMsg
                     LabelId = (DeviceLabelId)Pro64ANetUtil.ByteArrayUtil.Get1ByteInt(data, LABEL_ID_OFFSET + offset);
 
                     List<Byte> labelBytes = new List<byte>();
-                    // The scan is bounded by Length + HEADER_LENGTH, using Length as it stands
+                    // The scan is bounded by Length + CTRL_BUS_MSG_HDR_SIZE, using Length as it stands
                     // after base.DeSerialize. Offsets are relative, and offset is added for each
                     // byte read.
-                    for (int i = LABEL_TEXT_OFFSET; i < (int)Length + (int)HEADER_LENGTH; i++)
+                    for (int i = LABEL_TEXT_OFFSET; i < (int)Length + (int)CTRL_BUS_MSG_HDR_SIZE; i++)
                     {
                         // On the first terminator the index jumps to the end bound, which stops
                         // the loop, so any bytes after it are ignored. Text with no terminator is
@@ -130,7 +130,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                         if (data[i + offset] != TERMINATE_STRING_VALUE)
                             labelBytes.Add(data[i + offset]);
                         else
-                            i = (int)Length + (int)HEADER_LENGTH;
+                            i = (int)Length + (int)CTRL_BUS_MSG_HDR_SIZE;
                     }
                     // If the first text byte is the terminator, LabelText is an empty array rather
                     // than null.

@@ -12,14 +12,14 @@ namespace Pro64ANetCom.CtrlBusMsg
     public class AppDeviceManualModeRxTxMsg : AppCtrlBusMsg
     {
         public const UInt16 TX_PORT_CFG_LENGTH = 1;
-        public const UInt16 TX_PORT_CFG_OFFSET = AppCtrlMsgBase.HEADER_LENGTH + AppCtrlMsgBase.HEADER_OFFSET;
+        public const UInt16 TX_PORT_CFG_OFFSET = APP_PARAM_DATA_OFFSET;
 
         public const UInt16 RX_PORT_CFG_LENGTH = 1;
         /// <summary>
         /// RX follows TX by one byte; TX_PORT_CFG_OFFSET sums the same header constants in a
         /// different order.
         /// </summary>
-        public const UInt16 RX_PORT_CFG_OFFSET = AppCtrlMsgBase.HEADER_OFFSET + AppCtrlMsgBase.HEADER_LENGTH + TX_PORT_CFG_LENGTH;
+        public const UInt16 RX_PORT_CFG_OFFSET = APP_PARAM_DATA_OFFSET + TX_PORT_CFG_LENGTH;
 
         private AnetPortConfigId rxPortCfg;
         private AnetPortConfigId txPortCfg;

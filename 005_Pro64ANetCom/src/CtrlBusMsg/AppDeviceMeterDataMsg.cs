@@ -67,10 +67,10 @@ namespace Pro64ANetCom.CtrlBusMsg
         public const int METER_STRUCT_POS_HPHONE_R = 74;
 
         public const UInt16 METER_TYPE_REPORT_DELAY_TIME_LENGTH = 4;
-        public const UInt16 METER_TYPE_REPORT_DELAY_TIME_OFFSET = HEADER_LENGTH;
+        public const UInt16 METER_TYPE_REPORT_DELAY_TIME_OFFSET = APP_PARAM_DATA_OFFSET;
 
         /// <summary>
-        /// The meter bytes begin right after the delay time, at HEADER_LENGTH + 4.
+        /// The meter bytes begin right after the delay time, at APP_PARAM_DATA_OFFSET + 4.
         /// </summary>
         public const UInt16 METER_DATA_STREAM_OFFSET = METER_TYPE_REPORT_DELAY_TIME_OFFSET + METER_TYPE_REPORT_DELAY_TIME_LENGTH;
 
@@ -83,11 +83,11 @@ namespace Pro64ANetCom.CtrlBusMsg
             switch (cmdId)
             {
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ:
-                    Length = OFFSET;
+                    Length = APP_PARAM_ID_LENGTH;
                     break;
 
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP:
-                    // A reply is HEADER_LENGTH + 4 + 128 bytes long.
+                    // A reply is APP_PARAM_DATA_OFFSET + 4 + 128 bytes long.
                     Length = METER_TYPE_REPORT_DELAY_TIME_OFFSET + METER_TYPE_REPORT_DELAY_TIME_LENGTH + METER_DATA_BYTE_LENGTH;
                     break;
 
@@ -98,7 +98,7 @@ namespace Pro64ANetCom.CtrlBusMsg
 
         public override void Process(AppCtrlBusMsgProcessor processor)
         {
-            processor.ProcessAppDeviceMeterDataMsg(this);
+            // The processor has no method for this message, and the factory never builds it.
         }
       
         public override void Serialize(byte[] buffer, int offset)
@@ -119,9 +119,9 @@ namespace Pro64ANetCom.CtrlBusMsg
 
             if (CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP)
             {
-                // The delay time is read at HEADER_LENGTH + offset, in whatever byte order
-                // ByteArrayUtil.GetUint32 uses.
-                DelayTime = ByteArrayUtil.GetUint32(data, METER_TYPE_REPORT_DELAY_TIME_OFFSET + offset);
+                // The delay time is read at APP_PARAM_DATA_OFFSET + offset, in whatever byte order
+                // ByteArrayUtil.Get4ByteInt uses.
+                DelayTime = ByteArrayUtil.Get4ByteInt(data, METER_TYPE_REPORT_DELAY_TIME_OFFSET + offset);
 
                 // Extract the current device meter data from the message, and cast into floats
                 DeviceMeterData = new Byte[METER_DATA_BYTE_LENGTH];

@@ -20,7 +20,7 @@ namespace Pro64ANetCom.CtrlBusMsg
         /// The layout after the header is the count at NUM_CHANS_OFFSET, the start channel one byte
         /// later, then the per-channel pairs from AUDIO_SETTINGS_OFFSET.
         /// </summary>
-        public const UInt16 NUM_CHANS_OFFSET = AppCtrlMsgBase.HEADER_OFFSET + AppCtrlMsgBase.HEADER_LENGTH;
+        public const UInt16 NUM_CHANS_OFFSET = APP_PARAM_DATA_OFFSET;
 
         public const UInt16 START_CHAN_LENGTH = 1;
         public const UInt16 START_CHAN_OFFSET = NUM_CHANS_OFFSET + NUM_CHANS_LENGTH;

@@ -15,11 +15,11 @@ namespace Pro64ANetCom.CtrlBusMsg
         //
         public const ushort INPUT_METER_FLAG_LENGTH = 1;
 
-        public const ushort INPUT_METER_FLAG_OFFSET = CtrlBusMsgBase.CMD_ID_LENGTH + CtrlBusMsgBase.PARAM_ID_LENGTH;
+        public const ushort INPUT_METER_FLAG_OFFSET = APP_PARAM_DATA_OFFSET;
 
         public const ushort SLOT_METER_FLAG_LENGTH = 1;
 
-        public const ushort SLOT_METER_FLAG_OFFSET = CtrlBusMsgBase.CMD_ID_LENGTH + CtrlBusMsgBase.PARAM_ID_LENGTH + INPUT_METER_FLAG_LENGTH;
+        public const ushort SLOT_METER_FLAG_OFFSET = APP_PARAM_DATA_OFFSET + INPUT_METER_FLAG_LENGTH;
 
         //
         // Instance variables
@@ -37,11 +37,11 @@ namespace Pro64ANetCom.CtrlBusMsg
             {
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ:
                     // A request only asks for the current setting, so its body is empty.
-                    Length = CmdId_PramId_Length;
+                    Length = APP_PARAM_ID_LENGTH;
                     break;
                 default:
                     // Writes and replies carry two bytes: input flag, then slot flag.
-                    Length = CmdId_PramId_Length + INPUT_METER_FLAG_LENGTH + SLOT_METER_FLAG_LENGTH;
+                    Length = APP_PARAM_ID_LENGTH + INPUT_METER_FLAG_LENGTH + SLOT_METER_FLAG_LENGTH;
                     break;
             }
         }

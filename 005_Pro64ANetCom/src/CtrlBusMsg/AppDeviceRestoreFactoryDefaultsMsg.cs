@@ -11,7 +11,7 @@ namespace Pro64ANetCom.CtrlBusMsg
         public AppDeviceRestoreFactoryDefaultsMsg(CtrlBusMsgCmdId cmdId) 
             : base(cmdId, AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_RESTORE_FACTORY_DEFAULTS)
         {
-            Length = OFFSET;
+            Length = APP_PARAM_ID_LENGTH;
         }
         
         public override void Process(AppCtrlBusMsgProcessor processor)

@@ -17,7 +17,7 @@ namespace Pro64ANetCom.CtrlBusMsg
         /// Flags
         /// </summary>
         public const UInt16 FLAG_MASK_LENGTH = 4;
-        public const UInt16 FLAG_MASK_OFFSET = MSG_DATA_OFFSET;
+        public const UInt16 FLAG_MASK_OFFSET = APP_PARAM_DATA_OFFSET;
 
         public const UInt16 FLAG_VALUE_LENGTH = 4;
         /// <summary>

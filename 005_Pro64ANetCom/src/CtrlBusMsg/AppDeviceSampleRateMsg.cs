@@ -10,7 +10,7 @@ namespace Pro64ANetCom.CtrlBusMsg
     public class AppDeviceSampleRateMsg : AppCtrlBusMsg
     {
         public const ushort SAMPLE_RATE_ID_LENGTH = 1;
-        public const ushort SAMPLE_RATE_ID_OFFSET = CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + 2;
+        public const ushort SAMPLE_RATE_ID_OFFSET = CTRL_BUS_MSG_HDR_SIZE + 2;
         Pro64ANetUtil.SampleRateId sampleRate;
 
         public Pro64ANetUtil.SampleRateId SampleRate
@@ -57,21 +57,23 @@ namespace Pro64ANetCom.CtrlBusMsg
 
         public override void DeSerialize(byte[] data, int length, int offset)
         {
-            // The parameter id is read before the base parse, so a reply tagged with the device id
-            // is relabelled PARAM_ID_APP_SAMPLE_RATE, the same id a request is sent with.
-            ushort paramId = Pro64ANetUtil.ByteArrayUtil.Get2ByteInt(data, CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + offset);
+            // The parameter id is read before the base parse, which then accepts a reply tagged
+            // with either id. A reply tagged with the device id is relabelled
+            // PARAM_ID_APP_SAMPLE_RATE, the same id a request is sent with.
+            ushort paramId = Pro64ANetUtil.ByteArrayUtil.Get2ByteInt(data, CTRL_BUS_MSG_HDR_SIZE + offset);
+            this.AppParamId = (AppCtrlBusMsgParamId)paramId;
+
+            base.DeSerialize(data, length, offset);
 
             if (paramId == (ushort)AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_SAMPLE_RATE)
                 this.AppParamId = AppCtrlBusMsgParamId.PARAM_ID_APP_SAMPLE_RATE;
-
-            base.DeSerialize(data, length, offset);
 
             switch (CmdId)
             {
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP:
                     // The byte is cast straight to SampleRateId, so a value with no enum name
                     // becomes an unnamed enum value rather than an error.
-                    this.SampleRate = (Pro64ANetUtil.SampleRateId)Pro64ANetUtil.ByteArrayUtil.Get1ByteInt(data, CtrlBusMsg.CTRL_BUS_MSG_HDR_LENGTH + AppCtrlBusMsg.APP_CMD_LENGTH + AppCtrlBusMsg.APP_PARAM_ID_LENGTH + offset);
+                    this.SampleRate = (Pro64ANetUtil.SampleRateId)Pro64ANetUtil.ByteArrayUtil.Get1ByteInt(data, SAMPLE_RATE_ID_OFFSET + offset);
                     break;
                 default:
                     throw new System.Exception("App msg cmd is not valid");

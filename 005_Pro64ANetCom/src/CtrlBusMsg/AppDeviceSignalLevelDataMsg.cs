@@ -48,7 +48,7 @@ namespace Pro64ANetCom.CtrlBusMsg
             switch (cmdId)
             {
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ:
-                    Length = AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + METER_FLAG_LENGTH +
+                    Length = APP_PARAM_ID_LENGTH + METER_FLAG_LENGTH +
                                 NUM_CHANS_LENGTH;
                     break;
                 default:
@@ -56,7 +56,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                     // gives the same value, since (64 + 1) / 2 is 32 in integer division, making
                     // Length the parameter ID part plus 1 + 1 + 32.
                     NumChans = MAX_CHANS;
-                    Length = (ushort)(AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + METER_FLAG_LENGTH +
+                    Length = (ushort)(APP_PARAM_ID_LENGTH + METER_FLAG_LENGTH +
                                     NUM_CHANS_LENGTH + (MAX_CHANS + 1)/2);
                     break;
             }
@@ -108,7 +108,7 @@ namespace Pro64ANetCom.CtrlBusMsg
 
                 // Length follows the count read: 5 channels need (5 + 1) / 2 = 3 level bytes, so
                 // Length becomes the parameter ID part plus 1 + 1 + 3.
-                Length = (ushort)(AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + METER_FLAG_LENGTH +
+                Length = (ushort)(APP_PARAM_ID_LENGTH + METER_FLAG_LENGTH +
                                     NUM_CHANS_LENGTH + (ushort)((numChans + 1)/ 2));
 
                 if((numChans >= 1) && (numChans <= MAX_CHANS))
@@ -121,7 +121,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                         byte data_reg = 0;
                         // Stops before reading a byte that Length does not cover; pair i needs i /
                         // 2 + 1 level bytes, for example 3 when i is 4.
-                        if(Length < (AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + METER_FLAG_LENGTH +
+                        if(Length < (APP_PARAM_ID_LENGTH + METER_FLAG_LENGTH +
                                     NUM_CHANS_LENGTH + (ushort)((i+1)/2 + 1)))
                         {
                             break;
@@ -185,7 +185,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                 // Each count change replaces the level array with a zeroed one of that size and
                 // resizes Length. A count of 0 gives an empty array and no level bytes.
                 this.signalLevelCnt = new byte[this.numChans];
-                Length = (ushort)(AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + METER_FLAG_LENGTH +
+                Length = (ushort)(APP_PARAM_ID_LENGTH + METER_FLAG_LENGTH +
                                     NUM_CHANS_LENGTH + (ushort)((numChans + 1)/2));
 
             }

@@ -14,7 +14,7 @@ namespace Pro64ANetCom.CtrlBusMsg
     {
         // Offsets and lengths 
         public const UInt16 ENUM_ID_START_LENGTH = 2;
-        public const UInt16 ENUM_ID_START_OFFSET = MSG_DATA_OFFSET;
+        public const UInt16 ENUM_ID_START_OFFSET = APP_PARAM_DATA_OFFSET;
 
         public const UInt16 DEVICE_TYPE_LENGTH = 1;
         /// <summary>

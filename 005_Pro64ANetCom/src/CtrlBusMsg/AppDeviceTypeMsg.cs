@@ -21,7 +21,7 @@ namespace Pro64ANetCom.CtrlBusMsg
         /// Fixed field lengths
         /// </summary>
         public const UInt16 DEVICE_TYPE_LENGTH = 1;
-        public const UInt16 DEVICE_TYPE_OFFSET = MSG_DATA_OFFSET;
+        public const UInt16 DEVICE_TYPE_OFFSET = APP_PARAM_DATA_OFFSET;
 
         public const UInt16 LABEL_TEXT_LENGTH  = 32;
         /// <summary>
@@ -84,8 +84,8 @@ namespace Pro64ANetCom.CtrlBusMsg
         public override void Serialize(byte[] buffer, int offset)
         {
             base.Serialize(buffer, offset);
-            // The type goes at MSG_DATA_OFFSET, which is the same place as DEVICE_TYPE_OFFSET.
-            Pro64ANetUtil.ByteArrayUtil.Set1ByteInt(buffer, MSG_DATA_OFFSET + offset, (byte)Type);
+            // The type goes at APP_PARAM_DATA_OFFSET, which is the same place as DEVICE_TYPE_OFFSET.
+            Pro64ANetUtil.ByteArrayUtil.Set1ByteInt(buffer, APP_PARAM_DATA_OFFSET + offset, (byte)Type);
             if (CmdId != CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ)
             {
                 // Exactly 32 label bytes are always written. A 10-byte label gives 10 text bytes
@@ -117,19 +117,19 @@ namespace Pro64ANetCom.CtrlBusMsg
         {
             base.DeSerialize(data, length, offset);
             // The type byte is read for every command, including requests.
-            Type = (Pro64ANetUtil.DeviceTypeId)Pro64ANetUtil.ByteArrayUtil.Get1ByteInt(data, MSG_DATA_OFFSET + offset);
+            Type = (Pro64ANetUtil.DeviceTypeId)Pro64ANetUtil.ByteArrayUtil.Get1ByteInt(data, APP_PARAM_DATA_OFFSET + offset);
             if (CmdId != CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ)
             {
                 List<Byte> labelBytes = new List<byte>();
-                // Scanning starts at relative index 6. It stops at Length + HEADER_LENGTH or at
+                // Scanning starts at relative index 6. It stops at Length + CTRL_BUS_MSG_HDR_SIZE or at
                 // the first terminator, whichever comes first; on a terminator the index jumps to
                 // the end bound.
-                for (int i = 6; i < (int)Length + (int)HEADER_LENGTH; i++)
+                for (int i = 6; i < (int)Length + (int)CTRL_BUS_MSG_HDR_SIZE; i++)
                 {
                     if (data[i + offset] != TERMINATE_STRING_VALUE)
                         labelBytes.Add(data[i + offset]);
                     else
-                        i = (int)Length + (int)HEADER_LENGTH;
+                        i = (int)Length + (int)CTRL_BUS_MSG_HDR_SIZE;
                 }
                 // If the first byte is a terminator, this is an empty array.
                 LabelText = labelBytes.ToArray();

@@ -14,7 +14,7 @@ namespace Pro64ANetCom.CtrlBusMsg
     public class AppDeviceUniqueIdMsg : AppCtrlBusMsg
     {
         public const UInt16 UNIQUE_ID_LENGTH = 16;
-        public const UInt16 UNIQUE_ID_OFFSET = AppCtrlMsgBase.HEADER_OFFSET + AppCtrlMsgBase.HEADER_LENGTH;
+        public const UInt16 UNIQUE_ID_OFFSET = APP_PARAM_DATA_OFFSET;
 
         public const UInt16 TIMESTAMP_LENGTH = 8;
         /// <summary>

@@ -106,9 +106,9 @@ namespace Pro64ANetCom.CtrlBusMsg
                         // Record i starts 5·i bytes after the first one. For example, port 1's id
                         // is at offset + 10 and its transmit slot at offset + 14.
                         vdcPortStatus[i].portId = (VDCPortId)ByteArrayUtil.Get1ByteInt(data, offset + PORT_ID_OFFSET + PORT_LENGTH * i);
-                        // A record whose id is VDC_PORT_MAX marks an unused slot. Its other fields
+                        // A record whose id is UNDEFINED_VDC_SERIAL_PORT marks an unused slot. Its other fields
                         // are left at their defaults and its flags stay null.
-                        if (vdcPortStatus[i].portId == VDCPortId.VDC_PORT_MAX)
+                        if (vdcPortStatus[i].portId == VDCPortId.UNDEFINED_VDC_SERIAL_PORT)
                             continue;
                         vdcPortStatus[i].portType = (VDCDataType)ByteArrayUtil.Get1ByteInt(data, offset + PORT_TYPE_OFFSET + PORT_LENGTH * i);
                         vdcPortStatus[i].rxSlot = ByteArrayUtil.Get1ByteInt(data, offset + PORT_RX_SLOT_OFFSET + PORT_LENGTH * i);
@@ -143,10 +143,10 @@ namespace Pro64ANetCom.CtrlBusMsg
                      (AppDeviceVDCPortStatusMsg)respCandidate;
 
                 //REQ contains the portId of the port being updated -- this must match in the resp msg
-                if((VdcPortStatus[0].portId != VDCPortId.VDC_PORT_MAX) &&
+                if((VdcPortStatus[0].portId != VDCPortId.REQUEST_ALL_SERIAL_PORTS) &&
                     (VdcPortStatus[0].portId != candidateRespMsg.VdcPortStatus[0].portId))
                 {
-                    // A request for VDC_PORT_MAX accepts a reply for any port, while any other id
+                    // A request for REQUEST_ALL_SERIAL_PORTS accepts a reply for any port, while any other id
                     // must equal the reply's first record id.
                     result = false;
                 }

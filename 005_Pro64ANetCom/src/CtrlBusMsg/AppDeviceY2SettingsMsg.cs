@@ -65,11 +65,11 @@ namespace Pro64ANetCom.CtrlBusMsg
             if (CmdId != CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ)
             {
                 y2SettingValueFlags.CopyToBitArray(buffer, (int)Y2_SETTINGS_VALUE_OFFSET + offset);
-                // The ALOT_KEY and INSERT_AUDIO write bits are cleared on the message's own flag
+                // The MY_MODE and SWITCH_BYPASS write bits are cleared on the message's own flag
                 // set before it is copied out, so those two settings are never requested for
                 // writing. The cleared bits also stay cleared on the object afterwards.
-                y2SettingWriteFlags.Set((int)AppDeviceY2SettingsIndex.APP_DEVICE_Y2_SETTINGS_INDEX_ALOT_KEY, false);
-                y2SettingWriteFlags.Set((int)AppDeviceY2SettingsIndex.APP_DEVICE_Y2_SETTINGS_INDEX_INSERT_AUDIO, false);
+                y2SettingWriteFlags.Set((int)Y2SettingFlagID.MY_MODE, false);
+                y2SettingWriteFlags.Set((int)Y2SettingFlagID.SWITCH_BYPASS, false);
                 y2SettingWriteFlags.CopyToBitArray(buffer, (int)Y2_SETTINGS_WRITE_OFFSET + offset);
             }
         }

@@ -16,7 +16,7 @@ namespace Pro64ANetCom.CtrlBusMsg
     public class AppMicPreAudioPresetRecallMsg : AppCtrlBusMsg
     {
         public const UInt16 REMOTE_CONTROL_GROUP_LENGTH  = 1; // uint8
-        public const UInt16 REMOTE_CONTROL_GROUP_OFFSET  = MSG_DATA_OFFSET;
+        public const UInt16 REMOTE_CONTROL_GROUP_OFFSET  = APP_PARAM_DATA_OFFSET;
 
         public const UInt16 PRESET_LENGTH                = 1; // uint8 (maybe could just be 7-bits)
         /// <summary>

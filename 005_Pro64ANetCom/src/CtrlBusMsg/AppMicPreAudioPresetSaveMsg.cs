@@ -34,7 +34,7 @@ namespace Pro64ANetCom.CtrlBusMsg
         {
             // Length is the parameter ID part plus two bytes whatever the command, so every
             // command carries the group and preset.
-            Length = AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + REMOTE_CONTROL_GROUP_LENGTH +
+            Length = APP_PARAM_ID_LENGTH + REMOTE_CONTROL_GROUP_LENGTH +
                             PRESET_LENGTH;
         }
         #endregion

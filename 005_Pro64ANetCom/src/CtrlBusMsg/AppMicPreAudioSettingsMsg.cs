@@ -142,8 +142,8 @@ namespace Pro64ANetCom.CtrlBusMsg
                     }
                     // After the command and parameter ids come version, group, audio type,
                     // all-channels and count (5 bytes), plus 5 bytes per entry; 3 slots give
-                    // CmdId_PramId_Length + 20.
-                    Length = (UInt16)(CmdId_PramId_Length + MESSAGE_VERSION_LENGTH + REMOTE_CONTROL_GROUP_LENGTH + AUDIO_TYPE_LENGTH + ALL_CHANNELS_REPORTED_LENGTH + NUM_SLOTS_LENGTH + (AUDIO_SLOT_ID_LENGTH + AUDIO_SETTINGS_FLAGS_LENGTH + GAIN_LENGTH) * numSlots);  
+                    // APP_PARAM_ID_LENGTH + 20.
+                    Length = (UInt16)(APP_PARAM_ID_LENGTH + MESSAGE_VERSION_LENGTH + REMOTE_CONTROL_GROUP_LENGTH + AUDIO_TYPE_LENGTH + ALL_CHANNELS_REPORTED_LENGTH + NUM_SLOTS_LENGTH + (AUDIO_SLOT_ID_LENGTH + AUDIO_SETTINGS_FLAGS_LENGTH + GAIN_LENGTH) * numSlots);  
                 }
             }
             else
@@ -155,8 +155,8 @@ namespace Pro64ANetCom.CtrlBusMsg
                     micPreAudioSettings[i].audioSettingFlags = new CustomBitArray(12);
                 }
                 // Version 2 has only version, group and count before the entries (3 bytes), so 3
-                // slots give CmdId_PramId_Length + 18.
-                Length = (UInt16)(CmdId_PramId_Length + MESSAGE_VERSION_LENGTH + REMOTE_CONTROL_GROUP_LENGTH + NUM_SLOTS_LENGTH + (AUDIO_SLOT_ID_LENGTH + AUDIO_SETTINGS_FLAGS_LENGTH + GAIN_LENGTH) * numSlots);
+                // slots give APP_PARAM_ID_LENGTH + 18.
+                Length = (UInt16)(APP_PARAM_ID_LENGTH + MESSAGE_VERSION_LENGTH + REMOTE_CONTROL_GROUP_LENGTH + NUM_SLOTS_LENGTH + (AUDIO_SLOT_ID_LENGTH + AUDIO_SETTINGS_FLAGS_LENGTH + GAIN_LENGTH) * numSlots);
             }
         }
         //
@@ -167,7 +167,7 @@ namespace Pro64ANetCom.CtrlBusMsg
         {
             // A reply keeps message version 0 and no entry array until DeSerialize fills them from
             // received data.
-            remoteGroup = RemoteCtrlGroupId.RC_GROUP_ID_SELF;
+            remoteGroup = RemoteCtrlGroupId.REMOTE_GROUP_OFF;
             if (cmdId != CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP)
             {
                 messageVersion = msgVer;
@@ -184,7 +184,7 @@ namespace Pro64ANetCom.CtrlBusMsg
         public AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId cmdId, byte msgVer, byte slotCt) :
             base(cmdId, AppCtrlBusMsgParamId.PARAM_ID_APP_MIC_PRE_AUDIO_CHAN_SETTINGS_CFG)
         {
-            remoteGroup = RemoteCtrlGroupId.RC_GROUP_ID_SELF;
+            remoteGroup = RemoteCtrlGroupId.REMOTE_GROUP_OFF;
             if (cmdId != CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP)
             {
                 messageVersion = msgVer;
@@ -330,7 +330,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                     micPreAudioSettings = new MicPreAudioStruct[numSlots];
 
                     // Length is recomputed from the received count using the version 3 layout.
-                    Length = (UInt16)(CmdId_PramId_Length + MESSAGE_VERSION_LENGTH + REMOTE_CONTROL_GROUP_LENGTH + AUDIO_TYPE_LENGTH + ALL_CHANNELS_REPORTED_LENGTH + NUM_SLOTS_LENGTH + (AUDIO_SLOT_ID_LENGTH + AUDIO_SETTINGS_FLAGS_LENGTH + GAIN_LENGTH) * numSlots); 
+                    Length = (UInt16)(APP_PARAM_ID_LENGTH + MESSAGE_VERSION_LENGTH + REMOTE_CONTROL_GROUP_LENGTH + AUDIO_TYPE_LENGTH + ALL_CHANNELS_REPORTED_LENGTH + NUM_SLOTS_LENGTH + (AUDIO_SLOT_ID_LENGTH + AUDIO_SETTINGS_FLAGS_LENGTH + GAIN_LENGTH) * numSlots); 
               
                     if (numSlots > 0 && numSlots <= MAX_SLOTS_MSG3)
                     {
@@ -338,7 +338,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                         {
                             // Compares Length against the end of entry i and stops before reading
                             // an entry that would lie past it.
-                            if (Length < CmdId_PramId_Length + MESSAGE_VERSION_LENGTH + REMOTE_CONTROL_GROUP_LENGTH + AUDIO_TYPE_LENGTH + ALL_CHANNELS_REPORTED_LENGTH + NUM_SLOTS_LENGTH + (i + 1) * (AUDIO_SLOT_ID_LENGTH + AUDIO_SETTINGS_FLAGS_LENGTH + GAIN_LENGTH)) // if this element of the array doesnt exists
+                            if (Length < APP_PARAM_ID_LENGTH + MESSAGE_VERSION_LENGTH + REMOTE_CONTROL_GROUP_LENGTH + AUDIO_TYPE_LENGTH + ALL_CHANNELS_REPORTED_LENGTH + NUM_SLOTS_LENGTH + (i + 1) * (AUDIO_SLOT_ID_LENGTH + AUDIO_SETTINGS_FLAGS_LENGTH + GAIN_LENGTH)) // if this element of the array doesnt exists
                             {
                                 return;
                             }
@@ -360,14 +360,14 @@ namespace Pro64ANetCom.CtrlBusMsg
                 {
                     numSlots = ByteArrayUtil.Get1ByteInt(data, offset + NUM_SLOTS_OFFSET_MSG2);
                     micPreAudioSettings = new MicPreAudioStruct[numSlots];
-                    Length = (UInt16)(CmdId_PramId_Length + MESSAGE_VERSION_LENGTH + REMOTE_CONTROL_GROUP_LENGTH + NUM_SLOTS_LENGTH + (AUDIO_SLOT_ID_LENGTH + AUDIO_SETTINGS_FLAGS_LENGTH + GAIN_LENGTH) * numSlots);
+                    Length = (UInt16)(APP_PARAM_ID_LENGTH + MESSAGE_VERSION_LENGTH + REMOTE_CONTROL_GROUP_LENGTH + NUM_SLOTS_LENGTH + (AUDIO_SLOT_ID_LENGTH + AUDIO_SETTINGS_FLAGS_LENGTH + GAIN_LENGTH) * numSlots);
                     // Version 2 fills 1 to 16 entries; any other count leaves the allocated
                     // entries at their defaults.
                     if (1 <= numSlots && numSlots <= MAX_SLOTS_MSG2)
                     {
                         for (byte i = 0; i < numSlots; i++)
                         {
-                            if (Length < CmdId_PramId_Length + MESSAGE_VERSION_LENGTH + REMOTE_CONTROL_GROUP_LENGTH + NUM_SLOTS_LENGTH + (i + 1) * (AUDIO_SLOT_ID_LENGTH + AUDIO_SETTINGS_FLAGS_LENGTH + GAIN_LENGTH)) // if this element of the array doesnt exists
+                            if (Length < APP_PARAM_ID_LENGTH + MESSAGE_VERSION_LENGTH + REMOTE_CONTROL_GROUP_LENGTH + NUM_SLOTS_LENGTH + (i + 1) * (AUDIO_SLOT_ID_LENGTH + AUDIO_SETTINGS_FLAGS_LENGTH + GAIN_LENGTH)) // if this element of the array doesnt exists
                             {
                                 return;
                             }

@@ -76,10 +76,10 @@ namespace Pro64ANetCom.CtrlBusMsg
             switch (cmdId)
             {
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ:
-                    Length = AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH;
+                    Length = APP_PARAM_ID_LENGTH;
                     break;
                 default:
-                    Length = AppCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + PARAM_DATA_LEN;
+                    Length = APP_PARAM_ID_LENGTH + PARAM_DATA_LEN;
                     break;
             }
         }

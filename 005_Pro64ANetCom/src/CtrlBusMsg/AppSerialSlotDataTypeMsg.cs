@@ -33,9 +33,9 @@ namespace Pro64ANetCom.CtrlBusMsg
             : base(cmdId, AppCtrlBusMsgParamId.PARAM_ID_APP_SERIAL_SLOT_DATA_TYPE)
         {
             // A status request is 5 - 3 = 2 long; every other command ID is 5 + 16 - 3 = 18 long.
-            Length = ( cmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ ) ? 
+            Length = (ushort)(( cmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ ) ? 
                 SERIAL_DATA_TYPE_OFFSET - 3 :
-                SERIAL_DATA_TYPE_OFFSET + SERIAL_DATA_TYPE_LENGTH - 3;
+                SERIAL_DATA_TYPE_OFFSET + SERIAL_DATA_TYPE_LENGTH - 3);
 
         }
         /// <summary>

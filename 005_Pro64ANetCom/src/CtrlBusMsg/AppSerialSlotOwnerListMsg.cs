@@ -16,13 +16,13 @@ namespace Pro64ANetCom.CtrlBusMsg
         //
         public const ushort SLOT_START_LENGTH = 1;
 
-        public const ushort SLOT_START_OFFSET = CtrlBusMsgBase.CMD_ID_LENGTH + CtrlBusMsgBase.PARAM_ID_LENGTH;
+        public const ushort SLOT_START_OFFSET = APP_PARAM_DATA_OFFSET;
 
         /// <summary>
         /// The list begins one byte after the ids; device i is read at this offset plus 2*i, so i =
         /// 3 is at +6.
         /// </summary>
-        public const ushort SERIAL_OWNER_LIST_OFFSET = CtrlBusMsgBase.CMD_ID_LENGTH + CtrlBusMsgBase.PARAM_ID_LENGTH + SLOT_START_LENGTH;
+        public const ushort SERIAL_OWNER_LIST_OFFSET = APP_PARAM_DATA_OFFSET + SLOT_START_LENGTH;
 
         // The device IDs are two bytes in length. The max length published in the packet length field is 32 (0x20) so all reads/writes must use this.
               
@@ -49,12 +49,12 @@ namespace Pro64ANetCom.CtrlBusMsg
             {
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ:
                     // The request body is only the slot start byte.
-                    Length = CmdId_PramId_Length + SLOT_START_LENGTH;
+                    Length = APP_PARAM_ID_LENGTH + SLOT_START_LENGTH;
                     break;
 
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP:
                     // The reply is sized for all 16 entries: ids + 1 + 32 bytes.
-                    Length = (UInt16)(CmdId_PramId_Length + SLOT_START_LENGTH + DEVICE_ID_LENGTH * DEVICE_ID_MAX_COUNT);
+                    Length = (UInt16)(APP_PARAM_ID_LENGTH + SLOT_START_LENGTH + DEVICE_ID_LENGTH * DEVICE_ID_MAX_COUNT);
                     serialSlotOwner = new ushort[DEVICE_ID_MAX_COUNT];
                     break;
 

@@ -10,7 +10,7 @@ namespace Pro64ANetCom.CtrlBusMsg
     public class AppUserNetworkMuteFlagMsg : AppCtrlBusMsg
     {
         public const UInt16 NETWORK_MUTE_FLAG_LENGTH = 1;
-        public const UInt16 NETWORK_MUTE_FLAG_OFFSET = MSG_DATA_OFFSET;
+        public const UInt16 NETWORK_MUTE_FLAG_OFFSET = APP_PARAM_DATA_OFFSET;
 
         bool networkMute;
         public bool NetworkMute

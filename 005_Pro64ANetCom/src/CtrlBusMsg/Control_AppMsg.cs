@@ -369,8 +369,8 @@ namespace Pro64ANetCom.CtrlBusMsg
                 NumDataBits = (byte)ByteArrayUtil.Get1ByteInt(data, DATA_BITS_OFFSET + offset);
                 SignalInvertId = (UartSignalInvertId)ByteArrayUtil.Get1ByteInt(data, SIGNAL_INVERT_OFFSET + offset);
                 // Unlike the other fields, which are taken as whole bytes, the capable flag is
-                // byte 12 tested against BitMask8._0.
-                ManagedAppCapableFlag = ByteArrayUtil.GetFlag(data, MANAGED_APP_CAPABLE_OFFSET + offset, BitMask8._0);
+                // byte 12 tested at bit 0.
+                ManagedAppCapableFlag = ByteArrayUtil.GetFlag(data, MANAGED_APP_CAPABLE_OFFSET + offset, 0);
             }
 			else
 			{
@@ -434,8 +434,8 @@ namespace Pro64ANetCom.CtrlBusMsg
 
 			if (CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP)
 			{
-                // Tests byte 5 against BitMask8._0, so other bits of that byte are ignored.
-                connectedFlag = ByteArrayUtil.GetFlag(data, CONNECTED_FLAG_OFFSET + offset, BitMask8._0);
+                // Tests bit 0 of byte 5, so other bits of that byte are ignored.
+                connectedFlag = ByteArrayUtil.GetFlag(data, CONNECTED_FLAG_OFFSET + offset, 0);
 			}
 			else
 			{

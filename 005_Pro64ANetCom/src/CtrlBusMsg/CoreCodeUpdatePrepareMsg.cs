@@ -20,12 +20,12 @@ namespace Pro64ANetCom.CtrlBusMsg
         /// Offsets count from the start of the message: tx slot first, then rx slot, then update
         /// path, one byte each.
         /// </summary>
-        public const ushort TX_SERIAL_SLOT_OFFSET = CtrlBusMsgBase.CMD_ID_LENGTH + CtrlBusMsgBase.PARAM_ID_LENGTH;
-        public const ushort RX_SERIAL_SLOT_OFFSET = CtrlBusMsgBase.CMD_ID_LENGTH + CtrlBusMsgBase.PARAM_ID_LENGTH + SERIAL_SLOT_ID_LENGTH;
+        public const ushort TX_SERIAL_SLOT_OFFSET = CORE_PARAM_DATA_OFFSET;
+        public const ushort RX_SERIAL_SLOT_OFFSET = CORE_PARAM_DATA_OFFSET + SERIAL_SLOT_ID_LENGTH;
 
         public const ushort UPDATE_PATH_LENGTH = 1;
 
-        public const ushort UPDATE_PATH_OFFSET = CtrlBusMsgBase.CMD_ID_LENGTH + CtrlBusMsgBase.PARAM_ID_LENGTH + SERIAL_SLOT_ID_LENGTH + SERIAL_SLOT_ID_LENGTH;
+        public const ushort UPDATE_PATH_OFFSET = CORE_PARAM_DATA_OFFSET + SERIAL_SLOT_ID_LENGTH + SERIAL_SLOT_ID_LENGTH;
 
         //
         // Instance variables
@@ -46,7 +46,7 @@ namespace Pro64ANetCom.CtrlBusMsg
         {
             // Fixed at the ids plus three bytes whatever the command, so even a status request
             // carries the three fields.
-            Length = CmdId_PramId_Length + SERIAL_SLOT_ID_LENGTH + SERIAL_SLOT_ID_LENGTH + UPDATE_PATH_LENGTH;
+            Length = CORE_PARAM_ID_LENGTH + SERIAL_SLOT_ID_LENGTH + SERIAL_SLOT_ID_LENGTH + UPDATE_PATH_LENGTH;
         }
 
         //

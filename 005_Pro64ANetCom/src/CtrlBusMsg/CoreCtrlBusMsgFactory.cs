@@ -28,17 +28,17 @@ namespace Pro64ANetCom.CtrlBusMsg
             // Each delegate passes only the command ID to the constructor, and the payload is
             // decoded later by the caller. Dictionary.Add throws on a duplicate key, so each
             // parameter ID may appear only once.
-            creatorDictionary.Add((CoreCtrlBusMsgParamId)CoreEnumDeviceIdMsg.PARAM_ID, 
+            creatorDictionary.Add(CoreCtrlBusMsgParamId.PARAM_ID_CORE_ENUM_DEVICE_ID, 
                 delegate(CtrlBusManagedPkt pkt) { return new CoreEnumDeviceIdMsg(pkt.MsgCmdId); });
-			creatorDictionary.Add((CoreCtrlBusMsgParamId)CoreCodeUpdatePrepareMsg.PARAM_ID,
+			creatorDictionary.Add(CoreCtrlBusMsgParamId.PARAM_ID_CORE_CODE_UPDATE_PREPARE,
 				delegate(CtrlBusManagedPkt pkt) { return new CoreCodeUpdatePrepareMsg(pkt.MsgCmdId); });
             creatorDictionary.Add(CoreCtrlBusMsgParamId.PARAM_ID_CORE_LARGEST_ASSIGNED_DEVICE_ID,
                 delegate(CtrlBusManagedPkt pkt) { return new CoreLargestEnumDeviceIdMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add((CoreCtrlBusMsgParamId)CoreEnumeratedDeviceCtMsg.PARAM_ID,
+            creatorDictionary.Add(CoreCtrlBusMsgParamId.PARAM_ID_CORE_ENUM_DEVICE_COUNT,
                 delegate(CtrlBusManagedPkt pkt) { return new CoreEnumeratedDeviceCtMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add((CoreCtrlBusMsgParamId)CorePeerConnectMsg.PARAM_ID,
+            creatorDictionary.Add(CoreCtrlBusMsgParamId.PARAM_ID_CORE_PEER_CONNECT,
                 delegate (CtrlBusManagedPkt pkt) { return new CorePeerConnectMsg(pkt.MsgCmdId); });
-            creatorDictionary.Add((CoreCtrlBusMsgParamId)CorePeerDisconnectMsg.PARAM_ID,
+            creatorDictionary.Add(CoreCtrlBusMsgParamId.PARAM_ID_CORE_PEER_DISCONNECT,
                 delegate (CtrlBusManagedPkt pkt) { return new CorePeerDisconnectMsg(pkt.MsgCmdId); });
         }
 

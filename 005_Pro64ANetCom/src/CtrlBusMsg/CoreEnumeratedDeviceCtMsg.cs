@@ -42,10 +42,10 @@ namespace Pro64ANetCom.CtrlBusMsg
             switch (cmdId)
             {
                 case CtrlBusMsgCmdId.CMD_ID_CORE_STATUS_REQ:
-                    Length = CoreCtrlBusMsgBase.PARAM_ID_DATA_LENGTH;
+                    Length = CORE_PARAM_ID_LENGTH;
                     break;
                 default:
-                    Length = CoreCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + 2 * COUNT_LENGTH;            // Add all fields
+                    Length = CORE_PARAM_ID_LENGTH + 2 * COUNT_LENGTH;            // Add all fields
                     break;
             }
         }
@@ -80,7 +80,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                 {
                     // Length is set before base.DeSerialize runs, so the base is called with this
                     // layout's size in place.
-                    Length = CoreCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + 2 * COUNT_LENGTH;
+                    Length = CORE_PARAM_ID_LENGTH + 2 * COUNT_LENGTH;
 
                     // Deserialize Enumerated Device Count Field
                     this.enumeratedDeviceCt = ByteArrayUtil.Get2ByteInt(data, DEVICE_CT_OFFSET + offset);
@@ -94,7 +94,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                 {
                     // The first word is the count itself: a first word of 12 gives
                     // EnumeratedDeviceCt 12 and MaxEnumeratedDeviceCt 128.
-                    Length = CoreCtrlBusMsgBase.PARAM_ID_DATA_LENGTH + COUNT_LENGTH;            // Add all fields and subtract MaxDeviceCt field
+                    Length = CORE_PARAM_ID_LENGTH + COUNT_LENGTH;            // Add all fields and subtract MaxDeviceCt field
                     this.enumeratedDeviceCt = oldDeviceCt;
                     this.maxEnumeratedDeviceCt = 128; // Old code doesn't give the actual value, so assume max possible number
                     base.DeSerialize(data, length, offset);

@@ -20,7 +20,7 @@ namespace Pro64ANetCom.CtrlBusMsg
         public const UInt16 COUNT_LENGTH    = 2;
 
         /// <summary>
-        /// These offsets are fixed numbers rather than being derived from MSG_DATA_OFFSET. The two
+        /// These offsets are fixed numbers rather than being derived from CORE_PARAM_DATA_OFFSET. The two
         /// counts sit back to back, in bytes 5–6 and 7–8 after offset.
         /// </summary>
         public const UInt16 LARGEST_ENUM_ID_OFFSET = 5;
@@ -58,11 +58,11 @@ namespace Pro64ANetCom.CtrlBusMsg
             {
                 case CtrlBusMsgCmdId.CMD_ID_CORE_STATUS_REQ:
                     // A request holds only the command ID and parameter ID fields.
-                    Length = CMD_ID_MSG_LENGTH + PARAM_ID_MSG_LENGTH;
+                    Length = CORE_PARAM_ID_LENGTH;
                     break;
                 default:
                     // Other commands add 2 + 2 bytes for the largest ID and the max device count.
-                    Length = CMD_ID_MSG_LENGTH + PARAM_ID_MSG_LENGTH + COUNT_LENGTH + COUNT_LENGTH;
+                    Length = CORE_PARAM_ID_LENGTH + COUNT_LENGTH + COUNT_LENGTH;
                     break;
             }
 

@@ -18,7 +18,7 @@ namespace Pro64ANetCom.CtrlBusMsg
         {
             // The same size holds for every command and parameter. Process has an empty body, so
             // passing this message to a processor does nothing.
-            this.Length = CoreCtrlBusMsgBase.PARAM_ID_DATA_LENGTH;
+            this.Length = CORE_PARAM_ID_LENGTH;
         }
         #endregion
 

@@ -411,6 +411,10 @@ namespace Pro64ANetCom.CtrlBusMsg
         public const ushort APP_PARAM_ID_LENGTH = 2;
         public const ushort APP_PARAM_ID_OFFSET = CTRL_BUS_MSG_PAYLOAD_OFFSET;
         public const ushort APP_PARAM_DATA_OFFSET = APP_PARAM_ID_OFFSET + APP_PARAM_ID_LENGTH;
+        /// <summary>
+        /// Pads and ends label text in a message.
+        /// </summary>
+        public const byte TERMINATE_STRING_VALUE = 0;
 
         #endregion
 

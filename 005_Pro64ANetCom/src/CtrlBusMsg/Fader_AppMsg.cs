@@ -187,9 +187,9 @@ namespace Pro64ANetCom.CtrlBusMsg
 
 			if (CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP)
 			{
-                // Decodes by testing the byte at offset 5 against BitMask8._0 only, so other bits
+                // Decodes by testing the byte at offset 5 at bit 0 only, so other bits
                 // in a received byte are ignored.
-                storedValueFlag = ByteArrayUtil.GetFlag(data, SA_VALUE_OFFSET + offset, BitMask8._0);
+                storedValueFlag = ByteArrayUtil.GetFlag(data, SA_VALUE_OFFSET + offset, 0);
 			}
 			else
 			{

@@ -79,7 +79,7 @@ namespace Pro64ANetCom.Driver
                                 {
                                     ComInterface.ReportPortEvent(NCParent.EventCallBackHandler, NCParent.CallBackHandle,
                                                                  new PortEventData(NCParent.ComPortName, NCParent.ConnectionType, codeUpdateResp,
-                                                                 DataType.CODE_UPDATE_MSG));
+                                                                 DataType.DATA_TYPE_CODE_UPDATE_MSG));
                                     ++NCParent.RxPkts;
                                 }
 
@@ -106,7 +106,7 @@ namespace Pro64ANetCom.Driver
                                     {
                                         ComInterface.ReportPortEvent(NCParent.EventCallBackHandler, NCParent.CallBackHandle,
                                                                      new PortEventData(NCParent.ComPortName, NCParent.ConnectionType, devInfoRes,
-                                                                     DataType.CODE_UPDATE_MSG));
+                                                                     DataType.DATA_TYPE_CODE_UPDATE_MSG));
                                         ++NCParent.RxPkts;
                                     }
 

@@ -440,7 +440,7 @@ namespace Pro64ANetCom.Driver
             if (ctrlMsg != null)
             {
                 ComInterface.ReportPortEvent(NCParent.EventCallBackHandler, NCParent.CallBackHandle,
-                    new PortEventData(NCParent.ComPortName, NCParent.ConnectionType, ctrlMsg, DataType.CTRL_BUS_MSG));
+                    new PortEventData(NCParent.ComPortName, NCParent.ConnectionType, ctrlMsg, DataType.DATA_TYPE_CTRL_BUS_MSG));
             }
         }
 
@@ -454,7 +454,7 @@ namespace Pro64ANetCom.Driver
             {
                 ComInterface.ReportPortEvent(NCParent.EventCallBackHandler, NCParent.CallBackHandle,
                       new PortEventData(NCParent.ComPortName, NCParent.ConnectionType, codeMsg,
-                      DataType.CODE_UPDATE_MSG));
+                      DataType.DATA_TYPE_CODE_UPDATE_MSG));
             }
         }
 

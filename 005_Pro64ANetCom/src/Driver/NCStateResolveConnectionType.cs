@@ -31,9 +31,9 @@ namespace Pro64ANetCom.Driver
         protected override void OnEnterState()
         {
             _lastQueryTime = DateTime.Now;
-            // Entering reports STANDARD to the caller while the mode is still unknown; stamping
+            // Entering reports NO_CONNECTION to the caller while the mode is still unknown; stamping
             // the query time makes the first query wait for the timeout.
-            NCParent.ConnectionType = Pro64ANetUtil.ConnectionType.STANDARD;
+            NCParent.ConnectionType = Pro64ANetUtil.ConnectionType.NO_CONNECTION;
 
             NCParent.RxDataAssemblyQueue.Clear();
             NCParent.PendingTxData.Clear();
@@ -64,7 +64,7 @@ namespace Pro64ANetCom.Driver
                     {
                         if( data[0] == 2 ) // Code Update Packet.
                         {
-                            NCParent.ConnectionType = Pro64ANetUtil.ConnectionType.CODE_UPDATE;
+                            NCParent.ConnectionType = Pro64ANetUtil.ConnectionType.LOCAL_UPDATE_DEVICE_CONNECTED;
                             Transition("StateCodeUpdateCom");
                         }
                     }
@@ -77,7 +77,7 @@ namespace Pro64ANetCom.Driver
                             {
                                 if (data[3] == 0x00)
                                 {
-                                    NCParent.ConnectionType = Pro64ANetUtil.ConnectionType.NETWORK;
+                                    NCParent.ConnectionType = Pro64ANetUtil.ConnectionType.NETWORK_DEVICE_CONNECTED;
                                     Transition("StateNetworkCom");
                                 }
                             }

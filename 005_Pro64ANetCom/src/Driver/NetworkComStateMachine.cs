@@ -162,10 +162,10 @@ namespace Pro64ANetCom.Driver
         TimeSpan _comTestDuration = new TimeSpan();
 
         /// <summary>
-        /// Starts INVALID and is set back to INVALID directly on the field when the port closes, so
+        /// Starts INVALID_CONNECTION and is set back to it directly on the field when the port closes, so
         /// that change raises no event of its own.
         /// </summary>
-        ConnectionType _connectionType = ConnectionType.INVALID;
+        ConnectionType _connectionType = ConnectionType.INVALID_CONNECTION;
 
         public String ComPortName
         {
@@ -470,31 +470,31 @@ namespace Pro64ANetCom.Driver
                 {
                     // Any failure while opening, including one thrown by startComPortOps, is
                     // reported both as a log line and as a port-not-available event.
-                    PostLoggingEvent(LogInfoSeverity.SEVERITY_ERROR, StringTable.GetString(StringId.ComPortNotAvailable));
-                    PostPortError(ConnectionType.INVALID, ErrorId.ERROR_PORT_NOT_AVAILABLE);
+                    PostLoggingEvent(LogInfoSeverity.SEVERITY_ERROR, StringTable.GetString(StringId.STRING_SERIAL_PORT_OPEN_ERROR));
+                    PostPortError(ConnectionType.INVALID_CONNECTION, ErrorId.ERROR_PORT_NOT_AVAILABLE);
                 }
             }
             else if (!open && _comPort.IsPortOpen)
             {
                 stopComPortOps();
                 // The port's last error decides which event goes out: cable-unplugged, or NO_ERROR
-                // for an ordinary close, both sent with connection type INVALID.
+                // for an ordinary close, both sent with connection type INVALID_CONNECTION.
                 if (_comPort.LastError == Pro64DeviceComErrorType.ERR_CABLE_UNPLUGGED)
                 {
                     PostLoggingEvent(LogInfoSeverity.SEVERITY_ERROR,
                                         "Port '" + ComPortName + "' closed unexpectedly.  Check cabling and retry.");
-                    PostPortError(ConnectionType.INVALID, ErrorId.ERROR_CABLE_UNPLUGGED);
+                    PostPortError(ConnectionType.INVALID_CONNECTION, ErrorId.ERROR_CABLE_UNPLUGGED);
                 }
                 else
                 {
                     PostLoggingEvent(LogInfoSeverity.SEVERITY_INFO,
                                         "Port '" + ComPortName + "' closed.");
-                    PostPortError(ConnectionType.INVALID, ErrorId.NO_ERROR);
+                    PostPortError(ConnectionType.INVALID_CONNECTION, ErrorId.NO_ERROR);
                 }
                 _comPort.ClosePort();
                 // Set on the field rather than the property, so no connection-type event follows
                 // the error event just posted.
-                _connectionType = ConnectionType.INVALID;
+                _connectionType = ConnectionType.INVALID_CONNECTION;
             }
 
             return success;
