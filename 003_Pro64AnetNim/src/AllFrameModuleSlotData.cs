@@ -78,9 +78,9 @@ namespace Pro64AnetNim
         public override void Init(IDataStore parent)
         {
             // Items are built here rather than in the constructor, so the properties above return
-            // null until Init runs; the first three defaults are modTypeUnknown, "empty" and a
+            // null until Init runs; the first three defaults are MODULE_UNRECOGNIZED, "empty" and a
             // switch setting of 0.
-            moduleType = new ReadOnlyDataItem<ModuleTypeId>("ModuleType", this, ModuleTypeId.modTypeUnknown);
+            moduleType = new ReadOnlyDataItem<ModuleTypeId>("ModuleType", this, ModuleTypeId.MODULE_UNRECOGNIZED);
             moduleName = new ReadOnlyDataItem<string>("ModuleName", this, "empty");
             moduleDesc = new ReadOnlyDataItem<string>("ModuleDesc", this, "");
             moduleSwitchSetting = new ReadOnlyDataItem<byte>("ModuleSwitchSetting", this, 0);
@@ -110,9 +110,9 @@ namespace Pro64AnetNim
             ModuleTypeId theType = (ModuleTypeId)type;
             switch (theType)
             {
-                case ModuleTypeId.dantePro64AninTwsl:
-                case ModuleTypeId.dantePro64AninAes:
-                case ModuleTypeId.dantePro64AninDio:
+                case ModuleTypeId.MODULE_MIC_INPUT:
+                case ModuleTypeId.MODULE_ANALOG_INPUT:
+                case ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT:
                     if (offset < 4)
                     {
                         // Slot 2 with offset 3 gives index 2 * 4 + 3 = 11; slot 0 covers indices 0
@@ -128,27 +128,27 @@ namespace Pro64AnetNim
                     }
                     break;
 
-                case ModuleTypeId.dantePro64Aout:
+                case ModuleTypeId.MODULE_ANALOG_OUTPUT:
                     // do nothing 
                     break;
 
-                case ModuleTypeId.dantePro64Gpio:
+                case ModuleTypeId.MODULE_VIRTUAL_DATA_CABLE:
                     // do nothing
                     break;
 
-                case ModuleTypeId.dantePro64Nwl:
+                case ModuleTypeId.MODULE_UNRESPONSIVE:
                     // do nothing
                     break;
 
-                case ModuleTypeId.modTypeAll:
+                case ModuleTypeId.MODULE_MAX_MODULE_TYPE:
                     // do nothing
                     break;
 
-                case ModuleTypeId.modTypeNone:
+                case ModuleTypeId.MODULE_EMPTY_SLOT:
                     // do nothing
                     break;
 
-                case ModuleTypeId.modTypeUnknown:
+                case ModuleTypeId.MODULE_UNRECOGNIZED:
                     // do nothing
                     break;
 
@@ -172,8 +172,8 @@ namespace Pro64AnetNim
             ModuleTypeId theType = (ModuleTypeId)type;
             switch (theType)
             {
-                case ModuleTypeId.dantePro64Aout:
-                case ModuleTypeId.dantePro64AninDio:
+                case ModuleTypeId.MODULE_ANALOG_OUTPUT:
+                case ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT:
                     if (offset < 4)
                     {
                         // Uses the same id * 4 + offset block as the input lookup, bounded by the
@@ -187,31 +187,31 @@ namespace Pro64AnetNim
                     }
                     break;
 
-                case ModuleTypeId.dantePro64AninTwsl:
+                case ModuleTypeId.MODULE_MIC_INPUT:
                     // do nothing 
                     break;
 
-                case ModuleTypeId.dantePro64AninAes:
+                case ModuleTypeId.MODULE_ANALOG_INPUT:
                     // do nothing
                     break;
 
-                case ModuleTypeId.dantePro64Gpio:
+                case ModuleTypeId.MODULE_VIRTUAL_DATA_CABLE:
                     // do nothing
                     break;
 
-                case ModuleTypeId.dantePro64Nwl:
+                case ModuleTypeId.MODULE_UNRESPONSIVE:
                     // do nothing
                     break;
 
-                case ModuleTypeId.modTypeAll:
+                case ModuleTypeId.MODULE_MAX_MODULE_TYPE:
                     // do nothing
                     break;
 
-                case ModuleTypeId.modTypeNone:
+                case ModuleTypeId.MODULE_EMPTY_SLOT:
                     // do nothing
                     break;
 
-                case ModuleTypeId.modTypeUnknown:
+                case ModuleTypeId.MODULE_UNRECOGNIZED:
                     // do nothing
                     break;
 
@@ -225,7 +225,7 @@ namespace Pro64AnetNim
         {
             // Only a change to the current value of the item named "ModuleType" starts the module
             // swap; pending changes and other items go straight to the base handler.
-            if (e.ChangeType == DataItemChangeTypeId.DataItemChangeTypeCurrent)
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 if (e.Name == "ModuleType")
                 {
@@ -255,7 +255,7 @@ namespace Pro64AnetNim
             // each flag is cleared and set again, and the counts drop and rise by 4, netting zero.
             switch (prevModType)
             {
-                case ModuleTypeId.dantePro64AninTwsl:
+                case ModuleTypeId.MODULE_MIC_INPUT:
                     for (int j = 0; j < 4; j++)
                     {
                         AudioInputChanData chan = GetAudioInputChan(j, prevModType, dev);
@@ -270,7 +270,7 @@ namespace Pro64AnetNim
                     dev.Standard.MicInputChannelCt.CurrentValue -= 4;
                     break;
 
-                case ModuleTypeId.dantePro64Aout:
+                case ModuleTypeId.MODULE_ANALOG_OUTPUT:
                     for (int j = 0; j < 4; j++)
                     {
                         AudioOutputChanData chan = GetAudioOutputChan(j, prevModType, dev);
@@ -285,7 +285,7 @@ namespace Pro64AnetNim
                     dev.Standard.OutputGainAdjustableChannelCt.CurrentValue -= 4;
                     break;
 
-                case ModuleTypeId.dantePro64AninAes:
+                case ModuleTypeId.MODULE_ANALOG_INPUT:
                     for (int j = 0; j < 4; j++)
                     {
                         AudioInputChanData chan = GetAudioInputChan(j, prevModType, dev);
@@ -298,7 +298,7 @@ namespace Pro64AnetNim
 
                 // A DIO module clears both lists: DioFlag and PresentFlag on its input channels,
                 // PresentFlag on its output channels.
-                case ModuleTypeId.dantePro64AninDio:
+                case ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT:
                     for (int j = 0; j < 4; j++)
                     {
                         AudioInputChanData chan = GetAudioInputChan(j, prevModType, dev);
@@ -315,23 +315,23 @@ namespace Pro64AnetNim
                     }
                     break;
 
-                case ModuleTypeId.dantePro64Gpio:
+                case ModuleTypeId.MODULE_VIRTUAL_DATA_CABLE:
                     // do nothing
                     break;
 
-                case ModuleTypeId.dantePro64Nwl:
+                case ModuleTypeId.MODULE_UNRESPONSIVE:
                     // do nothing
                     break;
 
-                case ModuleTypeId.modTypeAll:
+                case ModuleTypeId.MODULE_MAX_MODULE_TYPE:
                     // do nothing
                     break;
 
-                case ModuleTypeId.modTypeNone:
+                case ModuleTypeId.MODULE_EMPTY_SLOT:
                     // do nothing
                     break;
 
-                case ModuleTypeId.modTypeUnknown:
+                case ModuleTypeId.MODULE_UNRECOGNIZED:
                     // do nothing
                     break;
 
@@ -343,7 +343,7 @@ namespace Pro64AnetNim
             // OutputGainAdjustableChannelCt by 4.
             switch (modType)
             {
-                case ModuleTypeId.dantePro64AninTwsl:
+                case ModuleTypeId.MODULE_MIC_INPUT:
                     for (int j = 0; j < 4; j++)
                     {
                         AudioInputChanData chan = GetAudioInputChan(j, modType, dev);
@@ -356,7 +356,7 @@ namespace Pro64AnetNim
                     dev.Standard.MicInputChannelCt.CurrentValue += 4;
                     break;
 
-                case ModuleTypeId.dantePro64Aout:
+                case ModuleTypeId.MODULE_ANALOG_OUTPUT:
                     for (int j = 0; j < 4; j++)
                     {
                         AudioOutputChanData chan = GetAudioOutputChan(j, modType, dev);
@@ -369,7 +369,7 @@ namespace Pro64AnetNim
                     dev.Standard.OutputGainAdjustableChannelCt.CurrentValue += 4;
                     break;
 
-                case ModuleTypeId.dantePro64AninAes:
+                case ModuleTypeId.MODULE_ANALOG_INPUT:
                     for (int j = 0; j < 4; j++)
                     {
                         AudioInputChanData chan = GetAudioInputChan(j, modType, dev);
@@ -380,7 +380,7 @@ namespace Pro64AnetNim
                     }
                     break;
 
-                case ModuleTypeId.dantePro64AninDio:
+                case ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT:
                     for (int j = 0; j < 4; j++)
                     {
                         AudioInputChanData chan = GetAudioInputChan(j, modType, dev);
@@ -397,23 +397,23 @@ namespace Pro64AnetNim
                     }
                     break;
 
-                case ModuleTypeId.dantePro64Gpio:
+                case ModuleTypeId.MODULE_VIRTUAL_DATA_CABLE:
                     // do nothing
                     break;
 
-                case ModuleTypeId.dantePro64Nwl:
+                case ModuleTypeId.MODULE_UNRESPONSIVE:
                     // do nothing
                     break;
 
-                case ModuleTypeId.modTypeAll:
+                case ModuleTypeId.MODULE_MAX_MODULE_TYPE:
                     // do nothing
                     break;
 
-                case ModuleTypeId.modTypeNone:
+                case ModuleTypeId.MODULE_EMPTY_SLOT:
                     // do nothing
                     break;
 
-                case ModuleTypeId.modTypeUnknown:
+                case ModuleTypeId.MODULE_UNRECOGNIZED:
                     // do nothing
                     break;
 

@@ -40,7 +40,7 @@ namespace Pro64AnetNim
         /// <param name="msg">AppDeviceAutoModeFlagMsg object that was received.</param>
         public void ProcessAppDeviceAutoModeFlagMsg(AppDeviceAutoModeFlagMsg msg)            // 0x0100
         {
-            if (msg.CmdId == CtrlBusMsgCmdId.SetReply)
+            if (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP)
             {
                 ds.Network.AutoModeFlag.CurrentValue = msg.AutoModeFlag;
             }
@@ -50,7 +50,7 @@ namespace Pro64AnetNim
         /// <param name="msg">AppSAValueSelectMsg object that was received.</param>
         public void ProcessAppSAValueSelectMsg(AppSAValueSelectMsg msg)        // 0x0102
         {
-            if (msg.CmdId == CtrlBusMsgCmdId.SetReply)
+            if (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP)
             {
                 ds.Network.SAStoredValueFlag.CurrentValue = msg.StoredValueFlag;
             }
@@ -102,58 +102,58 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceLabelsMsg(AppDeviceLabelsMsg msg)    // 0x0900
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 string labelText = ByteArrayUtil.ByteArrayToUnicode(msg.LabelText);
-                if (msg.LabelId == DeviceLabelId.UserLabel)
+                if (msg.LabelId == DeviceLabelId.LABEL_ID_USER)
                 {
                     device.Standard.UserLabel.CurrentValue = labelText;
                 }
-                else if (msg.LabelId == DeviceLabelId.LocationLabel)
+                else if (msg.LabelId == DeviceLabelId.LABEL_ID_DEVICE_LOCATION)
                 {
                     device.Standard.LocationLabel.CurrentValue = labelText;
                 }
-                else if ((DeviceLabelId.FirstAudioChannel <= msg.LabelId) && (msg.LabelId <= DeviceLabelId.LastAudioChannel))
+                else if ((DeviceLabelId.LABEL_ID_AUDIO_INPUT_CHANNEL_01 <= msg.LabelId) && (msg.LabelId <= DeviceLabelId.LABEL_ID_AUDIO_INPUT_CHANNEL_64))
                 {
-                    byte channelNum = (byte)(msg.LabelId - DeviceLabelId.FirstAudioChannel);
+                    byte channelNum = (byte)(msg.LabelId - DeviceLabelId.LABEL_ID_AUDIO_INPUT_CHANNEL_01);
                     if (channelNum < device.AudioInput.ChannelCt.CurrentValue)
                     {
                         ((AudioInputChanData)device.AudioInput.Channels[channelNum]).Label.SetCurrentValue(labelText);
                     }
                 }
-                else if (msg.LabelId == DeviceLabelId.VdcPort2)
+                else if (msg.LabelId == DeviceLabelId.LABEL_ID_GPI_INPUT_PORT)
                 {
                     if (device.Vdc.PortList.Count > 2)
                     {
                         ((VDCPortData)device.Vdc.PortList[2]).Label.CurrentValue = labelText;
                     }
                 }
-                else if (msg.LabelId == DeviceLabelId.VdcPort0)
+                else if (msg.LabelId == DeviceLabelId.LABEL_ID_UART0_INPUT_PORT)
                 {
                     if (device.Vdc.PortList.Count > 0)
                     {
                         ((VDCPortData)device.Vdc.PortList[0]).Label.CurrentValue = labelText;
                     }
                 }
-                else if (msg.LabelId == DeviceLabelId.VdcPort1)
+                else if (msg.LabelId == DeviceLabelId.LABEL_ID_UART1_INPUT_PORT)
                 {
                     if (device.Vdc.PortList.Count > 1)
                     {
                         ((VDCPortData)device.Vdc.PortList[1]).Label.CurrentValue = labelText;
                     }
                 }
-                else if ((DeviceLabelId.FirstMergerPort <= msg.LabelId) && (msg.LabelId <= DeviceLabelId.LastMergerPort))
+                else if ((DeviceLabelId.LABEL_ID_ANET_PORT_00 <= msg.LabelId) && (msg.LabelId <= DeviceLabelId.LABEL_ID_ANET_PORT_09))
                 {
-                    if (device.Standard.AnetPortCt.CurrentValue > ((byte)msg.LabelId - (byte)DeviceLabelId.FirstMergerPort))
+                    if (device.Standard.AnetPortCt.CurrentValue > ((byte)msg.LabelId - (byte)DeviceLabelId.LABEL_ID_ANET_PORT_00))
                     {
-                        ((MergerPortData)device.Merger.PortList[(byte)msg.LabelId - (byte)DeviceLabelId.FirstMergerPort]).Label.CurrentValue = labelText;
+                        ((MergerPortData)device.Merger.PortList[(byte)msg.LabelId - (byte)DeviceLabelId.LABEL_ID_ANET_PORT_00]).Label.CurrentValue = labelText;
                     }
                 }
-                else if ((DeviceLabelId.FirstAsiChannel <= msg.LabelId) && (msg.LabelId <= DeviceLabelId.LastAsiChannel))
+                else if ((DeviceLabelId.LABEL_ID_ASI_G1_PORT_00 <= msg.LabelId) && (msg.LabelId <= DeviceLabelId.LABEL_ID_ASI_G1_PORT_03))
                 {
-                    if (device.Asi.PortList.Count > ((byte)msg.LabelId - (byte)DeviceLabelId.FirstAsiChannel))
+                    if (device.Asi.PortList.Count > ((byte)msg.LabelId - (byte)DeviceLabelId.LABEL_ID_ASI_G1_PORT_00))
                     {
-                        ((AsiPortData)device.Asi.PortList[(byte)msg.LabelId - (byte)DeviceLabelId.FirstAsiChannel]).Label.CurrentValue = labelText;
+                        ((AsiPortData)device.Asi.PortList[(byte)msg.LabelId - (byte)DeviceLabelId.LABEL_ID_ASI_G1_PORT_00]).Label.CurrentValue = labelText;
                     }
                 }
             }
@@ -164,34 +164,34 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceCapabilitiesMsg(AppDeviceCapabilitiesMsg msg)      // 0x0902
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
-                CustomBitArray dataChangedFlags = new CustomBitArray((byte)DeviceDataChangedFlagId.LastFlag);
+                CustomBitArray dataChangedFlags = new CustomBitArray((byte)DeviceDataChangedFlagId.MAX_DEVICE_DATA_FLAG);
                 if (device.AudioInput.ChannelCt.CurrentValue != msg.InputChannelCt)
                 {
                     device.AudioInput.ChannelCt.CurrentValue = msg.InputChannelCt;
-                    dataChangedFlags[(int)DeviceDataChangedFlagId.AudioCapabilities] = true;
-                    dataChangedFlags[(int)DeviceDataChangedFlagId.InputChannels] = true;
-                    dataChangedFlags[(int)DeviceDataChangedFlagId.AudioMute] = true;
-                    dataChangedFlags[(int)DeviceDataChangedFlagId.ManualCfg] = true;
-                    dataChangedFlags[(int)DeviceDataChangedFlagId.Manual] = true;
-                    dataChangedFlags[(int)DeviceDataChangedFlagId.RciMonitorOutput] = true;
+                    dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_BASE_AUDIO_SLOT] = true;
+                    dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_AUDIO_INPUT_CHANNELS] = true;
+                    dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_CHANNEL_MUTES] = true;
+                    dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANUAL_MODE_MERGER_PORT_CFG] = true;
+                    dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANUAL_MODE_RX_TX] = true;
+                    dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_RCI_MONITOR_OUTPUT_SLOT] = true;
                     if (device.Standard.MicCtrlCapableFlag.CurrentValue)
                     {
-                        dataChangedFlags[(int)DeviceDataChangedFlagId.MicSetup] = true;
+                        dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MIC_PRE_AUDIO_SETTINGS] = true;
                     }
                 }
                 if (device.AudioOutput.ChannelCt.CurrentValue != msg.OutputChannelCt)
                 {
                     device.AudioOutput.ChannelCt.CurrentValue = msg.OutputChannelCt;
-                    dataChangedFlags[(int)DeviceDataChangedFlagId.AudioCapabilities] = true;
-                    dataChangedFlags[(int)DeviceDataChangedFlagId.OutputMap] = true;
-                    dataChangedFlags[(int)DeviceDataChangedFlagId.ManualCfg] = true;
-                    dataChangedFlags[(int)DeviceDataChangedFlagId.AudioGain] = true;
-                    dataChangedFlags[(int)DeviceDataChangedFlagId.OutputManual] = true;
-                    if (device.Standard.TypeId.CurrentValue == DeviceTypeId.ASI)
+                    dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_BASE_AUDIO_SLOT] = true;
+                    dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_OUTPUT_CHANNEL_MAP] = true;
+                    dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANUAL_MODE_MERGER_PORT_CFG] = true;
+                    dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_OUTPUT_GAIN_CFG] = true;
+                    dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_AUDIO_OUTPUT_CHANNELS] = true;
+                    if (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ASI_0)
                     {
-                        dataChangedFlags[(int)DeviceDataChangedFlagId.AsiOutputPort] = true;
+                        dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_ASI_G1_PORT_LABELS] = true;
                     }
                 }
                 if (device.Standard.CtrlClkMasterCapabilty.CurrentValue != msg.CtrlClkMasterCapableStatus)
@@ -211,7 +211,7 @@ namespace Pro64AnetNim
                     if (device.Clock.ClkSourceCapableFlags.Get(i) != msg.ClkSourceCapableFlags.Get(i))
                     {
                         device.Clock.ClkSourceCapableFlags.Set(i, msg.ClkSourceCapableFlags.Get(i));
-                        dataChangedFlags[(int)DeviceDataChangedFlagId.ClkMaster] = true;
+                        dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_CLK_SRC] = true;
                     }
                 }
                 for (int i = 0; i < device.Clock.SampleRateCapableFlags.Count; i++)
@@ -219,10 +219,10 @@ namespace Pro64AnetNim
                     if (device.Clock.SampleRateCapableFlags.Get(i) != msg.SampleRateCapableFlags.Get(i))
                     {
                         device.Clock.SampleRateCapableFlags.Set(i, msg.SampleRateCapableFlags.Get(i));
-                        dataChangedFlags[(int)DeviceDataChangedFlagId.ClkMaster] = true;
+                        dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_CLK_SRC] = true;
                         if (ds.Network.ClockMasterDev.CurrentValue == device)
                         {
-                            ds.Network.DataChangedFlags[(int)NetworkDataChangedFlagId.SampleRateCapable] = true;
+                            ds.Network.DataChangedFlags[(int)NetworkDataChangedFlagId.NETWORK_DATA_FLAG_SAMPLE_RATE] = true;
                         }
                     }
                 }
@@ -235,31 +235,31 @@ namespace Pro64AnetNim
                     if (device.Vdc.VdcFunctionalPortFlags.Get(i) != msg.VdcPortCapableFlags.Get(i))
                     {
                         device.Vdc.VdcFunctionalPortFlags.Set(i, msg.VdcPortCapableFlags.Get(i));
-                        dataChangedFlags[(int)DeviceDataChangedFlagId.VdcPortRx] = true;
-                        dataChangedFlags[(int)DeviceDataChangedFlagId.VdcPortTx] = true;
+                        dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_VDC_PORTS] = true;
+                        dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_VDC_PORT_SETTINGS] = true;
                     }
                 }
 
-                if (device.Clock.ClkMasterAllowedFlag.CurrentValue != msg.MiscPortCapableFlags.Get((int)DeviceMiscPortFlagId.ClockMasterAllowedFlag))
+                if (device.Clock.ClkMasterAllowedFlag.CurrentValue != msg.MiscPortCapableFlags.Get((int)MiscCapableFlagID.CTRLS_CLKM_STEAL_CAPABLE))
                 {
-                    device.Clock.ClkMasterAllowedFlag.CurrentValue = msg.MiscPortCapableFlags.Get((int)DeviceMiscPortFlagId.ClockMasterAllowedFlag);
-                    dataChangedFlags[(int)DeviceDataChangedFlagId.ClkMasterAllowed] = true;
-                    dataChangedFlags[(int)DeviceDataChangedFlagId.ClkMaster] = true;
+                    device.Clock.ClkMasterAllowedFlag.CurrentValue = msg.MiscPortCapableFlags.Get((int)MiscCapableFlagID.CTRLS_CLKM_STEAL_CAPABLE);
+                    dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_CLK_MASTER_FLAG] = true;
+                    dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_CLK_SRC] = true;
                 }
 
-                if (device.Standard.MicCtrlCapableFlag.CurrentValue != msg.MiscPortCapableFlags.Get((int)DeviceMiscPortFlagId.MicControlCapableFlag))
+                if (device.Standard.MicCtrlCapableFlag.CurrentValue != msg.MiscPortCapableFlags.Get((int)MiscCapableFlagID.MIC_PRE_CONTROL_CAPABLE))
                 {
-                    device.Standard.MicCtrlCapableFlag.CurrentValue = msg.MiscPortCapableFlags.Get((int)DeviceMiscPortFlagId.MicControlCapableFlag);
-                    dataChangedFlags[(int)DeviceDataChangedFlagId.MicSetup] = true;
-                    if (device.Standard.TypeId.CurrentValue == DeviceTypeId.SMX)
+                    device.Standard.MicCtrlCapableFlag.CurrentValue = msg.MiscPortCapableFlags.Get((int)MiscCapableFlagID.MIC_PRE_CONTROL_CAPABLE);
+                    dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MIC_PRE_AUDIO_SETTINGS] = true;
+                    if (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MIC_IN_0)
                     {
-                        dataChangedFlags[(int)DeviceDataChangedFlagId.GroupLink] = true;
+                        dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MIC_PRE_REMOTE_CTRL_GROUP] = true;
                     }
                 }
 
                 if (device.Standard.MicInputChannelCt.CurrentValue != msg.MicInputChannelCt)
                 {
-                    dataChangedFlags[(int)DeviceDataChangedFlagId.InputMap] = true;
+                    dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_SLOT_MAP] = true;
                 }
 
                 device.ValidateAndSetDataChangedFlags(dataChangedFlags);
@@ -270,7 +270,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceUniqueIdMsg(AppDeviceUniqueIdMsg msg)               // 0x0903
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 // If the device has a valid unique ID and time stamp, then update it's device state.
                 // Else, this device is blank (and thus does not have a valid unique ID or time stamp)
@@ -284,7 +284,7 @@ namespace Pro64AnetNim
                     // fields until they have been set and re-written by the control master.  Before this, review 
                     // of device capabilities shows all device capabilities enabled until this information is known 
                     // by the control master.
-                    AppDeviceUniqueIdMsg resendMsg = new AppDeviceUniqueIdMsg(CtrlBusMsgCmdId.SetRequest);
+                    AppDeviceUniqueIdMsg resendMsg = new AppDeviceUniqueIdMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
                     resendMsg.SrcDestId = msg.SrcDestId;
                     resendMsg.TimeStamp = DateTime.UtcNow;
                     resendMsg.UniqueId = Guid.NewGuid();
@@ -306,7 +306,7 @@ namespace Pro64AnetNim
         public void ProcessDeviceDataChangedFlagsMsg(AppDeviceDataChangedFlagsMsg msg)  // 0x0905
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.EnumId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 device.ValidateAndSetDataChangedFlags(msg.DataChangedFlags);
             }
@@ -316,7 +316,7 @@ namespace Pro64AnetNim
         /// <param name="msg">AppNetworkDataChangedFlagsMsg object that was received.</param>
         public void ProcessNetworkDataChangedFlagsMsg(AppNetworkDataChangedFlagsMsg msg)   // 0x0906
         {
-            if (msg.CmdId == CtrlBusMsgCmdId.SetReply)
+            if (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP)
             {
                 // logical OR in the existing flags since any flags the master has set to indicate it
                 // has changed a value must remain set until the master clears them.  For example, the
@@ -331,7 +331,7 @@ namespace Pro64AnetNim
         /// <param name="msg">AppClkMasterIdMsg object that was received.</param>
         public void ProcessAppClkMasterIdMsg(AppClkMasterIdMsg msg)                        // 0x0908
         {
-            if (msg.CmdId == CtrlBusMsgCmdId.SetReply)
+            if (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP)
             {
                 DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.ClkMasterId);
                 if (device != null)
@@ -359,7 +359,7 @@ namespace Pro64AnetNim
         public void ProcessAppAnetMergerPortConfigMsg(AppAnetMergerPortConfigMsg msg)    // 0x0A00
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 if (device.Merger.PortList.Count > 0)
                 {
@@ -373,7 +373,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceClkSourceMsg(AppDeviceClkSourceMsg msg)                // 0x0A02
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 device.Clock.ActualClkSource.CurrentValue = msg.ActualClkSource;
                 device.Clock.DesiredClkSource.CurrentValue = msg.DesiredClkSource;
@@ -384,7 +384,7 @@ namespace Pro64AnetNim
         /// <param name="msg">AppDeviceSampleRateMsg object that was received.</param>
         public void ProcessAppDeviceSampleRateMsg(AppDeviceSampleRateMsg msg)             // 0x0A04
         {
-            if (msg.CmdId == CtrlBusMsgCmdId.SetReply)
+            if (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP)
             {
                 ds.Network.SampleRate.CurrentValue = msg.SampleRate;
             }
@@ -398,7 +398,7 @@ namespace Pro64AnetNim
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
             if (device != null)
             {
-                if (msg.CmdId == CtrlBusMsgCmdId.SetReply)
+                if (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP)
                 {
                     device.AudioInput.BaseSlot.CurrentValue = msg.InputSlot;
                     device.AudioOutput.BaseSlot.CurrentValue = msg.OutputSlot;
@@ -406,12 +406,12 @@ namespace Pro64AnetNim
 
                 // if 6416m, update input map when base channels arrive since the 
                 // the input map is derived from the current base channel
-                if (device.Standard.TypeId.CurrentValue == DeviceTypeId.Model_6416m)
+                if (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MIC_IN_0)
                 {
-                    device.ValidateAndSetDataChangedFlag(DeviceDataChangedFlagId.InputMap);
+                    device.ValidateAndSetDataChangedFlag(DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_SLOT_MAP);
                 }
                 // if SPA38T (ASI device), update output slot extension (usually 0 or 1)
-                else if (device.Standard.TypeId.CurrentValue == DeviceTypeId.SPA38T)
+                else if (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ASI_0)
                 {
                     device.Asi.EncodedOutputBaseSlotExtension = msg.OutputSlotExtenstion;
                 }
@@ -423,7 +423,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceBeaconFlagMsg(AppDeviceBeaconFlagMsg msg)              // 0x0B01
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 device.Standard.BeaconModeFlag.CurrentValue = msg.BeaconFlag;
             }
@@ -434,7 +434,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceAppIdMsg(AppDeviceAppIdMsg msg)                        // 0x0B03
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 device.Standard.AppId.CurrentValue = msg.AppId;
             }
@@ -445,7 +445,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceActiveAudioInputChansMsg(AppDeviceActiveAudioInputChansMsg msg)  // 0x0B04
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 for (int i = 0; i < device.AudioInput.ChannelCt.CurrentValue; i++)
                 {
@@ -459,7 +459,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceAudioInputMutesMsg(AppDeviceAudioInputMutesMsg msg)    // 0x0B05
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 for (int i = 0; i < device.AudioInput.ChannelCt.CurrentValue; i++)
                 {
@@ -473,7 +473,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceAudioInputStereoLinkFlagsMsg(AppDeviceAudioInputStereoLinkFlagsMsg msg)   // 0x0B06
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 for (int i = 0; i < device.AudioInput.ChannelCt.CurrentValue; i += 2)
                 {
@@ -488,7 +488,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceAudioInputSlotMapMsg(AppDeviceAudioInputSlotMapMsg msg)             // 0x0B07
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 for (byte slotId = 0; slotId < msg.SlotMap.Length; slotId++)
                 {
@@ -512,7 +512,7 @@ namespace Pro64AnetNim
 
                 if (device.Standard.TypeDescription.CurrentValue == "6416m")
                 {
-                    device.ValidateAndSetDataChangedFlag(DeviceDataChangedFlagId.InputMap);
+                    device.ValidateAndSetDataChangedFlag(DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_SLOT_MAP);
                 }
             }
         }
@@ -522,7 +522,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceActiveAudioOutputChansMsg(AppDeviceActiveAudioOutputChansMsg msg)     // 0x0B08
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 for (int i = 0; i < device.AudioOutput.ChannelCt.CurrentValue; i++)
                 {
@@ -536,7 +536,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceAudioOutputStereoLinkFlagsMsg(AppDeviceAudioOutputStereoLinkFlagsMsg msg)   // 0x0B09
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 for (int i = 0; i < device.AudioOutput.ChannelCt.CurrentValue; i += 2)
                 {
@@ -551,7 +551,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceAudioOutputChanMapMsg(AppDeviceAudioOutputChanMapMsg msg)              // 0x0B0A
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 for (int i = 0; i < device.AudioOutput.ChannelCt.CurrentValue; i++)
                 {
@@ -565,7 +565,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceManualModeRxTxMsg(AppDeviceManualModeRxTxMsg msg)     // 0x0B0B
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 device.AudioInput.ManualAnetTxCfg.CurrentValue = msg.TxPortCfg;
                 device.AudioOutput.ManualAnetRxCfg.CurrentValue = msg.RxPortCfg;
@@ -577,7 +577,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceRciMonitorOutputSlotMsg(AppDeviceRciMonitorOutputSlotMsg msg)           // 0x0B0D
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 device.Standard.RciMonitorOutputSlot.CurrentValue = msg.RciMonitorOutputSlot;
                 device.Standard.McsSyncModeFlag.CurrentValue = msg.McsSyncModeFlag;
@@ -589,7 +589,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceAnetPortStatusMsg(AppDeviceAnetPortStatusMsg msg)                   // 0x0B64
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 device.Standard.CtrlMasterPort.CurrentValue = msg.ControlMasterFacingPort;
                 device.Standard.ClkMasterPort.CurrentValue = msg.ClockMasterFacingPort;
@@ -620,7 +620,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceEditLockFlagMsg(AppDeviceEditLockFlagMsg msg)          // 0x0102
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 device.Standard.EditLockFlag.CurrentValue = msg.EditLockFlag;
             }
@@ -630,7 +630,7 @@ namespace Pro64AnetNim
         /// <param name="msg">AppUserNwMuteFlagMsg object that was received.</param>
         public void ProcessAppUserNetworkMuteFlagMsg(AppUserNetworkMuteFlagMsg msg)        // 0x0740
         {
-            if (msg.CmdId == CtrlBusMsgCmdId.SetReply)
+            if (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP)
             {
                 ds.Network.MuteAllFlag.CurrentValue = msg.NetworkMute;
             }
@@ -641,7 +641,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceManagedModeFlagMsg(AppDeviceManagedModeFlagMsg msg)    // 0x0742
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 device.Standard.ManagedModeFlag.CurrentValue = msg.ManagedModeFlag;
             }
@@ -652,7 +652,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceManagedAppConnectedFlagMsg(AppDeviceManagedAppConnectedFlagMsg msg)    // 0x0743
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 device.Standard.ManagedAppConnectedFlag.CurrentValue = msg.ConnectedFlag;
             }
@@ -663,7 +663,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceVDCPortStatusMsg(AppDeviceVDCPortStatusMsg msg)        // 0x0B60
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 for (byte i = 0; i < msg.VdcPortStatus.Length; i++)
                 {
@@ -672,9 +672,9 @@ namespace Pro64AnetNim
                     // in the vdcPortList (index = 2) which corresponds to the GPIO port
                     switch (msg.VdcPortStatus[i].portId)
                     {
-                        case VDCPortId.VDCPort1:
-                        case VDCPortId.VDCPort2:
-                        case VDCPortId.VDCPort3:
+                        case VDCPortId.VDC_UART_0:
+                        case VDCPortId.VDC_UART_1:
+                        case VDCPortId.VDC_GPIO:
                             // need to resolve the port ID as the index must be a byte type
                             if (device.Vdc.PortList.Count > (byte)msg.VdcPortStatus[i].portId)
                             {
@@ -704,11 +704,11 @@ namespace Pro64AnetNim
                                 port.PortType.CurrentValue = msg.VdcPortStatus[i].portType;
                                 port.RxSlot.CurrentValue = msg.VdcPortStatus[i].rxSlot;
                                 port.TxSlot.CurrentValue = msg.VdcPortStatus[i].txSlot;
-                                port.RxActiveFlag.CurrentValue = msg.VdcPortStatus[i].vdcPortActiveFlags.Get((int)VDCPortActiveFlagId.Rx);
-                                port.TxActiveFlag.CurrentValue = msg.VdcPortStatus[i].vdcPortActiveFlags.Get((int)VDCPortActiveFlagId.Tx);
+                                port.RxActiveFlag.CurrentValue = msg.VdcPortStatus[i].vdcPortActiveFlags.Get((int)VdcPortActiveFlagId.RX_ACTIVE_FLAG);
+                                port.TxActiveFlag.CurrentValue = msg.VdcPortStatus[i].vdcPortActiveFlags.Get((int)VdcPortActiveFlagId.TX_ACTIVE_FLAG);
                             }
                             break;
-                        case VDCPortId.Null:
+                        case VDCPortId.UNDEFINED_VDC_SERIAL_PORT:
                             break;
                         default:
                             break;
@@ -722,7 +722,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceVDCPortConfigMsg(AppDeviceVDCPortConfigMsg msg)        // 0x0B62
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 VDCPortId portId = msg.PortId;
                 VdcPortOperationId portOperationId = msg.PortOperation;
@@ -731,12 +731,12 @@ namespace Pro64AnetNim
                 if (((byte)portId < 3) && (device.Vdc.PortList.Count > (byte)portId))
                 {
                     VDCPortData port = ((VDCPortData)device.Vdc.PortList[(byte)portId]);
-                    if (portOperationId == VdcPortOperationId.Rx)
+                    if (portOperationId == VdcPortOperationId.RX_OPERATION)
                     {
                         port.RxActiveFlag.CurrentValue = msg.PortActiveFlag;
                         port.RxSlot.CurrentValue = msg.Slot;
                     }
-                    else if (portOperationId == VdcPortOperationId.Tx)
+                    else if (portOperationId == VdcPortOperationId.TX_OPERATION)
                     {
                         port.TxActiveFlag.CurrentValue = msg.PortActiveFlag;
                         port.TxSlot.CurrentValue = msg.Slot;
@@ -750,7 +750,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceUartConfigMsg(AppDeviceUartConfigMsg msg)              // 0x0B64
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 VDCPortId portId = msg.PortId;
                 // Validate that a reply from the Pro64 is an genuine VDC port (the Pro16 can
@@ -825,7 +825,7 @@ namespace Pro64AnetNim
         /// <param name="msg">AppSerialSlotDataTypeMsg object that was received.</param>
         public void ProcessAppSerialSlotDataTypeMsg(AppSerialSlotDataTypeMsg msg)          // 0x0B66
         {
-            if (msg.CmdId == CtrlBusMsgCmdId.SetReply)
+            if (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP)
             {
                 for (byte i = 0; i < 16; i++)
                 {
@@ -838,7 +838,7 @@ namespace Pro64AnetNim
         /// <param name="msg">AppSerialSlotOwnerListMsg object that was received.</param>
         public void ProcessAppSerialSlotOwnerListMsg(AppSerialSlotOwnerListMsg msg)        // 0x0B68
         {
-            if (msg.CmdId == CtrlBusMsgCmdId.SetReply)
+            if (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP)
             {
                 for (byte i = 0; i < 16; i++)
                 {
@@ -859,7 +859,7 @@ namespace Pro64AnetNim
         /// <param name="msg">AppAudioSlotOwnerListMsg object that was received.</param>
         public void ProcessAppAudioSlotOwnerListMsg(AppAudioSlotOwnerListMsg msg)          // 0x0B0C
         {
-            if (msg.CmdId == CtrlBusMsgCmdId.SetReply)
+            if (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP)
             {
                 // only update the owner devices of the slots which are broadcast in the message
                 for (byte i = msg.SlotStart; i < 64; i++)
@@ -883,7 +883,7 @@ namespace Pro64AnetNim
         public void ProcessAppMicPreRemoteCtrlGroupMsg(AppMicPreRemoteCtrlGroupMsg msg)    // 0x0060
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 device.Standard.RemoteCtrlGroup.CurrentValue = msg.RemoteCtrlGroup;
             }
@@ -894,7 +894,7 @@ namespace Pro64AnetNim
         public void ProcessAppMicPreAudioSettingsMsg(AppMicPreAudioSettingsMsg msg)        // 0x0062
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply) && (msg.MessageVersionValid()) && 
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP) && (msg.MessageVersionValid()) && 
                 (1 <= msg.NumSlots) && (msg.NumSlots <= 32))
             {
                 device.Standard.RemoteCtrlGroup.CurrentValue = msg.RemoteGroup;
@@ -913,12 +913,12 @@ namespace Pro64AnetNim
                                 AudioInputChanData channelData = (AudioInputChanData)device.AudioInput.Channels[inputChannelCnt];
                                 if (channelData.AnetSlot.CurrentValue == msg.MicPreAudioSettings[settingsCnt].slotId)
                                 {
-                                    channelData.ActiveFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.Active);
-                                    channelData.MuteFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.Mute);
-                                    channelData.MicPhaseFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.MicPhase);
-                                    channelData.MicLowCutFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.MicLowcut);
-                                    channelData.MicPadFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.MicPad);
-                                    channelData.Mic48VFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.Mic48V);
+                                    channelData.ActiveFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.CHANNEL_ACTIVE);
+                                    channelData.MuteFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.MUTE_ENABLE);
+                                    channelData.MicPhaseFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.PHASE_ENABLE);
+                                    channelData.MicLowCutFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.LOW_CUT_ENABLE);
+                                    channelData.MicPadFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.PAD_ENABLE);
+                                    channelData.Mic48VFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.PHANTOM_ENABLE);
                                     // the value as sent has a range of 1-14, subtract one to get the index range of 0-13 
                                     channelData.MicGain.CurrentValue = (byte)(msg.MicPreAudioSettings[settingsCnt].gain - 1);
                                     break;
@@ -936,12 +936,12 @@ namespace Pro64AnetNim
                                 AudioInputChanData channelData = (AudioInputChanData)device.AudioInput.Channels[inputChannelCnt];
                                 if (channelData.Id == msg.MicPreAudioSettings[settingsCnt].slotId)
                                 {
-                                    channelData.ActiveFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.Active);
-                                    channelData.MuteFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.Mute);
-                                    channelData.MicPhaseFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.MicPhase);
-                                    channelData.MicLowCutFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.MicLowcut);
-                                    channelData.MicPadFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.MicPad);
-                                    channelData.Mic48VFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.Mic48V);
+                                    channelData.ActiveFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.CHANNEL_ACTIVE);
+                                    channelData.MuteFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.MUTE_ENABLE);
+                                    channelData.MicPhaseFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.PHASE_ENABLE);
+                                    channelData.MicLowCutFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.LOW_CUT_ENABLE);
+                                    channelData.MicPadFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.PAD_ENABLE);
+                                    channelData.Mic48VFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.PHANTOM_ENABLE);
                                     // the value as sent has a range of 1-14, subtract one to get the index range of 0-13 
                                     channelData.MicGain.CurrentValue = (byte)(msg.MicPreAudioSettings[settingsCnt].gain - 1);
                                     break;
@@ -961,12 +961,12 @@ namespace Pro64AnetNim
                             AudioInputChanData channelData = (AudioInputChanData)device.AudioInput.Channels[inputChannelCnt];
                             if (channelData.AnetSlot.CurrentValue == msg.MicPreAudioSettings[settingsCnt].slotId)
                             {
-                                channelData.ActiveFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.Active);
-                                channelData.MuteFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.Mute);
-                                channelData.MicPhaseFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.MicPhase);
-                                channelData.MicLowCutFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.MicLowcut);
-                                channelData.MicPadFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.MicPad);
-                                channelData.Mic48VFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlag.Mic48V);
+                                channelData.ActiveFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.CHANNEL_ACTIVE);
+                                channelData.MuteFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.MUTE_ENABLE);
+                                channelData.MicPhaseFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.PHASE_ENABLE);
+                                channelData.MicLowCutFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.LOW_CUT_ENABLE);
+                                channelData.MicPadFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.PAD_ENABLE);
+                                channelData.Mic48VFlag.CurrentValue = msg.MicPreAudioSettings[settingsCnt].audioSettingFlags.Get((byte)MicPreAudioSettingFlagID.PHANTOM_ENABLE);
                                 // the value as sent has a range of 1-14, subtract one to get the index range of 0-13 
                                 channelData.MicGain.CurrentValue = (byte)(msg.MicPreAudioSettings[settingsCnt].gain - 1);
                                 break;
@@ -996,7 +996,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceOutputGainSettingsMsg(AppDeviceOutputGainSettingsMsg msg)  // 0x0B0E
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply) && 
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP) && 
                 (msg.StartChan < 64) && (1 <= msg.NumChans) && (msg.NumChans <= (64 - msg.StartChan)))
             {
                 for (int outputChannelCnt = 0; outputChannelCnt < msg.NumChans; outputChannelCnt++)
@@ -1016,19 +1016,19 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceY2SettingsMsg(AppDeviceY2SettingsMsg msg)              // 0x0B10
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
-                device.Standard.Y2DB9CtrlFlag.CurrentValue = msg.Y2SettingValueFlags.Get((byte)Y2SettingFlagId.DCR8xDBSSelection);
-                device.Standard.Y2Ctrl01To16Flag.CurrentValue = msg.Y2SettingValueFlags.Get((byte)Y2SettingFlagId.Group01To16VCAs);
-                device.Standard.Y2Ctrl17To32Flag.CurrentValue = msg.Y2SettingValueFlags.Get((byte)Y2SettingFlagId.Group17To32VCAs);
-                device.Standard.Y2Ctrl33To48Flag.CurrentValue = msg.Y2SettingValueFlags.Get((byte)Y2SettingFlagId.Group33To48VCAs);
-                device.Standard.Y2Ctrl49To64Flag.CurrentValue = msg.Y2SettingValueFlags.Get((byte)Y2SettingFlagId.Group49To64VCAs);
-                device.Standard.Y2My16ModeFlag.CurrentValue = msg.Y2SettingValueFlags.Get((byte)Y2SettingFlagId.My16Mode);
-                device.Standard.Y2SwitchBypassFlag.CurrentValue = msg.Y2SettingValueFlags.Get((byte)Y2SettingFlagId.Y2SwitchBypass);
+                device.Standard.Y2DB9CtrlFlag.CurrentValue = msg.Y2SettingValueFlags.Get((byte)Y2SettingFlagID.CTRL_SOURCE);
+                device.Standard.Y2Ctrl01To16Flag.CurrentValue = msg.Y2SettingValueFlags.Get((byte)Y2SettingFlagID.CTRL_01_16);
+                device.Standard.Y2Ctrl17To32Flag.CurrentValue = msg.Y2SettingValueFlags.Get((byte)Y2SettingFlagID.CTRL_17_32);
+                device.Standard.Y2Ctrl33To48Flag.CurrentValue = msg.Y2SettingValueFlags.Get((byte)Y2SettingFlagID.CTRL_33_48);
+                device.Standard.Y2Ctrl49To64Flag.CurrentValue = msg.Y2SettingValueFlags.Get((byte)Y2SettingFlagID.CTRL_49_64);
+                device.Standard.Y2My16ModeFlag.CurrentValue = msg.Y2SettingValueFlags.Get((byte)Y2SettingFlagID.MY_MODE);
+                device.Standard.Y2SwitchBypassFlag.CurrentValue = msg.Y2SettingValueFlags.Get((byte)Y2SettingFlagID.SWITCH_BYPASS);
                 // the Y2PadDefeatFlag is only supported on MIC_PRE revs 4.32 or later, if not revealed, set to false
                 if (device.Standard.GetFirmwareRev(FirmwareRevId.APP_FIRMWARE_REV) >= 4.32f)
                 {
-                    device.Standard.Y2PadDefeatFlag.CurrentValue = msg.Y2SettingValueFlags.Get((byte)Y2SettingFlagId.Y2PadDefeat);
+                    device.Standard.Y2PadDefeatFlag.CurrentValue = msg.Y2SettingValueFlags.Get((byte)Y2SettingFlagID.PAD_DEFEAT);
                 }
                 else
                 {
@@ -1042,7 +1042,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceY2SwitchPositionsMsg(AppDeviceY2SwitchPositionsMsg msg)                 // 0x0B12
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 device.Standard.Y2SwitchPositions.CurrentValue = msg.Y2SwitchFlags;
             }
@@ -1066,14 +1066,14 @@ namespace Pro64AnetNim
                 device.Standard.FirmwareRevList.DelayReporting = true;
 
                 device.Standard.FirmwareRevList[(byte)FirmwareRevId.APP_FIRMWARE_REV] = msg.AppVer;
-                device.Standard.FirmwareRevList[(byte)FirmwareRevId.APP_FIRMWARE_CHK_REV] = msg.AppCrc;
-                device.Standard.FirmwareRevList[(byte)FirmwareRevId.BOOT_LOADER_REV] = msg.BootLoaderVer;
-                device.Standard.FirmwareRevList[(byte)FirmwareRevId.BOOT_LOADER_CHK_REV] = msg.BootLoaderCrc;
-                device.Standard.FirmwareRevList[(byte)FirmwareRevId.CHIP0_REV] = msg.Chip0Ver;
-                device.Standard.FirmwareRevList[(byte)FirmwareRevId.CHIP1_REV] = msg.Chip1Ver;
-                device.Standard.FirmwareRevList[(byte)FirmwareRevId.CHIP2_REV] = msg.Chip2Ver;
-                device.Standard.FirmwareRevList[(byte)FirmwareRevId.CHIP3_REV] = msg.Chip3Ver;
-                device.Standard.FirmwareRevList[(byte)FirmwareRevId.CHIP4_REV] = msg.Chip4Ver;
+                device.Standard.FirmwareRevList[(byte)FirmwareRevId.APP_FIRMWARE_CRC] = msg.AppCrc;
+                device.Standard.FirmwareRevList[(byte)FirmwareRevId.BOOT_FIRMWARE_REV] = msg.BootLoaderVer;
+                device.Standard.FirmwareRevList[(byte)FirmwareRevId.BOOT_FIRMWARE_CRC] = msg.BootLoaderCrc;
+                device.Standard.FirmwareRevList[(byte)FirmwareRevId.ANET_CHIP_0_REV] = msg.Chip0Ver;
+                device.Standard.FirmwareRevList[(byte)FirmwareRevId.ANET_CHIP_1_REV] = msg.Chip1Ver;
+                device.Standard.FirmwareRevList[(byte)FirmwareRevId.ANET_CHIP_2_REV] = msg.Chip2Ver;
+                device.Standard.FirmwareRevList[(byte)FirmwareRevId.ANET_CHIP_3_REV] = msg.Chip3Ver;
+                device.Standard.FirmwareRevList[(byte)FirmwareRevId.ANET_CHIP_4_REV] = msg.Chip4Ver;
 
                 device.Standard.FirmwareRevList.DelayReporting = false;
 
@@ -1141,7 +1141,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceRemoteAudioMeterConfigMsg(AppDeviceRemoteAudioMeterConfigMsg msg)       // 0x0B63
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 device.Standard.InputMeterFlag.CurrentValue = msg.InputMeterFlag;
                 device.Standard.SlotMeterFlag.CurrentValue = msg.SlotMeterFlag;
@@ -1153,7 +1153,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceSignalLevelConfigMsg(AppDeviceSignalLevelConfigMsg msg) // 0x7E00
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 // configure for input, else configure for slot
                 if (!msg.MeterFlag)
@@ -1201,7 +1201,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceSignalLevelDataMsg(AppDeviceSignalLevelDataMsg msg)     // 0x7E02
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 // configure for input, else configure for slot
                 if (!msg.MeterFlag)
@@ -1232,7 +1232,7 @@ namespace Pro64AnetNim
         public void ProcessAppAllFrameModuleTypeSettingsMsg(AppAllFrameModuleTypeSettingsMsg msg)   // 0x0004
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 for (int i = 0; (i < msg.NumModuleSlots) && (i < device.Standard.AllFrameModuleSlotList.Count); i++)
                 {
@@ -1247,7 +1247,7 @@ namespace Pro64AnetNim
         public void ProcessAppAllFrameStatusMsg(AppAllFrameStatusMsg msg)                   // 0x0005
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 device.Standard.StandbySoftFlag.CurrentValue = msg.SoftStandbyFlag;
                 device.Standard.ThermalWarningFlag.CurrentValue = msg.ReadOnlyFlags[0];
@@ -1273,7 +1273,7 @@ namespace Pro64AnetNim
         public void ProcessAppAllFrameThermalMeasMsg(AppAllFrameThermalMeasMsg msg)         // 0x0006
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 device.Standard.ThermalMeasurementMain.CurrentValue = msg.MeasVals[0];
             }
@@ -1284,7 +1284,7 @@ namespace Pro64AnetNim
         public void ProcessAppAllFrameFanMeasMsg(AppAllFrameFanMeasMsg msg)                  // 0x0007
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 for (byte fanNum = 0; (fanNum < msg.NumMeas) && (fanNum < device.Standard.FanMeasurementList.Count); fanNum++)
                 {
@@ -1299,7 +1299,7 @@ namespace Pro64AnetNim
         public void ProcessAppAllFrameModuleRoutingMsg(AppAllFrameModuleRoutingMsg msg)     // 0x0008
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 device.Standard.Uart0SrcSlot.CurrentValue = msg.Uart0SrcSlot;
                 device.Standard.Uart1SrcSlot.CurrentValue = msg.Uart1SrcSlot;
@@ -1313,7 +1313,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceSRConvSettingsMsg(AppDeviceSRConvSettingsMsg msg)       // 0x0B14
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 for (int i = 0; i < device.AudioInput.ChannelCt.CurrentValue; i += 2)
                 {
@@ -1330,7 +1330,7 @@ namespace Pro64AnetNim
         public void ProcessAppDeviceAesClockSlipErrorStatusMsg(AppDeviceAesClockSlipErrorStatusMsg msg)     // 0x0E00
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 for (int i = 0; i < device.AudioInput.ChannelCt.CurrentValue; i += 2)
                 {
@@ -1348,7 +1348,7 @@ namespace Pro64AnetNim
         public void ProcessAppClkMasterFlagMsg(AppClkMasterFlagMsg msg)                     // 0x0C10
         {
             DeviceData device = ds.DeviceList.FindDeviceByEnumId(msg.SrcDestId);
-            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.SetReply))
+            if ((device != null) && (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 device.Clock.ClkMasterFlag.CurrentValue = msg.ClkMasterFlag;
             }

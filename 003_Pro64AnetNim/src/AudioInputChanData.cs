@@ -225,7 +225,7 @@ namespace Pro64AnetNim {
       bool sampleRateConverterCapable = false;
 
       // Only the Nark75 device type is checked; every other type returns false.
-      if (((DeviceData) Device).Standard.TypeId.CurrentValue == DeviceTypeId.Nark75 &&
+      if (((DeviceData) Device).Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0 &&
         DioFlag.CurrentValue ) {
         sampleRateConverterCapable = true;
       }
@@ -236,7 +236,7 @@ namespace Pro64AnetNim {
     public override void OnDataItemChanged(IDataItem di, IDataItemChangeEventArgs e) {
       // Only current-value changes are acted on here; every change, pending ones included, still
       // reaches the base class at the end.
-      if (e.ChangeType == DataItemChangeTypeId.CurrentChanged) {
+      if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED) {
         if (e.Name == "StereoLinkFlag") {
           if (activeFlag.CurrentValue ) {
             // Stereo link changes matter only for an active channel; then each potential output
@@ -247,7 +247,7 @@ namespace Pro64AnetNim {
           }
         } else if (e.Name == "ActiveFlag") {
           // A failed activation is logged with the channel's one-based id text and its device.
-          if (e.ErrorId != ApiErrorId.NoError ) {
+          if (e.ErrorId != ApiErrorId.API_ERROR_NONE ) {
             ((RootDataStore) Root).Local.LogErrMsg.CurrentValue = "Channel Activation Failed: Channel "
               + IdText.CurrentValue.ToString() + ", Device " + Device.ToString();
           }

@@ -49,7 +49,7 @@ namespace Pro64AnetNim
         {
             // Clearing first keeps a rebuild from listing any channel twice.
             ResetEntries();
-            foreach (var dev in ((RootDataStore) Root).DeviceList)
+            foreach (DeviceData dev in ((RootDataStore) Root).DeviceList)
             {
                 AddDeviceEntries(dev);
             }

@@ -230,7 +230,7 @@ namespace Pro64AnetNim
         public override void OnDataItemChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
             // Keep additional information - presence and stereo link in sync with SourceChan and AnetSlot changes.
-            if (e.ChangeType == DataItemChangeTypeId.CURRENT_VALUE_CHANGED) {
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED) {
                 if (e.Name == "AnetSlot") {
                     anetSlotChanged((byte)e.PreviousValue, (byte)e.CurrentValue);
                 } else if (e.Name == "ActiveFlag") {
@@ -325,10 +325,10 @@ namespace Pro64AnetNim
                 if (this.Device != null) {
                     // For these device types the active flag is locked read-only on every call,
                     // whatever value is requested. Nothing here makes it writable again.
-                    if (((DeviceData)this.Device).Standard.TypeId.CurrentValue == DeviceTypeId.ANET_LIM_V2 ||
-                        ((DeviceData)this.Device).Standard.TypeId.CurrentValue == DeviceTypeId.ANET_LIM_V4 ||
-                        ((DeviceData)this.Device).Standard.TypeId.CurrentValue == DeviceTypeId.ANET_DIGILANE_V2 ||
-                        ((DeviceData)this.Device).Standard.TypeId.CurrentValue == DeviceTypeId.MT2 ) {
+                    if (((DeviceData)this.Device).Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0 ||
+                        ((DeviceData)this.Device).Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1 ||
+                        ((DeviceData)this.Device).Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ASI_0 ||
+                        ((DeviceData)this.Device).Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0 ) {
                         this.ActiveFlag.ReadOnly = true;
                     }
                 }

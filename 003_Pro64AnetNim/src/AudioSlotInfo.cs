@@ -159,7 +159,7 @@ namespace Pro64AnetNim
             _ctrlMasterReportedAudioSlotOwnerDevice = new ReadOnlyDataItem<DeviceData>("AudioSlotOwnerDevice", this, null);
             _autoModeSourceDevice = new ReadOnlyDataItem<DeviceData>("AutoModeSourceDevice", this, null);
             _autoModeSourceChannel = new ReadOnlyDataItem<AudioInputChanData>("AutoModeSourceChannel", this, null);
-            _autoModeAllocationStatus = new ReadOnlyDataItem<AudioSlotAllocationStatus>("AutoModeAllocationStatus", this, AudioSlotAllocationStatus.UNUSED);
+            _autoModeAllocationStatus = new ReadOnlyDataItem<AudioSlotAllocationStatus>("AutoModeAllocationStatus", this, AudioSlotAllocationStatus.AUDIO_SLOT_DEALLOCATED);
             _autoModeSignalLevel = new ReadOnlyDataItem<byte>("AutoModeSignalLevel", this, 0x00);
             ResetData();
             base.Init(parent);
@@ -190,7 +190,7 @@ namespace Pro64AnetNim
         public override void OnDataItemChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
             // refresh the automode data when the reported owner device changes
-            if (e.ChangeType == DataItemChangeTypeId.VALUE_CHANGE)
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 // Only a value change of the owner item triggers a refresh. Changes to the source,
                 // channel, status and level items go straight to the base handler, so the
@@ -218,7 +218,7 @@ namespace Pro64AnetNim
             _deviceReportedPotentialOutChans.Clear();
             _autoModeSourceDevice.CurrentValue = null;
             _autoModeSourceChannel.CurrentValue = null;
-            _autoModeAllocationStatus.CurrentValue = AudioSlotAllocationStatus.UNUSED;
+            _autoModeAllocationStatus.CurrentValue = AudioSlotAllocationStatus.AUDIO_SLOT_DEALLOCATED;
             _autoModeSignalLevel.CurrentValue = 0;
         }
 
@@ -234,10 +234,10 @@ namespace Pro64AnetNim
 
             // search Input and Output Channel lists for devices using this slot id
             var dl = ((RootDataStore) Root).DeviceList;
-            foreach (var dev in dl)
+            foreach (DeviceData dev in dl)
             {
                 // find input channels associated with this audio slot id
-                foreach (var chan in dev.AudioInput.Channels)
+                foreach (AudioInputChanData chan in dev.AudioInput.Channels)
                 {
                     // A channel goes into PotentialInChans whenever its slot matches, and also
                     // into ActiveInChans only if its ActiveFlag is set, so a matching inactive
@@ -253,7 +253,7 @@ namespace Pro64AnetNim
                 }
 
                 // find output channels associated with this audio slot id
-                foreach (var chan in dev.AudioOutput.Channels)
+                foreach (AudioOutputChanData chan in dev.AudioOutput.Channels)
                 {
                     if (chan.AnetSlot.CurrentValue == id)
                     {
@@ -273,7 +273,7 @@ namespace Pro64AnetNim
                 _autoModeSourceChannel.CurrentValue = (AudioInputChanData) _deviceReportedActiveInChans[0];
                 _autoModeSourceDevice.CurrentValue = (DeviceData) _deviceReportedActiveInChans[0].Device;
                 _ctrlMasterReportedAudioSlotOwnerDevice.CurrentValue = _autoModeSourceDevice.CurrentValue;       // auto select normal mode by making Control Master owner == Audio Slot Source
-                _autoModeAllocationStatus.CurrentValue = AudioSlotAllocationStatus.PENDING;
+                _autoModeAllocationStatus.CurrentValue = AudioSlotAllocationStatus.AUDIO_SLOT_ALLOCATED;
             }
 
             // otherwise leave the system to allow auto mode to pick the next audio source
@@ -285,7 +285,7 @@ namespace Pro64AnetNim
                 _autoModeSourceChannel.CurrentValue = null;
                 _autoModeSourceDevice.CurrentValue = null;
                 _ctrlMasterReportedAudioSlotOwnerDevice.CurrentValue = null;
-                _autoModeAllocationStatus.CurrentValue = AudioSlotAllocationStatus.UNUSED;
+                _autoModeAllocationStatus.CurrentValue = AudioSlotAllocationStatus.AUDIO_SLOT_DEALLOCATED;
             }
 
             // The refresh selects the same source again, resets the signal level and pushes the
@@ -317,12 +317,12 @@ namespace Pro64AnetNim
             // Each of the device's channels is then dropped from the lists. Every input removal
             // runs another refresh, so the source moves past the removed device's channels even
             // when that device was not the owner.
-            foreach (var chan in dev.AudioInput.Channels)
+            foreach (AudioInputChanData chan in dev.AudioInput.Channels)
             {
                 RemoveInputChannelReferences(chan);
             }
 
-            foreach (var outs in dev.AudioOutput.Channels)
+            foreach (AudioOutputChanData outs in dev.AudioOutput.Channels)
             {
                 RemoveOutputChannelReferences(outs);
             }
@@ -383,7 +383,7 @@ namespace Pro64AnetNim
             // because the slot could already be in use or the NIM Merger
             // Priority algorithm may decide to ignore the new Audio Slot.
             if (_autoModeSourceDevice.CurrentValue == _ctrlMasterReportedAudioSlotOwnerDevice.CurrentValue ||
-                ((RootDataStore) Root).ExecMode.CurrentValue != ApiExecMode.SERVICE)
+                ((RootDataStore) Root).ExecMode.CurrentValue != ApiExecMode.API_EXEC_LIVE_MODE)
             {
                 // no source means the slot is unused
                 if (_autoModeSourceDevice.CurrentValue == null)
@@ -391,13 +391,13 @@ namespace Pro64AnetNim
                     // Reached when the source equals the owner or the exec mode is not SERVICE.
                     // Outside SERVICE mode the owner is ignored, and the status depends only on
                     // whether a source exists.
-                    _autoModeAllocationStatus.CurrentValue = AudioSlotAllocationStatus.UNUSED;
+                    _autoModeAllocationStatus.CurrentValue = AudioSlotAllocationStatus.AUDIO_SLOT_DEALLOCATED;
                 }
                 else
                 {
                     // this is an existing status so no need to flag the auto audio mode engine
                     // to investigate any possible changes
-                    _autoModeAllocationStatus.CurrentValue = AudioSlotAllocationStatus.PENDING;
+                    _autoModeAllocationStatus.CurrentValue = AudioSlotAllocationStatus.AUDIO_SLOT_ALLOCATED;
                 }
             }
             else
@@ -405,7 +405,7 @@ namespace Pro64AnetNim
                 // Reached only in SERVICE mode when the source and the owner differ. Example: the
                 // source is device A while the owner is still reported as B, or a source exists
                 // while the owner is null.
-                _autoModeAllocationStatus.CurrentValue = AudioSlotAllocationStatus.VALIDATE;
+                _autoModeAllocationStatus.CurrentValue = AudioSlotAllocationStatus.AUDIO_SLOT_OWNERSHIP_INDETERMINATE;
             }
 
             // Runs last so that outputs receive the source channel chosen above; with no active

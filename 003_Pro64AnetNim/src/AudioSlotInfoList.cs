@@ -16,7 +16,7 @@ namespace Pro64AnetNim
         public override void Init(IDataStore parentRef)
         {
             // populate list with 64 AudioSlotInfo objects
-            for ( int i = 0; i < DataStoreIxdalin.MAX_NUM_AUDIO_SLOT; i++ )
+            for ( int i = 0; i < AudioDataConst.MAX_AUDIO_SLOTS; i++ )
             {
                 // Slot ids are added in order from 0 to MAX_NUM_AUDIO_SLOT - 1.
                 base.Add(new AudioSlotInfo(i));

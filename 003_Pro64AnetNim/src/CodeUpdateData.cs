@@ -393,7 +393,7 @@ namespace Pro64AnetNim
             status = new ReadOnlyDataItem<CodeUpdateStateIdEnum>(
                 "Status",  //name
                 this,  //parent
-                CodeUpdateStateIdEnum.INIT);  //init value
+                CodeUpdateStateIdEnum.STATE_IDLE);  //init value
 
             totalDuration = new ReadOnlyDataItem<TimeSpan>(
                 "TotalDuration",  //name
@@ -473,7 +473,7 @@ namespace Pro64AnetNim
         {
             // Current-value changes are sent to a handler by item name, and names not listed are
             // ignored here.
-            if (e.ChangeType == DataItemChangeTypeId.CURRENT)
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 switch (e.Name)
                 {
@@ -505,7 +505,7 @@ namespace Pro64AnetNim
                         break;
                 }//end switch
             }//end if
-            else if (e.ChangeType == DataItemChangeTypeId.PENDING)
+            else if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGED)
             {
                 // Only two pending changes are handled here. UpdDirPath is checked against the
                 // file system, and RefreshUpdFileList is accepted without a check.
@@ -537,7 +537,7 @@ namespace Pro64AnetNim
             }
             else
             {
-                ((RootDataStore)(di.Parent.Root)).CodeUpdate.UpdDirPath.OnError(ApiErrorId.CU_INVALID_DIR_PATH);
+                ((RootDataStore)(di.Parent.Root)).CodeUpdate.UpdDirPath.OnError(ApiErrorId.API_ERROR_INVALID_PATH);
             }
 
         }//updDirPathPendingChanged()
@@ -583,7 +583,7 @@ namespace Pro64AnetNim
                 // firmware path equal to whatever FindDefaultUpdFilePath returns for it.
                 foreach (DeviceData device in devList)
                 {
-                    if (device.Standard.TypeId.CurrentValue != DeviceTypeId.UNKNOWN)
+                    if (device.Standard.TypeId.CurrentValue != DeviceTypeId.DEVICE_TYPE_UNDEFINED)
                     {
                         device.Standard.UpdateFirmwarePath.PendingValue =
                             codeUpdt.UpdFileList.FindDefaultUpdFilePath(device);
@@ -612,8 +612,8 @@ namespace Pro64AnetNim
                     // A value of 100 or more is written only while Status is INIT or REFRESH.
                     // Below 100, every new value is written.
                     if ((percent < 100) ||
-                        (codeUpdt.status.CurrentValue == CodeUpdateStateIdEnum.INIT) ||
-                        (codeUpdt.status.CurrentValue == CodeUpdateStateIdEnum.REFRESH))
+                        (codeUpdt.status.CurrentValue == CodeUpdateStateIdEnum.STATE_IDLE) ||
+                        (codeUpdt.status.CurrentValue == CodeUpdateStateIdEnum.STATE_AWAIT_DEVICE_RETURN))
                     {
                         codeUpdt.PercentComplete.CurrentValue = (int)percent;
                     }//if not done or done for the first time
@@ -731,9 +731,9 @@ namespace Pro64AnetNim
             switch ((DeviceTypeId)(dev.Standard.TypeId.CurrentValue))
             {
                 // These three types are always estimated at 2 minutes 15 seconds.
-                case DeviceTypeId.RSMA320S:  // rsma320s
-                case DeviceTypeId.MDAE8:  // mdae8
-                case DeviceTypeId.RSD:  // rsd
+                case DeviceTypeId.DEVICE_TYPE_MERGER_0:  // rsma320s
+                case DeviceTypeId.DEVICE_TYPE_MERGER_1:  // mdae8
+                case DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0:  // rsd
                     estTimeComplete = new TimeSpan(0, 2, 15);
                     break;
                 default:  // all other
@@ -818,7 +818,7 @@ namespace Pro64AnetNim
         static private void statusChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
             if (((RootDataStore)(di.Parent.Root)).CodeUpdate.Status.CurrentValue ==
-                CodeUpdateStateIdEnum.FAULT)
+                CodeUpdateStateIdEnum.STATE_UPDATE_DEVICE)
             {
                 ((RootDataStore)(di.Parent.Root)).CodeUpdate.UpdateInProgress.CurrentValue = true;
             }

@@ -11,7 +11,6 @@ using System;
 using System.Text;
 using Pro64ANetUtil;
 using Pro64ANetCom;
-using Pro64ANetCom.Handlers;
 using Pro64ANetCom.CtrlBusMsg;
 
 namespace Pro64AnetNim
@@ -44,7 +43,7 @@ namespace Pro64AnetNim
         public override void Init(IDataStore parent)
         {
             base.Init(parent);
-            Standard.TypeId.CurrentValue = DeviceTypeId.DT6416dio;
+            Standard.TypeId.CurrentValue = DeviceTypeId.DEVICE_TYPE_DIGITAL_IN_OUT_0;
             Standard.TypeDescription.CurrentValue = "6416dio";
         }
 
@@ -63,7 +62,7 @@ namespace Pro64AnetNim
             this.AudioOutput.BaseSlotCapableFlag.CurrentValue = true;
             this.AudioOutput.ChannelCt.CurrentValue = 16;
             this.AudioOutput.BaseSlot.CurrentValue = 0;
-            this.Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.CTRL_CLK_MASTER_OPTIONAL;
+            this.Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE;
             // Clock source capability bits 0, 16 and 32 are set one at a time; every other bit
             // keeps whatever value it already held.
             this.Clock.ClkSourceCapableFlags.Set(0, true);
@@ -78,7 +77,7 @@ namespace Pro64AnetNim
             // cast assumes Channels holds AudioInputChanData entries.
             for (byte i = 0; i < this.AudioInput.ChannelCt.CurrentValue; i++)
             {
-                DT6416dioData.AudioInputChanData ch = (AudioInputChanData)this.AudioInput.Channels[i];
+                AudioInputChanData ch = (AudioInputChanData)this.AudioInput.Channels[i];
                 ch.PresentFlag.CurrentValue = true;
                 ch.AnetSlot.CurrentValue = i;
                 ch.DioFlag.CurrentValue = true;
@@ -87,13 +86,13 @@ namespace Pro64AnetNim
 
             for (byte i = 0; i < this.AudioOutput.ChannelCt.CurrentValue; i++)
             {
-                DT6416dioData.AudioOutputChanData ch = (AudioOutputChanData)this.AudioOutput.Channels[i];
+                AudioOutputChanData ch = (AudioOutputChanData)this.AudioOutput.Channels[i];
                 ch.PresentFlag.CurrentValue = true;
                 ch.AnetSlot.CurrentValue = i;
             }
 
-            ((VDCPortData)Vdc.PortList[2]).PortType.CurrentValue = VDCDataType.VDC_NO_PORT_TYPE;
-            ((VDCPortData)Vdc.PortList[1]).PortType.CurrentValue = VDCDataType.VDC_AES_TYPE;
+            ((VDCPortData)Vdc.PortList[2]).PortType.CurrentValue = VDCDataType.UNDEFINED_SERIAL_PORT_TYPE;
+            ((VDCPortData)Vdc.PortList[1]).PortType.CurrentValue = VDCDataType.SERIAL_PORT_TYPE_RSXXX;
 
 
 
@@ -111,27 +110,27 @@ namespace Pro64AnetNim
             if (Standard.AnetPortCt.CurrentValue != 2)
             {
                 retFlag = false;
-                throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.INCORRECT_NUMBER_OF_ANET_PORTS));
+                throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.STRING_ANET_PORT_CT_INVALID));
             }
-            if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.CTRL_CLK_MASTER_OPTIONAL)
+            if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE)
             {
                 retFlag = false;
-                throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.INCORRECT_CTRL_CLK_MASTER_CAP));
+                throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.STRING_CTRL_CLK_MASTER_CAP_INVALID));
             }
-            if (Standard.TypeId.CurrentValue != DeviceTypeId.DT6416dio)
+            if (Standard.TypeId.CurrentValue != DeviceTypeId.DEVICE_TYPE_DIGITAL_IN_OUT_0)
             {
                 retFlag = false;
-                throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.INCORRECT_ID_FOR_DEVICE_TYPE));
+                throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.STRING_DEVICE_TYPE_INVALID));
             }
             if (AudioInput.ChannelCt.CurrentValue != 16)
             {
                 retFlag = false;
-                throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.INCORRECT_NUMBER_OF_AUDIO_INPUT_CHANS));
+                throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_IN_CHAN_CT_INVALID));
             }
             if (AudioOutput.ChannelCt.CurrentValue != 16)
             {
                 retFlag = false;
-                throw new DeviceDataValidationException(AudioOutput.ChannelCt, StringTable.GetString(StringId.INCORRECT_NUMBER_OF_AUDIO_OUTPUT_CHANS));
+                throw new DeviceDataValidationException(AudioOutput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_OUT_CHAN_CT_INVALID));
             }
             // The reported clock source flags must equal this exact 64-bit pattern, with only bits
             // 1 and 2 set. A device reporting any extra or missing bit fails.
@@ -141,14 +140,14 @@ namespace Pro64AnetNim
             if (!validClkSources.Equals(Clock.ClkSourceCapableFlags.CurrentValue))
             {
                 retFlag = false;
-                throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.INCORRECT_DEVICE_CLK_SOURCE_CAP_SET)); 
+                throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.STRING_CLK_SRC_CAP_INVALID)); 
             }
             CustomBitArray validSampleRates = new CustomBitArray(6);
             validSampleRates.SetAll(true);
             if (!validSampleRates.Equals(Clock.SampleRateCapableFlags.CurrentValue))
             {
                 retFlag = false;
-                throw new DeviceDataValidationException(Clock.SampleRateCapableFlags, StringTable.GetString(StringId.INCORRECT_DEVICE_SAMPLE_RATE_CAP_SET)); 
+                throw new DeviceDataValidationException(Clock.SampleRateCapableFlags, StringTable.GetString(StringId.STRING_SAMPLE_RATE_CAP_INVALID)); 
             }
             // The VDC functional ports must be exactly bits 0 and 2 of a three-bit set, the same
             // bits InitComplete sets.
@@ -158,7 +157,7 @@ namespace Pro64AnetNim
             if (!validFlags.Equals(Vdc.VdcFunctionalPortFlags.CurrentValue))
             {
                 retFlag = false;
-                throw new DeviceDataValidationException(Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.INCORRECT_VDC_FUNC_PORT_CAP_SET)); 
+                throw new DeviceDataValidationException(Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.STRING_VDC_PORT_CAP_INVALID)); 
             }
             return retFlag;
         }
@@ -171,7 +170,7 @@ namespace Pro64AnetNim
         /// </summary>
         internal override bool IsChanCurrentClockSource(AudioInputChanData chan)
         {
-            if (chan.Device == this && Clock.DesiredClkSource.CurrentValue == DeviceClkSource.DIO_CLK)
+            if (chan.Device == this && Clock.DesiredClkSource.CurrentValue == DeviceClkSource.CLK_SRC_DCLK0)
             {
                 if (chan.Id == 0 || chan.Id == 1)
                 {

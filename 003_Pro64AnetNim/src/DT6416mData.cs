@@ -54,7 +54,7 @@ namespace Pro64AnetNim
             // The base store is initialised before the type id and description are written, and
             // ValidateData later rejects any TypeId other than MDSA416m.
             base.Init(parent);
-            Standard.TypeId.CurrentValue = DeviceTypeId.MDSA416m;
+            Standard.TypeId.CurrentValue = DeviceTypeId.DEVICE_TYPE_MIC_IN_0;
             Standard.TypeDescription.CurrentValue = "6416m";
 
         }//Init()
@@ -73,7 +73,7 @@ namespace Pro64AnetNim
             AudioInput.ChannelCt.CurrentValue = 16;
             AudioInput.BaseSlot.CurrentValue = 0;
 
-            Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.MIC_CTRL_ONLY;
+            Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.CTRL_MASTER_CLK_SLAVE_CAPABLE;
             Standard.MicCtrlCapableFlag.CurrentValue = true;
             Standard.MicInputChannelCt.CurrentValue = 16;
 
@@ -100,13 +100,13 @@ namespace Pro64AnetNim
             // PortList positions equal VDCPortId values because DeviceVDCData.Init adds the ports
             // in id order. Port 0 becomes Ethernet IP, port 1 RS-485 serial and port 2 none.
             VDCPortData port = (VDCPortData)Vdc.PortList[2];
-            port.PortType.CurrentValue = VDCDataType.NONE;
+            port.PortType.CurrentValue = VDCDataType.UNDEFINED_SERIAL_PORT_TYPE;
 
             port = (VDCPortData)Vdc.PortList[0];
-            port.PortType.CurrentValue = VDCDataType.ENET_IP;
+            port.PortType.CurrentValue = VDCDataType.SERIAL_PORT_TYPE_RSXXX;
 
             port = (VDCPortData)Vdc.PortList[1];
-            port.PortType.CurrentValue = VDCDataType.SERIAL_RS485;
+            port.PortType.CurrentValue = VDCDataType.SERIAL_PORT_TYPE_RSXXX;
 
         }//InitComplete()
 
@@ -132,27 +132,27 @@ namespace Pro64AnetNim
             if(Standard.AnetPortCt.CurrentValue != 2)
             {
                 LclSts = false;
-                throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.DT_INVALID_NETWRK_ALLOC));
+                throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.STRING_ANET_PORT_CT_INVALID));
             }
-            if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.MIC_CTRL_ONLY)
+            if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.CTRL_MASTER_CLK_SLAVE_CAPABLE)
             {
                 LclSts = false;
-                throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.DT_INVALID_CLK_MSTR_CAPABLE));
+                throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.STRING_CTRL_CLK_MASTER_CAP_INVALID));
             }
-            if (Standard.TypeId.CurrentValue != DeviceTypeId.MDSA416m)
+            if (Standard.TypeId.CurrentValue != DeviceTypeId.DEVICE_TYPE_MIC_IN_0)
             {
                 LclSts = false;
-                throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.DT_INVALID_TYPEID));
+                throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.STRING_DEVICE_TYPE_INVALID));
             }
             if (AudioInput.ChannelCt.CurrentValue != 16)
             {
                 LclSts = false;
-                throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.DT_INVALID_INPUTCH_COUNT));
+                throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_IN_CHAN_CT_INVALID));
             }
             if (AudioOutput.ChannelCt.CurrentValue != 0)
             {
                 LclSts = false;
-                throw new DeviceDataValidationException(AudioOutput.ChannelCt, StringTable.GetString(StringId.DT_INVALID_OUTPUTCH_COUNT));
+                throw new DeviceDataValidationException(AudioOutput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_OUT_CHAN_CT_INVALID));
             }
             // The clock-source flags must equal a newly constructed 64-bit CustomBitArray.
             // InitComplete never sets these flags.
@@ -160,7 +160,7 @@ namespace Pro64AnetNim
             if (!expected.Equals(Clock.ClkSourceCapableFlags.CurrentValue))
             {
                 LclSts = false;
-                throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.DT_UNEXPECTED_CAPABILITY));
+                throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.STRING_CLK_SRC_CAP_INVALID));
             }
             // The expected sample-rate set is six bits, all true, which is exactly what
             // InitComplete writes with SetAll.
@@ -169,14 +169,14 @@ namespace Pro64AnetNim
             if (!SRExpected.Equals(Clock.SampleRateCapableFlags.CurrentValue))
             {
                 LclSts = false;
-                throw new DeviceDataValidationException(Clock.SampleRateCapableFlags, StringTable.GetString(StringId.DT_UNEXPECTED_SR_CAPABILITY));
+                throw new DeviceDataValidationException(Clock.SampleRateCapableFlags, StringTable.GetString(StringId.STRING_SAMPLE_RATE_CAP_INVALID));
             }
             CustomBitArray VDCExpected = new CustomBitArray(3);
             VDCExpected.SetAll(true);
             if (!VDCExpected.Equals(Vdc.VdcFunctionalPortFlags.CurrentValue))
             {
                 LclSts = false;
-                throw new DeviceDataValidationException(Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.DT_UNEXPECTED_VDC_CAPABILITY));
+                throw new DeviceDataValidationException(Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.STRING_VDC_PORT_CAP_INVALID));
             }
 
             return LclSts;

@@ -9,7 +9,6 @@ using System;
 using System.Text;
 using Pro64ANetUtil;
 using Pro64ANetCom;
-using Pro64ANetCom.Handlers;
 using Pro64ANetCom.CtrlBusMsg;
 
 namespace Pro64AnetNim
@@ -40,7 +39,7 @@ namespace Pro64AnetNim
         public override void Init(IDataStore parent)
         {
             base.Init(parent);
-            Standard.TypeId.CurrentValue = DeviceTypeId.DT6416o;
+            Standard.TypeId.CurrentValue = DeviceTypeId.DEVICE_TYPE_ANALOG_OUT_0;
             Standard.TypeDescription.CurrentValue = "6416o";
         }
 
@@ -56,7 +55,7 @@ namespace Pro64AnetNim
             this.AudioOutput.BaseSlotCapableFlag.CurrentValue = true;
             this.AudioOutput.ChannelCt.CurrentValue = 16;
             this.AudioOutput.BaseSlot.CurrentValue = 0;
-            this.Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.CTRL_CLK_MASTER_OPTIONAL;
+            this.Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE;
             this.Clock.SampleRateCapableFlags.SetAll(true);
             Vdc.VdcFunctionalPortFlags.SetAll(true);
 
@@ -64,14 +63,14 @@ namespace Pro64AnetNim
             // channel 5 maps to slot 5. A byte counter is enough because the count is 16.
             for (byte i = 0; i < this.AudioOutput.ChannelCt.CurrentValue; i++)
             {
-                DT6416oData.AudioOutputChanData ch = (AudioOutputChanData)this.AudioOutput.Channels[i];
+                AudioOutputChanData ch = (AudioOutputChanData)this.AudioOutput.Channels[i];
                 ch.PresentFlag.CurrentValue = true;
                 ch.AnetSlot.CurrentValue = i;                
             }
 
-            ((VDCPortData)Vdc.PortList[2]).PortType.CurrentValue = VDCDataType.VDC_NO_PORT_TYPE;
-            ((VDCPortData)Vdc.PortList[0]).PortType.CurrentValue = VDCDataType.VDC_SPDIF_TYPE;
-            ((VDCPortData)Vdc.PortList[1]).PortType.CurrentValue = VDCDataType.VDC_AES_TYPE;
+            ((VDCPortData)Vdc.PortList[2]).PortType.CurrentValue = VDCDataType.UNDEFINED_SERIAL_PORT_TYPE;
+            ((VDCPortData)Vdc.PortList[0]).PortType.CurrentValue = VDCDataType.SERIAL_PORT_TYPE_RSXXX;
+            ((VDCPortData)Vdc.PortList[1]).PortType.CurrentValue = VDCDataType.SERIAL_PORT_TYPE_RSXXX;
         }
 
         /// <summary>
@@ -87,27 +86,27 @@ namespace Pro64AnetNim
             if (Standard.AnetPortCt.CurrentValue != 2)
             {
                 retFlag = false;
-                throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.INCORRECT_NUMBER_OF_ANET_PORTS));
+                throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.STRING_ANET_PORT_CT_INVALID));
             }
-            if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.CTRL_CLK_MASTER_OPTIONAL)
+            if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE)
             {
                 retFlag = false;
-                throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.INCORRECT_CTRL_CLK_MASTER_CAP));
+                throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.STRING_CTRL_CLK_MASTER_CAP_INVALID));
             }
-            if (Standard.TypeId.CurrentValue != DeviceTypeId.DT6416o)
+            if (Standard.TypeId.CurrentValue != DeviceTypeId.DEVICE_TYPE_ANALOG_OUT_0)
             {
                 retFlag = false;
-                throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.INCORRECT_ID_FOR_DEVICE_TYPE));
+                throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.STRING_DEVICE_TYPE_INVALID));
             }
             if (AudioInput.ChannelCt.CurrentValue != 0)
             {
                 retFlag = false;
-                throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.INCORRECT_NUMBER_OF_AUDIO_INPUT_CHANS));
+                throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_IN_CHAN_CT_INVALID));
             }
             if (AudioOutput.ChannelCt.CurrentValue != 16)
             {
                 retFlag = false;
-                throw new DeviceDataValidationException(AudioOutput.ChannelCt, StringTable.GetString(StringId.INCORRECT_NUMBER_OF_AUDIO_OUTPUT_CHANS));
+                throw new DeviceDataValidationException(AudioOutput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_OUT_CHAN_CT_INVALID));
             }
             // Compared without any bits being set, so the reported clock source flags must equal a
             // freshly built 64-bit array.
@@ -115,7 +114,7 @@ namespace Pro64AnetNim
             if (!validClkSources.Equals(Clock.ClkSourceCapableFlags.CurrentValue))
             {
                 retFlag = false;
-                throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.INCORRECT_DEVICE_CLK_SOURCE_CAP_SET)); 
+                throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.STRING_CLK_SRC_CAP_INVALID)); 
             }
             // All six sample-rate bits must be set, which matches the SetAll in InitComplete.
             CustomBitArray validSampleRates = new CustomBitArray(6);
@@ -123,7 +122,7 @@ namespace Pro64AnetNim
             if (!validSampleRates.Equals(Clock.SampleRateCapableFlags.CurrentValue))
             {
                 retFlag = false;
-                throw new DeviceDataValidationException(Clock.SampleRateCapableFlags, StringTable.GetString(StringId.INCORRECT_DEVICE_SAMPLE_RATE_CAP_SET)); 
+                throw new DeviceDataValidationException(Clock.SampleRateCapableFlags, StringTable.GetString(StringId.STRING_SAMPLE_RATE_CAP_INVALID)); 
             }
             // All three VDC functional port bits must be set, which matches the SetAll in
             // InitComplete.
@@ -132,7 +131,7 @@ namespace Pro64AnetNim
             if (!validFlags.Equals(Vdc.VdcFunctionalPortFlags.CurrentValue))
             {
                 retFlag = false;
-                throw new DeviceDataValidationException(Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.INCORRECT_VDC_FUNC_PORT_CAP_SET)); 
+                throw new DeviceDataValidationException(Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.STRING_VDC_PORT_CAP_INVALID)); 
             }
             return retFlag;
         }

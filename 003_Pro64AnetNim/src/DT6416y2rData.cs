@@ -48,7 +48,7 @@ namespace Pro64AnetNim
         {
             base.Init(parent);
 
-            this.Standard.TypeId.CurrentValue = DeviceTypeId.DT6416Y2;
+            this.Standard.TypeId.CurrentValue = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1;
             this.Standard.TypeDescription.CurrentValue = "6416Y2";
             // Set here, before InitComplete, so the sixteen-channel branch below is taken unless
             // the flag is cleared in between.
@@ -74,17 +74,17 @@ namespace Pro64AnetNim
             {
                 this.AudioInput.ChannelCt.CurrentValue = 16;
                 this.AudioOutput.ChannelCt.CurrentValue = 16;
-                this.Clock.SampleRateCapableFlags.Set((int)SampleRateId.Rate44100, true);
-                this.Clock.SampleRateCapableFlags.Set((int)SampleRateId.Rate48000, true);
+                this.Clock.SampleRateCapableFlags.Set((int)SampleRateCapableFlagID.SAMPLE_RATE_044_1K_CAPABLE, true);
+                this.Clock.SampleRateCapableFlags.Set((int)SampleRateCapableFlagID.SAMPLE_RATE_048_0K_CAPABLE, true);
             }
             else
             {
                 this.AudioInput.ChannelCt.CurrentValue = 8;
                 this.AudioOutput.ChannelCt.CurrentValue = 8;
-                this.Clock.SampleRateCapableFlags.Set((int)SampleRateId.Rate44100, true);
-                this.Clock.SampleRateCapableFlags.Set((int)SampleRateId.Rate48000, true);
-                this.Clock.SampleRateCapableFlags.Set((int)SampleRateId.Rate88200, true);
-                this.Clock.SampleRateCapableFlags.Set((int)SampleRateId.Rate96000, true);
+                this.Clock.SampleRateCapableFlags.Set((int)SampleRateCapableFlagID.SAMPLE_RATE_044_1K_CAPABLE, true);
+                this.Clock.SampleRateCapableFlags.Set((int)SampleRateCapableFlagID.SAMPLE_RATE_048_0K_CAPABLE, true);
+                this.Clock.SampleRateCapableFlags.Set((int)SampleRateCapableFlagID.SAMPLE_RATE_088_2K_CAPABLE, true);
+                this.Clock.SampleRateCapableFlags.Set((int)SampleRateCapableFlagID.SAMPLE_RATE_096_0K_CAPABLE, true);
             }
 
             // Both directions start at base slot 0, so inputs and outputs each take slots 0
@@ -94,14 +94,14 @@ namespace Pro64AnetNim
             this.AudioOutput.BaseSlotCapableFlag.CurrentValue = true;
             this.AudioOutput.BaseSlot.CurrentValue = 0;
 
-            this.Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.PeerCapable_LatentControlSync;
-            this.Standard.RemoteCtrlGroup.CurrentValue = RemoteCtrlGroupId.RemNIM;
+            this.Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.CTRL_MASTER_CLK_SLAVE_CAPABLE;
+            this.Standard.RemoteCtrlGroup.CurrentValue = RemoteCtrlGroupId.REMOTE_GROUP_OFF;
             // Peer is the only clock source set here, and ValidateData requires exactly that bit.
-            this.Clock.ClkSourceCapableFlags.Set((int)ClkSourceId.Peer, true); //Only peer can be a clock source.
+            this.Clock.ClkSourceCapableFlags.Set((int)ClkSourceCapableFlagID.PRO64_CLK_SRC_CAPABLE, true); //Only peer can be a clock source.
 
-            // Digital_Gain and WordCounter are the VDC ports this device enables.
-            this.Vdc.VdcFunctionalPortFlags.Set((int)VdcPortId.Digital_Gain, true); 
-            this.Vdc.VdcFunctionalPortFlags.Set((int)VdcPortId.WordCounter, true);
+            // The two UART ports are the VDC ports this device enables.
+            this.Vdc.VdcFunctionalPortFlags.Set((int)VDCPortCapableFlagID.UART0_PORT_CAPABLE, true); 
+            this.Vdc.VdcFunctionalPortFlags.Set((int)VDCPortCapableFlagID.UART1_PORT_CAPABLE, true);
             this.Standard.MicCtrlCapableFlag.CurrentValue = true;
 
             // Indexes Channels up to ChannelCt, relying on the channel lists having grown when the
@@ -121,8 +121,8 @@ namespace Pro64AnetNim
                 chan.AnetSlot.CurrentValue = i;
             }
 
-            ((VDCPortData)this.Vdc.PortList[0]).PortType.CurrentValue = VDCDataType.DIGITAL_GAIN_ANALOG_GAIN_AND_MIC_ADC_PEAK_DETECT_ENCODE;
-            ((VDCPortData)this.Vdc.PortList[1]).PortType.CurrentValue = VDCDataType.DIGITAL_GAIN_ANALOG_GAIN_AND_MIC_ADC_PEAK_DETECT_ENCODE;
+            ((VDCPortData)this.Vdc.PortList[0]).PortType.CurrentValue = VDCDataType.SERIAL_PORT_TYPE_RSXXX;
+            ((VDCPortData)this.Vdc.PortList[1]).PortType.CurrentValue = VDCDataType.SERIAL_PORT_TYPE_RSXXX;
         }
 
         /// <summary>
@@ -136,41 +136,41 @@ namespace Pro64AnetNim
             if (this.Standard.AnetPortCt.CurrentValue != 2)
             {
                 valid = false;
-                throw new DeviceDataValidationException(this.Standard.AnetPortCt, StringTable.GetString(StringId.Pro64ANIM_Validation_ANetPortCt));
+                throw new DeviceDataValidationException(this.Standard.AnetPortCt, StringTable.GetString(StringId.STRING_ANET_PORT_CT_INVALID));
             }
 
             // The capability must be PeerCapable_LatentControlSync, the value written in
             // InitComplete.
-            if (this.Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.PeerCapable_LatentControlSync)
+            if (this.Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.CTRL_MASTER_CLK_SLAVE_CAPABLE)
             {
                 valid = false;
-                throw new DeviceDataValidationException(this.Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.Pro64ANIM_Validation_CtrlClkMasterCapableID));
+                throw new DeviceDataValidationException(this.Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.STRING_CTRL_CLK_MASTER_CAP_INVALID));
             }
-            if (this.Standard.TypeId.CurrentValue != DeviceTypeId.DT6416Y2)
+            if (this.Standard.TypeId.CurrentValue != DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1)
             {
                 valid = false;
-                throw new DeviceDataValidationException(this.Standard.TypeId, StringTable.GetString(StringId.Pro64ANIM_Validation_DeviceTypeId));
+                throw new DeviceDataValidationException(this.Standard.TypeId, StringTable.GetString(StringId.STRING_DEVICE_TYPE_INVALID));
             }
             if (this.AudioInput.ChannelCt.CurrentValue != 16)
             {
                 valid = false;
-                throw new DeviceDataValidationException(this.AudioInput.ChannelCt, StringTable.GetString(StringId.Pro64ANIM_Validation_ChannelCtInput));
+                throw new DeviceDataValidationException(this.AudioInput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_IN_CHAN_CT_INVALID));
             }
             if (this.AudioOutput.ChannelCt.CurrentValue != 16)
             {
                 valid = false;
-                throw new DeviceDataValidationException(this.AudioOutput.ChannelCt, StringTable.GetString(StringId.Pro64ANIM_Validation_ChannelCtOutput));
+                throw new DeviceDataValidationException(this.AudioOutput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_OUT_CHAN_CT_INVALID));
             }
 
             // Builds the expected clock-source set holding just the Peer bit, then compares it
             // with the device's flags.
             CustomBitArray clkSources = new CustomBitArray(64);
-            clkSources.Set((int)ClkSourceId.Peer, true);
+            clkSources.Set((int)ClkSourceCapableFlagID.PRO64_CLK_SRC_CAPABLE, true);
 
             if (!clkSources.Equals(this.Clock.ClkSourceCapableFlags.CurrentValue))
             {
                 valid = false;
-                throw new DeviceDataValidationException(this.Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.Pro64ANIM_Validation_ClockSource));
+                throw new DeviceDataValidationException(this.Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.STRING_CLK_SRC_CAP_INVALID));
             }
 
             return valid;

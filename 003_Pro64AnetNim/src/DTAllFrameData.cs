@@ -10,6 +10,7 @@
 using System;
 using System.Text;
 using Pro64ANetUtil;
+using Pro64ANetCom.CtrlBusMsg;
 
 namespace Pro64AnetNim
 {
@@ -39,33 +40,33 @@ namespace Pro64AnetNim
             // Each flag is indexed by its DataItemTypeId cast to int, so the base array must be at
             // least as long as the largest id used here. Entries not listed are left as the base
             // set them.
-            validDataChangedFlags[(int)DataItemTypeId.AnetSlotChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.ChBundleChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.ChFlagsChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.ChIpAddrChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.ChIpUdpPortChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.ChLabelChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.ChMacAddrChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.ChNameChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.ChTypeChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.DirectCtrlData] = true;
-            validDataChangedFlags[(int)DataItemTypeId.DirectIdentifyFlagChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.FpgaFlashData] = true;
-            validDataChangedFlags[(int)DataItemTypeId.Md5HashCheckChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.OmbAddrFilterChange] = true;
-            validDataChangedFlags[(int)DataItemTypeId.SWUpdateFileDataChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.UpdateFromDefaultFileChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.UpdFileInvalidated] = true;
-            validDataChangedFlags[(int)DataItemTypeId.UpdFileValidated] = true;
-            validDataChangedFlags[(int)DataItemTypeId.UpdFrameChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.UpdSectionChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.FanSpeedChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.ThermalValueChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.RearPanelModuleChanged] = true;
-            validDataChangedFlags[(int)DataItemTypeId.AFMsgInput] = true;
-            validDataChangedFlags[(int)DataItemTypeId.AFMsgOutput] = true;
-            validDataChangedFlags[(int)DataItemTypeId.AFModuleSea2148Rev1Changed] = true;
-            validDataChangedFlags[(int)DataItemTypeId.AFModuleSea2148Rev2Changed] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_BASE_AUDIO_SLOT] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_SLOT_MAP] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_AUDIO_INPUT_CHANNELS] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_OUTPUT_CHANNEL_MAP] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_STEREO_LINKS] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_INPUT_CHANNEL_LABELS] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANUAL_MODE_RX_TX] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_SERIAL_PORT_LABELS] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_AUDIO_OUTPUT_CHANNELS] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANAGED_MODE_FLAG] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_MANAGED_APP_CONNECTED] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_UART_CFG_SETTINGS] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_VDC_PORT_SETTINGS] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_VDC_PORTS] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_OUTPUT_STEREO_LINKS] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_CHANNEL_MUTES] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_CLK_MASTER_FLAG] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_CLK_SRC] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MIC_PRE_REMOTE_CTRL_GROUP] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MIC_PRE_AUDIO_SETTINGS] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ALLFRAME_DEVICE_MODE] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AES_CLOCK_SLIP_ERROR_STATUS] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ALLFRAME_MODULE_TYPES] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_SAMPLE_RATE_CONVERTERS] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_OUTPUT_GAIN_CFG] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ALLFRAME_MODULE_ROUTING] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_SIGNAL_LEVEL_CFG] = true;
         } // constructor
 
         /// <summary>
@@ -78,7 +79,7 @@ namespace Pro64AnetNim
             // is later anything other than AllFrame.
             base.Init(parent);
             // initialize device type value
-            Standard.TypeId.CurrentValue = DeviceTypeId.AllFrame;
+            Standard.TypeId.CurrentValue = DeviceTypeId.DEVICE_TYPE_ALLFRAME_0;
             Standard.TypeDescription.CurrentValue = "AllFrame";
         }
 
@@ -138,35 +139,35 @@ namespace Pro64AnetNim
             }
 
             // assign hardcoded data values for AllFrame
-            Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.Capable;
+            Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE;
             // Enables loopback plus the six internal AES sources A to F and the six AES frame-sync
             // sources A to F, each indexed by casting the enum value to a byte.
-            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.RefLoopback, true);
-            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.InternalAESA, true);
-            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.InternalAESB, true);
-            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.InternalAESC, true);
-            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.InternalAESD, true);
-            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.InternalAESE, true);
-            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.InternalAESF, true);
-            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.AesAFrameSync, true);
-            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.AesBFrameSync, true);
-            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.AesCFrameSync, true);
-            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.AesDFrameSync, true);
-            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.AesEFrameSync, true);
-            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.AesFFrameSync, true);
+            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.CLK_SRC_PRO64, true);
+            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.CLK_SRC_AES3_CH_01_02, true);
+            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.CLK_SRC_AES3_CH_05_06, true);
+            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.CLK_SRC_AES3_CH_09_10, true);
+            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.CLK_SRC_AES3_CH_13_14, true);
+            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.CLK_SRC_AES3_CH_17_18, true);
+            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.CLK_SRC_AES3_CH_21_22, true);
+            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.CLK_SRC_WCLK_MODULE_00, true);
+            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.CLK_SRC_WCLK_MODULE_01, true);
+            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.CLK_SRC_WCLK_MODULE_02, true);
+            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.CLK_SRC_WCLK_MODULE_03, true);
+            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.CLK_SRC_WCLK_MODULE_04, true);
+            Clock.ClkSourceCapableFlags.Set((byte)DeviceClkSource.CLK_SRC_WCLK_MODULE_05, true);
 
             // Four sample rates are enabled. ValidateData rebuilds exactly this set in a six-bit
             // array and rejects any difference.
-            Clock.SampleRateCapableFlags.Set((byte)DeviceSampleRateId.Sr44100Hz, true);
-            Clock.SampleRateCapableFlags.Set((byte)DeviceSampleRateId.Sr48000Hz, true);
-            Clock.SampleRateCapableFlags.Set((byte)DeviceSampleRateId.Sr88200Hz, true);
-            Clock.SampleRateCapableFlags.Set((byte)DeviceSampleRateId.Sr96000Hz, true);
+            Clock.SampleRateCapableFlags.Set((byte)SampleRateCapableFlagID.SAMPLE_RATE_044_1K_CAPABLE, true);
+            Clock.SampleRateCapableFlags.Set((byte)SampleRateCapableFlagID.SAMPLE_RATE_048_0K_CAPABLE, true);
+            Clock.SampleRateCapableFlags.Set((byte)SampleRateCapableFlagID.SAMPLE_RATE_088_2K_CAPABLE, true);
+            Clock.SampleRateCapableFlags.Set((byte)SampleRateCapableFlagID.SAMPLE_RATE_096_0K_CAPABLE, true);
 
             // Three serial VDC ports are marked functional. ValidateData expects a three-bit array
             // with every bit set.
-            Vdc.VdcFunctionalPortFlags.Set((byte)VDCPortId.ComPortS5Serial6, true);
-            Vdc.VdcFunctionalPortFlags.Set((byte)VDCPortId.ComPortS5Serial7, true);
-            Vdc.VdcFunctionalPortFlags.Set((byte)VDCPortId.ComPortS4Int, true);
+            Vdc.VdcFunctionalPortFlags.Set((byte)VDCPortId.VDC_UART_0, true);
+            Vdc.VdcFunctionalPortFlags.Set((byte)VDCPortId.VDC_UART_1, true);
+            Vdc.VdcFunctionalPortFlags.Set((byte)VDCPortId.VDC_GPIO, true);
 
             // The loop bound is read from ChannelCt, so this loop depends on the count of 24
             // assigned above; a byte counter covers that range.
@@ -206,27 +207,27 @@ namespace Pro64AnetNim
             if (Standard.AnetPortCt.CurrentValue != 2)
             {
                 validData = false;
-                throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.InvAndLogAllFrameAnetPortCt));
+                throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.STRING_ANET_PORT_CT_INVALID));
             }
-            if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.Capable)
+            if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE)
             {
                 validData = false;
-                throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.InvAndLogAllFrameCtrlClkMasterCapability));
+                throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.STRING_CTRL_CLK_MASTER_CAP_INVALID));
             }
-            if (Standard.TypeId.CurrentValue != DeviceTypeId.AllFrame)
+            if (Standard.TypeId.CurrentValue != DeviceTypeId.DEVICE_TYPE_ALLFRAME_0)
             {
                 validData = false;
-                throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.InvAndLogAllFrameTypeId));
+                throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.STRING_DEVICE_TYPE_INVALID));
             }
             if (AudioInput.ChannelCt.CurrentValue != 24)
             {
                 validData = false;
-                throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.InvAndLogAllFrameAudioInChCt));
+                throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_IN_CHAN_CT_INVALID));
             }
             if (AudioOutput.ChannelCt.CurrentValue != 24)
             {
                 validData = false;
-                throw new DeviceDataValidationException(AudioOutput.ChannelCt, StringTable.GetString(StringId.InvAndLogAllFrameAudioOutChCt));
+                throw new DeviceDataValidationException(AudioOutput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_OUT_CHAN_CT_INVALID));
             }
 
             // clock source capabilities
@@ -234,21 +235,21 @@ namespace Pro64AnetNim
             if (!cbaCheck.Equals(Clock.ClkSourceCapableFlags.CurrentValue))
             {
                 validData = false;
-                throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.InvAndLogAllFrameClockSrcFlags));
+                throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.STRING_CLK_SRC_CAP_INVALID));
             }
             // clock sample rate capabilities
             CustomBitArray cbaCheck2 = new CustomBitArray(6);
             // The expected set is built from the same four rate ids that InitComplete enables. For
             // example, a device that also flags another rate, or lacks one of these four, fails
             // here.
-            cbaCheck2.Set((byte)DeviceSampleRateId.Sr44100Hz, true);
-            cbaCheck2.Set((byte)DeviceSampleRateId.Sr48000Hz, true);
-            cbaCheck2.Set((byte)DeviceSampleRateId.Sr88200Hz, true);
-            cbaCheck2.Set((byte)DeviceSampleRateId.Sr96000Hz, true);
+            cbaCheck2.Set((byte)SampleRateCapableFlagID.SAMPLE_RATE_044_1K_CAPABLE, true);
+            cbaCheck2.Set((byte)SampleRateCapableFlagID.SAMPLE_RATE_048_0K_CAPABLE, true);
+            cbaCheck2.Set((byte)SampleRateCapableFlagID.SAMPLE_RATE_088_2K_CAPABLE, true);
+            cbaCheck2.Set((byte)SampleRateCapableFlagID.SAMPLE_RATE_096_0K_CAPABLE, true);
             if (!cbaCheck2.Equals(Clock.SampleRateCapableFlags.CurrentValue))
             {
                 validData = false;
-                throw new DeviceDataValidationException(Clock.SampleRateCapableFlags, StringTable.GetString(StringId.InvAndLogAllFrameClockSrFlags));
+                throw new DeviceDataValidationException(Clock.SampleRateCapableFlags, StringTable.GetString(StringId.STRING_SAMPLE_RATE_CAP_INVALID));
             }
             // vdc serial port capabilities
             CustomBitArray cbaCheck3 = new CustomBitArray(3);
@@ -258,7 +259,7 @@ namespace Pro64AnetNim
             if (!cbaCheck3.Equals(Vdc.VdcFunctionalPortFlags.CurrentValue))
             {
                 validData = false;
-                throw new DeviceDataValidationException(Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.InvAndLogAllFrameVdcPortFlags));
+                throw new DeviceDataValidationException(Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.STRING_VDC_PORT_CAP_INVALID));
             }
             return validData;
         }
@@ -275,17 +276,17 @@ namespace Pro64AnetNim
             // C3) returns false. The same pairs follow the "ABCDEF" grouping used for IdText in
             // InitComplete.
             if (((chan.Device == this)
-                   && (Clock.DesiredClkSource.CurrentValue == DeviceClkSource.InternalAESA)
+                   && (Clock.DesiredClkSource.CurrentValue == DeviceClkSource.CLK_SRC_AES3_CH_01_02)
                    && ((chan.Id == 0) || (chan.Id == 1)))
-               || ((Clock.DesiredClkSource.CurrentValue == DeviceClkSource.InternalAESB)
+               || ((Clock.DesiredClkSource.CurrentValue == DeviceClkSource.CLK_SRC_AES3_CH_05_06)
                    && ((chan.Id == 4) || (chan.Id == 5)))
-               || ((Clock.DesiredClkSource.CurrentValue == DeviceClkSource.InternalAESC)
+               || ((Clock.DesiredClkSource.CurrentValue == DeviceClkSource.CLK_SRC_AES3_CH_09_10)
                    && ((chan.Id == 8) || (chan.Id == 9)))
-               || ((Clock.DesiredClkSource.CurrentValue == DeviceClkSource.InternalAESD)
+               || ((Clock.DesiredClkSource.CurrentValue == DeviceClkSource.CLK_SRC_AES3_CH_13_14)
                    && ((chan.Id == 12) || (chan.Id == 13)))
-               || ((Clock.DesiredClkSource.CurrentValue == DeviceClkSource.InternalAESE)
+               || ((Clock.DesiredClkSource.CurrentValue == DeviceClkSource.CLK_SRC_AES3_CH_17_18)
                    && ((chan.Id == 16) || (chan.Id == 17)))
-               || ((Clock.DesiredClkSource.CurrentValue == DeviceClkSource.InternalAESF)
+               || ((Clock.DesiredClkSource.CurrentValue == DeviceClkSource.CLK_SRC_AES3_CH_21_22)
                    && ((chan.Id == 20) || (chan.Id == 21)))
                )
             {

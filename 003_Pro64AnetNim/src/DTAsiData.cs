@@ -42,7 +42,7 @@ namespace Pro64AnetNim
             // here.
             base.Init(parent);
 
-            this.Standard.TypeId.CurrentValue = DeviceTypeId.ASI;
+            this.Standard.TypeId.CurrentValue = DeviceTypeId.DEVICE_TYPE_ASI_0;
             this.Standard.TypeDescription.CurrentValue = "ASI";
             for (int i = 0; i < DTAsiData.MAX_ASI_PORTS; i++)
             {
@@ -56,7 +56,7 @@ namespace Pro64AnetNim
         public override void InitComplete()
         {
             base.InitComplete();
-            this.Standard.CtrlClkMasterCapabilty.CurrentValue = Pro64ANetUtil.CtrlClkMasterCapableID.None;
+            this.Standard.CtrlClkMasterCapabilty.CurrentValue = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_SLAVE_CLK_SLAVE_CAPABLE;
             this.AudioOutput.ReportChannelsAlwaysActive.CurrentValue = true;
             // Setting the count to 64 is relied on to grow AudioOutput.Channels, since the loop
             // below casts Channels[0] to Channels[63]; ValidateData rejects any other count.
@@ -100,28 +100,28 @@ namespace Pro64AnetNim
             if (this.Standard.AnetPortCt.CurrentValue != 2)
             {
                 valid = false;
-                throw new DeviceDataValidationException(this.Standard.AnetPortCt, StringTable.GetString(StringId.Pro64ANIM_Validation_ANetPortCt));
+                throw new DeviceDataValidationException(this.Standard.AnetPortCt, StringTable.GetString(StringId.STRING_ANET_PORT_CT_INVALID));
             }
            
-            if (this.Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.None)
+            if (this.Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.CTRL_SLAVE_CLK_SLAVE_CAPABLE)
             {
                 valid = false;
-                throw new DeviceDataValidationException(this.Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.Pro64ANIM_Validation_CtrlClkMasterCapableID));
+                throw new DeviceDataValidationException(this.Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.STRING_CTRL_CLK_MASTER_CAP_INVALID));
             }
-            if (this.Standard.TypeId.CurrentValue != DeviceTypeId.ASI)
+            if (this.Standard.TypeId.CurrentValue != DeviceTypeId.DEVICE_TYPE_ASI_0)
             {
                 valid = false;
-                throw new DeviceDataValidationException(this.Standard.TypeId, StringTable.GetString(StringId.Pro64ANIM_Validation_DeviceTypeId));
+                throw new DeviceDataValidationException(this.Standard.TypeId, StringTable.GetString(StringId.STRING_DEVICE_TYPE_INVALID));
             }
             if (this.AudioInput.ChannelCt.CurrentValue != 0)
             {
                 valid = false;
-                throw new DeviceDataValidationException(this.AudioInput.ChannelCt, StringTable.GetString(StringId.Pro64ANIM_Validation_ChannelCtInput));
+                throw new DeviceDataValidationException(this.AudioInput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_IN_CHAN_CT_INVALID));
             }
             if (this.AudioOutput.ChannelCt.CurrentValue != 64)
             {
                 valid = false;
-                throw new DeviceDataValidationException(this.AudioOutput.ChannelCt, StringTable.GetString(StringId.Pro64ANIM_Validation_ChannelCtOutput));
+                throw new DeviceDataValidationException(this.AudioOutput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_OUT_CHAN_CT_INVALID));
             }
 
             // No bit is set on this comparison array, so the device's clock-source flags must
@@ -130,7 +130,7 @@ namespace Pro64AnetNim
             if (!clkSources.Equals(this.Clock.ClkSourceCapableFlags.CurrentValue))
             {
                 valid = false;
-                throw new DeviceDataValidationException(this.Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.Pro64ANIM_Validation_ClockSource));
+                throw new DeviceDataValidationException(this.Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.STRING_CLK_SRC_CAP_INVALID));
             }
 
             // All six sample-rate flags must be set, matching the SetAll(true) in InitComplete.
@@ -139,7 +139,7 @@ namespace Pro64AnetNim
             if (!sampleRates.Equals(this.Clock.SampleRateCapableFlags.CurrentValue))
             {
                 valid = false;
-                throw new DeviceDataValidationException(this.Clock.SampleRateCapableFlags, StringTable.GetString(StringId.Pro64ANIM_Validation_SampleRate));
+                throw new DeviceDataValidationException(this.Clock.SampleRateCapableFlags, StringTable.GetString(StringId.STRING_SAMPLE_RATE_CAP_INVALID));
             }
 
             // The VDC functional port flags must equal an unmodified three-wide array.
@@ -147,7 +147,7 @@ namespace Pro64AnetNim
             if (!vdcPortCaps.Equals(this.Vdc.VdcFunctionalPortFlags.CurrentValue))
             {
                 valid = false;
-                throw new DeviceDataValidationException(this.Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.Pro64ANIM_Validation_VdcFunctionalPortFlags));
+                throw new DeviceDataValidationException(this.Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.STRING_VDC_PORT_CAP_INVALID));
             }
 
             return valid;

@@ -6,6 +6,7 @@
  */
 using System;
 using Pro64ANetUtil;
+using Pro64ANetCom.CtrlBusMsg;
 
 namespace Pro64AnetNim
 {
@@ -15,8 +16,8 @@ namespace Pro64AnetNim
             : base()
         {
             // validDataChangedFlags is indexed by DeviceNtfyMsgTypeId values.
-            validDataChangedFlags[(int)DeviceNtfyMsgTypeId.AudioSlotListValid] = true;
-            validDataChangedFlags[(int)DeviceNtfyMsgTypeId.SerialSlotListValid] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANUAL_MODE_MERGER_PORT_CFG] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_ANET_PORT_LABELS] = true;
         }
         /// <summary>
         /// Build Device structure for dev type
@@ -25,7 +26,7 @@ namespace Pro64AnetNim
         public override void Init(IDataStore parent)
         {
             base.Init(parent);
-            Standard.TypeId.CurrentValue = DeviceTypeId.DTM_h_10;
+            Standard.TypeId.CurrentValue = DeviceTypeId.DEVICE_TYPE_MERGER_0;
             Standard.TypeDescription.CurrentValue = "MH10";
 
             //ANet ports
@@ -47,7 +48,7 @@ namespace Pro64AnetNim
             //specific to this device type
             Clock.SampleRateCapableFlags.SetAll(true);
             // This device is set to be clock master only, which ValidateData later requires.
-            Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.MasterOnly;
+            Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.CTRL_SLAVE_CLK_MASTER_CAPABLE;
             Clock.SampleRateCapableFlags.SetAll(true);
         }
 
@@ -68,31 +69,31 @@ namespace Pro64AnetNim
             if (Standard.AnetPortCt.CurrentValue != 10)
             {
                 ret = false;
-                throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.DtmAnetPortCtInvalid));
+                throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.STRING_ANET_PORT_CT_INVALID));
             }
 
-            if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.MasterOnly)
+            if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.CTRL_SLAVE_CLK_MASTER_CAPABLE)
             {
                 ret = false;
-                throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.DtmClkMstrSettingInvalid));
+                throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.STRING_CTRL_CLK_MASTER_CAP_INVALID));
             }
 
-            if (Standard.TypeId.CurrentValue != DeviceTypeId.DTM_h_10)
+            if (Standard.TypeId.CurrentValue != DeviceTypeId.DEVICE_TYPE_MERGER_0)
             {
                 ret = false;
-                throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.DtmDevTypeInvalid));
+                throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.STRING_DEVICE_TYPE_INVALID));
             }
 
             if (AudioInput.ChannelCt.CurrentValue != 0)
             {
                 ret = false;
-                throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.DtmAudInCtInvalid));
+                throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_IN_CHAN_CT_INVALID));
             }
 
             if (AudioOutput.ChannelCt.CurrentValue != 0)
             {
                 ret = false;
-                throw new DeviceDataValidationException(AudioOutput.ChannelCt, StringTable.GetString(StringId.DtmAudOutCtInvalid));
+                throw new DeviceDataValidationException(AudioOutput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_OUT_CHAN_CT_INVALID));
             }
 
             // The clock source flags must equal a newly created 64-bit CustomBitArray.
@@ -100,7 +101,7 @@ namespace Pro64AnetNim
             if (!(objCk1.Equals(Clock.ClkSourceCapableFlags.CurrentValue)))
             {
                 ret = false;
-                throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.DtmSampleRateFlagsInvalid));
+                throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.STRING_CLK_SRC_CAP_INVALID));
             }
 
             // The sample rate flags must equal 6 bits all set, which matches what InitComplete
@@ -110,7 +111,7 @@ namespace Pro64AnetNim
             if (!(objCk2.Equals(Clock.SampleRateCapableFlags.CurrentValue)))
             {
                 ret = false;
-                throw new DeviceDataValidationException(Clock.SampleRateCapableFlags, StringTable.GetString(StringId.DtmSampleRate2FlagsInvalid));
+                throw new DeviceDataValidationException(Clock.SampleRateCapableFlags, StringTable.GetString(StringId.STRING_SAMPLE_RATE_CAP_INVALID));
             }
 
             // The VDC port flags must equal a newly created 3-bit CustomBitArray.
@@ -118,7 +119,7 @@ namespace Pro64AnetNim
             if (!(objVdc.Equals(Vdc.VdcFunctionalPortFlags.CurrentValue)))
             {
                 ret = false;
-                throw new DeviceDataValidationException(Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.AslVdcPortFlagInvalid));
+                throw new DeviceDataValidationException(Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.STRING_VDC_PORT_CAP_INVALID));
             }
 
             return ret;

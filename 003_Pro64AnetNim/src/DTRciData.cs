@@ -5,6 +5,7 @@
  * first mismatch.
  */
 using Pro64ANetUtil;
+using Pro64ANetCom.CtrlBusMsg;
 
 namespace Pro64AnetNim
 {
@@ -21,17 +22,17 @@ namespace Pro64AnetNim
             : base()
         {
             //mark valid to send events
-            validDataChangedFlags[(int)DataChangedFlagsId.AudioOutputConfigChanged] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_RCI_MONITOR_OUTPUT_SLOT] = true;
             // Clock changes may be reported.
-            validDataChangedFlags[(int)DataChangedFlagsId.ClockChanged] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_CLK_SRC] = true;
             // Remote control user request changes may be reported.
-            validDataChangedFlags[(int)DataChangedFlagsId.RemoteCtrlUserRequestChanged] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MIC_PRE_AUDIO_SETTINGS] = true;
             // Remote control data changes may be reported.
-            validDataChangedFlags[(int)DataChangedFlagsId.RemoteCtrlDataChanged] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MIC_PRE_REMOTE_CTRL_GROUP] = true;
             // Firmware revision changes may be reported.
-            validDataChangedFlags[(int)DataChangedFlagsId.FirmwareRevChanged] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANAGED_MODE_FLAG] = true;
             // Code download permission changes may be reported.
-            validDataChangedFlags[(int)DataChangedFlagsId.CodeDownloadAllowedChanged] = true;
+            validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_MANAGED_APP_CONNECTED] = true;
         }
 
         /// <summary>
@@ -44,7 +45,7 @@ namespace Pro64AnetNim
             base.Init(parent);
 
             // Fixes the type that ValidateData later requires.
-            Standard.TypeId.CurrentValue = DeviceTypeId.RCI;
+            Standard.TypeId.CurrentValue = DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0;
             // Sets the fixed RCI type description.
             Standard.TypeDescription.CurrentValue = "RCI";
         }
@@ -100,23 +101,23 @@ namespace Pro64AnetNim
                 // Marked before the throw.
                 success = false;
                 // The exception names the offending data item.
-                throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.Expected_2_Active_Ports));
+                throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.STRING_ANET_PORT_CT_INVALID));
             }
             // An RCI must report no control or clock master capability.
-            if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.NO)
+            if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.CTRL_SLAVE_CLK_SLAVE_CAPABLE)
             {
                 // Marked before the throw.
                 success = false;
                 // The exception names the offending data item.
-                throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.Expected_No_Master_Capability));
+                throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.STRING_CTRL_CLK_MASTER_CAP_INVALID));
             }
             // The type must be RCI, as set in Init.
-            if (Standard.TypeId.CurrentValue != DeviceTypeId.RCI)
+            if (Standard.TypeId.CurrentValue != DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0)
             {
                 // Marked before the throw.
                 success = false;
                 // The exception names the offending data item.
-                throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.Expected_RCI_TypeId));
+                throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.STRING_DEVICE_TYPE_INVALID));
             }
             // An RCI must report no audio input channels.
             if (AudioInput.ChannelCt.CurrentValue != 0)
@@ -124,7 +125,7 @@ namespace Pro64AnetNim
                 // Marked before the throw.
                 success = false;
                 // The exception names the offending data item.
-                throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.Expected_0_AudioInput_Channels));
+                throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_IN_CHAN_CT_INVALID));
             }
 
             // The reported clock source flags must equal a newly constructed 64-entry array.
@@ -135,7 +136,7 @@ namespace Pro64AnetNim
                 // Marked before the throw.
                 success = false;
                 // The exception names the offending data item.
-                throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.Expected_Clkock_Source_Flags_Test_Failed));
+                throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.STRING_CLK_SRC_CAP_INVALID));
             }
 
             // The reference is 6 flags, all set.
@@ -148,7 +149,7 @@ namespace Pro64AnetNim
                 // Marked before the throw.
                 success = false;
                 // The exception names the offending data item.
-                throw new DeviceDataValidationException(Clock.SampleRateCapableFlags, StringTable.GetString(StringId.Expected_Clkock_SampleRate_Flags_Test_Failed));
+                throw new DeviceDataValidationException(Clock.SampleRateCapableFlags, StringTable.GetString(StringId.STRING_SAMPLE_RATE_CAP_INVALID));
             }
 
             // The reported VDC port flags must equal a newly constructed 3-entry array.
@@ -159,7 +160,7 @@ namespace Pro64AnetNim
                 // Marked before the throw.
                 success = false;
                 // The exception names the offending data item.
-                throw new DeviceDataValidationException(Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.Expected_VDC_Port_Flags_Test_Failed));
+                throw new DeviceDataValidationException(Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.STRING_VDC_PORT_CAP_INVALID));
             }
 
             // This point is reached only when every check has passed.

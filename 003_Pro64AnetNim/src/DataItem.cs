@@ -214,7 +214,7 @@ namespace Pro64AnetNim
                         // Otherwise, signal an error.
                         if (!PendingValue.Equals(value))
                         {
-                            OnError(ApiErrorId.API_ERR_VALUE_TYPE);
+                            OnError(ApiErrorId.API_ERROR_VALUE_IS_READ_ONLY);
                         }
                     }
                     else    // assume user can modify the item - make the change pending
@@ -233,7 +233,7 @@ namespace Pro64AnetNim
         public override void OnError(ApiErrorId errorId)
         {
             // API_ERR_OK is ignored entirely and leaves any pending change in place.
-            if (errorId != ApiErrorId.API_ERR_OK)
+            if (errorId != ApiErrorId.API_ERROR_NONE)
             {
                 base.OnError(errorId);
                 // clear pending change after notification to user that error has occurred
@@ -270,7 +270,7 @@ namespace Pro64AnetNim
             // if there is a pending change waiting from the client application
             // and we are in ExecMode::ServerExternalCommit check for pending changes timeout.
             if (PendingChangeStatus == ApiPendingStatusId.API_PENDING_CHANGE_REQUESTED &&
-                 ((RootDataStore)Parent.Root).ExecMode.CurrentValue == ApiExecMode.ExternalCommmit)
+                 ((RootDataStore)Parent.Root).ExecMode.CurrentValue == ApiExecMode.API_EXEC_LIVE_MODE)
             {
                 // AllowUserChangeProcessing guards against out-of-order pending change messages. If
                 // runtime sees user change during this period, device will not expect set/clear messages.
@@ -284,7 +284,7 @@ namespace Pro64AnetNim
                         // The comparison is strict: with a limit of 5, a tick 5.0 seconds after
                         // the request does nothing and one at 5.1 seconds reports the error, which
                         // also clears the change so it fires only once.
-                        OnError(ApiErrorId.API_ERR_AUTOCOMMIT);
+                        OnError(ApiErrorId.API_ERROR_CHANGE_REQUEST_TIMEOUT);
                     }
                 }
             }

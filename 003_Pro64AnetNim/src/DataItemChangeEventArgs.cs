@@ -79,7 +79,7 @@ namespace Pro64AnetNim
         public void ConfigurePendingChange(object pendingVal)
         {
             _pendingValue = pendingVal;
-            _changeType = DataItemChangeTypeId.Pending;
+            _changeType = DataItemChangeTypeId.PENDING_CHANGED;
         }
 
         /// <summary>
@@ -88,7 +88,7 @@ namespace Pro64AnetNim
         public void ConfigureValidatePendingChange(object pendingVal)
         {
             _pendingValue = pendingVal;
-            _changeType = DataItemChangeTypeId.ValidatePending;
+            _changeType = DataItemChangeTypeId.VALIDATE_PENDING_CHANGE;
         }
 
         /// <summary>
@@ -100,7 +100,7 @@ namespace Pro64AnetNim
             // the enum default on a fresh instance.
             _pendingValue = pendingVal;
             _errorId = errId;
-            _changeType = DataItemChangeTypeId.PendingErred;
+            _changeType = DataItemChangeTypeId.PENDING_CHANGE_ERROR;
         }
 
         /// <summary>
@@ -112,12 +112,12 @@ namespace Pro64AnetNim
             // RootDataStore do this by casting them back to the item's type.
             _previousValue = prevVal;
             _currentValue = curVal;
-            _changeType = DataItemChangeTypeId.CurrentChanged;
+            _changeType = DataItemChangeTypeId.CURRENT_CHANGED;
         }
         #endregion
 
         #region private data members
-        private DataItemChangeTypeId    _changeType = DataItemChangeTypeId.Invalid;
+        private DataItemChangeTypeId    _changeType = DataItemChangeTypeId.INVALID_CHANGE;
         private string                  _name = "";
         private string                  _fqname = "";
         private ApiErrorId              _errorId;

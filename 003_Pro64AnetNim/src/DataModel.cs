@@ -268,7 +268,7 @@ namespace Pro64AnetNim
             // NoErr is ignored. Any other id is first logged through the derived logEvent, then
             // raised as one event carrying the pending value that failed together with the error
             // id.
-            if (errorId != ApiErrorId.NoErr)
+            if (errorId != ApiErrorId.API_ERROR_NONE)
             {
                 logEvent("raising error " + errorId.ToString());
 
@@ -602,7 +602,7 @@ namespace Pro64AnetNim
                 // Otherwise the value is dropped and an error event with NonAutoCommitSet is
                 // raised instead.
                 if (!AutoCommit)
-                    OnError(ApiErrorId.NonAutoCommitSet);
+                    OnError(ApiErrorId.API_ERROR_VALUE_IS_READ_ONLY);
                 else
                     CurrentValue = value;
             }
@@ -1011,14 +1011,14 @@ namespace Pro64AnetNim
 			// flags are cleared here and the common ones enabled; a subclass constructor body runs
 			// after this one and adds its model's flags.
 			validDataChangedFlags.SetAll(false);
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_SR]				= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_CTRL_CLK_SRC]		= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_APP_INIT] 		= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_OCH_ASSIGN] 		= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_S_TIME] 			= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_ACTIVE_OCH]		= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_REFRESH_ALL]		= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_FW_UPGRADE]		= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_DESCRIPTION_LABELS]				= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_EDIT_LOCK]		= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_APP_DEVICE_ID] 		= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ANET_PORT_STATUS] 		= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_UNIQUE_ID] 			= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_BEACON]		= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_CAPABILITIES]		= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_TYPE]		= true;
 		}
 
         /// <summary>
@@ -1170,7 +1170,7 @@ namespace Pro64AnetNim
 			// ProhibitUserChanges value updates the read-only state. Pending edits to the two
 			// device-level flags are applied at once as current values. Every change then goes on
 			// to the base handler.
-			if (e.ChangeType == DataItemChangeTypeId.Current)
+			if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
 			{
 				if (Asi.PortList.Count > 0 && e.FQName.Contains("AudioOut/BaseSlot"))
 				{
@@ -1185,7 +1185,7 @@ namespace Pro64AnetNim
 					prohibitUserChangesChanged();
 				}
 			}
-			else if (e.ChangeType == DataItemChangeTypeId.Pending)
+			else if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGED)
 			{					
 				if (e.Name == "AllowUserChangeProcessing")
 				{
@@ -1242,24 +1242,24 @@ namespace Pro64AnetNim
 		{
 			// These flags are added to the common set. This makes them legal for
 			// ValidateAndSetDataChangedFlags and includes them in RequestAllDeviceData.
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_EXT_FS_56_ASSIGN]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_EXT_FS_96_ASSIGN]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_EXT_FS_112_ASSIGN]= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_CFG_WORD_CHAN]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_CHAN_CFG]			= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_DELAY]			= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_MUTE]				= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_GAIN]				= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_RTP_ID]			= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_INT_FS_ASSIGN]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_CLK_56_ASSIGN]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_CLK_112_ASSIGN]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_EXT_FS_BYTES0_1]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_EXT_FS_BYTES2_3]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_COMP_CTRL]		= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_ASI_TP]			= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_PHASE_CFG_WORD]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_VDC_PORT_TYPE]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_BASE_AUDIO_SLOT]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_OUTPUT_CHANNEL_MAP]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANUAL_MODE_RX_TX]= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_INPUT_CHANNEL_LABELS]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_AUDIO_INPUT_CHANNELS]			= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_VDC_PORTS]			= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_AUDIO_OUTPUT_CHANNELS]				= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_OUTPUT_STEREO_LINKS]				= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_SERIAL_PORT_LABELS]			= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_SLOT_MAP]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_CLK_SRC]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_CLK_MASTER_FLAG]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_UART_CFG_SETTINGS]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANAGED_MODE_FLAG]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_CHANNEL_MUTES]		= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_MANAGED_APP_CONNECTED]			= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_STEREO_LINKS]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_VDC_PORT_SETTINGS]	= true;
 		}
 		
         /// <summary>
@@ -1271,7 +1271,7 @@ namespace Pro64AnetNim
 			base.Init(parent);
 			// The type id is set after base.Init, so the Standard store and its items already
 			// exist.
-			Standard.TypeId.CurrentValue = DeviceTypeId.DTTYPE_6428_8_API;
+			Standard.TypeId.CurrentValue = DeviceTypeId.DEVICE_TYPE_ANALOG_IN_OUT_0;
 		}
 
         /// <summary>
@@ -1297,19 +1297,19 @@ namespace Pro64AnetNim
 			if (Standard.AnetPortCt.CurrentValue != 2)
 			{
 				valid = false;
-				throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.InvalidAnetPortCt));
+				throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.STRING_ANET_PORT_CT_INVALID));
 			}
 			
-			if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.MASTER_CAPABLE)
+			if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE)
 			{
 				valid = false;
-				throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.InvalidClkMaster));
+				throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.STRING_CTRL_CLK_MASTER_CAP_INVALID));
 			}
 			
-			if (Standard.TypeId.CurrentValue != DeviceTypeId.DTTYPE_6428_8_API)
+			if (Standard.TypeId.CurrentValue != DeviceTypeId.DEVICE_TYPE_ANALOG_IN_OUT_0)
 			{
 				valid = false;
-				throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.InvalidTypeId));
+				throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.STRING_DEVICE_TYPE_INVALID));
 			}
 			
 			return valid;
@@ -1327,26 +1327,26 @@ namespace Pro64AnetNim
         public DT6416y2Data () : base()
 		{
 			// Adds the same flags as DT64288ApiData plus EXT_SRC and VDC_PORT_CLKS.
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_EXT_FS_56_ASSIGN]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_EXT_FS_96_ASSIGN]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_EXT_FS_112_ASSIGN]= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_CFG_WORD_CHAN]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_CHAN_CFG]			= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_DELAY]			= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_MUTE]				= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_GAIN]				= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_RTP_ID]			= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_INT_FS_ASSIGN]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_CLK_56_ASSIGN]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_CLK_112_ASSIGN]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_EXT_FS_BYTES0_1]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_EXT_FS_BYTES2_3]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_COMP_CTRL]		= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_ASI_TP]			= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_EXT_SRC]			= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_VDC_PORT_CLKS]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_PHASE_CFG_WORD]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_VDC_PORT_TYPE]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_BASE_AUDIO_SLOT]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_OUTPUT_CHANNEL_MAP]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANUAL_MODE_RX_TX]= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_INPUT_CHANNEL_LABELS]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_AUDIO_INPUT_CHANNELS]			= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_VDC_PORTS]			= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_AUDIO_OUTPUT_CHANNELS]				= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_OUTPUT_STEREO_LINKS]				= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_SERIAL_PORT_LABELS]			= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_SLOT_MAP]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_CLK_SRC]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_CLK_MASTER_FLAG]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_UART_CFG_SETTINGS]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANAGED_MODE_FLAG]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_CHANNEL_MUTES]		= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_MANAGED_APP_CONNECTED]			= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_Y2_SETTINGS]			= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_Y2_SWITCH_POSITIONS]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_STEREO_LINKS]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_VDC_PORT_SETTINGS]	= true;
 		}
 		
         /// <summary>
@@ -1359,7 +1359,7 @@ namespace Pro64AnetNim
 			
 			// The 16-channel mode flag is set here, before InitComplete reads it, so InitComplete
 			// takes the 16-channel branch.
-			Standard.TypeId.CurrentValue = DeviceTypeId.DTTYPE_6416_Y2;
+			Standard.TypeId.CurrentValue = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0;
 			Standard.TypeDescription.CurrentValue = "6416Y2";
 			Standard.Y2My16ModeFlag.CurrentValue = true;
 		}
@@ -1408,7 +1408,7 @@ namespace Pro64AnetNim
 			AudioOutput.BaseSlotCapableFlag.CurrentValue = true;
 			AudioOutput.BaseSlot.CurrentValue = 0;
 			
-			Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.MASTER_CAPABLE;
+			Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE;
 			
 			// Only clock source 2 is set, which is the single bit that ValidateData expects.
 			Clock.ClkSourceCapableFlags.Set(2, true);
@@ -1436,8 +1436,8 @@ namespace Pro64AnetNim
 				oChan.AnetSlot.CurrentValue = ch;
 			}
 			
-			((VDCPortData)Vdc.PortList[0]).PortType.CurrentValue = VDCDataType.A_NET_PCM_32BIT;
-			((VDCPortData)Vdc.PortList[1]).PortType.CurrentValue = VDCDataType.A_NET_PCM_32BIT;
+			((VDCPortData)Vdc.PortList[0]).PortType.CurrentValue = VDCDataType.SERIAL_PORT_TYPE_RSXXX;
+			((VDCPortData)Vdc.PortList[1]).PortType.CurrentValue = VDCDataType.SERIAL_PORT_TYPE_RSXXX;
 		}
 
         /// <summary>
@@ -1454,31 +1454,31 @@ namespace Pro64AnetNim
 			if (Standard.AnetPortCt.CurrentValue != 2)
 			{
 				valid = false;
-				throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.InvalidAnetPortCt));
+				throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.STRING_ANET_PORT_CT_INVALID));
 			}
 			
-			if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.MASTER_CAPABLE)
+			if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE)
 			{
 				valid = false;
-				throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.InvalidClkMaster));
+				throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.STRING_CTRL_CLK_MASTER_CAP_INVALID));
 			}
 			
-			if (Standard.TypeId.CurrentValue != DeviceTypeId.DTTYPE_6416_Y2)
+			if (Standard.TypeId.CurrentValue != DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0)
 			{
 				valid = false;
-				throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.InvalidTypeId));
+				throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.STRING_DEVICE_TYPE_INVALID));
 			}
 			
 			if (AudioInput.ChannelCt.CurrentValue != 16)
 			{
 				valid = false;
-				throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.InvalidInptChanCt));
+				throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_IN_CHAN_CT_INVALID));
 			}
 			
 			if (AudioOutput.ChannelCt.CurrentValue != 16)
 			{
 				valid = false;
-				throw new DeviceDataValidationException(AudioOutput.ChannelCt, StringTable.GetString(StringId.InvalidOutptChanCt));
+				throw new DeviceDataValidationException(AudioOutput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_OUT_CHAN_CT_INVALID));
 			}
 			
 			CustomBitArray expectedClkSources = new CustomBitArray(64);
@@ -1486,7 +1486,7 @@ namespace Pro64AnetNim
 			if (!expectedClkSources.Equals(Clock.ClkSourceCapableFlags.CurrentValue))
 			{
 				valid = false;
-				throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.InvalidClkSrc));
+				throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.STRING_CLK_SRC_CAP_INVALID));
 			}
 			
 			return valid;
@@ -1504,22 +1504,22 @@ namespace Pro64AnetNim
         public DT6416iData() : base()
 		{
 			// 6416 received flags
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_EXT_FS_56_ASSIGN]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_BASE_AUDIO_SLOT]	= true;
 			// Compared with the other models, this set has no EXT_FS_96, MUTE or GAIN flags.
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_EXT_FS_112_ASSIGN]= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_CFG_WORD_CHAN]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_CHAN_CFG]			= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_DELAY]			= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_RTP_ID]			= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_INT_FS_ASSIGN]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_CLK_112_ASSIGN]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_EXT_FS_BYTES0_1]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_EXT_FS_BYTES2_3]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_COMP_CTRL]		= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_ASI_TP]			= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_PHASE_CFG_WORD]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_VDC_PORT_TYPE]	= true;
-			validDataChangedFlags[(int)DeviceDataChangedFlagId.DCF_ID_CLK_56_ASSIGN]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANUAL_MODE_RX_TX]= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_INPUT_CHANNEL_LABELS]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_AUDIO_INPUT_CHANNELS]			= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_VDC_PORTS]			= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_SERIAL_PORT_LABELS]			= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_SLOT_MAP]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_CLK_MASTER_FLAG]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_UART_CFG_SETTINGS]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANAGED_MODE_FLAG]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_CHANNEL_MUTES]		= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_MANAGED_APP_CONNECTED]			= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_STEREO_LINKS]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_VDC_PORT_SETTINGS]	= true;
+			validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_CLK_SRC]	= true;
 		}
 		
         /// <summary>
@@ -1530,7 +1530,7 @@ namespace Pro64AnetNim
 		{
 			base.Init(parent);
 			
-			Standard.TypeId.CurrentValue = DeviceTypeId.DTTYPE_6416_I;
+			Standard.TypeId.CurrentValue = DeviceTypeId.DEVICE_TYPE_ANALOG_IN_0;
 			Standard.TypeDescription.CurrentValue = "6416i";
 		}
 
@@ -1547,7 +1547,7 @@ namespace Pro64AnetNim
 			AudioInput.ChannelCt.CurrentValue = 16;
 			AudioInput.BaseSlot.CurrentValue = 0;
 			
-			Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.MASTER_CAPABLE;
+			Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE;
 			
 			Clock.SampleRateCapableFlags.SetAll(true);	// 6416i allows all sample rates
 			Vdc.VdcFunctionalPortFlags.SetAll(true);	// 6416i can be used to test VDC functionality
@@ -1562,9 +1562,9 @@ namespace Pro64AnetNim
 				channel.AnetSlot.CurrentValue = ch;
 			}
 			
-			((VDCPortData)Vdc.PortList[0]).PortType.CurrentValue = VDCDataType.AES3_UNSPECIFIED;
-			((VDCPortData)Vdc.PortList[1]).PortType.CurrentValue = VDCDataType.A_NET_PCM_32BIT;
-			((VDCPortData)Vdc.PortList[2]).PortType.CurrentValue = VDCDataType.A_NET_PCM_24BIT;				
+			((VDCPortData)Vdc.PortList[0]).PortType.CurrentValue = VDCDataType.SERIAL_PORT_TYPE_RSXXX;
+			((VDCPortData)Vdc.PortList[1]).PortType.CurrentValue = VDCDataType.SERIAL_PORT_TYPE_RSXXX;
+			((VDCPortData)Vdc.PortList[2]).PortType.CurrentValue = VDCDataType.SERIAL_PORT_TYPE_GPIO;				
 		}
 
         /// <summary>
@@ -1581,38 +1581,38 @@ namespace Pro64AnetNim
 			if (Standard.AnetPortCt.CurrentValue != 2)
 			{
 				valid = false;
-				throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.InvalidAnetPortCt));
+				throw new DeviceDataValidationException(Standard.AnetPortCt, StringTable.GetString(StringId.STRING_ANET_PORT_CT_INVALID));
 			}
 			
-			if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.MASTER_CAPABLE)
+			if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE)
 			{
 				valid = false;
-				throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.InvalidClkMaster));
+				throw new DeviceDataValidationException(Standard.CtrlClkMasterCapabilty, StringTable.GetString(StringId.STRING_CTRL_CLK_MASTER_CAP_INVALID));
 			}
 			
-			if (Standard.TypeId.CurrentValue != DeviceTypeId.DTTYPE_6416_I)
+			if (Standard.TypeId.CurrentValue != DeviceTypeId.DEVICE_TYPE_ANALOG_IN_0)
 			{
 				valid = false;
-				throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.InvalidTypeId));
+				throw new DeviceDataValidationException(Standard.TypeId, StringTable.GetString(StringId.STRING_DEVICE_TYPE_INVALID));
 			}
 			
 			if (AudioInput.ChannelCt.CurrentValue != 16)
 			{
 				valid = false;
-				throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.InvalidInptChanCt));
+				throw new DeviceDataValidationException(AudioInput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_IN_CHAN_CT_INVALID));
 			}
 			
 			if (AudioOutput.ChannelCt.CurrentValue != 0)
 			{
 				valid = false;
-				throw new DeviceDataValidationException(AudioOutput.ChannelCt, StringTable.GetString(StringId.InvalidOutptChanCt));
+				throw new DeviceDataValidationException(AudioOutput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_OUT_CHAN_CT_INVALID));
 			}
 			
 			CustomBitArray expectedClkSources = new CustomBitArray(64);
 			if (!expectedClkSources.Equals(Clock.ClkSourceCapableFlags.CurrentValue))
 			{
 				valid = false;
-				throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.InvalidClkSrc));
+				throw new DeviceDataValidationException(Clock.ClkSourceCapableFlags, StringTable.GetString(StringId.STRING_CLK_SRC_CAP_INVALID));
 			}
 			
 			CustomBitArray expectedSampleRates = new CustomBitArray(6);
@@ -1620,7 +1620,7 @@ namespace Pro64AnetNim
 			if (!expectedSampleRates.Equals(Clock.SampleRateCapableFlags.CurrentValue))
 			{
 				valid = false;
-				throw new DeviceDataValidationException(Clock.SampleRateCapableFlags, StringTable.GetString(StringId.InvalidSampleRates));
+				throw new DeviceDataValidationException(Clock.SampleRateCapableFlags, StringTable.GetString(StringId.STRING_SAMPLE_RATE_CAP_INVALID));
 			}
 			
 			CustomBitArray expectedVdcPorts = new CustomBitArray(3);
@@ -1628,7 +1628,7 @@ namespace Pro64AnetNim
 			if (!expectedVdcPorts.Equals(Vdc.VdcFunctionalPortFlags.CurrentValue))
 			{
 				valid = false;
-				throw new DeviceDataValidationException(Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.InvalidVDCPortCt));
+				throw new DeviceDataValidationException(Vdc.VdcFunctionalPortFlags, StringTable.GetString(StringId.STRING_VDC_PORT_CAP_INVALID));
 			}
 			
 			return valid;
@@ -1679,7 +1679,7 @@ namespace Pro64AnetNim
 			// The port collection and the config item are created before base.Init links this
 			// store, with the config starting at MERGER_UNDEFINED. The collection is initialized
 			// afterwards, so it sees this store already linked.
-			mergerPortCfg = new DataItem<MergerPortCfgId>("MergerPortCfg", this, MergerPortCfgId.MERGER_UNDEFINED);
+			mergerPortCfg = new DataItem<MergerPortCfgId>("MergerPortCfg", this, MergerPortCfgId.INVALID_MERGER_PORT_CFG);
 			
 			base.Init(parent);
 			

@@ -632,7 +632,7 @@ namespace Pro64AnetNim
         {
             rxPortList = new ObservableDataStoreLinkCollection("RxPorts");
             // The items are created first so they exist when ResetData runs, before base.Init.
-            dataType = new ReadOnlyDataItem<VDCDataType>( "DataType", this, VDCDataType.Invalid);
+            dataType = new ReadOnlyDataItem<VDCDataType>( "DataType", this, VDCDataType.UNDEFINED_SERIAL_PORT_TYPE);
             txDevice = new ReadOnlyDataItem<DeviceData>("TxDevice", this, null);
             txPort = new ReadOnlyDataItem<VDCPortData>("TxPort", this, null);
 
@@ -657,7 +657,7 @@ namespace Pro64AnetNim
 
         public void ResetData()
         {
-            dataType.CurrentValue = VDCDataType.Invalid;
+            dataType.CurrentValue = VDCDataType.UNDEFINED_SERIAL_PORT_TYPE;
             txDevice.CurrentValue = null;
             txPort.CurrentValue = null;
             rxPortList.Clear();
@@ -698,7 +698,7 @@ namespace Pro64AnetNim
             if (txDevice.CurrentValue == dev)
             {
                 txDevice.CurrentValue = null;
-                dataType.CurrentValue = VDCDataType.Invalid; 
+                dataType.CurrentValue = VDCDataType.UNDEFINED_SERIAL_PORT_TYPE; 
             }
 
             if (txPort.CurrentValue != null && txPort.CurrentValue.Device == dev)

@@ -120,16 +120,16 @@ namespace Pro64AnetNim
                 {
                     switch (e.ChangeType)
                     {
-                        case DataItemChangeTypeId.PendingChange:
+                        case DataItemChangeTypeId.PENDING_CHANGED:
                             handlerFound = _pendingChangeHandler.TryGetValue(e.Name, out handler);
                             break;
 
-                        case DataItemChangeTypeId.Changed:
+                        case DataItemChangeTypeId.CURRENT_CHANGED:
 
                             handlerFound = _currentChangedHandler.TryGetValue(e.Name, out handler);
                             break;
 
-                        case DataItemChangeTypeId.ValidatePendingChange:
+                        case DataItemChangeTypeId.VALIDATE_PENDING_CHANGE:
                             handlerFound = _validatePendingChangeHandler.TryGetValue(e.Name, out handler);
                             break;
 

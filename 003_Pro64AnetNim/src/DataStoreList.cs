@@ -36,25 +36,25 @@ namespace Pro64AnetNim
         /// </summary>
         public AllFrameModuleTypeTable()
         {
-            nameStrings.Add(ModuleTypeId.ModuleTypeAnalogMicPreAtm4, "C4m");
-            nameStrings.Add(ModuleTypeId.ModuleTypeAnalogOutAtm4, "C4o");
-            nameStrings.Add(ModuleTypeId.ModuleTypeLinePreAtm4, "C4i");
-            nameStrings.Add(ModuleTypeId.ModuleTypeDigatAtm4, "C4dio");
-            nameStrings.Add(ModuleTypeId.ModuleTypeEmptyAtm4, "");
-            nameStrings.Add(ModuleTypeId.ModuleTypeUnknownAtm4, "");
-            nameStrings.Add(ModuleTypeId.ModuleTypeUnresponsive, "unresponsive");
-            nameStrings.Add(ModuleTypeId.ModuleTypeUnknown, "unknown");
-            nameStrings.Add(ModuleTypeId.ModuleTypeEmpty, "empty");
+            nameStrings.Add(ModuleTypeId.MODULE_MIC_INPUT, "C4m");
+            nameStrings.Add(ModuleTypeId.MODULE_ANALOG_OUTPUT, "C4o");
+            nameStrings.Add(ModuleTypeId.MODULE_ANALOG_INPUT, "C4i");
+            nameStrings.Add(ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT, "C4dio");
+            nameStrings.Add(ModuleTypeId.MODULE_VIRTUAL_DATA_CABLE, "");
+            nameStrings.Add(ModuleTypeId.MODULE_MAX_MODULE_TYPE, "");
+            nameStrings.Add(ModuleTypeId.MODULE_UNRESPONSIVE, "unresponsive");
+            nameStrings.Add(ModuleTypeId.MODULE_UNRECOGNIZED, "unknown");
+            nameStrings.Add(ModuleTypeId.MODULE_EMPTY_SLOT, "empty");
 
-            descStrings.Add(ModuleTypeId.ModuleTypeAnalogMicPreAtm4, "4-channel Remote Mic Pre");
-            descStrings.Add(ModuleTypeId.ModuleTypeAnalogOutAtm4, "4-channel Analog Out");
-            descStrings.Add(ModuleTypeId.ModuleTypeLinePreAtm4, "4-channel Line In");
-            descStrings.Add(ModuleTypeId.ModuleTypeDigatAtm4, "4-channel Digital I/O");
-            descStrings.Add(ModuleTypeId.ModuleTypeEmptyAtm4, "");
-            descStrings.Add(ModuleTypeId.ModuleTypeUnknownAtm4, "");
-            descStrings.Add(ModuleTypeId.ModuleTypeUnresponsive, "");
-            descStrings.Add(ModuleTypeId.ModuleTypeUnknown, "");
-            descStrings.Add(ModuleTypeId.ModuleTypeEmpty, "");
+            descStrings.Add(ModuleTypeId.MODULE_MIC_INPUT, "4-channel Remote Mic Pre");
+            descStrings.Add(ModuleTypeId.MODULE_ANALOG_OUTPUT, "4-channel Analog Out");
+            descStrings.Add(ModuleTypeId.MODULE_ANALOG_INPUT, "4-channel Line In");
+            descStrings.Add(ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT, "4-channel Digital I/O");
+            descStrings.Add(ModuleTypeId.MODULE_VIRTUAL_DATA_CABLE, "");
+            descStrings.Add(ModuleTypeId.MODULE_MAX_MODULE_TYPE, "");
+            descStrings.Add(ModuleTypeId.MODULE_UNRESPONSIVE, "");
+            descStrings.Add(ModuleTypeId.MODULE_UNRECOGNIZED, "");
+            descStrings.Add(ModuleTypeId.MODULE_EMPTY_SLOT, "");
         }
 
         /// <summary>
@@ -94,7 +94,7 @@ namespace Pro64AnetNim
         {
             _label = new DataItem<string>("Label", this, "");
             // The base slot starts as the wildcard value until a real setting is applied.
-            _baseSlot = new DataItem<AsiPortBaseSlot>("BaseSlot", this, AsiPortBaseSlot.AsiPortBaseSlotWildcard);
+            _baseSlot = new DataItem<AsiPortBaseSlot>("BaseSlot", this, AsiPortBaseSlot.ASI_PORT_BASE_SLOT_INVALID);
             base.Init(parent);
         }
 
@@ -105,12 +105,12 @@ namespace Pro64AnetNim
         public AsiPortBaseSlot GetObservedBaseSlot()
         {
             // defaul result
-            AsiPortBaseSlot result = AsiPortBaseSlot.AsiPortBaseSlotWildcard;
+            AsiPortBaseSlot result = AsiPortBaseSlot.ASI_PORT_BASE_SLOT_INVALID;
 
             // Pending values are read, not current ones, so the check sees a configuration that is
             // about to be applied. A pending None gives None at once. A device without exactly 64
             // output channels keeps the wildcard result.
-            if (BaseSlot.PendingValue != AsiPortBaseSlot.AsiPortBaseSlotNone)
+            if (BaseSlot.PendingValue != AsiPortBaseSlot.ASI_PORT_BASE_SLOT_MATRIX)
             {
                 if (((DeviceData)Device).AudioOutput.Channels.Count == 64)
                 {
@@ -146,14 +146,14 @@ namespace Pro64AnetNim
                         if (portMatches)
                             result = (AsiPortBaseSlot)((portStartSlot / 16) + 1);
                         else
-                            result = AsiPortBaseSlot.AsiPortBaseSlotNone;
+                            result = AsiPortBaseSlot.ASI_PORT_BASE_SLOT_MATRIX;
                     }
                     else
-                        result = AsiPortBaseSlot.AsiPortBaseSlotNone;
+                        result = AsiPortBaseSlot.ASI_PORT_BASE_SLOT_MATRIX;
                 }
             }
             else
-                result = AsiPortBaseSlot.AsiPortBaseSlotNone;
+                result = AsiPortBaseSlot.ASI_PORT_BASE_SLOT_MATRIX;
 
             return result;
         }
@@ -319,14 +319,14 @@ namespace Pro64AnetNim
         {
             switch (ds.Network.SampleRate.CurrentValue)
             {
-                case SampleRateId.SampleRateSingleMultiMix:
-                case SampleRateId.SampleRateSingle:
+                case SampleRateId.SAMPLE_RATE_044_1:
+                case SampleRateId.SAMPLE_RATE_048_0:
                     return 64;
-                case SampleRateId.SampleRateDoubleMultiMix:
-                case SampleRateId.SampleRateDouble:
+                case SampleRateId.SAMPLE_RATE_088_2:
+                case SampleRateId.SAMPLE_RATE_096_0:
                     return 32;
-                case SampleRateId.SampleRateQuadMultiMix:
-                case SampleRateId.SampleRateQuad:
+                case SampleRateId.SAMPLE_RATE_176_4:
+                case SampleRateId.SAMPLE_RATE_192_0:
                     return 16;
                 default:
                     return 0;
@@ -342,33 +342,33 @@ namespace Pro64AnetNim
         /// </summary>
         public static BaseSlotRangeId GetBaseSlotRangeId(int baseSlot, int channelCt)
         {
-            BaseSlotRangeId result = BaseSlotRangeId.BaseSlotRangeInvalid;
+            BaseSlotRangeId result = BaseSlotRangeId.BASE_SLOT_RANGE_INVALID;
 
             // validate baseslot register value
             if (baseSlot == 0xFE)
             {
-                result = BaseSlotRangeId.BaseSlotRangeNone;
+                result = BaseSlotRangeId.BASE_SLOT_MATRIX_MODE;
             }
             // result based on channel count
             else if (channelCt == 64 && baseSlot == 0)
             {
-                result = BaseSlotRangeId.BaseSlotRange64Chan;
+                result = BaseSlotRangeId.BASE_SLOT_RANGE_01_64;
             }
             else if (channelCt == 16)
             {
                 switch ((int)baseSlot)
                 {
                     case 0:
-                        result = BaseSlotRangeId.BaseSlotRange16Chan0;
+                        result = BaseSlotRangeId.BASE_SLOT_RANGE_01_16;
                         break;
                     case 16:
-                        result = BaseSlotRangeId.BaseSlotRange16Chan1;
+                        result = BaseSlotRangeId.BASE_SLOT_RANGE_17_32;
                         break;
                     case 32:
-                        result = BaseSlotRangeId.BaseSlotRange16Chan2;
+                        result = BaseSlotRangeId.BASE_SLOT_RANGE_33_48;
                         break;
                     case 48:
-                        result = BaseSlotRangeId.BaseSlotRange16Chan3;
+                        result = BaseSlotRangeId.BASE_SLOT_RANGE_49_64;
                         break;
                 }
             }
@@ -377,28 +377,28 @@ namespace Pro64AnetNim
                 switch ((int)baseSlot)
                 {
                     case 0:
-                        result = BaseSlotRangeId.BaseSlotRange8Chan0;
+                        result = BaseSlotRangeId.BASE_SLOT_RANGE_01_08;
                         break;
                     case 8:
-                        result = BaseSlotRangeId.BaseSlotRange8Chan1;
+                        result = BaseSlotRangeId.BASE_SLOT_RANGE_09_16;
                         break;
                     case 16:
-                        result = BaseSlotRangeId.BaseSlotRange8Chan2;
+                        result = BaseSlotRangeId.BASE_SLOT_RANGE_17_24;
                         break;
                     case 24:
-                        result = BaseSlotRangeId.BaseSlotRange8Chan3;
+                        result = BaseSlotRangeId.BASE_SLOT_RANGE_25_32;
                         break;
                     case 32:
-                        result = BaseSlotRangeId.BaseSlotRange8Chan4;
+                        result = BaseSlotRangeId.BASE_SLOT_RANGE_33_40;
                         break;
                     case 40:
-                        result = BaseSlotRangeId.BaseSlotRange8Chan5;
+                        result = BaseSlotRangeId.BASE_SLOT_RANGE_41_48;
                         break;
                     case 48:
-                        result = BaseSlotRangeId.BaseSlotRange8Chan6;
+                        result = BaseSlotRangeId.BASE_SLOT_RANGE_49_56;
                         break;
                     case 56:
-                        result = BaseSlotRangeId.BaseSlotRange8Chan7;
+                        result = BaseSlotRangeId.BASE_SLOT_RANGE_57_64;
                         break;
                 }
             }
@@ -415,36 +415,36 @@ namespace Pro64AnetNim
 
             switch (id)
             {
-                case BaseSlotRangeId.BaseSlotRangeNone:
+                case BaseSlotRangeId.BASE_SLOT_MATRIX_MODE:
                     result = 0xFE;
                     break;
-                case BaseSlotRangeId.BaseSlotRange64Chan:
-                case BaseSlotRangeId.BaseSlotRange16Chan0:
-                case BaseSlotRangeId.BaseSlotRange8Chan0:
+                case BaseSlotRangeId.BASE_SLOT_RANGE_01_64:
+                case BaseSlotRangeId.BASE_SLOT_RANGE_01_16:
+                case BaseSlotRangeId.BASE_SLOT_RANGE_01_08:
                     result = 0;
                     break;
-                case BaseSlotRangeId.BaseSlotRange8Chan1:
+                case BaseSlotRangeId.BASE_SLOT_RANGE_09_16:
                     result = 8;
                     break;
-                case BaseSlotRangeId.BaseSlotRange16Chan1:
-                case BaseSlotRangeId.BaseSlotRange8Chan2:
+                case BaseSlotRangeId.BASE_SLOT_RANGE_17_32:
+                case BaseSlotRangeId.BASE_SLOT_RANGE_17_24:
                     result = 16;
                     break;
-                case BaseSlotRangeId.BaseSlotRange8Chan3:
+                case BaseSlotRangeId.BASE_SLOT_RANGE_25_32:
                     result = 24;
                     break;
-                case BaseSlotRangeId.BaseSlotRange16Chan2:
-                case BaseSlotRangeId.BaseSlotRange8Chan4:
+                case BaseSlotRangeId.BASE_SLOT_RANGE_33_48:
+                case BaseSlotRangeId.BASE_SLOT_RANGE_33_40:
                     result = 32;
                     break;
-                case BaseSlotRangeId.BaseSlotRange8Chan5:
+                case BaseSlotRangeId.BASE_SLOT_RANGE_41_48:
                     result = 40;
                     break;
-                case BaseSlotRangeId.BaseSlotRange16Chan3:
-                case BaseSlotRangeId.BaseSlotRange8Chan6:
+                case BaseSlotRangeId.BASE_SLOT_RANGE_49_64:
+                case BaseSlotRangeId.BASE_SLOT_RANGE_49_56:
                     result = 48;
                     break;
-                case BaseSlotRangeId.BaseSlotRange8Chan7:
+                case BaseSlotRangeId.BASE_SLOT_RANGE_57_64:
                     result = 56;
                     break;
             }
@@ -588,14 +588,14 @@ namespace Pro64AnetNim
             bool result = false;
             switch (portId)
             {
-                case VDCPortId.VDCPortIdDirect:
-                    result = dev.Vdc.VdcFunctionalPortFlags.Get((int)VdcFunctionalPortType.VDCDirectPortType);
+                case VDCPortId.VDC_GPIO:
+                    result = dev.Vdc.VdcFunctionalPortFlags.Get((int)VDCPortCapableFlagID.GPIO_PORT_CAPABLE);
                     break;
-                case VDCPortId.VDCPortIdOmni:
-                    result = dev.Vdc.VdcFunctionalPortFlags.Get((int)VdcFunctionalPortType.VDCOmniPortType);
+                case VDCPortId.VDC_UART_1:
+                    result = dev.Vdc.VdcFunctionalPortFlags.Get((int)VDCPortCapableFlagID.UART1_PORT_CAPABLE);
                     break;
-                case VDCPortId.VDCPortIdCom:
-                    result = dev.Vdc.VdcFunctionalPortFlags.Get((int)VdcFunctionalPortType.VDCComPortType);
+                case VDCPortId.VDC_UART_0:
+                    result = dev.Vdc.VdcFunctionalPortFlags.Get((int)VDCPortCapableFlagID.UART0_PORT_CAPABLE);
                     break;
             }
 

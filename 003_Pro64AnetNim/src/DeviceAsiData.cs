@@ -28,7 +28,7 @@ namespace Pro64AnetNim
                     if (i < portList.Count) {
                         encoded |= (ulong)(uint)((AsiPortData)portList[i]).BaseSlot.PendingValue << (i*4);
                     } else {
-                        encoded |= (ulong)(uint)AsiPortBaseSlot.INVALID << (i*4);
+                        encoded |= (ulong)(uint)AsiPortBaseSlot.ASI_PORT_BASE_SLOT_INVALID << (i*4);
                     }
                 }
                 return encoded;
@@ -41,28 +41,28 @@ namespace Pro64AnetNim
                 // ignored. An INVALID nibble drops that port's pending change instead of
                 // overwriting its current slot.
                 baseSlot = (AsiPortBaseSlot)((byte)(value & 0x000F));
-                if (baseSlot != AsiPortBaseSlot.INVALID) {
+                if (baseSlot != AsiPortBaseSlot.ASI_PORT_BASE_SLOT_INVALID) {
                     ((AsiPortData)portList[0]).BaseSlot.CurrentValue = baseSlot;
                 } else {
                     ((AsiPortData)portList[0]).BaseSlot.ClearPendingChange();
                 }
 
                 baseSlot = (AsiPortBaseSlot)((byte)((value & 0x00F0) >> 4));
-                if (baseSlot != AsiPortBaseSlot.INVALID) {
+                if (baseSlot != AsiPortBaseSlot.ASI_PORT_BASE_SLOT_INVALID) {
                     ((AsiPortData)portList[1]).BaseSlot.CurrentValue = baseSlot;
                 } else {
                     ((AsiPortData)portList[1]).BaseSlot.ClearPendingChange();
                 }
 
                 baseSlot = (AsiPortBaseSlot)((byte)((value & 0x0F00) >> 8));
-                if (baseSlot != AsiPortBaseSlot.INVALID) {
+                if (baseSlot != AsiPortBaseSlot.ASI_PORT_BASE_SLOT_INVALID) {
                     ((AsiPortData)portList[2]).BaseSlot.CurrentValue = baseSlot;
                 } else {
                     ((AsiPortData)portList[2]).BaseSlot.ClearPendingChange();
                 }
 
                 baseSlot = (AsiPortBaseSlot)((byte)((value & 0xF000) >> 12));
-                if (baseSlot != AsiPortBaseSlot.INVALID) {
+                if (baseSlot != AsiPortBaseSlot.ASI_PORT_BASE_SLOT_INVALID) {
                     ((AsiPortData)portList[3]).BaseSlot.CurrentValue = baseSlot;
                 } else {
                     ((AsiPortData)portList[3]).BaseSlot.ClearPendingChange();

@@ -53,7 +53,7 @@ namespace Pro64AnetNim
             baseSlot = new DataItem<byte>("BaseSlot", this, 0xFF);
             baseSlotCapableFlag = new ReadOnlyDataItem<bool>("BaseSlotCapable",this,false);
             channelCt = new ReadOnlyDataItem<int>("ChannelCt", this , 0);
-            manualAnetTxCfg = new DataItem<AnetPortConfigId>("ManualAnetTxCfg",this,AnetPortConfigId.ANET_NONE);
+            manualAnetTxCfg = new DataItem<AnetPortConfigId>("ManualAnetTxCfg",this,AnetPortConfigId.ANET_PORT_CFG_AUTO);
 
 
             // Don't init the sub-stores until after this one is init!!!
@@ -90,7 +90,7 @@ namespace Pro64AnetNim
         }
 
         public override void OnDataItemChanged(IDataItem di, IDataItemChangeEventArgs e) {
-            if (e.ChangeType == DataItemChangeTypeId.CURRENT_VALUE) {
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED) {
                 // The name must match the one given to channelCt in Init; the base handler runs
                 // afterwards for every change.
                 if (e.Name == "ChannelCt")

@@ -54,13 +54,13 @@ namespace Pro64AnetNim
 
             DeviceData dev = (DeviceData)di.Parent.Device;
 
-            if (dev.AudioInput.BaseSlotCapableFlag.CurrentValue == false) di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+            if (dev.AudioInput.BaseSlotCapableFlag.CurrentValue == false) di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
 
             else if (valueToEval != 0xfe)
             {
-                if (valueToEval >= 64) di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                if (valueToEval >= 64) di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
 
-                else if ((valueToEval % dev.AudioInput.ChannelCt.CurrentValue) != 0) di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                else if ((valueToEval % dev.AudioInput.ChannelCt.CurrentValue) != 0) di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
         }
 
@@ -83,19 +83,19 @@ namespace Pro64AnetNim
                 AudioInputChanData chan = (AudioInputChanData)di.Parent;
                 DeviceData device = (DeviceData)di.Parent.Device;
 
-                if (chan.Id >= device.AudioInput.ChannelCt.CurrentValue) di.OnError(ApiErrorId.ApiErrorIdNotCapable);
+                if (chan.Id >= device.AudioInput.ChannelCt.CurrentValue) di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
 
-                else if (chan.PresentFlag.CurrentValue == false) di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                else if (chan.PresentFlag.CurrentValue == false) di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
 
-                else if (chan.AnetSlot.PendingValue == 255) di.OnError(ApiErrorId.ApiErrorIdSlotNotAssigned);
+                else if (chan.AnetSlot.PendingValue == 255) di.OnError(ApiErrorId.API_ERROR_SLOT_NOT_INITIALIZED);
 
-                else if (device.Clock.SampleRateCapableFlags.CurrentValue[(int)((RootDataStore)di.Parent.Root).Network.SampleRate.CurrentValue - 1] == false) di.OnError(ApiErrorId.ApiErrorIdNotCapable);
+                else if (device.Clock.SampleRateCapableFlags.CurrentValue[(int)((RootDataStore)di.Parent.Root).Network.SampleRate.CurrentValue - 1] == false) di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
 
-                else if (chan.AnetSlot.PendingValue >= SlotUtil.getAudioSlotCount((RootDataStore)di.Parent.Root)) di.OnError(ApiErrorId.ApiErrorIdOutOfRange);
+                else if (chan.AnetSlot.PendingValue >= SlotUtil.getAudioSlotCount((RootDataStore)di.Parent.Root)) di.OnError(ApiErrorId.API_ERROR_INVALID_SLOT);
 
                 else if ((((RootDataStore)di.Parent.Root).Network.AutoModeFlag.CurrentValue) &&
                     SlotUtil.isAudioSlotOwned((RootDataStore)di.Parent.Root, chan.AnetSlot.PendingValue) &&
-                    (chan.ActiveFlag.CurrentValue == false)) di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                    (chan.ActiveFlag.CurrentValue == false)) di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
         }
 
@@ -113,7 +113,7 @@ namespace Pro64AnetNim
 
             if (chan.PresentFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.ApiErrorIdNotCapable);
+                di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
                 return;
             }
 
@@ -121,7 +121,7 @@ namespace Pro64AnetNim
             {
                 if (valueToEval != 255)
                 {
-                    di.OnError(ApiErrorId.ApiErrorIdOutOfRange);
+                    di.OnError(ApiErrorId.API_ERROR_INVALID_SLOT);
                     return;
                 }
             }
@@ -130,11 +130,11 @@ namespace Pro64AnetNim
             {
                 if (valueToEval >= SlotUtil.getAudioSlotCount((RootDataStore)di.Parent.Root))
                 {
-                    di.OnError(ApiErrorId.ApiErrorIdOutOfRange);
+                    di.OnError(ApiErrorId.API_ERROR_INVALID_SLOT);
                 }
                 else if (SlotUtil.isAudioSlotOwned((RootDataStore)di.Parent.Root, valueToEval))
                 {
-                    di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                    di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 }
             }
         }
@@ -151,7 +151,7 @@ namespace Pro64AnetNim
 
             if (chan.PresentFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
         }
 
@@ -166,7 +166,7 @@ namespace Pro64AnetNim
 
             if (chan.PresentFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
         }
 
@@ -187,15 +187,15 @@ namespace Pro64AnetNim
 
                 if (chan.PresentFlag.CurrentValue == false)
                 {
-                    di.OnError(ApiErrorId.ApiErrorIdNotCapable);
+                    di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
                 }
                 else if (chan.IsChannelSampleRateConverterCapable() == false)
                 {
-                    di.OnError(ApiErrorId.ApiErrorIdNotCapable);
+                    di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
                 }
                 else if (device.IsChanCurrentClockSource(chan) == true)
                 {
-                    di.OnError(ApiErrorId.ApiErrorIdResourceInUse);
+                    di.OnError(ApiErrorId.API_ERROR_AES_SRC_SELECTION_INVALID);
                 }
             }
         }
@@ -212,12 +212,12 @@ namespace Pro64AnetNim
 
             if (chan.PresentFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.ApiErrorIdNotCapable);
+                di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
             }
             else if ((valueToEval == true) &&
                 (chan.IsChannelStereoLinkCapable() == false))
             {
-                di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
         }
 
@@ -235,11 +235,11 @@ namespace Pro64AnetNim
 
             if (chan.PresentFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
             else if (chan.MicPreFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
         }
 
@@ -254,11 +254,11 @@ namespace Pro64AnetNim
 
             if (chan.PresentFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
             else if (chan.MicPreFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
         }
 
@@ -273,11 +273,11 @@ namespace Pro64AnetNim
 
             if (chan.PresentFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
             else if (chan.MicPreFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
         }
 
@@ -292,11 +292,11 @@ namespace Pro64AnetNim
 
             if (chan.PresentFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
             else if (chan.MicPreFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
         }
 
@@ -311,11 +311,11 @@ namespace Pro64AnetNim
 
             if (chan.PresentFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
             else if (chan.MicPreFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.ApiErrorIdNotAllowed);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
         }
     }

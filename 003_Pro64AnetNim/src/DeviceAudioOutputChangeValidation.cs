@@ -41,7 +41,7 @@ namespace Pro64AnetNim
             // A device without base slot capability rejects every base slot value.
             if (!dev.AudioOutput.BaseSlotCapableFlag.CurrentValue)
             {
-                di.OnError(ApiErrorId.InvalidArgument);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
 
@@ -52,7 +52,7 @@ namespace Pro64AnetNim
             {
                 if (cmdId >= 64 || (cmdId % dev.AudioOutput.ChannelCt.CurrentValue) != 0)
                 {
-                    di.OnError(ApiErrorId.InvalidArgument);
+                    di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 }
             }
         }
@@ -62,9 +62,9 @@ namespace Pro64AnetNim
             var cmdId = (AnetPortConfigId)e.PendingValue;
 
             // Any configuration id at or above NotSet is rejected.
-            if (cmdId >= AnetPortConfigId.NotSet)
+            if (cmdId >= AnetPortConfigId.MAX_ANET_PORT_CFG)
             {
-                di.OnError(ApiErrorId.InvalidArgument);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
         }
 
@@ -78,30 +78,30 @@ namespace Pro64AnetNim
             if (cmdId == true)
             {
                 //can not set invalid channel
-                if ((int)di.Parent.Id >= dev.AudioOutput.ChannelCt.CurrentValue)
+                if ((int)dat.Id >= dev.AudioOutput.ChannelCt.CurrentValue)
                 {
-                    di.OnError(ApiErrorId.OperationNotSupported);
+                    di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
                 }
                 else if (dat.PresentFlag.CurrentValue == false)
                 {
                     //can not set inactive channel
-                    di.OnError(ApiErrorId.InvalidArgument);
+                    di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 } 
                 else if ((dat.AnetSlot.PendingValue == 255) && (bool) cmdId == true)
                 {
                     //needs a valid slot number to make this channel active
-                    di.OnError(ApiErrorId.ResourceNotAvailable);
+                    di.OnError(ApiErrorId.API_ERROR_SLOT_NOT_INITIALIZED);
                     return;
                 }
                 else if (dev.Clock.SampleRateCapableFlags.CurrentValue[(int) ((RootDataStore)di.Parent.Root).Network.SampleRate.CurrentValue -1] == false)
                 {
                     //can not set up this device for this sample rate
-                    di.OnError(ApiErrorId.OperationNotSupported);
+                    di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
                 }
                 else if (dat.AnetSlot.PendingValue >= SlotUtil.getAudioSlotCount((RootDataStore)di.Parent.Root))
                 {
                     // can not set to valid point: slot number needs to be less than slot count or 255 only
-                    di.OnError(ApiErrorId.InvalidData);
+                    di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 }
 
             }
@@ -119,7 +119,7 @@ namespace Pro64AnetNim
             //present needs to be set if slot number is valid
             if (dat.PresentFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.InvalidArgument);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
 
@@ -127,14 +127,14 @@ namespace Pro64AnetNim
             // fails.
             if (slotNum >= 64 && slotNum != 255)
             {
-                di.OnError(ApiErrorId.InvalidArgument);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
 
             // DTM_h_12 devices reject every slot change that passes the range checks.
-            if (((DeviceData)di.Parent.Device).Standard.TypeId.CurrentValue == DeviceTypeId.DTM_h_12)
+            if (((DeviceData)di.Parent.Device).Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0)
             {
-                di.OnError(ApiErrorId.OperationNotSupported);
+                di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
             }
         }
 
@@ -152,19 +152,19 @@ namespace Pro64AnetNim
             if (dat.PresentFlag.CurrentValue == false)
             {
                 di.OnError(
-                    ApiErrorId.InvalidArgument);
+                    ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
 
             if (dat.GainCapableFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.OperationNotSupported);
+                di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
                 return;
             }
 
             if (val == 255)
             {
-                di.OnError(ApiErrorId.InvalidArgument);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
         }
 
@@ -179,7 +179,7 @@ namespace Pro64AnetNim
             var dat = (AudioOutputChanData)di.Parent;
             if (dat.PresentFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.InvalidArgument);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
 
@@ -187,13 +187,13 @@ namespace Pro64AnetNim
             // gain.
             if( dat.GainCapableFlag.CurrentValue == false)
             {
-                di.OnError(ApiErrorId.OperationNotSupported);
+                di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
                 return;
             }
 
             if (val == 255)
             {
-                di.OnError(ApiErrorId.InvalidArgument);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
         }
 

@@ -55,7 +55,7 @@ namespace Pro64AnetNim
             this.baseSlot = new DataItem<byte>("BaseSlot", this, (byte)255);
             this.baseSlotCapableFlag = new ReadOnlyDataItem<bool>("BaseSlotCapable", this, false);
             this.channelCt = new ReadOnlyDataItem<int>("ChannelCt", this, 0);
-            this.manualAnetRxCfg = new DataItem<AnetPortConfigId>("ManualAnetRxCfg", this, AnetPortConfigId.AnetOut);
+            this.manualAnetRxCfg = new DataItem<AnetPortConfigId>("ManualAnetRxCfg", this, AnetPortConfigId.ANET_PORT_CFG_AUTO);
             this.reportChannelsAlwaysActive = new ReadOnlyDataItem<bool>("ReportChannelsAlwaysActive", this, false);
             
             // The items must exist before base.Init runs; the channel collection is initialized
@@ -98,7 +98,7 @@ namespace Pro64AnetNim
         {
             // Only a current-value change on the item named "ChannelCt" resizes the channels, and
             // every change still goes on to the base handler.
-            if (e.ChangeType == DataItemChangeTypeId.CurrentChanged && e.Name == "ChannelCt")
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED && e.Name == "ChannelCt")
             {
                 channelCtChanged();
             }

@@ -42,10 +42,10 @@ namespace Pro64AnetNim
             _clkMasterAllowedFlag = new ReadOnlyDataItem<bool>("ClkMasterAllowedFlag", this, false);
             _clkMasterFlag = new DataItem<bool>("ClkMasterFlag", this, false);
             _actualClkSource = new ReadOnlyDataItem<DeviceClkSource>("ActualClkSource", this,
-                DeviceClkSource.Undefined);
+                DeviceClkSource.INVALID_CLK_SRC);
             _clkSourceCapableFlags = new BitArrayDataItem("ClkSourceCapableFlags", this, bits);
             _desiredClkSource = new DataItem<DeviceClkSource>("DesiredClkSource", this,
-                DeviceClkSource.Undefined);
+                DeviceClkSource.INVALID_CLK_SRC);
             _sampleRateCapableFlags = new BitArrayDataItem("SampleRateCapableFlags", this, 6);
 
             base.Init(parent);
@@ -71,7 +71,7 @@ namespace Pro64AnetNim
         //===============================================================
         public override void OnDataItemChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
-            if(e.ChangeType == DataItemChangeTypeId.CurrentValueChanged)
+            if(e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
 				// Only current-value changes of ClkMasterFlag are handled here; every other change
 				// passes straight to the base call.

@@ -27,7 +27,7 @@ namespace Pro64AnetNim {
         private DeviceData deviceObj;
         
         // status/info from DDP
-        private DeviceTypeId deviceType = DeviceTypeId.DEVICE_NOT_SUPPORTED; // DEVICE_NOT_SUPPORTED == 0xFF
+        private DeviceTypeId deviceType = DeviceTypeId.DEVICE_TYPE_UNDEFINED; // DEVICE_TYPE_UNDEFINED == 0xFF
         public DeviceTypeId DeviceType { get { return deviceType; } set { if (value != deviceType) { deviceType = value; DeviceChanged = true; } } }
 
         public bool Functional { get { return functional; } set { if (value != functional) { functional = value; DeviceChanged = true; } } }
@@ -71,7 +71,7 @@ namespace Pro64AnetNim {
             // After construction these writes match the defaults and change nothing. On a later
             // reset, a differing value sets DeviceChanged, and the write of false below then
             // clears it; keeping that write after the property setters leaves the flag false.
-            DeviceType = DeviceTypeId.DEVICE_NOT_SUPPORTED;
+            DeviceType = DeviceTypeId.DEVICE_TYPE_UNDEFINED;
             Functional = false;
             CommError = false;
             ParentNetworkId = 0xFFFF;

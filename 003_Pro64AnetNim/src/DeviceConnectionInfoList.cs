@@ -10,7 +10,6 @@ using System.Windows;
 
 using Pro64ANetUtil;
 using Pro64ANetCom;
-using Pro64ANetCom.Handlers;
 using Pro64ANetCom.CtrlBusMsg;
 
 

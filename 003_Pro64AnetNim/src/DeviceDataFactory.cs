@@ -23,42 +23,42 @@ namespace Pro64AnetNim
             // by this method.
             switch (id)
             {
-                case DeviceTypeId.Dt6416IIn:
+                case DeviceTypeId.DEVICE_TYPE_ANALOG_IN_0:
                     retObj = new DT6416iData();
                     break;
-                case DeviceTypeId.Dt6416IOut:
+                case DeviceTypeId.DEVICE_TYPE_ANALOG_OUT_0:
                     retObj = new DT6416oData();
                     break;
-                case DeviceTypeId.DtMh10:
+                case DeviceTypeId.DEVICE_TYPE_MERGER_0:
                     retObj = new DTMh10Data();
                     break;
-                case DeviceTypeId.Dt6416IIm:
+                case DeviceTypeId.DEVICE_TYPE_MIC_IN_0:
                     retObj = new DT6416mData();
                     break;
-                case DeviceTypeId.Dt6416IDio:
+                case DeviceTypeId.DEVICE_TYPE_DIGITAL_IN_OUT_0:
                     retObj = new DT6416dioData();
                     break;
-                case DeviceTypeId.Dt64288Api:
+                case DeviceTypeId.DEVICE_TYPE_ANALOG_IN_OUT_0:
                     retObj = new DT64288ApiData();
                     break;
-                case DeviceTypeId.DtAsi:
+                case DeviceTypeId.DEVICE_TYPE_ASI_0:
                     retObj = new DTAsiData();
                     break;
-                case DeviceTypeId.Dt6416IIY2:
+                case DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0:
                     retObj = new DT6416y2Data();
                     break;
-                case DeviceTypeId.DtMH10f:
+                case DeviceTypeId.DEVICE_TYPE_MERGER_1:
                     retObj = new DTMh10fData();
                     break;
-                case DeviceTypeId.DtRci:
+                case DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0:
                     retObj = new DTRciData();
                     break;
-                case DeviceTypeId.DtIIY2R:
+                case DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1:
                     retObj = new DT6416y2rData();
                     break;
                 // AllFrame maps to DTAllFrameData, whose constructor marks the change item kinds
                 // it supports.
-                case DeviceTypeId.AllFrame:
+                case DeviceTypeId.DEVICE_TYPE_ALLFRAME_0:
                     retObj = new DTAllFrameData();
                     break;
                 // Unlisted ids get the base DeviceData type, so no input value makes this method

@@ -12,7 +12,6 @@ using System.Collections.Generic;
 using System.Linq;
 using Pro64ANetUtil;
 using Pro64ANetCom;
-using Pro64ANetCom.ControlMsg;
 
 namespace Pro64AnetNim
 {
@@ -148,7 +147,7 @@ namespace Pro64AnetNim
             if (foundDevice == null)
             {
                 // fail out to slow check that can take care of possibly out of sync events
-                foreach (var listDevice in this.Items)
+                foreach (DeviceData listDevice in this.Items)
                 {
                     // Compares each device's network id with the one requested.
                     if (listDevice.Standard.NetworkId.CurrentValue == enumId)
@@ -255,11 +254,11 @@ namespace Pro64AnetNim
                                           givenDev.Standard.HopsToCtrlMaster.CurrentValue);
                 // ** fix for dart controller merger bug **
                 // ** if devType is DTDartController and no device is found, search for a contrl merger with same parport and hops **
-                if (foundDevices.Count == 0 && givenDev.Standard.TypeId.CurrentValue == DeviceTypeId.DTDartController)
+                if (foundDevices.Count == 0 && givenDev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MERGER_0)
                 {
                     // When a DTDartController has no match, a two-port controller merger with the
                     // same parent port and hops is accepted in its place.
-                    foundDevices = this.FindDevicesByImmutableAttribs(DeviceTypeId.CONTROLLER_MERGER_TWO_PORT_RJ45_SFP,
+                    foundDevices = this.FindDevicesByImmutableAttribs(DeviceTypeId.DEVICE_TYPE_MERGER_1,
                                             givenDev.Standard.ParentPort.CurrentValue,
                                             givenDev.Standard.HopsToCtrlMaster.CurrentValue);
                 }

@@ -10,7 +10,6 @@ using Pro64ANetCom;
 using Pro64ANetCom.CtrlBusMsg;
 
 using Pro64ANetUtil;
-using Pro64ANetUtil.Tlc.BaseLib;
 
 namespace Pro64AnetNim
 {
@@ -56,15 +55,15 @@ namespace Pro64AnetNim
 		{
 			// Marks the audio input and output entries in the base class's validDataChangedFlags
 			// table for this device type.
-			base.validDataChangedFlags[(int)DataEntryId.AudioInput] = true;
-			base.validDataChangedFlags[(int)DataEntryId.AudioOutput] = true;
+			base.validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANUAL_MODE_MERGER_PORT_CFG] = true;
+			base.validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_ANET_PORT_LABELS] = true;
 		}
 
         public override void Init(IDataStore parent)
         {
             base.Init(parent);
 
-            Standard.TypeId.CurrentValue = DeviceTypeId.DTMh10f;
+            Standard.TypeId.CurrentValue = DeviceTypeId.DEVICE_TYPE_MERGER_1;
             Standard.TypeDescription.CurrentValue = "MH10f";
             Standard.AnetPortCt.CurrentValue = 10;
             // there are no audio channels on the DTM
@@ -84,7 +83,7 @@ namespace Pro64AnetNim
 			// These fixed values are written after base.InitComplete, and they are what
 			// ValidateData later compares against.
 			Clock.SampleRateCapableFlags.SetAll(true);
-			Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.Not_Capable;
+			Standard.CtrlClkMasterCapabilty.CurrentValue = CtrlClkMasterCapableID.CTRL_SLAVE_CLK_SLAVE_CAPABLE;
 			Clock.SampleRateCapableFlags.SetAll(true);
 		}
 
@@ -102,25 +101,25 @@ namespace Pro64AnetNim
                 throw new DeviceDataValidationException
                 (
                     Standard.AnetPortCt,
-                    StringTable.GetString(StringId.API_NUM_A_NET_PORTS_INVALID)
+                    StringTable.GetString(StringId.STRING_ANET_PORT_CT_INVALID)
                 );
             }
-            if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.Not_Capable)
+            if (Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.CTRL_SLAVE_CLK_SLAVE_CAPABLE)
             {
                 retVal = false;
                 throw new DeviceDataValidationException
                 (
                     Standard.CtrlClkMasterCapabilty,
-                    StringTable.GetString(StringId.API_NOT_CLK_MASTER_CAPABLE)
+                    StringTable.GetString(StringId.STRING_CTRL_CLK_MASTER_CAP_INVALID)
                 );
             }
-            if (Standard.TypeId.CurrentValue != DeviceTypeId.DTMh10f)
+            if (Standard.TypeId.CurrentValue != DeviceTypeId.DEVICE_TYPE_MERGER_1)
             {
                 retVal = false;
                 throw new DeviceDataValidationException
                 (
                     Standard.TypeId,
-                    StringTable.GetString(StringId.API_WRONG_DEV_TYPE)
+                    StringTable.GetString(StringId.STRING_DEVICE_TYPE_INVALID)
                 );
             }
             if (AudioInput.ChannelCt.CurrentValue != 0)
@@ -129,7 +128,7 @@ namespace Pro64AnetNim
                 throw new DeviceDataValidationException
                 (
                     AudioInput.ChannelCt,
-                    StringTable.GetString(StringId.API_NUM_CHANNELS_INVALID)
+                    StringTable.GetString(StringId.STRING_AUDIO_IN_CHAN_CT_INVALID)
                 );
             }
             if (AudioOutput.ChannelCt.CurrentValue != 0)
@@ -138,7 +137,7 @@ namespace Pro64AnetNim
                 throw new DeviceDataValidationException
                 (
                     AudioOutput.ChannelCt,
-                    StringTable.GetString(StringId.API_NUM_OUTPUT_CHANNELS_INVALID)
+                    StringTable.GetString(StringId.STRING_AUDIO_OUT_CHAN_CT_INVALID)
                 );
             }
 
@@ -150,7 +149,7 @@ namespace Pro64AnetNim
                 throw new DeviceDataValidationException
                 (
                     Clock.ClkSourceCapableFlags,
-                    StringTable.GetString(StringId.API_INVALID_CLK_SOURCE_CAP)
+                    StringTable.GetString(StringId.STRING_CLK_SRC_CAP_INVALID)
                 );
             }
 
@@ -166,7 +165,7 @@ namespace Pro64AnetNim
 				throw new DeviceDataValidationException
 				(
 					Clock.SampleRateCapableFlags,
-					StringTable.GetString(StringId.API_INVALID_SAMPLE_RATE_FLAG)
+					StringTable.GetString(StringId.STRING_SAMPLE_RATE_CAP_INVALID)
 				);
 			}
             
@@ -178,7 +177,7 @@ namespace Pro64AnetNim
                 throw new DeviceDataValidationException
                 ( 
                     Vdc.VdcFunctionalPortFlags,
-                    StringTable.GetString(StringId.API_INV_VDC_FUNC_PORT_CAP)
+                    StringTable.GetString(StringId.STRING_VDC_PORT_CAP_INVALID)
                 );
             }
             return retVal;

@@ -13,7 +13,7 @@ namespace Pro64AnetNim
         /// <summary>
         /// ErrorNtfyPort is only the initial value; the constructor always replaces it.
         /// </summary>
-        private VDCPortId portId = VDCPortId.ErrorNtfyPort;
+        private VDCPortId portId = VDCPortId.UNDEFINED_VDC_SERIAL_PORT;
         private VDCPortId PortId
         {
             get{return portId;}

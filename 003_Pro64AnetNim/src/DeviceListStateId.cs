@@ -116,7 +116,7 @@ namespace Pro64AnetNim
             /// </summary>
             private void onDataItemBaseChanged(IDataItem di, IDataItemChangeEventArgs e)
             {
-                if ((e.ChangeType == DataItemChangeTypeId.VALUE_CHANGED) &&
+                if ((e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED) &&
                     (this.CurrentState != null))
                 {
                     // call specific methods

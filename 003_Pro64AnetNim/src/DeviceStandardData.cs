@@ -257,7 +257,7 @@ namespace Pro64AnetNim
             this.clkMasterPort = new ReadOnlyDataItem<byte>("ClkMasterPort", this, 255);
             this.communicationErrFlag = new ReadOnlyDataItem<bool>("CommunicationErrFlag", this, false);
             this.connectedPortFlags = new BitArrayDataItem("ConnectedPortFlag", this, 15);
-            this.ctrlClkMasterCapabilty = new ReadOnlyDataItem<CtrlClkMasterCapableID>("CtrlClkMasterCapability", this, CtrlClkMasterCapableID.CcmcUnknown);
+            this.ctrlClkMasterCapabilty = new ReadOnlyDataItem<CtrlClkMasterCapableID>("CtrlClkMasterCapability", this, CtrlClkMasterCapableID.CTRL_CLK_MASTER_CAPABLE_INVALID);
             this.ctrlMasterFlag = new ReadOnlyDataItem<bool>("CtrlMasterFlag", this, false);
             this.ctrlMasterPort = new ReadOnlyDataItem<byte>("CtrlMasterPort", this, 255);
             this.dataRxPort = new ReadOnlyDataItem<byte>("DataRxPort", this, 255);
@@ -287,7 +287,7 @@ namespace Pro64AnetNim
             this.presetRecall = new DataItem<bool>("PresetRecall", this, false);
             this.presetSave = new DataItem<bool>("PresetSave", this, false);
             this.primaryRedundantPort = new ReadOnlyDataItem<byte>("PrimaryRedundantPort", this, 255);
-            this.remoteCtrlGroup = new DataItem<RemoteCtrlGroupId>("RemoteCtrlGroup", this, RemoteCtrlGroupId.RcgId01);
+            this.remoteCtrlGroup = new DataItem<RemoteCtrlGroupId>("RemoteCtrlGroup", this, RemoteCtrlGroupId.REMOTE_GROUP_1);
             this.restoreFactoryDefaultFlag = new DataItem<bool>("RestoreFactoryDefaultFlag", this, false);
             this.rciMonitorOutputSlot = new DataItem<byte>("RciMonitorOutputSlot", this, 255);
             this.slotMeterFlag = new DataItem<bool>("SlotMeterFlag", this, false);
@@ -301,7 +301,7 @@ namespace Pro64AnetNim
             this.ledDarkModeFlag = new ReadOnlyDataItem<bool>("LEDDarkModeFlag", this, false);
 
             this.timeStamp = new ReadOnlyDataItem<DateTime>("TimeStamp", this, new DateTime(0));
-            this.typeId = new ReadOnlyDataItem<DeviceTypeId>("TypeId", this, DeviceStandardConst.InvalidDeviceTypeId);
+            this.typeId = new ReadOnlyDataItem<DeviceTypeId>("TypeId", this, DeviceTypeId.DEVICE_TYPE_UNDEFINED);
             this.typeDescription = new ReadOnlyDataItem<string>("TypeDescription", this, "");
 
             this.uart0SrcSlot = new DataItem<byte>("Uart0SrcSlot", this, 255);
@@ -417,7 +417,7 @@ namespace Pro64AnetNim
             bool ret = false;
             for (int i = 0; i < this.AllFrameModuleSlotList.Count; i++)
             {
-                if (((AllFrameModuleSlotData)this.AllFrameModuleSlotList[i]).ModuleType.CurrentValue == ModuleTypeId.FifiMicInputModule)
+                if (((AllFrameModuleSlotData)this.AllFrameModuleSlotList[i]).ModuleType.CurrentValue == ModuleTypeId.MODULE_MIC_INPUT)
                 {
                     ret = true;
                     break;
@@ -478,7 +478,7 @@ namespace Pro64AnetNim
         /// </summary>
         void createDeviceLabel()
         {
-            if (this.TypeId.CurrentValue != DeviceStandardConst.InvalidDeviceTypeId)
+            if (this.TypeId.CurrentValue != DeviceTypeId.DEVICE_TYPE_UNDEFINED)
             {
                 string newLabel = this.typeDescription.CurrentValue;
 
@@ -541,13 +541,13 @@ namespace Pro64AnetNim
                     this.updateFirmwarePath.CurrentValue = strNewValue;
 
                     this.firmwareUpdateNeeded.CurrentValue =
-                    ((DeviceData)this.Device).Standard.UpdateFirmwareFile.CurrentValue.IsSoftwareOutOfDate(((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.BOOTLOADER_REV],
-                        ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.APP_FIRMWARE_REV],
-                        ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ATTACHED1_FW_REV],
-                        ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ATTACHED2_FW_REV],
-                        ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ATTACHED3_FW_REV],
-                        ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ATTACHED4_FW_REV],
-                        ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ATTACHED5_FW_REV]);
+                    ((DeviceData)this.Device).Standard.UpdateFirmwareFile.CurrentValue.IsSoftwareOutOfDate(((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.APP_FIRMWARE_REV],
+                        ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.APP_FIRMWARE_CRC],
+                        ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_0_REV],
+                        ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_1_REV],
+                        ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_2_REV],
+                        ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_3_REV],
+                        ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_4_REV]);
                 }
                 else
                 {
@@ -555,19 +555,19 @@ namespace Pro64AnetNim
                     // a FrmCC64SysTwoSource device also accepts a CC64SysTwoSource file. The
                     // reverse pairing is not accepted.
                     if ((updateFirmwareFile.CurrentValue.SwDeviceType == this.typeId.CurrentValue) ||
-                        ((this.typeId.CurrentValue == DeviceTypeId.DevTypeFrmCC64SysTwoSource) &&
-                        (updateFirmwareFile.CurrentValue.SwDeviceType == DeviceTypeId.DevTypeCC64SysTwoSource)))
+                        ((this.typeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1) &&
+                        (updateFirmwareFile.CurrentValue.SwDeviceType == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0)))
                     {
                         this.updateFirmwarePath.CurrentValue = strNewValue;
 
                         this.firmwareUpdateNeeded.CurrentValue =
-                            ((DeviceData)this.Device).Standard.UpdateFirmwareFile.CurrentValue.IsSoftwareOutOfDate(((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.BOOTLOADER_REV],
-                            ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.APP_FIRMWARE_REV],
-                            ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ATTACHED1_FW_REV],
-                            ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ATTACHED2_FW_REV],
-                            ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ATTACHED3_FW_REV],
-                            ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ATTACHED4_FW_REV],
-                            ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ATTACHED5_FW_REV]);
+                            ((DeviceData)this.Device).Standard.UpdateFirmwareFile.CurrentValue.IsSoftwareOutOfDate(((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.APP_FIRMWARE_REV],
+                            ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.APP_FIRMWARE_CRC],
+                            ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_0_REV],
+                            ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_1_REV],
+                            ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_2_REV],
+                            ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_3_REV],
+                            ((DeviceData)this.Device).Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_4_REV]);
                     }
                     else
                     {
@@ -576,7 +576,7 @@ namespace Pro64AnetNim
                         this.updateFirmwarePath.CurrentValue = "";
 
                         // Set device type error on the notifier.
-                        di.OnError(ApiErrorId.EidFirmwareTargetDeviceTypeError);
+                        di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
 
                         this.firmwareUpdateNeeded.CurrentValue = false;
                     }
@@ -593,7 +593,7 @@ namespace Pro64AnetNim
                 this.updateFirmwarePath.CurrentValue = "";
 
                 // Set file error on the notifier.
-                this.updateFirmwarePath.OnError(ApiErrorId.EidFilePathFormat);
+                this.updateFirmwarePath.OnError(ApiErrorId.API_ERROR_INVALID_PATH);
             }
         }
 
@@ -604,8 +604,8 @@ namespace Pro64AnetNim
         /// </summary>
         private void y2SwitchBypassFlagChanged()
         {
-            if ((this.typeId.CurrentValue == DeviceTypeId.DevTypeCC64SysTwoSource) ||
-                (this.typeId.CurrentValue == DeviceTypeId.DevTypeFrmCC64SysTwoSource))
+            if ((this.typeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) ||
+                (this.typeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1))
             {
                 // For CC-SYS, when the switches are "invisible" (i.e. in bypass mode), user input isn't allowed. 
                 ((DeviceData)this.Device).ProhibitUserChanges.CurrentValue = (!this.Y2SwitchBypassFlag.CurrentValue);
@@ -634,7 +634,7 @@ namespace Pro64AnetNim
         private void handleAllFrameModuleSlotList_DataItemChange()
         {
             // Update CC-8-SYS Mic and Output gain capable channel counts If any slot type change.
-            if (this.typeId.CurrentValue == DeviceTypeId.DevTypeFrmCC64EightSlot)
+            if (this.typeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0)
             {
                 byte micInputChannelCt = 0;
                 byte outputGainAdjustableChannelCt = 0;
@@ -642,11 +642,11 @@ namespace Pro64AnetNim
                 for (int i = 0; i < this.allFrameModuleSlotList.Count; i++)
                 {
                     ModuleTypeId modType = ((AllFrameModuleSlotData)this.allFrameModuleSlotList[i]).ModuleType.CurrentValue;
-                    if (modType == ModuleTypeId.FifiMicInputModule)
+                    if (modType == ModuleTypeId.MODULE_MIC_INPUT)
                     {
                         micInputChannelCt += 4;
                     }
-                    else if (modType == ModuleTypeId.FifoStandardOutputModule)
+                    else if (modType == ModuleTypeId.MODULE_ANALOG_OUTPUT)
                     {
                         outputGainAdjustableChannelCt += 4;
                     }
@@ -664,7 +664,7 @@ namespace Pro64AnetNim
         {
             // Current-value changes are matched by the item's name string, not by reference, so
             // every case label must match a name given in Init.
-            if (e.ChangeType == DataItemChangeTypeId.DataItemChangeCurrent)
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 switch (e.Name)
                 {
@@ -704,7 +704,7 @@ namespace Pro64AnetNim
             }
 
             // This must be processed last.
-            if (e.ChangeType == DataItemChangeTypeId.DataItemChangePending)
+            if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGED)
             {
                 // Only these three names are handled in the pending branch. Pending values for
                 // other items, such as the restore flag, are left to the base store.

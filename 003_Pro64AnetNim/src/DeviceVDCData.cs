@@ -83,13 +83,13 @@ namespace Pro64AnetNim
                 3);  //init value
 
             // Each RX serial slot entry holds up to 16 elements, and each element starts as
-            // RCI_PORT_UNKNOWN.
+            // UNDEFINED_VDC_SERIAL_PORT.
             rxSerialSlotList = new ReadOnlyArrayDataItem<VDCPortId>(
                 "RxSerialSlotList",  //name
                 this,  //parent
                 -1,  //min len
                 16,  //max len
-                VDCPortId.RCI_PORT_UNKNOWN);  //init value
+                VDCPortId.UNDEFINED_VDC_SERIAL_PORT);  //init value
 
             // The ports are created with ids 0, 1 and 2 in order, so a port's index in PortList
             // equals its VDCPortId. DT6416mData relies on this when it indexes PortList[0] to

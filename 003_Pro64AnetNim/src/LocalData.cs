@@ -114,7 +114,7 @@ namespace Pro64AnetNim
                 // The count stays 0 unless the tool runs in DeviceManagementTool mode and the port
                 // is marked open, so ComInterface is not queried in other modes or while the port
                 // is closed.
-                if (((ApiExecMode)Root.GetChildDataItem(new string[] { "ExecMode" }).GetCurrentValue() == ApiExecMode.DeviceManagementTool) &&
+                if (((ApiExecMode)Root.GetChildDataItem(new string[] { "ExecMode" }).GetCurrentValue() == ApiExecMode.API_EXEC_LIVE_MODE) &&
                     (ComPortOpenFlag.CurrentValue))
                 {
 					// The queued packet count is requested by the current port name, so it follows
@@ -138,9 +138,9 @@ namespace Pro64AnetNim
             // Each item gets a string name, this store as parent and a starting value.
             // OnDataItemChanged compares against these names, so they must stay in step with the
             // literals there. The two error counters are registered without "Rx" in their names.
-            _networkPresent = new ReadOnlyDataItem<NetworkPresentId>("NetworkPresent", this, NetworkPresentId.NotCommissioned);
+            _networkPresent = new ReadOnlyDataItem<NetworkPresentId>("NetworkPresent", this, NetworkPresentId.NO_DEVICE_PRESENT);
             _networkSyncProgress = new ReadOnlyDataItem<int>("NetworkSyncProgress", this, 0);
-            _comPortConnectionType = new ReadOnlyDataItem<ConnectionType>("ComPortConnectionType", this, ConnectionType.Unknown);
+            _comPortConnectionType = new ReadOnlyDataItem<ConnectionType>("ComPortConnectionType", this, ConnectionType.NO_CONNECTION);
             _comPortFarEndConnectionResetCt = new ReadOnlyDataItem<int>("ComPortFarEndConnectionResetCt", this, 0);
             // The port starts named COM1 with the open flag false, so
             // _comPortConnectionTypeChanged posts nothing until the flag becomes true.
@@ -212,7 +212,7 @@ namespace Pro64AnetNim
         public override void OnDataItemChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
             // Handle changes without regard to the source of the change.
-            if(e.ChangeType == DataItemChangeTypeId.CurrentValueChanged)
+            if(e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 // Any other item's current-value change gets no extra action here and goes on to
                 // the base call.
@@ -223,7 +223,7 @@ namespace Pro64AnetNim
             }
             
             // Handle changes requested via this object's public API.
-            else if (e.ChangeType == DataItemChangeTypeId.PendingValueSet)
+            else if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGED)
             {
                 if (e.Name == "ComPortName")
                 {
@@ -284,13 +284,13 @@ namespace Pro64AnetNim
             // Messages are posted only in DeviceManagementTool mode and only for Syncing and
             // Synced; any other value, such as NotCommissioned, logs nothing. The value is read
             // back from the item, not taken from the event arguments.
-            if((ApiExecMode) ((RootDataStore) di.Parent.Root).ExecMode.CurrentValue == ApiExecMode.DeviceManagementTool)
+            if((ApiExecMode) ((RootDataStore) di.Parent.Root).ExecMode.CurrentValue == ApiExecMode.API_EXEC_LIVE_MODE)
             {
-                if((NetworkPresentId) ((RootDataStore) di.Parent.Root).Local._networkPresent.CurrentValue == NetworkPresentId.Syncing)
+                if((NetworkPresentId) ((RootDataStore) di.Parent.Root).Local._networkPresent.CurrentValue == NetworkPresentId.GATHERING_NETWORK_INFO)
                 {
                     ((RootDataStore) di.Parent.Root).Local.LogInfoMsg.CurrentValue = "Gathering network data";
                 }
-                else if((NetworkPresentId) ((RootDataStore) di.Parent.Root).Local._networkPresent.CurrentValue == NetworkPresentId.Synced)
+                else if((NetworkPresentId) ((RootDataStore) di.Parent.Root).Local._networkPresent.CurrentValue == NetworkPresentId.NETWORK_INFO_READY)
                 {
                     ((RootDataStore) di.Parent.Root).Local.LogInfoMsg.CurrentValue = "Synchronization with network data is complete.";
                 }
@@ -301,20 +301,20 @@ namespace Pro64AnetNim
         private static void _comPortConnectionTypeChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
             // Both the mode and an open port are required, so a connection-type change while the
-            // port is closed posts nothing. Unknown, DeviceFw and XC each map to one info message,
-            // and any other value logs nothing.
-            if ((ApiExecMode)((RootDataStore)di.Parent.Root).ExecMode.CurrentValue == ApiExecMode.DeviceManagementTool &&
+            // port is closed posts nothing. No connection yet, network and local update each map to
+            // one info message, and any other value logs nothing.
+            if ((ApiExecMode)((RootDataStore)di.Parent.Root).ExecMode.CurrentValue == ApiExecMode.API_EXEC_LIVE_MODE &&
                     ((RootDataStore) di.Parent.Root).Local.ComPortOpenFlag.CurrentValue)
             {
-                if ((ConnectionType)((RootDataStore)di.Parent.Root).Local._comPortConnectionType.CurrentValue == ConnectionType.Unknown)
+                if ((ConnectionType)((RootDataStore)di.Parent.Root).Local._comPortConnectionType.CurrentValue == ConnectionType.NO_CONNECTION)
                 {
                     ((RootDataStore)di.Parent.Root).Local.LogInfoMsg.CurrentValue = "Detecting connection to network device";
                 }
-                else if ((ConnectionType)((RootDataStore)di.Parent.Root).Local._comPortConnectionType.CurrentValue == ConnectionType.DeviceFw)
+                else if ((ConnectionType)((RootDataStore)di.Parent.Root).Local._comPortConnectionType.CurrentValue == ConnectionType.NETWORK_DEVICE_CONNECTED)
                 {
                     ((RootDataStore)di.Parent.Root).Local.LogInfoMsg.CurrentValue = "Connected to Pro64 Network";
                 }
-                else if ((ConnectionType)((RootDataStore)di.Parent.Root).Local._comPortConnectionType.CurrentValue == ConnectionType.XC)
+                else if ((ConnectionType)((RootDataStore)di.Parent.Root).Local._comPortConnectionType.CurrentValue == ConnectionType.LOCAL_UPDATE_DEVICE_CONNECTED)
                 {
                     ((RootDataStore)di.Parent.Root).Local.LogInfoMsg.CurrentValue = "Connected to a Pro64 device awaiting firmware update";
                 }

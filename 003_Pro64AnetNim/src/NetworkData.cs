@@ -9,6 +9,7 @@
 using System.Collections.Generic;
 using System.Linq;
 using Pro64ANetUtil;
+using Pro64ANetCom.CtrlBusMsg;
 
 namespace Pro64AnetNim
 {
@@ -105,7 +106,7 @@ namespace Pro64AnetNim
             clockMasterDev = new ReadOnlyDataItem<DeviceData>("ClockMasterDev", this, null);
             controlMasterDev = new ReadOnlyDataItem<DeviceData>("ControlMasterDev", this, null);
             // One bit for each DataChangedIndex value below END.
-            dataChangedFlags = new BitArrayDataItem("DataChangedFlags", this, (int)DataChangedIndex.END);
+            dataChangedFlags = new BitArrayDataItem("DataChangedFlags", this, (int)NetworkDataChangedFlagId.MAX_NETWORK_DATA_FLAG);
             // ForceCurrentChanges is set on this item so that flag writes are raised as current
             // changes.
             dataChangedFlags.ForceCurrentChanges = true;
@@ -119,7 +120,7 @@ namespace Pro64AnetNim
             networkManagerCompatible = new ReadOnlyDataItem<bool>("NetworkManagerCompatible", this, false);
             // The sample rate starts undefined, so SlotUtil.getAudioSlotCount returns 0 and no
             // audio slot has owners until a rate is set.
-            sampleRate = new DataItem<SampleRateId>("SampleRate", this, SampleRateId.SampleRateUndefined);
+            sampleRate = new DataItem<SampleRateId>("SampleRate", this, SampleRateId.SAMPLE_RATE_NONE);
             saStoredValueFlag = new DataItem<bool>("SAStoredValueFlag", this, false);
             base.Init(parent);
 
@@ -183,7 +184,7 @@ namespace Pro64AnetNim
                             // normally.
                             throw new DeviceDuplicateAudioResourceAllocationException(chan.ActiveFlag,
                                 ((byte)slot),
-                                StringTable.GetString(StringId.StriDeviceDuplicateAudioResourceAllocationList));
+                                StringTable.GetString(StringId.STRING_AUDIO_SLOT_RESOURCE_CONFLICT));
                         }
                     }
                 }
@@ -201,7 +202,7 @@ namespace Pro64AnetNim
                     foreach (VDCPortData sPort in owners)
                     {
                         throw new DeviceDuplicateVdcResourceAllocationException(sPort.TxActiveFlag, (VDCPortId)(byte)iSlot,
-                            StringTable.GetString(StringId.StriDeviceDuplicateVdcResourceAllocationList));
+                            StringTable.GetString(StringId.STRING_VDC_SLOT_RESOURCE_CONFLICT));
                     }
                 }
             }
@@ -219,15 +220,15 @@ namespace Pro64AnetNim
             // Current changes and change requests are handled separately. Setting the CLOCK_MASTER
             // bit goes through the BitArrayDataItem indexer, which fires its own change
             // notification.
-            if (e.ChangeType == DataItemChangeTypeId.DataItemChangeTypeCurrent)
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 // if clock master device changed, set data changed flags
                 if (di.Name == "ClockMasterDev")
                 {
-                    ((RootDataStore)di.Parent.Root).Network.DataChangedFlags[(int)DataChangedIndex.CLOCK_MASTER] = true;
+                    ((RootDataStore)di.Parent.Root).Network.DataChangedFlags[(int)NetworkDataChangedFlagId.NETWORK_DATA_FLAG_SAMPLE_RATE] = true;
                 }
             }
-            else if (e.ChangeType == DataItemChangeTypeId.DataItemChangeTypeRequest)
+            else if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGED)
             {
                 // if ignore network changes was requested, it has just been approved
                 if (di.Name == "IgnoreNetworkChanges")

@@ -37,7 +37,7 @@ namespace Pro64AnetNim
             _root.Network.DeviceConnectionList.Clear();
             _root.Network.ControlMasterDev.CurrentValue = null;
             _root.Network.ClockMasterDev.CurrentValue = null;
-            _root.Network.SampleRate.CurrentValue = SampleRateId.INVALID;
+            _root.Network.SampleRate.CurrentValue = SampleRateId.SAMPLE_RATE_NONE;
             // The slot lists are reset with ResetEntries rather than cleared, while the channel
             // lists are emptied.
             _root.Network.AudioSlotList.ResetEntries();

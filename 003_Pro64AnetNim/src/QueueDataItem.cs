@@ -31,6 +31,13 @@ namespace Pro64AnetNim
             }
             this.ForceCurrentChanged();
         }
+        internal void EnqueueCurrentUnique(T data)
+        {
+            // An item equal to one already queued is not queued again.
+            if (!this.CurrentValue.Contains(data)) {
+                EnqueueCurrent(data);
+            }
+        }
         internal T DequeueCurrent()
         {
             // Index 0 is the oldest entry; on an empty queue this throws.

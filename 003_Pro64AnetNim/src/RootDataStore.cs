@@ -68,16 +68,16 @@ namespace Pro64AnetNim
             deviceList = new DeviceDataList("Devices", false);
             // ExecMode starts at StopProcessing, which neither switch in execModeChanged acts on,
             // so no mode processor runs until the mode is changed.
-            execMode = new ReadOnlyDataItem<ApiExecMode>("ExecMode", this, ApiExecMode.StopProcessing);
+            execMode = new ReadOnlyDataItem<ApiExecMode>("ExecMode", this, ApiExecMode.API_EXEC_MODE_NONE);
             currentTime = new ReadOnlyDataItem<DateTime>("CurrentTime", this, DateTime.Now);
 
-            // The dummy channels use index 255 and the dummy port uses VDCPortId.Invalid. Below,
+            // The dummy channels use index 255 and the dummy port uses VDCPortId.UNDEFINED_VDC_SERIAL_PORT. Below,
             // the dummy device gets NetworkId and AppId 65535 and a false functional flag. These
             // writes must happen before InitComplete makes the dummies ReadOnly.
             _dummyDevice = new DeviceData();
             _dummyAudioInChan = new AudioInputChanData(255);
             _dummyAudioOutChan = new AudioOutputChanData(255);
-            _dummyVdcPort = new VDCPortData(VDCPortId.Invalid);
+            _dummyVdcPort = new VDCPortData(VDCPortId.UNDEFINED_VDC_SERIAL_PORT);
 
             // base.Init runs after the child stores are constructed but before their own Init
             // calls, each of which receives this root as its parent.
@@ -125,7 +125,7 @@ namespace Pro64AnetNim
         public override void OnDataItemChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
             // process change to ExecMode
-            if ((e.ChangeType == DataItemChangeTypeId.CurrentChanged) &&
+            if ((e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED) &&
                 (e.Name == "ExecMode"))
             {
                 // Mode switching runs before the base handler sees the change.
@@ -153,14 +153,14 @@ namespace Pro64AnetNim
             ApiExecMode curExecMode = (ApiExecMode)e.CurrentValue;
             switch (prevExecMode)
             {
-                case ApiExecMode.DemoMode:
+                case ApiExecMode.API_EXEC_LOCAL_MODE:
                     ((RootDataStore)(((IDataNode)di).Parent.Root))._offlineModeDataProcessor.StopProcessing();
                     break;
-                case ApiExecMode.NetworkMode:
+                case ApiExecMode.API_EXEC_LIVE_MODE:
                     ((RootDataStore)(((IDataNode)di).Parent.Root)).Local.LogInfoMsg.CurrentValue = "Exiting Online mode";
                     ((RootDataStore)(((IDataNode)di).Parent.Root))._onlineModeDataProcessor.StopProcessing();
                     break;
-                case ApiExecMode.FocusedTest:
+                case ApiExecMode.API_EXEC_SUPERVISOR_MODE:
                     DataItemBase.AutoCommit = false;
                     break;
                 default:
@@ -169,14 +169,14 @@ namespace Pro64AnetNim
             // startup new mode
             switch (curExecMode)
             {
-                case ApiExecMode.DemoMode:
+                case ApiExecMode.API_EXEC_LOCAL_MODE:
                     ((RootDataStore)(((IDataNode)di).Parent.Root))._offlineModeDataProcessor.StartProcessing();
                     break;
-                case ApiExecMode.NetworkMode:
+                case ApiExecMode.API_EXEC_LIVE_MODE:
                     ((RootDataStore)(((IDataNode)di).Parent.Root)).Local.LogInfoMsg.CurrentValue = "Entering Online mode";
                     ((RootDataStore)(((IDataNode)di).Parent.Root))._onlineModeDataProcessor.StartProcessing();
                     break;
-                case ApiExecMode.FocusedTest:
+                case ApiExecMode.API_EXEC_SUPERVISOR_MODE:
                     DataItemBase.AutoCommit = true;
                     break;
                 default:

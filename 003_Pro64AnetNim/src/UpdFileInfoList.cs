@@ -129,8 +129,8 @@ namespace Pro64AnetNim
             DeviceTypeId compDevType = dev.Standard.TypeId.CurrentValue;
             List<UpdFileInfo> updFilesForDev = new List<UpdFileInfo>();
             // Anet_2 devices are matched against Anet_1 update files.
-            if (compDevType == DeviceTypeId.Anet_2)
-                compDevType = DeviceTypeId.Anet_1;
+            if (compDevType == DeviceTypeId.DEVICE_TYPE_MERGER_1)
+                compDevType = DeviceTypeId.DEVICE_TYPE_MERGER_0;
 
             // find all the updates for the device type
             foreach (UpdFileInfo updInfo in this)

@@ -45,25 +45,25 @@ namespace Pro64AnetNim
             managedAppCapableFlag  = new ReadOnlyDataItem<bool>    ("ManagedAppCapableFlag",
                                                this, false);
             portType            = new ReadOnlyDataItem<VDCDataType>    ("PortType",
-                                               this, VDCDataType.Invalid);
+                                               this, VDCDataType.UNDEFINED_SERIAL_PORT_TYPE);
             rxActiveFlag        = new DataItem<bool>    ("RxActiveFlag",
                                                this, false);
             rxSlot              = new DataItem<byte>   ("RxSlot",
                                                this, 255);
             rxStatus            = new ReadOnlyDataItem<VdcPortStatusType>    ("RxStatus",
-                                               this, VdcPortStatusType.Free);
+                                               this, VdcPortStatusType.VDC_STATUS_INACTIVE);
             txActiveFlag        = new DataItem<bool>    ("TxActiveFlag",
                                                this, false);
             txSlot              = new DataItem<byte>   ("TxSlot",
                                                this, 255);
             txStatus            = new DataItem<VdcPortStatusType>    ("TxStatus",
-                                               this, VdcPortStatusType.Free);
+                                               this, VdcPortStatusType.VDC_STATUS_INACTIVE);
             uartBaud            = new DataItem<UartBaudRateId>    ("UartBaud",
-                                               this, UartBaudRateId.Invalid);
+                                               this, UartBaudRateId.UNDEFINED_BAUD_RATE);
             uartDataBits        = new DataItem<byte>   ("UartDataBits",
                                                this, 0);
             uartParity          = new DataItem<UartParityId>    ("UartParity",
-                                               this, UartParityId.Invalid);
+                                               this, UartParityId.UNDEFINED_PARITY);
             uartStopBits        = new DataItem<byte>   ("UartStopBits",
                                                this, 0);
 
@@ -88,7 +88,7 @@ namespace Pro64AnetNim
             // Only committed value changes are handled; pending and validation notifications go
             // straight to the base. The RxSlot branch casts the event's previous and current
             // values to byte, matching the item's type.
-            if (e.ChangeType == DataItemChangeTypeId.CurrentChanged)
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 if (e.Name == "RxActiveFlag")
                 {
@@ -118,7 +118,7 @@ namespace Pro64AnetNim
                 if (txSlot.CurrentValue < 14)
                 {
                     ((SerialSlotInfo)((RootDataStore)Root).Network.SerialSlotList[txSlot.CurrentValue]).TxPort.CurrentValue = this;
-                    txStatus.CurrentValue = VdcPortStatusType.Used;
+                    txStatus.CurrentValue = VdcPortStatusType.VDC_STATUS_ACTIVE;
                 }
             }
             else
@@ -130,10 +130,42 @@ namespace Pro64AnetNim
                         slotInfo.TxPort.CurrentValue = null;
                     }
                 }
-                txStatus.CurrentValue = VdcPortStatusType.Free;
+                txStatus.CurrentValue = VdcPortStatusType.VDC_STATUS_INACTIVE;
             }
             // Runs in both branches, so receivers on every slot are rechecked against the new
             // transmitter or the lack of one.
+            refreshSerialSlotInfoListPortStatusProps();
+        }
+
+        private void rxActiveFlagChanged()
+        {
+            // With receive on and a slot below 14, this port joins that slot's RxPortList (once)
+            // and RxSerialSlotList records it there. Turning receive off removes this port from
+            // every slot's RxPortList, clears its RxSerialSlotList entry and marks it Free.
+            if (RxActiveFlag.CurrentValue == true)
+            {
+                if (rxSlot.CurrentValue < 14)
+                {
+                    SerialSlotInfo slotInfo = (SerialSlotInfo)((RootDataStore)Root).Network.SerialSlotList[rxSlot.CurrentValue];
+                    if (slotInfo.RxPortList.Contains(this) == false)
+                    {
+                        slotInfo.RxPortList.Add(this);
+                    }
+                    ((DeviceData)Device).Vdc.RxSerialSlotList[rxSlot.CurrentValue] = Id;
+                }
+            }
+            else
+            {
+                foreach (SerialSlotInfo slotInfo in ((RootDataStore)Root).Network.SerialSlotList)
+                {
+                    slotInfo.RxPortList.Remove(this);
+                }
+                if (rxSlot.CurrentValue < 14)
+                {
+                    ((DeviceData)Device).Vdc.RxSerialSlotList[rxSlot.CurrentValue] = VDCPortId.UNDEFINED_VDC_SERIAL_PORT;
+                }
+                rxStatus.CurrentValue = VdcPortStatusType.VDC_STATUS_INACTIVE;
+            }
             refreshSerialSlotInfoListPortStatusProps();
         }
 
@@ -157,7 +189,7 @@ namespace Pro64AnetNim
                 if (prevValue < 14)
                 {
                     ((SerialSlotInfo)((RootDataStore)Root).Network.SerialSlotList[prevValue]).RxPortList.Remove(this);
-                    ((DeviceData)Device).Vdc.RxSerialSlotList[prevValue] = VDCPortId.Invalid;
+                    ((DeviceData)Device).Vdc.RxSerialSlotList[prevValue] = VDCPortId.UNDEFINED_VDC_SERIAL_PORT;
                 }
                 refreshSerialSlotInfoListPortStatusProps();
             }
@@ -181,27 +213,27 @@ namespace Pro64AnetNim
                         if (rxPortInfo.PortType.CurrentValue == slotInfo.TxPort.CurrentValue.PortType.CurrentValue)
                         {
                             groupMatch = true;
-                            rxPortInfo.RxStatus.CurrentValue = VdcPortStatusType.Connected;
+                            rxPortInfo.RxStatus.CurrentValue = VdcPortStatusType.VDC_STATUS_ACTIVE_WITH_MATE;
                         }
                         else
                         {
-                            rxPortInfo.RxStatus.CurrentValue = VdcPortStatusType.Conflict;
+                            rxPortInfo.RxStatus.CurrentValue = VdcPortStatusType.VDC_STATUS_ERROR;
                         }
                     }
                     if (groupMatch == true)
                     {
-                        slotInfo.TxPort.CurrentValue.TxStatus.CurrentValue = VdcPortStatusType.Connected;
+                        slotInfo.TxPort.CurrentValue.TxStatus.CurrentValue = VdcPortStatusType.VDC_STATUS_ACTIVE_WITH_MATE;
                     }
                     else
                     {
-                        slotInfo.TxPort.CurrentValue.TxStatus.CurrentValue = VdcPortStatusType.Used;
+                        slotInfo.TxPort.CurrentValue.TxStatus.CurrentValue = VdcPortStatusType.VDC_STATUS_ACTIVE;
                     }
                 }
                 else
                 {
                     foreach (VDCPortData rxPortInfo in slotInfo.RxPortList)
                     {
-                        rxPortInfo.RxStatus.CurrentValue = VdcPortStatusType.Used;
+                        rxPortInfo.RxStatus.CurrentValue = VdcPortStatusType.VDC_STATUS_ACTIVE;
                     }
                 }
             }

@@ -188,13 +188,13 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
         }
 
         /// <summary>
-        /// CurrentChanged raises a property change named after the data item, and Label gets extra
-        /// handling. ErrorItem raises a property error, then a list error carrying this item, the
+        /// CURRENT_CHANGED raises a property change named after the data item, and Label gets extra
+        /// handling. PENDING_CHANGE_ERROR raises a property error, then a list error carrying this item, the
         /// error and the property name. Any other change type is ignored.
         /// </summary>
         public override void OnDataItemChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
-            if (e.ChangeType == DataItemChangeTypeId.CurrentChanged)
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 // Label is matched on the event's name, while the other branches use the data
                 // item's name.
@@ -207,7 +207,7 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
                     OnPropertyValueChanged(di.Name);
                 }
             }
-            else if (e.ChangeType == DataItemChangeTypeId.ErrorItem)
+            else if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGE_ERROR)
             {
                 OnPropertyErrored(di.Name, e);
                 if (_container != null)

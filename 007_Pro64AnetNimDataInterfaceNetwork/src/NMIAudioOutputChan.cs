@@ -169,7 +169,7 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
 
         public override void OnDataItemChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
-            if (e.ChangeType == DataItemChangeTypeId.CurrentChanged)
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 // SourceChan changes are not raised under their own name; only the two label
                 // properties derived from that item are raised.
@@ -182,7 +182,7 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
                     OnPropertyValueChanged(di.Name);
                 }
             }
-            else if (e.ChangeType == DataItemChangeTypeId.ErrorItem)
+            else if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGE_ERROR)
             {
                 OnPropertyErrored(di.Name, e);
                 if (_container != null)

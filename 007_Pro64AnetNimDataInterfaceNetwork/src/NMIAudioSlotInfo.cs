@@ -152,7 +152,7 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
         /// </summary>
         public override void OnDataItemChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
-            if (e.ChangeType == DataItemChangeTypeId.CurrentChanged)
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 if (di.Name == "AutoModeSourceDevice")
                 {
@@ -175,7 +175,7 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
                     OnPropertyValueChanged(di.Name);
                 }
             }
-            else if (e.ChangeType == DataItemChangeTypeId.ErrorItem)
+            else if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGE_ERROR)
             {
                 OnPropertyErrored(di.Name, e);
             }

@@ -349,6 +349,12 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
 
 
 		/// <summary>
+		/// Gets the interface's execution mode, NMI_STATE_OFFLINE while offline.
+		/// </summary>
+		public ApiExecMode NmiState { get { return _api.ExecMode; } }
+
+
+		/// <summary>
 		/// Gets and sets the custom update file info.
 		/// </summary>
 		public UpdFileInfo UpdateFirmwareFile { get { return dsDevice.Standard.UpdateFirmwareFile.Value; } set { dsDevice.Standard.UpdateFirmwareFile.Value = value; } }
@@ -891,7 +897,7 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
 		public override void OnDataItemChanged(IDataItem di, IDataItemChangeEventArgs e)
 		{
 			// Raise the event to notify user interface objects.
-			if (e.ChangeType == DataItemChangeTypeId.PROP_ERROR)
+			if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGE_ERROR)
 			{
 				// Some properties will cause nested errors, bubble those up too
 				OnPropertyErrored(di.Name, e);
@@ -903,7 +909,7 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
 					_container.RaiseItemErrored(new ListItemEventArgs<NMIDevice>(this, e, di.Name));
 				}
 			}
-			else if (e.ChangeType == DataItemChangeTypeId.PROP_VALUE)
+			else if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
 			{
 				// Is property part of the audio input?
 				string s = e.FQName;

@@ -22,7 +22,7 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
         {
             get { return fanMeasurement.Speed.Value; }
             // The value is written to the data store; the UI hears of it when the store reports
-            // CurrentChanged.
+            // CURRENT_CHANGED.
             set { fanMeasurement.Speed.Value = value; }
         }
         #endregion
@@ -37,11 +37,11 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
 
         public override void OnDataItemChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
-            if (e.ChangeType == DataItemChangeTypeId.CurrentChanged)
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 OnPropertyValueChanged(di.Name);
             }
-            else if (e.ChangeType == DataItemChangeTypeId.ErrorItem)
+            else if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGE_ERROR)
             {
                 OnPropertyErrored(di.Name, e);
             }

@@ -52,17 +52,17 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
         private bool excludeUnintializedDevicesFilter;
 
         /// <summary>
-        /// Created with a capacity equal to the numeric value of the UNKNOWN id; the constructor
+        /// Created with a capacity equal to the numeric value of MAX_DEVICE_TYPE; the constructor
         /// pads it with false up to that count, giving one flag per known device type id, where
         /// true hides that type.
         /// </summary>
-        private List<bool> excludedDeviceTypesFilter = new List<bool>((int)DeviceTypeId.DEVICE_TYPE_UNKNOWN);
+        private List<bool> excludedDeviceTypesFilter = new List<bool>((int)DeviceTypeId.MAX_DEVICE_TYPE);
         /// <summary>
         /// Both slot-range lists are sized the same way, with one flag per range id below
-        /// RANGE_UNKNOWN; true hides devices whose base slot range is that id.
+        /// MAX_BASE_SLOT_RANGE; true hides devices whose base slot range is that id.
         /// </summary>
-        private List<bool> excludedInputBaseSlotRangesFilter = new List<bool>((int)BaseSlotRangeId.RANGE_UNKNOWN);
-        private List<bool> excludedOutputBaseSlotRangesFilter = new List<bool>((int)BaseSlotRangeId.RANGE_UNKNOWN);
+        private List<bool> excludedInputBaseSlotRangesFilter = new List<bool>((int)BaseSlotRangeId.MAX_BASE_SLOT_RANGE);
+        private List<bool> excludedOutputBaseSlotRangesFilter = new List<bool>((int)BaseSlotRangeId.MAX_BASE_SLOT_RANGE);
 
         /// <summary>
         /// Fixed by the constructor's sortable argument and reported through SupportsSortingCore.
@@ -223,11 +223,11 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
             this.ClearAllFilters();
 
             this.useDeviceTypeFilter = true;
-            this.excludedDeviceTypesFilter[(int)DeviceTypeId.DEVICE_TYPE_AUDIO_BREAKOUT_BOX] = true;
-            this.excludedDeviceTypesFilter[(int)DeviceTypeId.DEVICE_TYPE_ANALOG_IO_PORT] = true;
-            this.excludedDeviceTypesFilter[(int)DeviceTypeId.DEVICE_TYPE_DIGITAL_IO_PORT] = true;
-            this.excludedDeviceTypesFilter[(int)DeviceTypeId.DEVICE_TYPE_GP_IO_PORT] = true;
-            this.excludedDeviceTypesFilter[(int)DeviceTypeId.DEVICE_TYPE_EMBEDDED_AUDIO_INTERFACE] = true;
+            this.excludedDeviceTypesFilter[(int)DeviceTypeId.DEVICE_TYPE_MERGER_0] = true;
+            this.excludedDeviceTypesFilter[(int)DeviceTypeId.DEVICE_TYPE_ANALOG_IN_OUT_0] = true;
+            this.excludedDeviceTypesFilter[(int)DeviceTypeId.DEVICE_TYPE_MERGER_1] = true;
+            this.excludedDeviceTypesFilter[(int)DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0] = true;
+            this.excludedDeviceTypesFilter[(int)DeviceTypeId.DEVICE_TYPE_ASI_0] = true;
             // Also hides devices that are not functional or not yet set up.
             this.excludeNonFunctionalDevicesFilter = true;
             this.excludeUnintializedDevicesFilter = true;
@@ -265,8 +265,8 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
                 }
                 else
                 {
-                    isValid = dev.Standard.GetFirmwareRev(FirmwareRevId.CURRENT) > 0.0f ||
-                              dev.Standard.FirmwareRevList[(int)FirmwareRevId.CURRENT] == StringTable.GetString(StringId.STR_FW_VER_UNKNOWN);
+                    isValid = dev.Standard.GetFirmwareRev(FirmwareRevId.APP_FIRMWARE_REV) > 0.0f ||
+                              dev.Standard.FirmwareRevList[(int)FirmwareRevId.APP_FIRMWARE_REV] == StringTable.GetString(StringId.STRING_FIRMWARE_REV_INVALID);
                 }
             }
             if (isValid && this.excludeNonFunctionalDevicesFilter)
@@ -276,9 +276,9 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
             if (isValid && this.useDeviceTypeFilter)
             {
                 DeviceTypeId devType = dev.Standard.TypeId.Value;
-                // Type ids at or past DEVICE_TYPE_UNKNOWN have no entry in the exclusion list, so
+                // Type ids at or past MAX_DEVICE_TYPE have no entry in the exclusion list, so
                 // they always pass this test.
-                if (devType < DeviceTypeId.DEVICE_TYPE_UNKNOWN)
+                if (devType < DeviceTypeId.MAX_DEVICE_TYPE)
                 {
                     isValid = !this.excludedDeviceTypesFilter[(int)devType];
                 }
@@ -293,12 +293,12 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
                     if (this.useInputBaseSlotFilter)
                     {
                         // The range comes from the base slot together with the channel count, and
-                        // a range at or past RANGE_UNKNOWN has no exclusion entry and passes; the
+                        // a range at or past MAX_BASE_SLOT_RANGE has no exclusion entry and passes; the
                         // device is kept only if neither its input range nor its output range is
                         // excluded.
                         BaseSlotRangeId baseSlotRange = SlotUtil.GetBaseSlotRangeId(
                             ((ReadOnlyDataItem<byte>)dev.AudioInput.BaseSlot).Value, dev.AudioInput.ChannelCt.Value);
-                        if (baseSlotRange < BaseSlotRangeId.RANGE_UNKNOWN)
+                        if (baseSlotRange < BaseSlotRangeId.MAX_BASE_SLOT_RANGE)
                         {
                             inIsvalid = !this.excludedInputBaseSlotRangesFilter[(int)baseSlotRange];
                         }
@@ -307,7 +307,7 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
                     {
                         BaseSlotRangeId baseSlotRange = SlotUtil.GetBaseSlotRangeId(
                             ((ReadOnlyDataItem<byte>)dev.AudioOutput.BaseSlot).Value, dev.AudioOutput.ChannelCt.Value);
-                        if (baseSlotRange < BaseSlotRangeId.RANGE_UNKNOWN)
+                        if (baseSlotRange < BaseSlotRangeId.MAX_BASE_SLOT_RANGE)
                         {
                             outIsValid = !this.excludedOutputBaseSlotRangesFilter[(int)baseSlotRange];
                         }
@@ -361,12 +361,12 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
         }
 
         /// <summary>
-        /// Only Param changes matter here. Label and timestamp changes re-sort because both feed
+        /// Only current-value changes matter here. Label and timestamp changes re-sort because both feed
         /// the sort key, and other names re-filter only when a filter that reads them is on.
         /// </summary>
         public override void OnDataItemChanged(IDataItem sender, IDataItemChangeEventArgs e)
         {
-            if (e.ChangeType == DataItemChangeTypeId.Param)
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 if ((e.Name == "DeviceLabel") ||
                     (e.Name == "TimeStamp"))

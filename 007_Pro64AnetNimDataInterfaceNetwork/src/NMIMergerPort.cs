@@ -23,7 +23,7 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
         {
             get { return mergerPort.Label.Value; }
             // No notification is raised by this setter. Bound controls hear of the change when the
-            // data store reports CurrentChanged for Label.
+            // data store reports CURRENT_CHANGED for Label.
             set { mergerPort.Label.Value = value; }
         }
         #endregion
@@ -39,11 +39,11 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
 
         public override void OnDataItemChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
-            if (e.ChangeType == DataItemChangeTypeId.CurrentChanged)
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 OnPropertyValueChanged(di.Name);
             }
-            else if (e.ChangeType == DataItemChangeTypeId.ErrorItem)
+            else if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGE_ERROR)
             {
                 OnPropertyErrored(di.Name, e);
                 if (_container != null)

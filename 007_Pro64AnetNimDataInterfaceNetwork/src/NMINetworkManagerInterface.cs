@@ -16,8 +16,6 @@ using System.Windows;
 using System.Windows.Threading;
 
 using Pro64ANetUtil;
-using Pro64ANetUtil.Lib;
-using Pro64ANetLib.RemoteControlUtil;
 
 namespace Pro64AnetNim.DataInterface.NetworkManager
 {
@@ -265,21 +263,21 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
 
             // With the default limit of 80, a 100-character message becomes its first 77
             // characters plus "...".
-            str = getFormattedTimestamp() + StringTable.GetString(StringId.Event_Info) + sizeEventString(eventMsg);
+            str = getFormattedTimestamp() + StringTable.GetString(StringId.STRING_INFO_EVENT) + sizeEventString(eventMsg);
             addEntry(str,false);  
         }
         public void LogWarningEvent(string eventMsg)
         {
             string str;
 
-            str = getFormattedTimestamp() + StringTable.GetString(StringId.Event_Warning) + sizeEventString(eventMsg);
+            str = getFormattedTimestamp() + StringTable.GetString(StringId.STRING_WARNING_EVENT) + sizeEventString(eventMsg);
             addEntry(str, false);
         }
         public void LogErrorEvent(string eventMsg)
         {
             string str;
 
-            str = getFormattedTimestamp() + StringTable.GetString(StringId.Event_Error) + sizeEventString(eventMsg);
+            str = getFormattedTimestamp() + StringTable.GetString(StringId.STRING_ERROR_EVENT) + sizeEventString(eventMsg);
             addEntry(str, false);
         }
         public void LogDebugEvent(string eventMsg)
@@ -293,7 +291,7 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
                 // date, and the message is kept at full length.
                 str = now.ToLongTimeString() + 
                     " (" + now.Millisecond.ToString("D3") + " ms) " +
-                StringTable.GetString(StringId.Event_Debug) + "-  " +
+                StringTable.GetString(StringId.STRING_DEBUG_EVENT) + "-  " +
                     eventMsg;
 
                 addEntry(str, true);
@@ -429,13 +427,13 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
         /// <param name="e">IDataItemChangedEventArgs</param>
         public override void OnDataItemChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
-            if (e.ChangeType == DataItemChangeTypeId.ValueChanged)
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 // The data item's own name is forwarded as the property name. The public
                 // properties share those names, for example ModuleName.
                 OnPropertyValueChanged(di.Name);
             }
-            else if (e.ChangeType == DataItemChangeTypeId.PortOperationFailure)
+            else if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGE_ERROR)
             {
                 // Other change types are ignored.
                 OnPropertyErrored(di.Name, e);

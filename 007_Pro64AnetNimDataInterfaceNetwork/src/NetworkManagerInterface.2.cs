@@ -1147,10 +1147,10 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
         public override void OnDataItemChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
             // Items whose full name contains /Devices/ are ignored here. Change types other than
-            // VALUE_CHANGED and VALUE_ERROR are ignored as well.
+            // CURRENT_CHANGED and PENDING_CHANGE_ERROR are ignored as well.
             if (!di.FQName.Contains("/Devices/"))
             {
-                if (e.ChangeType == DataItemChangeTypeId.VALUE_CHANGED)
+                if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
                 {
                     // The three short-name checks run before the /CodeUpdate/ path check, so an
                     // item with one of these names is handled by its special case wherever it
@@ -1203,7 +1203,7 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
                         OnPropertyValueChanged(di.Name);
                     }
                 }
-                else if (e.ChangeType == DataItemChangeTypeId.VALUE_ERROR)
+                else if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGE_ERROR)
                 {
                     // Errors follow the same naming rule as value changes. NetworkPresent and the
                     // master items get no special handling here.
@@ -1232,14 +1232,14 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
         /// <returns>A reference to the newly created object, or null if the list is not in a mode where adding new devices is supported.</returns>
         public NMIDevice CreateDeviceListItem(DeviceTypeId type, string devTypeDescription, Guid uniqueId, DateTime ts)
         {
-            // Stays null when ExecMode is NETWORK_DEBUG or when AddDevice returns null. If the add
+            // Stays null when ExecMode is API_EXEC_LIVE_MODE or when AddDevice returns null. If the add
             // succeeds but no wrapper matches, FindDeviceListDev yields nullDevice instead.
             NMIDevice mgrDev = null;
-            if (ExecMode != ApiExecMode.NETWORK_DEBUG)
+            if (ExecMode != ApiExecMode.API_EXEC_LIVE_MODE)
             {
                 // This device isn't normally dependent on the network, but
                 // we fib to set the network present state so we can sync.
-                ds.Local.NetworkPresent.Value = NetworkPresentId.NETWORK_COMM_SYNC;
+                ds.Local.NetworkPresent.Value = NetworkPresentId.GATHERING_NETWORK_INFO;
 
                 // When the store accepts the device, the method turns on the compatibility flag
                 // and looks up the device's wrapper.
@@ -1257,10 +1257,10 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
                 // once.
                 ForceInterfaceSync();
 
-                // Always set to NETWORK_UP after the add attempt, whether it succeeded or not and
+                // Always set to NETWORK_INFO_READY after the add attempt, whether it succeeded or not and
                 // whatever the earlier state was. When that change reaches
                 // NetworkPresent_CurrentChanged, it flushes any deferred master notifications.
-                ds.Local.NetworkPresent.Value = NetworkPresentId.NETWORK_UP;
+                ds.Local.NetworkPresent.Value = NetworkPresentId.NETWORK_INFO_READY;
             }
             return mgrDev;
         }
@@ -1377,7 +1377,7 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
             {
                 if (ds.ValidateData())
                 {
-                    _api.WriteEventLogEntry(EventLogServerityId.ERROR, StringTable.GetString(StringId.NetworkValidationSucceeded));
+                    _api.WriteEventLogEntry(EventLogServerityId.ERROR, StringTable.GetString(StringId.STRING_DATA_VALIDATION_SUCCESSFUL));
                 }
             }
             catch (DeviceDuplicateAudioResourceAllocationException dup)
@@ -1441,7 +1441,7 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
         {
             // If the network present item changed AND the network is now up,
             // send any pending address change notifications.
-            if (NetworkPresent == NetworkPresentId.NETWORK_UP)
+            if (NetworkPresent == NetworkPresentId.NETWORK_INFO_READY)
             {
                 // These run only when the network is up. Control master is reported before clock
                 // master, and each flag is cleared so each deferred change is reported once. If
@@ -1556,8 +1556,8 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
         private void ExecMode_CurrentChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
             // Unboxes the new value as ApiExecMode, which is a different enum from
-            // NetworkPresentId. Any mode other than NETWORK_UP forces the views to refilter.
-            if ((ApiExecMode)e.CurrentValue != ApiExecMode.NETWORK_UP)
+            // NetworkPresentId. Any mode other than API_EXEC_LIVE_MODE forces the views to refilter.
+            if ((ApiExecMode)e.CurrentValue != ApiExecMode.API_EXEC_LIVE_MODE)
             {
                 // When debugging, no notifications will be echoed from
                 // the API, so force a list sync here.
@@ -1684,11 +1684,11 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
             // A value change raises a property notification. An error raises this object's error
             // event and also the container's item-errored event, so list consumers learn which
             // item failed.
-            if (e.ChangeType == DataItemChangeTypeId.VALUE_CHANGED)
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 OnPropertyValueChanged(di.Name);
             }
-            else if (e.ChangeType == DataItemChangeTypeId.VALUE_ERROR)
+            else if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGE_ERROR)
             {
                 OnPropertyErrored(di.Name, e);
                 if (_container != null)

@@ -90,6 +90,11 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
         protected bool _unlinked;
 
         /// <summary>
+        /// NmiState value while the interface works offline
+        /// </summary>
+        public const ApiExecMode NMI_STATE_OFFLINE = ApiExecMode.API_EXEC_LOCAL_MODE;
+
+        /// <summary>
         /// Unique object id
         /// </summary>
         public Guid EHId { get { return _ehId; } }
@@ -953,11 +958,11 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
         /// </param>
         public override void OnDataItemChanged(Pro64ANetUtil.IDataItem di, IDataItemChangeEventArgs e)
         {
-            if (e.ChangeType == DataItemChangeTypeId.PropertyValueChanged)
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 OnPropertyValueChanged(di.Name);
             }
-            else if (e.ChangeType == DataItemChangeTypeId.PropertyValueUpdateFailed)
+            else if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGE_ERROR)
             {
                 OnPropertyErrored(di.Name, e);
             }
@@ -1236,11 +1241,11 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
         /// </param>
         public override void OnDataItemChanged(Pro64ANetUtil.IDataItem di, IDataItemChangeEventArgs e)
         {
-            if (e.ChangeType == DataItemChangeTypeId.PropertyValueChanged)
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 OnPropertyValueChanged(di.Name);
             }
-            else if (e.ChangeType == DataItemChangeTypeId.PropertyValueUpdateFailed)
+            else if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGE_ERROR)
             {
                 OnPropertyErrored(di.Name, e);
                 if(_container != null) _container.RaiseItemErrored(new ListItemEventArgs<NMIVdcPort>(this, e, di.Name));
@@ -1407,7 +1412,7 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
         /// </param>
         public override void OnDataItemChanged(Pro64ANetUtil.IDataItem di, IDataItemChangeEventArgs e)
         {
-            if (e.ChangeType == DataItemChangeTypeId.PropertyValueChanged)
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 if (e.Name == "TxDevice")
                 {
@@ -1422,7 +1427,7 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
                     OnPropertyValueChanged(di.Name);
                 }
             }
-            else if (e.ChangeType == DataItemChangeTypeId.PropertyValueUpdateFailed)
+            else if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGE_ERROR)
             {
                 OnPropertyErrored(di.Name, e);
                 if (_container != null) _container.RaiseItemErrored(new ListItemEventArgs<NMISerialSlotInfo>(this, e, di.Name));

@@ -36,7 +36,7 @@ namespace Pro64AnetNim.DemoMode
             // Initialize.
             Root.Local.ComPortOpenFlag.CurrentValue = false;
             Root.Local.NetworkSyncProgress.CurrentValue = 100;
-            Root.Local.NetworkPresent.CurrentValue = NetworkPresentId.NetworkPresentPresentValid;
+            Root.Local.NetworkPresent.CurrentValue = NetworkPresentId.NETWORK_INFO_READY;
         }
 
         private static void comPortNameChangeRequest(IDataItem di, IDataItemChangeEventArgs e)

@@ -45,7 +45,7 @@ namespace Pro64AnetNim.DemoMode
             // label unchanged.
             if (port.Id >= dev.Asi.PortList.Count)
             {
-                di.OnError(ApiErrorId.InvalidArgument);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
 

@@ -291,14 +291,14 @@ namespace Pro64AnetNim.DemoMode
                 byte gain = (byte)e.PendingValue;
                 DeviceData jiminy = (DeviceData)di.Parent.Device;
                 AudioInputChanData audioInChanData = (AudioInputChanData)di.Parent;
-                AppMicPreAudioSettingsMsg msg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.SetAppAudioSettingWithAnetSlot, 0, 0);
+                AppMicPreAudioSettingsMsg msg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE, 0, 0);
                 if (msg.GainValid((byte)(gain + 1)))
                 {
                     audioInChanData.MicGain.CurrentValue = gain;
                 }
                 else
                 {
-                    di.OnError(ApiErrorId.ValueOutOfRange);
+                    di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 }
             }
         }

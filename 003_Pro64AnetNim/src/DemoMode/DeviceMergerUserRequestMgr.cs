@@ -13,7 +13,6 @@ namespace Pro64AnetNim.DemoMode
 	using Pro64ANetCom.CtrlBusMsg;
 
 	using Pro64ANetUtil;
-	using DeviceDataCollection = Pro64ANetUtil.Tlc.BaseLib.ObservableDictionaryCollection<System.String, Pro64AnetNim.DeviceData>;
 
 	/// <summary>
 	/// Manager for handling User Device Control Requests
@@ -44,7 +43,7 @@ namespace Pro64AnetNim.DemoMode
             if ((dev == null) || (port.Id >= dev.Merger.PortList.Count))
             {
                 //Send error to change processor
-                di.OnError(ApiErrorId.API_ERR_PEND_CHANGE_PROCESSOR);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
 
@@ -55,7 +54,7 @@ namespace Pro64AnetNim.DemoMode
                 //Cleanse input: Trim, then truncate
                 pendingString = pendingString.Trim();
                 pendingString = //Truncate to 16 characters
-                    ByteArrayUtil.Truncate(pendingString, DataStoreIxdalin.MERGER_PORT_LABEL_SIZE);
+                    ByteArrayUtil.Truncate(pendingString, AppDeviceLabelsMsg.LABEL_TEXT_LENGTH_SHORT);
             }
             else //pendingString is null, treat it as empty string
                 pendingString = "";
@@ -73,7 +72,7 @@ namespace Pro64AnetNim.DemoMode
 			if ((dev == null) || (dev.Merger.PortList.Count == 0))
 			{
 				//Send error to change processor
-				di.OnError(ApiErrorId.API_ERR_PEND_CHANGE_PROCESSOR);
+				di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
 				return;
 			}
 

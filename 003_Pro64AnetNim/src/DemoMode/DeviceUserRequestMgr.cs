@@ -89,9 +89,9 @@ namespace Pro64AnetNim.DemoMode
             DeviceData device = (DeviceData)di.Parent.Device;
 
             if ((newValue > device.Standard.AllFrameModuleSlotList.Count) &&
-                (newValue != (Byte)ModuleSlotRef.Unavailable))
+                (newValue != (Byte)AudioDataConst.INVALID_AUDIO_SLOT))
             {
-                di.OnError(ApiErrorId.SETTING_VALUE_OUT_OF_RANGE);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
 
@@ -105,8 +105,8 @@ namespace Pro64AnetNim.DemoMode
 
             // A76N devices always accept this flag, and ANM1000 devices accept it only while a mic
             // module is present. Any other type leaves the flag as it is without raising an error.
-            if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.A76N) ||
-                ((device.Standard.TypeId.CurrentValue == DeviceTypeId.ANM1000) && device.Standard.isAnyMicModulePresent()))
+            if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MIC_IN_0) ||
+                ((device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0) && device.Standard.isAnyMicModulePresent()))
             {
                 device.Standard.InputMeterFlag.CurrentValue = newValue;
             }
@@ -118,7 +118,7 @@ namespace Pro64AnetNim.DemoMode
             DeviceData device = (DeviceData)di.Parent.Device;
 
             // Only PDT type settings can change this setting.  Staedy flags for other devices
-            if (device.Standard.TypeId.CurrentValue == DeviceTypeId.ANM1000)
+            if (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0)
             {
                 device.Standard.SlotMeterFlag.CurrentValue = newValue;
             }
@@ -134,7 +134,7 @@ namespace Pro64AnetNim.DemoMode
             if ((device.Standard.StandbyHardFlag.CurrentValue == true) ||
                 (device.Standard.ThermalErrorFlag.CurrentValue == true))
             {
-                di.OnError(ApiErrorId.SETTING_VALUE_OUT_OF_RANGE);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
 
@@ -187,7 +187,7 @@ namespace Pro64AnetNim.DemoMode
             DeviceData device = (DeviceData)di.Parent.Device;
 
             // Only Renderer type settings can change this setting.  Staedy flags for other devices
-            if (device.Standard.TypeId.CurrentValue == DeviceTypeId.A896R)
+            if (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0)
             {
                 device.Standard.McsSyncModeFlag.CurrentValue = newValue;
             }
@@ -198,16 +198,16 @@ namespace Pro64AnetNim.DemoMode
             byte newValue = (byte)e.PendingValue;
             DeviceData device = (DeviceData)di.Parent.Device;
 
-            if (device.Standard.TypeId.CurrentValue == DeviceTypeId.A896R)
+            if (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0)
             {
                 // The bound comes from the network's audio slot count rather than the device's own
                 // module slots. With 64 slots, 63 is accepted and 64 is rejected with
                 // SETTING_VALUE_INVALID unless it equals Unavailable. Non-A896R devices ignore the
                 // request silently.
                 if (newValue >= SlotUtil.getAudioSlotCount((RootDataStore)di.Parent.Root) &&
-                    (newValue != (Byte)ModuleSlotRef.Unavailable))
+                    (newValue != (Byte)AudioDataConst.INVALID_AUDIO_SLOT))
                 {
-                    di.OnError(ApiErrorId.SETTING_VALUE_INVALID);
+                    di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                     return;
                 }
 
@@ -223,10 +223,10 @@ namespace Pro64AnetNim.DemoMode
             // Four device types accept a remote control group, and an ANM1000 qualifies only while
             // a mic module is present, the same rule as the input meter flag. Other types drop the
             // request without an error.
-            if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.A896R) ||
-                (device.Standard.TypeId.CurrentValue == DeviceTypeId.A86T) ||
-                (device.Standard.TypeId.CurrentValue == DeviceTypeId.A76N) ||
-                ((device.Standard.TypeId.CurrentValue == DeviceTypeId.ANM1000) && device.Standard.isAnyMicModulePresent()))
+            if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0) ||
+                (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1) ||
+                (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MIC_IN_0) ||
+                ((device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0) && device.Standard.isAnyMicModulePresent()))
             {
                 device.Standard.RemoteCtrlGroup.CurrentValue = newValue;
             }
@@ -250,13 +250,13 @@ namespace Pro64AnetNim.DemoMode
             byte newValue = (byte)e.PendingValue;
             DeviceData device = (DeviceData)di.Parent.Device;
 
-            if (device.Standard.TypeId.CurrentValue == DeviceTypeId.A76N)
+            if (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MIC_IN_0)
             {
                 // Preset ids 0 to 15 are accepted on A76N devices; other types ignore the request
                 // without an error.
                 if (newValue >= 16)
                 {
-                    di.OnError(ApiErrorId.SETTING_VALUE_OUT_OF_RANGE);
+                    di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                     return;
                 }
 
@@ -276,9 +276,9 @@ namespace Pro64AnetNim.DemoMode
             // Same range rule as the GPIO source slot: 0 through the module slot count inclusive,
             // or Unavailable. The UART1 handler below applies it identically.
             if ((newValue > device.Standard.AllFrameModuleSlotList.Count) &&
-                (newValue != (Byte)ModuleSlotRef.Unavailable))
+                (newValue != (Byte)AudioDataConst.INVALID_AUDIO_SLOT))
             {
-                di.OnError(ApiErrorId.SETTING_VALUE_OUT_OF_RANGE);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
 
@@ -291,9 +291,9 @@ namespace Pro64AnetNim.DemoMode
             DeviceData device = (DeviceData)di.Parent.Device;
 
             if ((newValue > device.Standard.AllFrameModuleSlotList.Count) &&
-                (newValue != (Byte)ModuleSlotRef.Unavailable))
+                (newValue != (Byte)AudioDataConst.INVALID_AUDIO_SLOT))
             {
-                di.OnError(ApiErrorId.SETTING_VALUE_OUT_OF_RANGE);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
 
@@ -311,8 +311,8 @@ namespace Pro64AnetNim.DemoMode
 
             // All the Y2 control flags share this gate: only A72M and A86T devices change them,
             // and other types drop the request silently.
-            if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.A72M) ||
-                (device.Standard.TypeId.CurrentValue == DeviceTypeId.A86T))
+            if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) ||
+                (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1))
             {
                 device.Standard.Y2DB9CtrlFlag.CurrentValue = newValue;
             }
@@ -323,8 +323,8 @@ namespace Pro64AnetNim.DemoMode
             bool newValue = (bool)e.PendingValue;
             DeviceData device = (DeviceData)di.Parent.Device;
 
-            if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.A72M) ||
-                (device.Standard.TypeId.CurrentValue == DeviceTypeId.A86T))
+            if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) ||
+                (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1))
             {
                 device.Standard.Y2Ctrl01To16Flag.CurrentValue = newValue;
             }
@@ -335,8 +335,8 @@ namespace Pro64AnetNim.DemoMode
             bool newValue = (bool)e.PendingValue;
             DeviceData device = (DeviceData)di.Parent.Device;
 
-            if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.A72M) ||
-                (device.Standard.TypeId.CurrentValue == DeviceTypeId.A86T))
+            if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) ||
+                (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1))
             {
                 device.Standard.Y2Ctrl17To32Flag.CurrentValue = newValue;
             }
@@ -347,8 +347,8 @@ namespace Pro64AnetNim.DemoMode
             bool newValue = (bool)e.PendingValue;
             DeviceData device = (DeviceData)di.Parent.Device;
 
-            if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.A72M) ||
-                (device.Standard.TypeId.CurrentValue == DeviceTypeId.A86T))
+            if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) ||
+                (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1))
             {
                 device.Standard.Y2Ctrl33To48Flag.CurrentValue = newValue;
             }
@@ -359,8 +359,8 @@ namespace Pro64AnetNim.DemoMode
             bool newValue = (bool)e.PendingValue;
             DeviceData device = (DeviceData)di.Parent.Device;
 
-            if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.A72M) ||
-                (device.Standard.TypeId.CurrentValue == DeviceTypeId.A86T))
+            if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) ||
+                (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1))
             {
                 device.Standard.Y2Ctrl49To64Flag.CurrentValue = newValue;
             }
@@ -371,8 +371,8 @@ namespace Pro64AnetNim.DemoMode
             bool newValue = (bool)e.PendingValue;
             DeviceData device = (DeviceData)di.Parent.Device;
 
-            if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.A72M) ||
-                (device.Standard.TypeId.CurrentValue == DeviceTypeId.A86T))
+            if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) ||
+                (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1))
             {
                 device.Standard.Y2PadDefeatFlag.CurrentValue = newValue;
             }
@@ -409,10 +409,10 @@ namespace Pro64AnetNim.DemoMode
                     {
                         DeviceTypeId ctrlMasterType = ((RootDataStore)di.Parent.Root).Network.ControlMasterDev.CurrentValue.Standard.TypeId.CurrentValue;
 
-                        if ((ctrlMasterType == DeviceTypeId.A86T) ||
-                            (ctrlMasterType == DeviceTypeId.A72M))
+                        if ((ctrlMasterType == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1) ||
+                            (ctrlMasterType == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0))
                         {
-                            di.OnError(ApiErrorId.SETTING_VALUE_OUT_OF_RANGE);
+                            di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                             return;
                         }
                         else
@@ -434,7 +434,7 @@ namespace Pro64AnetNim.DemoMode
                     }
                     else
                     {
-                        di.OnError(ApiErrorId.SETTING_VALUE_OUT_OF_RANGE);
+                        di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                         return;
                     }
                 }
@@ -484,21 +484,21 @@ namespace Pro64AnetNim.DemoMode
                 // first and && short-circuits, so the list index is always in bounds. For example,
                 // with 3 slots, MyDanteModule0 + 2 checks slot 2 and MyDanteModule0 + 3 fails the
                 // range test.
-                if (device.Standard.TypeId.CurrentValue == DeviceTypeId.ANM1000)
+                if (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0)
                 {
-                    if (newValue == DeviceClkSource.AutoSource)
+                    if (newValue == DeviceClkSource.CLK_SRC_PRO64)
                     {
                         isAcceptable = true;
                     }
-                    else if (((Byte)DeviceClkSource.MyDanteModule0 <= (Byte)newValue) &&
-                            ((Byte)newValue < (Byte)DeviceClkSource.MyDanteModule0 + device.Standard.AllFrameModuleSlotList.Count) &&
-                            ((AllFrameModuleSlotData)device.Standard.AllFrameModuleSlotList[(Byte)newValue - (Byte)DeviceClkSource.MyDanteModule0]).ModuleType.CurrentValue == ModuleTypeId.Dante)
+                    else if (((Byte)DeviceClkSource.CLK_SRC_WCLK_MODULE_00 <= (Byte)newValue) &&
+                            ((Byte)newValue < (Byte)DeviceClkSource.CLK_SRC_WCLK_MODULE_00 + device.Standard.AllFrameModuleSlotList.Count) &&
+                            ((AllFrameModuleSlotData)device.Standard.AllFrameModuleSlotList[(Byte)newValue - (Byte)DeviceClkSource.CLK_SRC_WCLK_MODULE_00]).ModuleType.CurrentValue == ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT)
                     {
                         isAcceptable = true;
                     }
-                    else if (((Byte)DeviceClkSource.JbDanteModule0 <= (Byte)newValue) &&
-                             ((Byte)newValue < (Byte)DeviceClkSource.JbDanteModule0 + device.Standard.AllFrameModuleSlotList.Count) &&
-                             ((AllFrameModuleSlotData)device.Standard.AllFrameModuleSlotList[(Byte)newValue - (Byte)DeviceClkSource.JbDanteModule0]).ModuleType.CurrentValue == ModuleTypeId.Dante)
+                    else if (((Byte)DeviceClkSource.CLK_SRC_AES3_CH_01_02 <= (Byte)newValue) &&
+                             ((Byte)newValue < (Byte)DeviceClkSource.CLK_SRC_AES3_CH_01_02 + device.Standard.AllFrameModuleSlotList.Count) &&
+                             ((AllFrameModuleSlotData)device.Standard.AllFrameModuleSlotList[(Byte)newValue - (Byte)DeviceClkSource.CLK_SRC_AES3_CH_01_02]).ModuleType.CurrentValue == ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT)
                     {
                         // Same test against the JbDanteModule0 base, reaching the same module slot
                         // list by offset from that value.
@@ -522,7 +522,7 @@ namespace Pro64AnetNim.DemoMode
                 else
                 {
                     // A refused source leaves both clock source settings unchanged.
-                    di.OnError(ApiErrorId.SETTING_VALUE_NOT_SUPPORTED);
+                    di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
                 }
             }
         }

@@ -69,12 +69,12 @@ namespace Pro64AnetNim.DemoMode
             DeviceData device = (DeviceData)di.Parent.Device;
             if (!SlotUtil.IsVdcPortCapable(device, port.Id))
             {
-                di.OnError(ApiErrorId.QueryPendingValueNotValid);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
             if (newSlot >= 14)
             {
-                di.OnError(ApiErrorId.QueryPendingValueOrStateNotValid);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
             
@@ -95,7 +95,7 @@ namespace Pro64AnetNim.DemoMode
 
             if (!SlotUtil.IsVdcPortCapable(device, port.Id))
             {
-                di.OnError(ApiErrorId.QueryPendingValueNotValid);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
 
@@ -105,7 +105,7 @@ namespace Pro64AnetNim.DemoMode
                 // Removal frees the serial slot at the current TxSlot and sets TxActiveFlag false
                 // only as a pending value, so that change goes through its own handling.
                 SerialSlotInfo ssd = (SerialSlotInfo)((RootDataStore)di.Parent.Root).Network.SerialSlotList[port.TxSlot.CurrentValue];
-                ssd.DataType.CurrentValue = VDCDataType.VDC_OFF;
+                ssd.DataType.CurrentValue = VDCDataType.UNDEFINED_SERIAL_PORT_TYPE;
                 ssd.TxDevice.CurrentValue = null;
                 port.TxActiveFlag.PendingValue = false;
                 port.TxSlot.CurrentValue = newSlot;
@@ -117,7 +117,7 @@ namespace Pro64AnetNim.DemoMode
             {
                 if (newSlot >= 14 || SlotUtil.IsVdcSlotOwned((RootDataStore)di.Parent.Root, newSlot))
                 {
-                    di.OnError(ApiErrorId.QueryPendingValueOrStateNotValid);
+                    di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                     return;
                 }
             }
@@ -125,7 +125,7 @@ namespace Pro64AnetNim.DemoMode
             // serial slot list; ownership is checked later, when transmission is enabled.
             if (newSlot >= 14 && newSlot != 255)
             {
-               di.OnError(ApiErrorId.QueryPendingValueOrStateNotValid);
+               di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                return;
             }
 
@@ -133,7 +133,7 @@ namespace Pro64AnetNim.DemoMode
             //If the transmit port is curently enabled, need to remove it from before, and distribute across new slots
             if (port.TxActiveFlag.CurrentValue && port.TxSlot.CurrentValue < 14)
             {
-                ((SerialSlotInfo)list[port.TxSlot.CurrentValue]).DataType.CurrentValue = VDCDataType.VDC_OFF;
+                ((SerialSlotInfo)list[port.TxSlot.CurrentValue]).DataType.CurrentValue = VDCDataType.UNDEFINED_SERIAL_PORT_TYPE;
                 ((SerialSlotInfo)list[port.TxSlot.CurrentValue]).TxDevice.CurrentValue = null;
                 ((SerialSlotInfo)list[port.TxSlot.CurrentValue]).TxPort.CurrentValue = null;
 
@@ -154,7 +154,7 @@ namespace Pro64AnetNim.DemoMode
 
             if (!SlotUtil.IsVdcPortCapable(device, port.Id))
             {
-                di.OnError(ApiErrorId.QueryPendingValueNotValid);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
             port.RxActiveFlag.CurrentValue = newActiveFlag;
@@ -173,13 +173,13 @@ namespace Pro64AnetNim.DemoMode
 
             if (!SlotUtil.IsVdcPortCapable(device, port.Id))
             {
-                di.OnError(ApiErrorId.QueryPendingValueNotValid);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
             //for enabling, need to make sure the designated txslot is valid and not in use already 
             if (newActiveFlag && SlotUtil.IsVdcSlotOwned((RootDataStore)di.Parent.Root, port.TxSlot.CurrentValue))
             {
-                di.OnError(ApiErrorId.QueryPendingValueOrStateNotValid);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
 
             }
@@ -195,7 +195,7 @@ namespace Pro64AnetNim.DemoMode
                 else
                 {
                     //still need to operate on slots:
-                    ((SerialSlotInfo)((RootDataStore)di.Parent.Root).Network.SerialSlotList[port.TxSlot.CurrentValue]).DataType.CurrentValue = VDCDataType.VDC_OFF;
+                    ((SerialSlotInfo)((RootDataStore)di.Parent.Root).Network.SerialSlotList[port.TxSlot.CurrentValue]).DataType.CurrentValue = VDCDataType.UNDEFINED_SERIAL_PORT_TYPE;
                     ((SerialSlotInfo)((RootDataStore)di.Parent.Root).Network.SerialSlotList[port.TxSlot.CurrentValue]).TxDevice.CurrentValue = null;
                 }
             }

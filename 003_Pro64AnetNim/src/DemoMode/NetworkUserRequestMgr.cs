@@ -73,7 +73,7 @@ namespace Pro64AnetNim.DemoMode
             DeviceData clockMaster = ((RootDataStore)(di.Parent.Root)).Network.ClockMasterDev.CurrentValue;
             if (clockMaster == null)
             {
-                di.OnError(ApiErrorId.NM_FAILED_REQUEST);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
 
@@ -81,41 +81,41 @@ namespace Pro64AnetNim.DemoMode
             bool supported = false;
 
             // Each supported rate maps to one bit of the master's SampleRateCapableFlags, from bit
-            // 0 for SR32900 up to bit 5 for SR96000. Any rate that is not listed leaves supported
+            // 0 for 44.1 kHz up to bit 5 for 192 kHz. Any rate that is not listed leaves supported
             // false.
             switch (masterPendingRate)
             {
-                case SampleRateId.SR32900:
+                case SampleRateId.SAMPLE_RATE_044_1:
                     if (clockMaster.Clock.SampleRateCapableFlags.Get(0))
                     {
                         supported = true;
                     }
                     break;
-                case SampleRateId.SR41100:
+                case SampleRateId.SAMPLE_RATE_048_0:
                     if (clockMaster.Clock.SampleRateCapableFlags.Get(1))
                     {
                         supported = true;
                     }
                     break;
-                case SampleRateId.SR44100:
+                case SampleRateId.SAMPLE_RATE_088_2:
                     if (clockMaster.Clock.SampleRateCapableFlags.Get(2))
                     {
                         supported = true;
                     }
                     break;
-                case SampleRateId.SR48000:
+                case SampleRateId.SAMPLE_RATE_096_0:
                     if (clockMaster.Clock.SampleRateCapableFlags.Get(3))
                     {
                         supported = true;
                     }
                     break;
-                case SampleRateId.SR88200:
+                case SampleRateId.SAMPLE_RATE_176_4:
                     if (clockMaster.Clock.SampleRateCapableFlags.Get(4))
                     {
                         supported = true;
                     }
                     break;
-                case SampleRateId.SR96000:
+                case SampleRateId.SAMPLE_RATE_192_0:
                     if (clockMaster.Clock.SampleRateCapableFlags.Get(5))
                     {
                         supported = true;
@@ -126,7 +126,7 @@ namespace Pro64AnetNim.DemoMode
             if (!supported)
             {
                 // Nothing has been written yet, so the network's current rate stays as it was.
-                di.OnError(ApiErrorId.NM_SAMPLE_RATE_UNSUPPORTED);
+                di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
                 return;
             }
 
@@ -137,16 +137,16 @@ namespace Pro64AnetNim.DemoMode
             // not capable of the new sample rate.
             //
             byte dataCt = 64;
-            // Only 64, 32 or 16 slots are usable, depending on the new rate. SR32900 and SR41100
-            // keep the default of 64, 44.1 and 48 kHz allow 32, and 88.2 and 96 kHz allow 16.
+            // Only 64, 32 or 16 slots are usable, depending on the new rate. 44.1 and 48 kHz
+            // keep the default of 64, 88.2 and 96 kHz allow 32, and 176.4 and 192 kHz allow 16.
             switch (masterPendingRate)
             {
-                case SampleRateId.SR44100:
-                case SampleRateId.SR48000:
+                case SampleRateId.SAMPLE_RATE_088_2:
+                case SampleRateId.SAMPLE_RATE_096_0:
                     dataCt = 32;
                     break;
-                case SampleRateId.SR88200:
-                case SampleRateId.SR96000:
+                case SampleRateId.SAMPLE_RATE_176_4:
+                case SampleRateId.SAMPLE_RATE_192_0:
                     dataCt = 16;
                     break;
             }//end switch
@@ -155,7 +155,7 @@ namespace Pro64AnetNim.DemoMode
                 // Invalid slots
                 foreach (AudioInputChanData chan in dev.AudioInput.Channels)
                 {
-                    // The slot test uses the pending value. For example, at SR96000 dataCt is 16,
+                    // The slot test uses the pending value. For example, at 192 kHz dataCt is 16,
                     // so a channel on slot 20 gets a pending ActiveFlag of false, while a channel
                     // on slot 15 is left alone.
                     if (chan.AnetSlot.PendingValue >= dataCt)
@@ -165,7 +165,7 @@ namespace Pro64AnetNim.DemoMode
                 }//foreach channel
                 // Only RCI64 devices have their monitor output slot checked. An out-of-range slot
                 // is set pending to 255.
-                if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.RCI64)
+                if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0)
                 {
                     if (dev.Standard.RciMonitorOutputSlot.PendingValue >= dataCt)
                     {

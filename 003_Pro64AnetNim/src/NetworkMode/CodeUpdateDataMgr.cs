@@ -60,7 +60,7 @@ namespace Pro64AnetNim.NetworkMode
         {
             // Nothing is dispatched until a state is current, because every branch calls into
             // CurrentState.
-            if (e.ChangeType == DataItemChangeTypeId.REPLACE_CURRENT  &&  this.CurrentState != null)   //only monitor changes in current
+            if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED  &&  this.CurrentState != null)   //only monitor changes in current
             {
                 if (di.Name == "ComPortConnectionType" || di.Name == "NetworkPresent" || di.Name == "CancelUpdatesFlag" || di.Name == "DoUpdatesFlag")
                 {
@@ -134,7 +134,7 @@ namespace Pro64AnetNim.NetworkMode
         /// </summary>
         protected override void OnEnterState()
         {
-            DS.CodeUpdate.Status.CurrentValue = CodeUpdateStateIdEnum.CU_IDLE;
+            DS.CodeUpdate.Status.CurrentValue = CodeUpdateStateIdEnum.STATE_IDLE;
             DS.CodeUpdate.CancelUpdatesFlag.CurrentValue = false;
             DS.CodeUpdate.DoUpdatesFlag.CurrentValue = false;
             DS.CodeUpdate.UpdateInProgress.CurrentValue = false;
@@ -160,7 +160,7 @@ namespace Pro64AnetNim.NetworkMode
         {
             if (DS.CodeUpdate.DoUpdatesFlag.CurrentValue)
             {
-                if (DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.NONE)
+                if (DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.INVALID_CONNECTION)
                 {
                     for (int i = 0; i < DS.DeviceList.Count; i++)
                     {
@@ -172,13 +172,13 @@ namespace Pro64AnetNim.NetworkMode
                         if (DS.CodeUpdate.UpdateAllDevices.CurrentValue)
                         {
                             bool out_of_date = device.Standard.UpdateFirmwareFile.CurrentValue.IsSoftwareOutOfDate(
-                                                                device.Standard.FirmwareRevList[(int)FirmwareSlotId.SLOT_CPLD_0],
-                                                                device.Standard.FirmwareRevList[(int)FirmwareSlotId.SLOT_CPLD_1],
-                                                                device.Standard.FirmwareRevList[(int)FirmwareSlotId.SLOT_CORE0],
-                                                                device.Standard.FirmwareRevList[(int)FirmwareSlotId.SLOT_CORE1],
-                                                                device.Standard.FirmwareRevList[(int)FirmwareSlotId.SLOT_PRIMARY],
-                                                                device.Standard.FirmwareRevList[(int)FirmwareSlotId.SLOT_SECONDARY],
-                                                                device.Standard.FirmwareRevList[(int)FirmwareSlotId.SLOT_CORE_BOOT]);
+                                                                device.Standard.FirmwareRevList[(int)FirmwareRevId.APP_FIRMWARE_REV],
+                                                                device.Standard.FirmwareRevList[(int)FirmwareRevId.APP_FIRMWARE_CRC],
+                                                                device.Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_0_REV],
+                                                                device.Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_1_REV],
+                                                                device.Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_2_REV],
+                                                                device.Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_3_REV],
+                                                                device.Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_4_REV]);
                             if (out_of_date)
                             {
                                 DS.CodeUpdate.DevicesToUpdate.Add(device);
@@ -253,7 +253,7 @@ namespace Pro64AnetNim.NetworkMode
             deviceFindSeconds = 0;
             updListCandidate = null;
             DS.CodeUpdate.UpdatingDevice.CurrentValue = null;
-            DS.CodeUpdate.Status.CurrentValue = CodeUpdateStateIdEnum.CU_FIND_DEVICE;
+            DS.CodeUpdate.Status.CurrentValue = CodeUpdateStateIdEnum.STATE_FIND_UPDATE_CANDIDATE;
             DS.CodeUpdate.PercentComplete.CurrentValue = 0;
             DS.CodeUpdate.BytesSent.CurrentValue = 0;
             DS.CodeUpdate.Duration.CurrentValue = new TimeSpan(0);
@@ -297,7 +297,7 @@ namespace Pro64AnetNim.NetworkMode
                     base.Transition(CodeUpdateStateId.STATE_IDLE); 
                 }
             }
-            else if (DS.Local.NetworkPresent.CurrentValue == NetworkPresentId.COMM_SERVER_AND_NIM)
+            else if (DS.Local.NetworkPresent.CurrentValue == NetworkPresentId.NETWORK_INFO_READY)
             {
                 // The search proceeds only while both the comm server and the NIM are present;
                 // until then the ticks keep counting toward the timeout.
@@ -365,19 +365,19 @@ namespace Pro64AnetNim.NetworkMode
                         // either way, the machine moves on to device initialisation.
                         if (curDev.Standard.DeviceFunctionalFlag.CurrentValue)
                         {
-                            // For a DT600PowerSupply whose CPLD_0 revision parses above 4.4 while
+                            // For an AllFrame whose application revision parses above 4.4 while
                             // the update file's version parses below 4.4, a base audio slot
                             // message setting output slot 0 is sent before the prepare message.
-                            if ((curDev.Standard.TypeId.CurrentValue == DeviceTypeId.DT600PowerSupply) &&
-                                (ByteArrayUtil.UnicodeToFloat(curDev.Standard.FirmwareRevList[(int)FirmwareSlotId.SLOT_CPLD_0]) > 4.4) &&
+                            if ((curDev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0) &&
+                                (ByteArrayUtil.UnicodeToFloat(curDev.Standard.FirmwareRevList[(int)FirmwareRevId.APP_FIRMWARE_REV]) > 4.4) &&
                                 (ByteArrayUtil.UnicodeToFloat(curDev.Standard.UpdateFirmwareFile.CurrentValue.SwVersion) < 4.4))
                             {
-                                AppDeviceBaseAudioSlotMsg appInitMsg = new AppDeviceBaseAudioSlotMsg(CtrlBusMsgCmdId.SET_APP_DEVICE_BASE_AUDIO_SLOT);
+                                AppDeviceBaseAudioSlotMsg appInitMsg = new AppDeviceBaseAudioSlotMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
                                 appInitMsg.OutputSlot = 0;
                                 appInitMsg.SrcDestId = curDev.Standard.NetworkId.CurrentValue;
                                 DS.Local.TxCtrlBusMsg.CurrentValue = appInitMsg;
                             }
-                            CoreCodeUpdatePrepareMsg codeUpdateMsg = new CoreCodeUpdatePrepareMsg(CtrlBusMsgCmdId.CORE_CODE_UPDATE_PREPARE);
+                            CoreCodeUpdatePrepareMsg codeUpdateMsg = new CoreCodeUpdatePrepareMsg(CtrlBusMsgCmdId.CMD_ID_CORE_WRITE);
                             // The host device, matched by network id, gets the direct buffered
                             // path with both serial slots set to 0xFF and no destination id. Any
                             // other device gets the write-offsets path on serial slots 14 and 15,
@@ -386,14 +386,14 @@ namespace Pro64AnetNim.NetworkMode
                             {
                                 codeUpdateMsg.SerialRxSlot = 0xFF;
                                 codeUpdateMsg.SerialTxSlot = 0xFF;
-                                codeUpdateMsg.UpdatePath = CodeUpdatePath.FIRMWARE_DIRECT_BUFFERED;
+                                codeUpdateMsg.UpdatePath = CodeUpdatePath.CODE_UPDATE_PATH_LOCAL;
                                 DS.Local.TxCtrlBusMsg.CurrentValue = codeUpdateMsg;
                             }
                             else
                             {
                                 codeUpdateMsg.SerialRxSlot = 14;
                                 codeUpdateMsg.SerialTxSlot = 15;
-                                codeUpdateMsg.UpdatePath = CodeUpdatePath.FIRMWARE_WRITE_OFFSETS;
+                                codeUpdateMsg.UpdatePath = CodeUpdatePath.CODE_UPDATE_PATH_REMOTE;
                                 codeUpdateMsg.SrcDestId = DS.CodeUpdate.UpdatingDevice.CurrentValue.Standard.NetworkId.CurrentValue;
                                 DS.Local.TxCtrlBusMsg.CurrentValue = codeUpdateMsg;
                             }

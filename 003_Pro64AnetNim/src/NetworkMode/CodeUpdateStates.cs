@@ -15,6 +15,7 @@ using System.Text;
 using Pro64ANetUtil;
 using Pro64AnetNim;
 using Pro64ANetCom.CodeUpdateMsg;
+using Pro64ANetCom.CtrlBusMsg;
 
 
 namespace Pro64AnetNim.NetworkMode
@@ -68,7 +69,7 @@ namespace Pro64AnetNim.NetworkMode
             devReadyTimer = 0;
 
             // ** Set the Code Update Status **
-            DS.CodeUpdate.Status.CurrentValue = CodeUpdateStateIdEnum.INIT_DEVICE;
+            DS.CodeUpdate.Status.CurrentValue = CodeUpdateStateIdEnum.STATE_INIT_DEVICE;
 
             // ** Register handler for later device resolutions **
             DS.DeviceResolved += new EventHandler<DeviceEventArgs>(Network_DeviceResolved);
@@ -255,10 +256,10 @@ namespace Pro64AnetNim.NetworkMode
             awaitUpdateComplete = false;
 
             // ** Set the Code Update Status **
-            DS.CodeUpdate.Status.CurrentValue = CodeUpdateStateIdEnum.UPDATE_DEVICE;
+            DS.CodeUpdate.Status.CurrentValue = CodeUpdateStateIdEnum.STATE_UPDATE_DEVICE;
 
             // ** Log message **
-            DS.Local.LogInfoMsg.CurrentValue = StringTable.GetString(StringId.Begin_Updating_Device)
+            DS.Local.LogInfoMsg.CurrentValue = StringTable.GetString(StringId.STRING_CODE_UPDATE_BEGIN)
                 + DS.CodeUpdate.UpdatingDevice.CurrentValue.Standard.DeviceLabel.CurrentValue;
 
             // ** Change the application process priority to high to try to keep RS232 communications open **
@@ -280,12 +281,12 @@ namespace Pro64AnetNim.NetworkMode
             // file can load only the images it needs. Otherwise every image is loaded.
             if (DS.CodeUpdate.UpdateAllDevices.CurrentValue)
                 updFile.LoadNeededCodeImages(updatingDevice.Standard.FirmwareRevList[(int)FirmwareRevId.APP_FIRMWARE_REV],
-                                   updatingDevice.Standard.FirmwareRevList[(int)FirmwareRevId.CM3_BOOT_LOADER_REV],
-                                   updatingDevice.Standard.FirmwareRevList[(int)FirmwareRevId.DAC_FIRMWARE_REV],
-                                   updatingDevice.Standard.FirmwareRevList[(int)FirmwareRevId.DMC_FIRMWARE_REV],
-                                   updatingDevice.Standard.FirmwareRevList[(int)FirmwareRevId.FPGA_APP_IMAGE_VERSION],
-                                   updatingDevice.Standard.FirmwareRevList[(int)FirmwareRevId.FPGA_BOOT_IMAGE_VERSION],
-                                   updatingDevice.Standard.FirmwareRevList[(int)FirmwareRevId.ADC_FIRMWARE_REV]);
+                                   updatingDevice.Standard.FirmwareRevList[(int)FirmwareRevId.APP_FIRMWARE_CRC],
+                                   updatingDevice.Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_0_REV],
+                                   updatingDevice.Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_1_REV],
+                                   updatingDevice.Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_2_REV],
+                                   updatingDevice.Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_3_REV],
+                                   updatingDevice.Standard.FirmwareRevList[(int)FirmwareRevId.ANET_CHIP_4_REV]);
             else
                 updFile.LoadCodeImage(true, true, true, true, true, true);
 
@@ -294,7 +295,7 @@ namespace Pro64AnetNim.NetworkMode
             {
                 // An image with no code bytes cannot be sent. The device is skipped without being
                 // added to DevicesUpdateFailed, and no Begin Update message goes out.
-                DS.Local.LogInfoMsg.CurrentValue = StringTable.GetString(StringId.User_Update_File_Did_Not_Contain_SW) 
+                DS.Local.LogInfoMsg.CurrentValue = StringTable.GetString(StringId.STRING_CODE_UPDATE_FILE_INVALID) 
                     + DS.CodeUpdate.UpdatingDevice.CurrentValue.Standard.UpdateFirmwarePath.CurrentValue;
                 // ProcessState below still runs after this transition request.
                 Transition("StateFindUpdateCandidate");
@@ -331,7 +332,7 @@ namespace Pro64AnetNim.NetworkMode
         {
             // A disconnect ends the update only while data is still being sent; once all frames
             // are out, awaitUpdateComplete lets the device drop off the link without aborting.
-            if (!DS.CodeUpdate.DoUpdatesFlag.CurrentValue || (DS.Local.ComPortConnectionType.CurrentValue == ConnectionType.DISCONNECTED && !awaitUpdateComplete))
+            if (!DS.CodeUpdate.DoUpdatesFlag.CurrentValue || (DS.Local.ComPortConnectionType.CurrentValue == ConnectionType.INVALID_CONNECTION && !awaitUpdateComplete))
                 Transition("StateIdle");
 
             // ** Check for ACK timeout **
@@ -362,13 +363,13 @@ namespace Pro64AnetNim.NetworkMode
                 DeviceData updatingDevice = DS.CodeUpdate.UpdatingDevice.CurrentValue;
 
                 // Keeps pulling pieces from the file until it reports FrameComplete, so several
-                // messages can be sent before the one ACK wait begins. On RS232,
-                // GetPartialCodeImageFrame is called with the fixed argument 138 instead of taking
-                // whole frames.
+                // messages can be sent before the one ACK wait begins. With the host device in its
+                // bootloader, GetPartialCodeImageFrame is called with the fixed argument 138
+                // instead of taking whole frames.
                 do
                 {
                     // ** Load next sw image frame with DLE-escaped control sequences **
-                    if (DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.RS232)
+                    if (DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.LOCAL_UPDATE_DEVICE_CONNECTED)
                         updatingDevice.Standard.UpdateFirmwareFile.CurrentValue.GetCodeImageFrame(updateFrame);
                     else
                         updatingDevice.Standard.UpdateFirmwareFile.CurrentValue.GetPartialCodeImageFrame(updateFrame, 138);
@@ -411,7 +412,7 @@ namespace Pro64AnetNim.NetworkMode
             DS.CodeUpdate.UpdatingDevice.CurrentValue.Standard.UpdateFirmwareFile.CurrentValue.UnloadCodeImage();
 
             // ** Log message **
-            DS.Local.LogInfoMsg.CurrentValue = StringTable.GetString(StringId.End_Updating_Device) 
+            DS.Local.LogInfoMsg.CurrentValue = StringTable.GetString(StringId.STRING_CODE_UPDATE_END) 
                 + DS.CodeUpdate.UpdatingDevice.CurrentValue.Standard.DeviceLabel.CurrentValue;
 
             //  Restore the process priority to Normal
@@ -464,7 +465,7 @@ namespace Pro64AnetNim.NetworkMode
             // e.CurrentValue is the newly received code update message.
             CodeUpdateMsgBase cuMsg = (CodeUpdateMsgBase)(e.CurrentValue);
             // ** Look for ACK message **
-            if (awaitAck && cuMsg.MsgId == CodeUpdateMsgId.ACK)
+            if (awaitAck && cuMsg.MsgId == CodeUpdateMsgId.ERROR_OK)
             {
                 // Clearing both the flag and the timer lets the next ProcessState send the
                 // following batch straight away, so the ACK paces the transfer.
@@ -556,7 +557,7 @@ namespace Pro64AnetNim.NetworkMode
             networkReadySeconds = 0;
 
             // ** Set the Code Update Status **
-            DS.CodeUpdate.Status.CurrentValue = CodeUpdateStateIdEnum.AWAIT_DEVICE_RETURN;
+            DS.CodeUpdate.Status.CurrentValue = CodeUpdateStateIdEnum.STATE_AWAIT_DEVICE_RETURN;
 
             // Runs the checks at once; the network-ready rule means a match cannot be found before
             // the 4th tick.
@@ -587,7 +588,7 @@ namespace Pro64AnetNim.NetworkMode
                 Transition("StateFindUpdateCandidate");
             }
             // ** Check to see if network is present and determined (not changing) **
-            else if (DS.Local.NetworkPresent.CurrentValue == NetworkPresentId.YES && networkReadySeconds > 3)
+            else if (DS.Local.NetworkPresent.CurrentValue == NetworkPresentId.NETWORK_INFO_READY && networkReadySeconds > 3)
             {
                 // ** Try to find the updating device on the network **
                 List<DeviceData> deviceList = DS.DeviceList.FindDevicesByImmutableAttribs(
@@ -645,7 +646,7 @@ namespace Pro64AnetNim.NetworkMode
             // Counts toward the DEVICE_FIND_TIMEOUT check.
             deviceFindSeconds++;
             // networkReadySeconds grows only while the network is present.
-            if (DS.Local.NetworkPresent.CurrentValue == NetworkPresentId.YES)
+            if (DS.Local.NetworkPresent.CurrentValue == NetworkPresentId.NETWORK_INFO_READY)
                 networkReadySeconds++;
             // Rechecks all exit conditions each second.
             ProcessState();
@@ -660,7 +661,7 @@ namespace Pro64AnetNim.NetworkMode
             // e.CurrentValue carries the change flags as a CustomBitArray.
             CustomBitArray dataChangedFlags = (CustomBitArray)(e.CurrentValue);
             // Only connection and topology changes restart the device search timer.
-            if (dataChangedFlags[(int)DataChangedFlagsId.ConnectionsChanged] || dataChangedFlags[(int)DataChangedFlagsId.TopologyChanged])
+            if (dataChangedFlags[(int)NetworkDataChangedFlagId.NETWORK_DATA_FLAG_DEVICE_ENTRY] || dataChangedFlags[(int)NetworkDataChangedFlagId.NETWORK_DATA_FLAG_DEVICE_EXIT])
                 deviceFindSeconds = 0;
         }
 
@@ -673,7 +674,7 @@ namespace Pro64AnetNim.NetworkMode
             // e.CurrentValue carries the new presence value.
             NetworkPresentId present = (NetworkPresentId)(e.CurrentValue);
             // Only a change away from YES resets the counter.
-            if (present != NetworkPresentId.YES) 
+            if (present != NetworkPresentId.NETWORK_INFO_READY) 
                 networkReadySeconds = 0;
         }
 

@@ -30,11 +30,11 @@ namespace Pro64AnetNim.NetworkMode {
       // Updates start only on a false-to-true request while NetworkPresent is MomNet; any other
       // request, including true while already true, leaves the flag false.
       if (!((RootDataStore) ((IDataNode) di).Parent.Root).CodeUpdate.DoUpdatesFlag.CurrentValue && pendingValue) {
-        if (((RootDataStore) ((IDataNode) di).Parent.Root).Local.NetworkPresent.CurrentValue == NetworkPresentId.MomNet) {
+        if (((RootDataStore) ((IDataNode) di).Parent.Root).Local.NetworkPresent.CurrentValue == NetworkPresentId.NETWORK_INFO_READY) {
           ((RootDataStore) ((IDataNode) di).Parent.Root).CodeUpdate.DoUpdatesFlag.CurrentValue = true;
         } else {
           ((RootDataStore) ((IDataNode) di).Parent.Root).CodeUpdate.DoUpdatesFlag.CurrentValue = false;
-          di.OnError(ApiErrorId.UpdateImpossibleState); /* Not a valid time ro perform an update. */
+          di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED); /* Not a valid time ro perform an update. */
         }
 	  } else {
         ((RootDataStore) ((IDataNode) di).Parent.Root).CodeUpdate.DoUpdatesFlag.CurrentValue = false;
@@ -62,7 +62,7 @@ namespace Pro64AnetNim.NetworkMode {
           ((RootDataStore) ((IDataNode) di).Parent.Root).CodeUpdate.UpdateAllDevices.CurrentValue = true;
         } else {
           ((RootDataStore) ((IDataNode) di).Parent.Root).CodeUpdate.UpdateAllDevices.CurrentValue = false;
-          di.OnError(ApiErrorId.UpdateImpossibleState); /* Not a valid time ro perform an update. */
+          di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED); /* Not a valid time ro perform an update. */
         }
 	  } else {
         ((RootDataStore) ((IDataNode) di).Parent.Root).CodeUpdate.UpdateAllDevices.CurrentValue = false;

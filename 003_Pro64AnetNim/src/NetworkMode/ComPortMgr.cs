@@ -99,7 +99,7 @@ namespace Pro64AnetNim.NetworkMode {
 	  } else {
         // Closing also marks the connection type invalid so no stale connection state remains.
         ComInterface.ClosePort(portName);
-        momData.ComPortConnectionType.CurrentValue = ConnectionType.Invalid;
+        momData.ComPortConnectionType.CurrentValue = ConnectionType.INVALID_CONNECTION;
         momData.ComPortOpenFlag.CurrentValue       = false;
       }
     }
@@ -149,7 +149,7 @@ namespace Pro64AnetNim.NetworkMode {
         // messages, including those whose upcast is null, stay relative.
         CoreCtrlBusMsg coreCtrlBusMsg = msg.CoreCtrlBusMsgUpcast;
         if (coreCtrlBusMsg != null && coreCtrlBusMsg.SrcDestId == 65535 
-          && coreCtrlBusMsg.CmdId == CtrlBusMsgCmdId.SET && coreCtrlBusMsg.CoreParamId ==  CoreCtrlBusMsgParamId.SET_ABSOLUTE_ADDRESS)  {
+          && coreCtrlBusMsg.CmdId == CtrlBusMsgCmdId.CMD_ID_CORE_WRITE && coreCtrlBusMsg.CoreParamId ==  CoreCtrlBusMsgParamId.PARAM_ID_CORE_CODE_UPDATE_PREPARE)  {
           absoluteAddress = true;
         }
 
@@ -171,8 +171,8 @@ namespace Pro64AnetNim.NetworkMode {
             // Sent status requests are kept for retry: GET_VERBOSE always, GET only while its age
             // is within MSG_RETRY_TIMETOUT_SECONDS, so a GET resent at age 4 is not tracked again.
             if ((msg.MessageAge.Seconds <= MSG_RETRY_TIMETOUT_SECONDS
-                && msg.CmdId == CtrlBusMsgCmdId.GET)
-                  || msg.CmdId == CtrlBusMsgCmdId.GET_VERBOSE )  {
+                && msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ)
+                  || msg.CmdId == CtrlBusMsgCmdId.CMD_ID_CORE_STATUS_REQ )  {
               momData.OutstandingStatusRequestMsgs.EnqueueCurrentUnique(msg);
             }
           } else {
@@ -261,13 +261,13 @@ namespace Pro64AnetNim.NetworkMode {
       try {
         LocalData momData = ((RootDataStore) RootDataStore.DataStores[handle]).Local;
 
-        // A communication error on an open port clears the open flag; an error during an update is
-        // reported on that flag as UpdateCommError.
-        if (momData.ComPortOpenFlag.CurrentValue && eventData.ConnectionType == ConnectionType.CommError) {
+        // A communication error on an open port clears the open flag; an unplugged cable is
+        // reported on that flag as a connection interruption.
+        if (momData.ComPortOpenFlag.CurrentValue && eventData.ConnectionType == ConnectionType.INVALID_CONNECTION) {
           momData.ComPortOpenFlag.CurrentValue = false;
 
-          if (eventData.ErrorId == ApiErrorId.UpdateInProgCommError) {
-            momData.ComPortOpenFlag.OnError(ApiErrorId.UpdateCommError);
+          if (eventData.ErrorId == ErrorId.ERROR_CABLE_UNPLUGGED) {
+            momData.ComPortOpenFlag.OnError(ApiErrorId.API_ERROR_COM_PORT_CONNECTION_INTERRUPTED);
           }
         }
 
@@ -281,7 +281,7 @@ namespace Pro64AnetNim.NetworkMode {
         } else if (eventData.RxCtrlBusMsg != null) {
           momData.RxCtrlBusMsg.CurrentValue = eventData.RxCtrlBusMsg;
         }
-        if (eventData.ErrorId == ApiErrorId.CommOtherDevRst) {
+        if (eventData.ErrorId == ErrorId.ERROR_FAR_END_CONNECTION_RESET) {
           momData.ComPortFarEndConnectionResetCt.CurrentValue++;
         }
       } catch {
@@ -297,16 +297,16 @@ namespace Pro64AnetNim.NetworkMode {
         LocalData momData  = ((RootDataStore) RootDataStore.DataStores[handle]).Local;
 
         switch (logData.Severity) {
-          case LogInfoSeverity.DEBUG:
+          case LogInfoSeverity.SEVERITY_DEBUG:
             momData.LogDebugMsg.CurrentValue = logData.Info;
             break;
-          case LogInfoSeverity.ERROR:
+          case LogInfoSeverity.SEVERITY_ERROR:
             momData.LogErrMsg.CurrentValue   = logData.Info;
             break;
-          case LogInfoSeverity.INFO:
+          case LogInfoSeverity.SEVERITY_INFO:
             momData.LogInfoMsg.CurrentValue  = logData.Info;
             break;
-          case LogInfoSeverity.WARNING:
+          case LogInfoSeverity.SEVERITY_WARNING:
             momData.LogWarnMsg.CurrentValue  = logData.Info;
             break;
         }

@@ -127,19 +127,19 @@ namespace Pro64AnetNim.NetworkMode
         publishTimer--;
         if (publishTimer == 0)
         {
-          if (DS.Local.ComPortConnectionType.CurrentValue == ConnectionType.MGS485)
+          if (DS.Local.ComPortConnectionType.CurrentValue == ConnectionType.NETWORK_DEVICE_CONNECTED)
           {
             if (!DS.CodeUpdate.UpdateInProgress.CurrentValue)
             {
               if (DS.Network.NetworkManagerCompatible.CurrentValue)
               {
-                AppManagedAppConnectMsg tMsg = new AppManagedAppConnectMsg(CtrlBusMsgCmdId.APP_MGD_APP_REQ);
+                AppManagedAppConnectMsg tMsg = new AppManagedAppConnectMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
                 tMsg.PublishChangesFlag = (this.StateId == "StateNetworkSyncComplete");
                 DS.Local.TxCtrlBusMsg.CurrentValue = tMsg;
               }
               else
               {
-                DS.Local.TxCtrlBusMsg.CurrentValue = new CoreEnumeratedDeviceCtMsg(CtrlBusMsgCmdId.CORE_GET);
+                DS.Local.TxCtrlBusMsg.CurrentValue = new CoreEnumeratedDeviceCtMsg(CtrlBusMsgCmdId.CMD_ID_CORE_STATUS_REQ);
               }
             }
 

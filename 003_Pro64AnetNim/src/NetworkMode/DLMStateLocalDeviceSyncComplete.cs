@@ -27,7 +27,7 @@ namespace Pro64AnetNim.NetworkMode
         protected override void OnEnterState()
         {
             // Ready and full progress are set before base.OnEnterState, with no settling delay.
-            this.DS.Local.NetworkPresent.CurrentValue = NetworkPresentId.ConsumerReady;
+            this.DS.Local.NetworkPresent.CurrentValue = NetworkPresentId.NETWORK_INFO_READY;
             this.DS.Local.NetworkSyncProgress.CurrentValue = 100;
             base.OnEnterState();
 
@@ -62,7 +62,7 @@ namespace Pro64AnetNim.NetworkMode
             base.OnProcessState();
 
             // check for COM port disconnect
-            if (this.DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.Type2Function)
+            if (this.DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.LOCAL_UPDATE_DEVICE_CONNECTED)
             {
                 // The only exit is a change of connection type.
                 this.Transition("StateNoDevicePresent");

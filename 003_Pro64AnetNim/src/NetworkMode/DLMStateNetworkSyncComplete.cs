@@ -62,8 +62,8 @@ namespace Pro64AnetNim.NetworkMode
                     float devRev = ByteArrayUtil.UnicodeToFloat(device.Standard.FirmwareRevList[0]);
                     // No device is started when the code update status is UpdateSuccessful or
                     // UpdateError.
-                    if ((this.DS.CodeUpdate.Status.CurrentValue != CodeUpdateStateIdEnum.UpdateSuccessful) && 
-                        (this.DS.CodeUpdate.Status.CurrentValue != CodeUpdateStateIdEnum.UpdateError))
+                    if ((this.DS.CodeUpdate.Status.CurrentValue != CodeUpdateStateIdEnum.STATE_UPDATE_DEVICE) && 
+                        (this.DS.CodeUpdate.Status.CurrentValue != CodeUpdateStateIdEnum.STATE_INIT_DEVICE))
                     {
                         if(canRun)
                         {
@@ -103,7 +103,7 @@ namespace Pro64AnetNim.NetworkMode
             base.OnProcessState();
 
             // check for COM port disconnect
-            if (this.DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.Type1Bootloader)
+            if (this.DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.NETWORK_DEVICE_CONNECTED)
             {
                 this.EvalConnectedDeviceExit();
                 this.Transition("StateNoDevicePresent");
@@ -127,11 +127,11 @@ namespace Pro64AnetNim.NetworkMode
             // Once ConsumerReady is set this block is skipped, so later passes do not write it
             // again.
             if ((this.listReadyTimer == 0) &&
-                (this.DS.Local.NetworkPresent.CurrentValue != NetworkPresentId.ConsumerReady))
+                (this.DS.Local.NetworkPresent.CurrentValue != NetworkPresentId.NETWORK_INFO_READY))
             {
                 if (this.DS.Local.UnsentTxMsgCt == 0)
                 {
-                    this.DS.Local.NetworkPresent.CurrentValue = NetworkPresentId.ConsumerReady;
+                    this.DS.Local.NetworkPresent.CurrentValue = NetworkPresentId.NETWORK_INFO_READY;
                     this.DS.Local.NetworkSyncProgress.CurrentValue = 100;
                 }
                 else

@@ -20,7 +20,7 @@ namespace Pro64AnetNim.NetworkMode
     protected override void OnEnterState()
     {
       DS.Network.HostDeviceNetworkId.CurrentValue = 65535;
-      DS.Local.NetworkPresent.CurrentValue = NetworkPresentId.Null;
+      DS.Local.NetworkPresent.CurrentValue = NetworkPresentId.NO_DEVICE_PRESENT;
       DS.Local.NetworkSyncProgress.CurrentValue = 0;
 
       base.OnEnterState();
@@ -35,11 +35,11 @@ namespace Pro64AnetNim.NetworkMode
 
       // Any other connection type leaves the machine here; the inherited one-second tick checks
       // again.
-      if( hostConnType == ConnectionType.MGS485 )
+      if( hostConnType == ConnectionType.NETWORK_DEVICE_CONNECTED )
       {
         Transition("StateResolveConnectedDeviceNetId");
       }
-      else if( hostConnType == ConnectionType.LOCAL_USB_SERIAL )
+      else if( hostConnType == ConnectionType.LOCAL_UPDATE_DEVICE_CONNECTED )
       {
         Transition("StateResolveLocalDeviceInfo");
       }

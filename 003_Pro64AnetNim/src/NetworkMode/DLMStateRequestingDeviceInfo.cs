@@ -76,7 +76,7 @@ namespace Pro64AnetNim.NetworkMode
                 {
                     if (di.Functional && (!di.CommError))
                     {
-                        AppRevisionMsg txMessage = new AppRevisionMsg(CtrlBusMsgCmdId.GetRequest);
+                        AppRevisionMsg txMessage = new AppRevisionMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
                         txMessage.SrcDestId = (ushort)i;
                         this.DS.Local.TxCtrlBusMsg.CurrentValue = txMessage;
                     }
@@ -94,7 +94,7 @@ namespace Pro64AnetNim.NetworkMode
             base.OnProcessState();
 
             // check for COM port disconnect
-            if (this.DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.Type1Bootloader)
+            if (this.DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.NETWORK_DEVICE_CONNECTED)
             {
                 this.EvalConnectedDeviceExit();
                 this.Transition("StateNoDevicePresent");
@@ -268,19 +268,19 @@ namespace Pro64AnetNim.NetworkMode
             // ignored.
             AppCtrlBusMsg ctrlBusMsg = ctrlMsg.AppCtrlBusMsgUpcast;
 
-            if ((ctrlBusMsg != null) && (ctrlBusMsg.CmdId == CtrlBusMsgCmdId.Response))
+            if ((ctrlBusMsg != null) && (ctrlBusMsg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 // The handler stores nothing itself; it only starts a processing pass. The pass
                 // runs on a UniqueDeviceName response in network-manager mode and on an
                 // AppRevision response otherwise.
                 if (this.DS.Network.NetworkManagerCompatible.CurrentValue)
                 {
-                    if (ctrlBusMsg.AppParamId == AppCtrlBusMsgParamId.UniqueDeviceName)
+                    if (ctrlBusMsg.AppParamId == AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_UNIQUE_ID)
                     {
                         base.ProcessState();
                     }
                 }
-                else if (ctrlBusMsg.AppParamId == AppCtrlBusMsgParamId.AppRevision)
+                else if (ctrlBusMsg.AppParamId == AppCtrlBusMsgParamId.PARAM_ID_APP_REVISION)
                 {
                     base.ProcessState();
                 }

@@ -33,7 +33,7 @@ namespace Pro64AnetNim.NetworkMode
       DS.Network.HostDeviceNetworkId.CurrentValue = 65535;
       DS.Network.NetworkManagerCompatible.CurrentValue = false;
       DS.Local.ComPortCrcEnableFlag.CurrentValue = false;
-      DS.Local.NetworkPresent.CurrentValue = NetworkPresentId.DevicePresent;
+      DS.Local.NetworkPresent.CurrentValue = NetworkPresentId.GATHERING_CONNECTION_INFO;
       DS.Local.NetworkSyncProgress.CurrentValue = SYNC_PERCENT_BASE;
 
       base.OnEnterState();
@@ -45,7 +45,7 @@ namespace Pro64AnetNim.NetworkMode
     {
       base.OnProcessState();
 
-      if (DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.MGS485)
+      if (DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.NETWORK_DEVICE_CONNECTED)
       {
         EvalConnectedDeviceExit();
         Transition("StateNoDevicePresent");
@@ -93,16 +93,16 @@ namespace Pro64AnetNim.NetworkMode
       CoreCtrlBusMsg coreMsg = rxMsg.CoreCtrlBusMsgUpcast;
 
       if( coreMsg != null
-          && coreMsg.CmdId == CtrlBusMsgCmdId.CORE_RESP
-          && coreMsg.CoreParamId == CoreCtrlBusMsgParamId.DEVICE_ID)
+          && coreMsg.CmdId == CtrlBusMsgCmdId.CMD_ID_CORE_STATUS_REP
+          && coreMsg.CoreParamId == CoreCtrlBusMsgParamId.PARAM_ID_CORE_ENUM_DEVICE_ID)
       {
         // Stores the id that the revision branch compares against SrcDestId.
         DS.Network.HostDeviceNetworkId.CurrentValue = ((CoreEnumDeviceIdMsg)coreMsg).EnumDeviceId;
         rxDeviceId = true;
       }
       else if( appMsg != null
-               && appMsg.CmdId == CtrlBusMsgCmdId.APP_RESP
-               && appMsg.AppParamId == AppCtrlBusMsgParamId.REVISION)
+               && appMsg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP
+               && appMsg.AppParamId == AppCtrlBusMsgParamId.PARAM_ID_APP_REVISION)
       {
         AppRevisionMsg tMsg = (AppRevisionMsg)appMsg;
 
@@ -140,8 +140,8 @@ namespace Pro64AnetNim.NetworkMode
 
     private void SendRequest()
     {
-      DS.Local.TxCtrlBusMsg.CurrentValue = new CoreEnumDeviceIdMsg(CtrlBusMsgCmdId.CORE_GET);
-      DS.Local.TxCtrlBusMsg.CurrentValue = new AppRevisionMsg(CtrlBusMsgCmdId.APP_GET);
+      DS.Local.TxCtrlBusMsg.CurrentValue = new CoreEnumDeviceIdMsg(CtrlBusMsgCmdId.CMD_ID_CORE_STATUS_REQ);
+      DS.Local.TxCtrlBusMsg.CurrentValue = new AppRevisionMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
     }
   }
 }

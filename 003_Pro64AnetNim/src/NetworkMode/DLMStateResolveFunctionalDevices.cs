@@ -48,7 +48,7 @@ namespace Pro64AnetNim.NetworkMode
       DS.Network.DataChangedFlags[12] = false;
 
       outstandingMsgs.Clear();
-      DS.Local.NetworkPresent.CurrentValue = NetworkPresentId.NetworkPresentResolving;
+      DS.Local.NetworkPresent.CurrentValue = NetworkPresentId.GATHERING_NETWORK_INFO;
       DS.Local.NetworkSyncProgress.CurrentValue = SYNC_PERCENT_BASE;
       base.OnEnterState();
       SendRequest();
@@ -58,7 +58,7 @@ namespace Pro64AnetNim.NetworkMode
     {
       base.OnProcessState();
 
-      if (DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.MGS485)
+      if (DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.NETWORK_DEVICE_CONNECTED)
       {
         EvalConnectedDeviceExit();
         Transition("StateNoDevicePresent");
@@ -140,7 +140,7 @@ namespace Pro64AnetNim.NetworkMode
           DeviceConnectionInfo connInfo = DS.Network.DeviceConnectionList[enumId];
           // Changed entries that are absent, non-functional or untyped keep DeviceChanged set and
           // get no object.
-          if (connInfo.DeviceChanged && connInfo.Present && connInfo.Functional && connInfo.DeviceType != DeviceTypeId.Null)
+          if (connInfo.DeviceChanged && connInfo.Present && connInfo.Functional && connInfo.DeviceType != DeviceTypeId.DEVICE_TYPE_UNDEFINED)
           {
             DeviceData newDev = DeviceDataFactory.CreateDeviceDataObject(connInfo.DeviceType);
             connInfo.DeviceObj = newDev;
@@ -184,11 +184,11 @@ namespace Pro64AnetNim.NetworkMode
             // master flag and app id.
             if (!DS.Network.NetworkManagerCompatible.CurrentValue)
             {
-              AppClkMasterFlagMsg msg1 = new AppClkMasterFlagMsg(CtrlBusMsgCmdId.APP_GET);
+              AppClkMasterFlagMsg msg1 = new AppClkMasterFlagMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
               msg1.SrcDestId = enumId;
               DS.Local.TxCtrlBusMsg.CurrentValue = msg1;
 
-              AppDeviceAppIdMsg msg2 = new AppDeviceAppIdMsg(CtrlBusMsgCmdId.APP_GET);
+              AppDeviceAppIdMsg msg2 = new AppDeviceAppIdMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
               msg2.SrcDestId = enumId;
               DS.Local.TxCtrlBusMsg.CurrentValue = msg2;
             }
@@ -245,9 +245,9 @@ namespace Pro64AnetNim.NetworkMode
       AppCtrlBusMsg rxMsg = ((CtrlBusMsgBase)e.CurrentValue).AppCtrlBusMsgUpcast;
 
       if( rxMsg != null
-          && rxMsg.CmdId == CtrlBusMsgCmdId.APP_RESP )
+          && rxMsg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP )
       {
-        if( rxMsg.AppParamId == AppCtrlBusMsgParamId.PARENT_RANGE )
+        if( rxMsg.AppParamId == AppCtrlBusMsgParamId.PARAM_ID_APP_PARENT_DEVICE_ENUM_ID_LIST )
         {
           AppParentDeviceEnumIdListMsg parentEnumIdMsg = (AppParentDeviceEnumIdListMsg)rxMsg;
           for (int i = 0; i < 124; i++)
@@ -275,7 +275,7 @@ namespace Pro64AnetNim.NetworkMode
 
           ResolveOutstandingMsg(parentEnumIdMsg);
         }
-        else if( rxMsg.AppParamId == AppCtrlBusMsgParamId.PARENT_DEV_PORT )
+        else if( rxMsg.AppParamId == AppCtrlBusMsgParamId.PARAM_ID_APP_PARENT_DEVICE_PORT_LIST )
         {
           AppParentDevicePortListMsg parentDevPortListMsg = (AppParentDevicePortListMsg)rxMsg;
           for (int i = 0; i < 128; i++)
@@ -302,7 +302,7 @@ namespace Pro64AnetNim.NetworkMode
 
           ResolveOutstandingMsg(parentDevPortListMsg);
         }
-        else if (rxMsg.AppParamId == AppCtrlBusMsgParamId.NON_FUNCTIONAL_DEV)
+        else if (rxMsg.AppParamId == AppCtrlBusMsgParamId.PARAM_ID_APP_NONFUNCTIONAL_DEVICE_LIST)
         {
           AppNonFunctionalDeviceListMsg nonFunctionalDevMsg = (AppNonFunctionalDeviceListMsg)rxMsg;
           for (int i = 0; i < 128; i++)
@@ -331,7 +331,7 @@ namespace Pro64AnetNim.NetworkMode
 
           ResolveOutstandingMsg(nonFunctionalDevMsg);
         }
-        else if( rxMsg.AppParamId == AppCtrlBusMsgParamId.COM_ERR_DEV )
+        else if( rxMsg.AppParamId == AppCtrlBusMsgParamId.PARAM_ID_APP_COMMUNICATION_ERR_DEVICE_LIST )
         {
           // While code updates are on, the reply's contents are ignored, but the request is still
           // marked answered so the build is not held up.
@@ -362,7 +362,7 @@ namespace Pro64AnetNim.NetworkMode
 
           ResolveOutstandingMsg(rxMsg);
         }
-        else if (rxMsg.AppParamId == AppCtrlBusMsgParamId.DEVICE_ID)
+        else if (rxMsg.AppParamId == AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_TYPE_LIST)
         {
           AppDeviceTypeListMsg devTypeMsg = (AppDeviceTypeListMsg)rxMsg;
 
@@ -377,7 +377,7 @@ namespace Pro64AnetNim.NetworkMode
               }
               else
               {
-                DS.Network.DeviceConnectionList[enumIndex].DeviceType = DeviceTypeId.Null;
+                DS.Network.DeviceConnectionList[enumIndex].DeviceType = DeviceTypeId.DEVICE_TYPE_UNDEFINED;
               }
             }
             else
@@ -413,7 +413,7 @@ namespace Pro64AnetNim.NetworkMode
         outstandingMsgs.Clear();
         for (i = 0; i <= maxEnumIndex; i += 124)
         {
-          AppParentDeviceEnumIdListMsg msg = new AppParentDeviceEnumIdListMsg(CtrlBusMsgCmdId.APP_GET);
+          AppParentDeviceEnumIdListMsg msg = new AppParentDeviceEnumIdListMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
           msg.EnumIdStart = i;
           msg.SrcDestId = 0;
           DS.Local.TxCtrlBusMsg.CurrentValue = msg;
@@ -422,7 +422,7 @@ namespace Pro64AnetNim.NetworkMode
 
         for (i = 0; i <= maxEnumIndex; i += 128)
         {
-          AppParentDevicePortListMsg msg = new AppParentDevicePortListMsg(CtrlBusMsgCmdId.APP_GET);
+          AppParentDevicePortListMsg msg = new AppParentDevicePortListMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
           msg.EnumIdStart = i;
           msg.SrcDestId = 0;
           DS.Local.TxCtrlBusMsg.CurrentValue = msg;
@@ -431,7 +431,7 @@ namespace Pro64AnetNim.NetworkMode
 
         for (i = 0; i <= maxEnumIndex; i += 128)
         {
-          AppNonFunctionalDeviceListMsg msg = new AppNonFunctionalDeviceListMsg(CtrlBusMsgCmdId.APP_GET);
+          AppNonFunctionalDeviceListMsg msg = new AppNonFunctionalDeviceListMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
           msg.EnumIdStart = i;
           msg.SrcDestId = 0;
           DS.Local.TxCtrlBusMsg.CurrentValue = msg;
@@ -442,7 +442,7 @@ namespace Pro64AnetNim.NetworkMode
         {
           for (i = 0; i <= maxEnumIndex; i += 1984)
           {
-            AppCommunicationErrDeviceListMsg msg = new AppCommunicationErrDeviceListMsg(CtrlBusMsgCmdId.APP_GET);
+            AppCommunicationErrDeviceListMsg msg = new AppCommunicationErrDeviceListMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
             msg.EnumIdStart = i;
             msg.SrcDestId = 0;
             DS.Local.TxCtrlBusMsg.CurrentValue = msg;
@@ -452,7 +452,7 @@ namespace Pro64AnetNim.NetworkMode
 
         for (i = 0; i <= maxEnumIndex; i += 128)
         {
-          AppDeviceTypeListMsg msg = new AppDeviceTypeListMsg(CtrlBusMsgCmdId.APP_GET);
+          AppDeviceTypeListMsg msg = new AppDeviceTypeListMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
           msg.EnumIdStart = i;
           msg.SrcDestId = 0;
           DS.Local.TxCtrlBusMsg.CurrentValue = msg;

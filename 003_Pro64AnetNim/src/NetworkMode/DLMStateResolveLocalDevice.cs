@@ -71,7 +71,7 @@ namespace Pro64AnetNim.NetworkMode
             base.OnProcessState();
 
             // check for COM port disconnect
-            if (this.DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.Type2Function)
+            if (this.DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.LOCAL_UPDATE_DEVICE_CONNECTED)
             {
                 this.Transition("StateNoDevicePresent");
                 return;
@@ -126,7 +126,7 @@ namespace Pro64AnetNim.NetworkMode
         {
             CodeUpdateMsgBase cuCmd = (CodeUpdateMsgBase)e.CurrentValue;
 
-            if (cuCmd.MsgId == CodeUpdateMsgId.DeviceInfoStatusMsg)
+            if (cuCmd.MsgId == CodeUpdateMsgId.DEVICE_INFO_STATUS)
             {
                 DeviceInfoStatusCodeUpdateMsg deviceInfo = (DeviceInfoStatusCodeUpdateMsg)e.CurrentValue;
 

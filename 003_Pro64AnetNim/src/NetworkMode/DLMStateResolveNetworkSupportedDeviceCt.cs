@@ -33,7 +33,7 @@ namespace Pro64AnetNim.NetworkMode
     {
       base.OnProcessState();
 
-      if (DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.MGS485)
+      if (DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.NETWORK_DEVICE_CONNECTED)
       {
         EvalConnectedDeviceExit();
         Transition("StateNoDevicePresent");
@@ -65,8 +65,8 @@ namespace Pro64AnetNim.NetworkMode
       CoreCtrlBusMsg rxMsg = ((CtrlBusMsgBase)e.CurrentValue).CoreCtrlBusMsgUpcast;
 
       if( rxMsg != null
-          && rxMsg.CmdId == CtrlBusMsgCmdId.CORE_RESP
-          && rxMsg.CoreParamId == CoreCtrlBusMsgParamId.ENUM_DEV_CT
+          && rxMsg.CmdId == CtrlBusMsgCmdId.CMD_ID_CORE_STATUS_REP
+          && rxMsg.CoreParamId == CoreCtrlBusMsgParamId.PARAM_ID_CORE_ENUM_DEVICE_COUNT
           && rxMsg.SrcDestId == 0 )
       {
         CoreEnumeratedDeviceCtMsg enumDevMsg = (CoreEnumeratedDeviceCtMsg)rxMsg;
@@ -77,7 +77,7 @@ namespace Pro64AnetNim.NetworkMode
 
     private void SendRequest()
     {
-      CoreEnumeratedDeviceCtMsg enumDevMsg = new CoreEnumeratedDeviceCtMsg(CtrlBusMsgCmdId.CORE_GET);
+      CoreEnumeratedDeviceCtMsg enumDevMsg = new CoreEnumeratedDeviceCtMsg(CtrlBusMsgCmdId.CMD_ID_CORE_STATUS_REQ);
       enumDevMsg.SrcDestId = 0;
       DS.Local.TxCtrlBusMsg.CurrentValue = enumDevMsg;
     }

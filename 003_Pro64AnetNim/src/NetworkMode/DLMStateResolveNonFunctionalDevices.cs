@@ -113,7 +113,7 @@ namespace Pro64AnetNim.NetworkMode
             base.OnProcessState();
 
             // check for COM port disconnect
-            if (this.DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.Type1Bootloader)
+            if (this.DS.Local.ComPortConnectionType.CurrentValue != ConnectionType.NETWORK_DEVICE_CONNECTED)
             {
                 this.EvalConnectedDeviceExit();
                 this.Transition("StateNoDevicePresent");
@@ -199,7 +199,7 @@ namespace Pro64AnetNim.NetworkMode
             // ignored.
             CodeUpdateMsgBase cuCmd = (CodeUpdateMsgBase)e.CurrentValue;
 
-            if (cuCmd.MsgId == CodeUpdateMsgId.DeviceInfoStatusMsg)
+            if (cuCmd.MsgId == CodeUpdateMsgId.DEVICE_INFO_STATUS)
             {
                 DeviceInfoStatusCodeUpdateMsg deviceInfo = (DeviceInfoStatusCodeUpdateMsg)e.CurrentValue;
                 // The connection entry is found by the sender's network id, which is also its
@@ -331,12 +331,12 @@ namespace Pro64AnetNim.NetworkMode
                     DeviceConnectionInfo device = this.DS.Network.DeviceConnectionList[i];
                     // The target is the lowest-index device that is present, not functional and of
                     // unknown type.
-                    if ((!device.Functional) && (device.Present) && (device.DeviceType == DeviceTypeId.Unknown))
+                    if ((!device.Functional) && (device.Present) && (device.DeviceType == DeviceTypeId.DEVICE_TYPE_UNDEFINED))
                     {
                         DeviceInfoRequestCodeUpdateMsg txMessage = new DeviceInfoRequestCodeUpdateMsg();
                         // The list index is the device's network id.
                         txMessage.SrcDestId = (ushort)i;
-                        txMessage.BaudRate = CodeUpdateBaudRateId.Rate57600;
+                        txMessage.BaudRate = CodeUpdateBaudRateId.BAUD_57600;
                         this.DS.Local.TxCodeUpdateMsg.CurrentValue = txMessage;
 
                         msgTxCt += 1;

@@ -39,20 +39,20 @@ namespace Pro64AnetNim.NetworkMode
 
             if (devDataStore.AllowUserChangeProcessing.CurrentValue == true)
             {
-                AppDeviceLabelsMsg newMsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.AppSetParam);
+                AppDeviceLabelsMsg newMsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                 // The port index must fall inside the device's port list; otherwise the item
                 // reports an error and no message is sent.
                 if (dataStore.Id >= devDataStore.Asi.PortList.Count)
                 {
-                    di.OnError(ApiErrorId.CantAccommodateDataByteSizeMismatch);
+                    di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                     return;
                 }
 
                 newMsg.SrcDestId = devDataStore.Standard.NetworkId.CurrentValue;
                 // The label id is offset from MixMonInput0 by the port index, so port 2 gives
                 // MixMonInput0 plus 2; the byte arithmetic relies on the sum staying below 256.
-                newMsg.LabelId = (DeviceLabelId)((byte)DeviceLabelId.MixMonInput0 + (byte)dataStore.Id);
+                newMsg.LabelId = (DeviceLabelId)((byte)DeviceLabelId.LABEL_ID_ASI_G1_PORT_00 + (byte)dataStore.Id);
 
                 // A null request sends an empty label; otherwise surrounding whitespace is removed
                 // before the length limit of 16 is applied.
@@ -61,7 +61,7 @@ namespace Pro64AnetNim.NetworkMode
                     newVal = newVal.Trim();
 
                     // Truncate the label to the maximum allowed length
-                    newVal = newVal.Truncate(16);
+                    newVal = ByteArrayUtil.Truncate(newVal, 16);
                 }
                 else
                 {
@@ -89,7 +89,7 @@ namespace Pro64AnetNim.NetworkMode
                 if (devDataStore.AudioOutput.BaseSlot.CurrentValue == 254)
                 {
                     // We only process audio return routing changes in DSP base
-                    AppDeviceBaseAudioSlotMsg msg = new AppDeviceBaseAudioSlotMsg(CtrlBusMsgCmdId.AppSetParam);
+                    AppDeviceBaseAudioSlotMsg msg = new AppDeviceBaseAudioSlotMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                     msg.SrcDestId = devDataStore.Standard.NetworkId.CurrentValue;
                     msg.OutputSlot = 0xFE;

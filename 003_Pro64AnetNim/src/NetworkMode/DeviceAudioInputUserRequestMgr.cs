@@ -71,7 +71,7 @@ namespace Pro64AnetNim.NetworkMode
         if (di.IsChangePending)
         {
           // Send Request message to device...
-          AppDeviceBaseAudioSlotMsg msg = new AppDeviceBaseAudioSlotMsg(CtrlBusMsgCmdId.SET);
+          AppDeviceBaseAudioSlotMsg msg = new AppDeviceBaseAudioSlotMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
           msg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
 
@@ -119,7 +119,7 @@ namespace Pro64AnetNim.NetworkMode
           DeviceAudioInputData devData = di.Parent as DeviceAudioInputData;
 
           // Send Request message to device...
-          AppDeviceManualModeRxTxMsg msg = new AppDeviceManualModeRxTxMsg(CtrlBusMsgCmdId.SET);
+          AppDeviceManualModeRxTxMsg msg = new AppDeviceManualModeRxTxMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
           msg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
 
@@ -156,7 +156,7 @@ namespace Pro64AnetNim.NetworkMode
           bool activeFlag = newActiveFlag;
 
           // Send Request message to device...
-          AppDeviceActiveAudioInputChanMsg msg = new AppDeviceActiveAudioInputChanMsg(CtrlBusMsgCmdId.SET);
+          AppDeviceActiveAudioInputChanMsg msg = new AppDeviceActiveAudioInputChanMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
           msg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
           msg.Channel = chNum;
@@ -185,11 +185,11 @@ namespace Pro64AnetNim.NetworkMode
         if (di.IsChangePending)
         {
           AudioInputChanData chData = di.Parent as AudioInputChanData;
-          ushort chNum = chData.Id;
+          ushort chNum = (ushort)chData.Id;
           byte slotVal = newVal;
 
           // Send Request message to device...
-          AppDeviceAudioInputSlotMsg msg = new AppDeviceAudioInputSlotMsg(CtrlBusMsgCmdId.SET);
+          AppDeviceAudioInputSlotMsg msg = new AppDeviceAudioInputSlotMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
           msg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
 
@@ -232,11 +232,11 @@ namespace Pro64AnetNim.NetworkMode
         if (di.IsChangePending)
         {
           AudioInputChanData chData = di.Parent as AudioInputChanData;
-          ushort chNum = chData.Id;
+          ushort chNum = (ushort)chData.Id;
           string label = newVal;
 
           // Send Request message to device...
-          AppDeviceLabelsMsg msg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.SET);
+          AppDeviceLabelsMsg msg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
           msg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
 
@@ -283,11 +283,11 @@ namespace Pro64AnetNim.NetworkMode
         if (di.IsChangePending)
         {
           AudioInputChanData chData = di.Parent as AudioInputChanData;
-          ushort chNum = chData.Id;
+          ushort chNum = (ushort)chData.Id;
           bool muteFlag = newVal;
 
           // Send Request message to device...
-          AppDeviceAudioInputMuteMsg msg = new AppDeviceAudioInputMuteMsg(CtrlBusMsgCmdId.SET);
+          AppDeviceAudioInputMuteMsg msg = new AppDeviceAudioInputMuteMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
           msg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
           msg.Channel = (byte)chNum;
@@ -316,11 +316,11 @@ namespace Pro64AnetNim.NetworkMode
         if (di.IsChangePending)
         {
           AudioInputChanData chData = di.Parent as AudioInputChanData;
-          ushort chNum = chData.Id;
+          ushort chNum = (ushort)chData.Id;
           bool stereoLinkFlag = newVal;
 
           // Send Request message to device...
-          AppDeviceAudioInputStereoLinkFlagMsg msg = new AppDeviceAudioInputStereoLinkFlagMsg(CtrlBusMsgCmdId.SET);
+          AppDeviceAudioInputStereoLinkFlagMsg msg = new AppDeviceAudioInputStereoLinkFlagMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
           msg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
           msg.Channel = (byte)chNum;
@@ -354,7 +354,7 @@ namespace Pro64AnetNim.NetworkMode
           bool srcConvFlag = newVal;
 
           // Send Request message to device...
-          AppDeviceSRConvSettingsMsg msg = new AppDeviceSRConvSettingsMsg(CtrlBusMsgCmdId.SET);
+          AppDeviceSRConvSettingsMsg msg = new AppDeviceSRConvSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
           msg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
 
@@ -372,7 +372,7 @@ namespace Pro64AnetNim.NetworkMode
 
     /// <summary>
     /// The four mic flag handlers and the gain handler share one layout. Each fills only entry 0 of
-    /// the settings array, sets RemoteGroup to REMOTE_A and AudioType to 1, and clears all setting
+    /// the settings array, sets RemoteGroup to REMOTE_GROUP_OFF and AudioType to 1, and clears all setting
     /// flags before setting their own bits.
     /// </summary>
     private static void micPhaseFlagChangeRequest(IDataItem di, IDataItemChangeEventArgs e)
@@ -389,17 +389,17 @@ namespace Pro64AnetNim.NetworkMode
         if (di.IsChangePending)
         {
           AudioInputChanData chData = di.Parent as AudioInputChanData;
-          ushort chNum = chData.Id;
+          ushort chNum = (ushort)chData.Id;
           bool activeFlag = newVal;
 
           // Send Request message to device...
-          AppMicPreAudioSettingsMsg msg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.SET, 3);
+          AppMicPreAudioSettingsMsg msg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE, 3);
 
           msg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
 
-          // The remote group is fixed to REMOTE_A for every mic preamp setting sent by these
-          // handlers.
-          msg.RemoteGroup = RemoteCtrlGroupId.REMOTE_A;
+          // The remote group is fixed to REMOTE_GROUP_OFF for every mic preamp setting sent by
+          // these handlers.
+          msg.RemoteGroup = RemoteCtrlGroupId.REMOTE_GROUP_OFF;
 
           msg.AudioType = (byte)1;
           // The channel item's Id is used as the slot id of the settings entry.
@@ -432,15 +432,15 @@ namespace Pro64AnetNim.NetworkMode
         if (di.IsChangePending)
         {
           AudioInputChanData chData = di.Parent as AudioInputChanData;
-          ushort chNum = chData.Id;
+          ushort chNum = (ushort)chData.Id;
           bool activeFlag = newVal;
 
           // Send Request message to device...
-          AppMicPreAudioSettingsMsg msg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.SET, 3);
+          AppMicPreAudioSettingsMsg msg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE, 3);
 
           msg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
 
-          msg.RemoteGroup = RemoteCtrlGroupId.REMOTE_A;
+          msg.RemoteGroup = RemoteCtrlGroupId.REMOTE_GROUP_OFF;
 
           msg.AudioType = (byte)1;
           msg.MicPreAudioSettings[0].slotId = chNum;
@@ -469,15 +469,15 @@ namespace Pro64AnetNim.NetworkMode
         if (di.IsChangePending)
         {
           AudioInputChanData chData = di.Parent as AudioInputChanData;
-          ushort chNum = chData.Id;
+          ushort chNum = (ushort)chData.Id;
           bool activeFlag = newVal;
 
           // Send Request message to device...
-          AppMicPreAudioSettingsMsg msg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.SET, 3);
+          AppMicPreAudioSettingsMsg msg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE, 3);
 
           msg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
 
-          msg.RemoteGroup = RemoteCtrlGroupId.REMOTE_A;
+          msg.RemoteGroup = RemoteCtrlGroupId.REMOTE_GROUP_OFF;
 
           msg.AudioType = (byte)1;
           msg.MicPreAudioSettings[0].slotId = chNum;
@@ -506,15 +506,15 @@ namespace Pro64AnetNim.NetworkMode
         if (di.IsChangePending)
         {
           AudioInputChanData chData = di.Parent as AudioInputChanData;
-          ushort chNum = chData.Id;
+          ushort chNum = (ushort)chData.Id;
           bool activeFlag = newVal;
 
           // Send Request message to device...
-          AppMicPreAudioSettingsMsg msg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.SET, 3);
+          AppMicPreAudioSettingsMsg msg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE, 3);
 
           msg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
 
-          msg.RemoteGroup = RemoteCtrlGroupId.REMOTE_A;
+          msg.RemoteGroup = RemoteCtrlGroupId.REMOTE_GROUP_OFF;
 
           msg.AudioType = (byte)1;
           msg.MicPreAudioSettings[0].slotId = chNum;
@@ -547,11 +547,11 @@ namespace Pro64AnetNim.NetworkMode
         if (di.IsChangePending)
         {
           AudioInputChanData chData = di.Parent as AudioInputChanData;
-          ushort chNum = chData.Id;
+          ushort chNum = (ushort)chData.Id;
           byte gainVal = newGain;
 
           // Send Request message to device...
-          AppMicPreAudioSettingsMsg msg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.SET, 3);
+          AppMicPreAudioSettingsMsg msg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE, 3);
 
           // The stored gain is one less than the value sent, so a stored 0 is sent as 1. The check
           // runs on the shifted value, and a stored 255 wraps to 0 before it is checked.
@@ -559,7 +559,7 @@ namespace Pro64AnetNim.NetworkMode
           {
             msg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
 
-            msg.RemoteGroup = RemoteCtrlGroupId.REMOTE_A;
+            msg.RemoteGroup = RemoteCtrlGroupId.REMOTE_GROUP_OFF;
 
             msg.AudioType = (byte)1;
             msg.MicPreAudioSettings[0].slotId = chNum;
@@ -575,7 +575,7 @@ namespace Pro64AnetNim.NetworkMode
           else
           {
             // output error output to host
-            di.OnError(ApiErrorId.INVALID_PARAM1_VALUE);
+            di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
           }
         }
       }

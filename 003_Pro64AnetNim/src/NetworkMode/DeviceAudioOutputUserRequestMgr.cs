@@ -82,7 +82,7 @@ namespace Pro64AnetNim.NetworkMode
                 if (di.IsChangePending == true)
                 {
                     // Create a device base slot change message.
-                    AppDeviceBaseAudioSlotMsg msg = new AppDeviceBaseAudioSlotMsg (CtrlBusMsgCmdId.AppToDeviceSetRequest);
+                    AppDeviceBaseAudioSlotMsg msg = new AppDeviceBaseAudioSlotMsg (CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
                     // Set the message's destination id.
                     msg.SrcDestId = devObj.Standard.NetworkId.CurrentValue;
                     // Set the input slot to the invalid value of 0xff since it is not needed.
@@ -90,7 +90,7 @@ namespace Pro64AnetNim.NetworkMode
                     // Set the output slot of the message.
                     msg.OutputSlot = baseSlot;
                     // If the device is an Ethernet based device...
-                    if (devObj.Standard.TypeId.CurrentValue == DeviceTypeId.Ethernet)
+                    if (devObj.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ASI_0)
                     {
                         // Set the extended output slot.
                         msg.OutputSlotExtenstion = devObj.Asi.EncodedOutputBaseSlotExtension;
@@ -127,7 +127,7 @@ namespace Pro64AnetNim.NetworkMode
         /// Handles a pending ManualAnetRxCfg change by sending a manual mode Rx/Tx request that
         /// carries only the receive port setting. The pending value is cast to AnetPortConfigId
         /// only after validation, so any change the validator makes to it is what gets sent.
-        /// TxPortCfg is set to AnetPortConfigId.InvalidId so that the one message type can carry an
+        /// TxPortCfg is set to AnetPortConfigId.ANET_PORT_CFG_INVALID so that the one message type can carry an
         /// Rx-only update. Nothing is sent if the flag is false or validation clears the pending
         /// change.
         /// </summary>
@@ -146,13 +146,13 @@ namespace Pro64AnetNim.NetworkMode
                     // Extract the pending value from the DataItemChangeEventArgs object that contains the pending value.
                     AnetPortConfigId adRxTxSetting = (AnetPortConfigId) e.PendingValue;
                     // Create a device manual mode settings change message.
-                    AppDeviceManualModeRxTxMsg msg = new AppDeviceManualModeRxTxMsg(CtrlBusMsgCmdId.AppToDeviceSetRequest);
+                    AppDeviceManualModeRxTxMsg msg = new AppDeviceManualModeRxTxMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
                     // Set the message's destination id.
                     msg.SrcDestId = devObj.Standard.NetworkId.CurrentValue;
                     // Set the Rx port configuration to the pending value.
                     msg.RxPortCfg = adRxTxSetting;
                     // Set the Tx port configuration to the invalid value because its is not required.
-                    msg.TxPortCfg = AnetPortConfigId.InvalidId;
+                    msg.TxPortCfg = AnetPortConfigId.ANET_PORT_CFG_INVALID;
                     // Place the message in the root level transmit control bus message buffer to initiate the change.
                     ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = msg;
                 }
@@ -183,7 +183,7 @@ namespace Pro64AnetNim.NetworkMode
                     // The ancestor device channel item.
                     AudioOutputChanData chanObj = (AudioOutputChanData) di.Parent;
                     // Create a channel status change message.
-                    AppDeviceActiveAudioOutputChanMsg msg = new AppDeviceActiveAudioOutputChanMsg(CtrlBusMsgCmdId.AppToDeviceSetRequest);
+                    AppDeviceActiveAudioOutputChanMsg msg = new AppDeviceActiveAudioOutputChanMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
                     // Set the message's destination id.
                     msg.SrcDestId = devObj.Standard.NetworkId.CurrentValue;
                     // Set the message's channel field.
@@ -220,7 +220,7 @@ namespace Pro64AnetNim.NetworkMode
                     // Extract the pending value from the DataItemChangeEventArgs object that contains the pending value.
                     byte slot = (byte) e.PendingValue;
                     // Create a channel slot change message.
-                    AppDeviceAudioOutputChanMsg msg = new AppDeviceAudioOutputChanMsg(CtrlBusMsgCmdId.AppToDeviceSetRequest);
+                    AppDeviceAudioOutputChanMsg msg = new AppDeviceAudioOutputChanMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
                     // Set the message's destination id.
                     msg.SrcDestId = devObj.Standard.NetworkId.CurrentValue;
                     // Set the message's channel field.
@@ -257,7 +257,7 @@ namespace Pro64AnetNim.NetworkMode
                     // Extract the pending value from the DataItemChangeEventArgs object that contains the pending value.
                     byte levelVal = (byte) e.PendingValue;
                     // Create a output gain level/attenuation setting change message.
-                    AppDeviceOutputGainSettingsMsg msg = new AppDeviceOutputGainSettingsMsg(CtrlBusMsgCmdId.AppToDeviceSetRequest, 1, (byte)chanObj.Id);
+                    AppDeviceOutputGainSettingsMsg msg = new AppDeviceOutputGainSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE, 1, (byte)chanObj.Id);
                     // Set the message's destination id.
                     msg.SrcDestId = devObj.Standard.NetworkId.CurrentValue;
                     // Set the message's level value to the pending value.
@@ -295,7 +295,7 @@ namespace Pro64AnetNim.NetworkMode
                     // Extract the pending value from the DataItemChangeEventArgs object that contains the pending value.
                     byte attenVal = (byte) e.PendingValue;
                     // Create a output gain level/attenuation setting change message.
-                    AppDeviceOutputGainSettingsMsg msg = new AppDeviceOutputGainSettingsMsg(CtrlBusMsgCmdId.AppToDeviceSetRequest, 1, (byte)chanObj.Id);
+                    AppDeviceOutputGainSettingsMsg msg = new AppDeviceOutputGainSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE, 1, (byte)chanObj.Id);
                     // Set the message's destination id.
                     msg.SrcDestId = devObj.Standard.NetworkId.CurrentValue;
                     // Set the message's level value to the invalid value because its is not required.

@@ -79,48 +79,48 @@ namespace Pro64AnetNim.NetworkMode
                 flags.IsAnySet())
             {
                 // request device status and capability flags
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_CAPABILITIES_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_CAPABILITIES])
                 {
                     // Every request block follows one pattern: when its flag bit is set, it builds
                     // a new SEND-type message, addresses it to dev.Standard.NetworkId and assigns
                     // it to TxCtrlBusMsg. The blocks run in source order, so requests leave in
                     // that order.
-                    var ctrlmsg = new AppDeviceCapabilitiesMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceCapabilitiesMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request device type
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_TYPE_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_TYPE])
                 {
                     // Device type request; the later frame module request sends nothing for a
                     // device whose TypeId is not DIGIMAX_A_NET.
-                    var ctrlmsg = new AppDeviceTypeMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceTypeMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request all frame status
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_ALL_FRAME_STATUS_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ALLFRAME_DEVICE_MODE])
                 {
                     // All-frame status request, sent unconditionally whenever its bit is set.
-                    var ctrlmsg = new AppAllFrameStatusMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppAllFrameStatusMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request all frame module settings
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_ALL_FRAME_MODULE_TYPE_SETTINGS_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ALLFRAME_MODULE_TYPES])
                 {
                     // The message is always built, but it is sent only when the device type is
                     // DIGIMAX_A_NET. For any other type the bit is still cleared at the end, so no
                     // request is ever made.
-                    var ctrlmsg = new AppAllFrameModuleTypeSettingsMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppAllFrameModuleTypeSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
-                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DIGIMAX_A_NET)
+                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0)
                     {
                         ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                         // NumModuleSlots is fixed at 6 for this device type.
@@ -130,195 +130,195 @@ namespace Pro64AnetNim.NetworkMode
                 }
 
                 // request device managed mode flag
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_MANAGED_APP_CONNECTED_FLAG_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_MANAGED_APP_CONNECTED])
                 {
                     // Requests the managed-app-connected flag; addressed like the others.
-                    var ctrlmsg = new AppDeviceManagedAppConnectedFlagMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceManagedAppConnectedFlagMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request edit lock status
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_EDIT_LOCK_FLAG_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_EDIT_LOCK])
                 {
                     // Edit lock status request; the edit lock value is later written back through
                     // the bulk configuration message on commit.
-                    var ctrlmsg = new AppDeviceEditLockFlagMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceEditLockFlagMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request clock master id
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_CLK_MASTER_ID_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_CLK_MASTER_FLAG])
                 {
                     // Unlike every other request here, this one goes to SrcDestId 0, not to the
                     // device's network id. The next line also reaches the root store through a
                     // fresh cast instead of the root local, which refers to the same object.
-                    var ctrlmsg = new AppClkMasterIdMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppClkMasterIdMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = 0;
                     ((RootDataStore) di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request  A-Net Port Status
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_PORT_STATUS_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ANET_PORT_STATUS])
                 {
                     // A-Net port status request.
-                    var ctrlmsg = new AppDeviceAnetPortStatusMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceAnetPortStatusMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request clock source
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_CLK_SOURCE_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_CLK_SRC])
                 {
                     // Clock source request; the commit path sends the same message type with
                     // UPDATE when the desired clock source changes.
-                    var ctrlmsg = new AppDeviceClkSourceMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceClkSourceMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request beacon flag status
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_MIC_CTRL_CAP_BEACON_MODE_FLAGS_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_BEACON])
                 {
                     // Requests the mic-control, capability and beacon mode flags.
-                    var ctrlmsg = new AppDeviceBeaconFlagMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceBeaconFlagMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request app id
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_APP_ID_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_APP_DEVICE_ID])
                 {
                     // App id request; on commit the app id travels in the device config part of
                     // the bulk message.
-                    var ctrlmsg = new AppDeviceAppIdMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceAppIdMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request manual mode Rx/Tx Port Cfg
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_MANUAL_MODE_RX_TX_PORT_CFG_INDEX_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANUAL_MODE_RX_TX])
                 {
                     // Manual mode Rx/Tx port configuration request.
-                    var ctrlmsg = new AppDeviceManualModeRxTxMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceManualModeRxTxMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request device tx/rx base slot
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_BASE_AUDIO_SLOT_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_BASE_AUDIO_SLOT])
                 {
                     // Base audio slot request, covering both transmit and receive base slots.
-                    var ctrlmsg = new AppDeviceBaseAudioSlotMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceBaseAudioSlotMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request device audio input slot map
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_AUDIO_INPUT_SLOT_MAP_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_SLOT_MAP])
                 {
                     // Audio input slot map request.
-                    var ctrlmsg = new AppDeviceAudioInputSlotMapMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceAudioInputSlotMapMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request ActiveAudioInputFlags
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_ACTIVE_AUDIO_INPUT_FLAGS_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_AUDIO_INPUT_CHANNELS])
                 {
                     // Active audio input flags request.
-                    var ctrlmsg = new AppDeviceActiveAudioInputChansMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceActiveAudioInputChansMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request AudioInputMuteFlags
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_AUDIO_INPUT_MUTE_FLAGS_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_CHANNEL_MUTES])
                 {
                     // Audio input mute flags request.
-                    var ctrlmsg = new AppDeviceAudioInputMutesMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceAudioInputMutesMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request AudioInputStereoLinkFlags
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_AUDIO_INPUT_STEREO_LINK_FLAGS_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_STEREO_LINKS])
                 {
                     // Audio input stereo link flags request.
-                    var ctrlmsg = new AppDeviceAudioInputStereoLinkFlagsMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceAudioInputStereoLinkFlagsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request device base audio output slot
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_AUDIO_OUTPUT_BASE_SLOT_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_OUTPUT_CHANNEL_MAP])
                 {
                     // The bit is named for the output base slot, but the message requested is the
                     // audio output channel map.
-                    var ctrlmsg = new AppDeviceAudioOutputChanMapMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceAudioOutputChanMapMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request ActiveAudioOutputFlags
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_ACTIVE_AUDIO_OUTPUT_FLAGS_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_AUDIO_OUTPUT_CHANNELS])
                 {
                     // Active audio output flags request.
-                    var ctrlmsg = new AppDeviceActiveAudioOutputChansMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceActiveAudioOutputChansMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request AudioOutputStereLinkFlags
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_AUDIO_OUTPUT_STEREO_LINK_FLAGS_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_OUTPUT_STEREO_LINKS])
                 {
                     // Audio output stereo link flags request.
-                    var ctrlmsg = new AppDeviceAudioOutputStereoLinkFlagsMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceAudioOutputStereoLinkFlagsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request VDC status
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_VDC_PORT_STATUS_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_VDC_PORTS])
                 {
                     // VDC port status request.
-                    var ctrlmsg = new AppDeviceVDCPortStatusMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceVDCPortStatusMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     // Only the first status entry is touched, with its portId set to
-                    // VDCPortId.UNUSED before sending.
-                    ctrlmsg.VdcPortStatus[0].portId = VDCPortId.UNUSED;
+                    // VDCPortId.REQUEST_ALL_SERIAL_PORTS before sending.
+                    ctrlmsg.VdcPortStatus[0].portId = VDCPortId.REQUEST_ALL_SERIAL_PORTS;
 
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request UART configs
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_UART_CONFIG_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_UART_CFG_SETTINGS])
                 {
                     // Walks the enum from FIRST_VDC_PORT_ID through SECOND_VDC_PORT_ID inclusive
                     // (hence the + 1), sending one UART config request per port id.
-                    for (var x = VDCPortId.FIRST_VDC_PORT_ID; x < VDCPortId.SECOND_VDC_PORT_ID + 1; x++)
+                    for (var x = VDCPortId.VDC_UART_0; x < VDCPortId.VDC_UART_1 + 1; x++)
                     {
                         // A new message is built on every pass, so each request carries its own
                         // PortId.
-                        var ctrlmsg = new AppDeviceUartConfigMsg(CtrlBusMsgCmdId.SEND);
+                        var ctrlmsg = new AppDeviceUartConfigMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                         ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                         ctrlmsg.PortId = x;
@@ -327,202 +327,202 @@ namespace Pro64AnetNim.NetworkMode
                 }
 
                 // request Y2 settings
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_Y2_SETTINGS_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_Y2_SETTINGS])
                 {
                     // Y2 settings request; the commit path writes the same settings back only for
                     // DIGIMAX_Y2 and HYDREMAX devices.
-                    var ctrlmsg = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request Y2 switch status
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_Y2_SWITCH_POSITIONS_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_Y2_SWITCH_POSITIONS])
                 {
                     // Y2 switch positions request.
-                    var ctrlmsg = new AppDeviceY2SwitchPositionsMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceY2SwitchPositionsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request remote mic control group
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_MIC_PRE_REMOTE_CTRL_GRP_ID_MSG] &&
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MIC_PRE_REMOTE_CTRL_GROUP] &&
                     dev.Standard.MicCtrlCapableFlag.CurrentValue)
                 {
                     // Sent only when the device reports MicCtrlCapableFlag; otherwise the bit is
                     // cleared without a request.
-                    var ctrlmsg = new AppMicPreRemoteCtrlGroupMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppMicPreRemoteCtrlGroupMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-                    // The group is always RemoteCtrlGroupId.DEFAULT, whatever
+                    // The group is always RemoteCtrlGroupId.REMOTE_GROUP_OFF, whatever
                     // dev.Standard.RemoteCtrlGroup holds.
-                    ctrlmsg.RemoteCtrlGroup = RemoteCtrlGroupId.DEFAULT;
+                    ctrlmsg.RemoteCtrlGroup = RemoteCtrlGroupId.REMOTE_GROUP_OFF;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request mic settings
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_MIC_PRE_AUDIO_SETTINGS_MSG] &&
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MIC_PRE_AUDIO_SETTINGS] &&
                     dev.Standard.MicCtrlCapableFlag.CurrentValue)
                 {
                     // The channel count is cast to byte for the message size; the constant 3 is
                     // passed exactly as in the commit path.
-                    var ctrlmsg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.SEND, 3, (byte) dev.AudioInput.ChannelCt.CurrentValue);
+                    var ctrlmsg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ, 3, (byte) dev.AudioInput.ChannelCt.CurrentValue);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-                    ctrlmsg.RemoteGroup = RemoteCtrlGroupId.DEFAULT;
-                    ctrlmsg.AudioType = (byte) RemoteMicAudioTypeId.MIC_INPUT;
+                    ctrlmsg.RemoteGroup = RemoteCtrlGroupId.REMOTE_GROUP_OFF;
+                    ctrlmsg.AudioType = (byte) AppMicPreAudioSettingsMsg.AUDIO_TYPE_CHANNELS;
                     // Asks for the status of every channel rather than chosen ones.
                     ctrlmsg.StatusRequestAllChans();
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request remote output gain settings
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_OUTPUT_GAIN_MSG] &&
-                    dev.Standard.TypeId.CurrentValue == DeviceTypeId.DIGIMAX_A_NET)
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_OUTPUT_GAIN_CFG] &&
+                    dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0)
                 {
                     // Only DIGIMAX_A_NET devices get this request. It is sized by the output
                     // channel count cast to byte, with 0 as the last argument, matching the commit
                     // path.
-                    var ctrlmsg = new AppDeviceOutputGainSettingsMsg(CtrlBusMsgCmdId.SEND, (byte) dev.AudioOutput.ChannelCt.CurrentValue, 0);
+                    var ctrlmsg = new AppDeviceOutputGainSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ, (byte) dev.AudioOutput.ChannelCt.CurrentValue, 0);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request A-Net merger port config
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_ANET_MERGER_INPUTS_EXPECTED_PRESENT_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANUAL_MODE_MERGER_PORT_CFG])
                 {
                     // A-Net merger port configuration request.
-                    var ctrlmsg = new AppAnetMergerPortConfigMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppAnetMergerPortConfigMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request RCI Monitor Output slot
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_RCI_MONITOR_OUTPUT_SLOT_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_RCI_MONITOR_OUTPUT_SLOT])
                 {
                     // RCI monitor output slot request; the commit path updates it only for AMP_NET
                     // devices.
-                    var ctrlmsg = new AppDeviceRciMonitorOutputSlotMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceRciMonitorOutputSlotMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request device user labels
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_USER_LABEL_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_DESCRIPTION_LABELS])
                 {
                     // One message object serves both label requests: it is sent with USER_LABEL,
                     // then its LabelId is changed to LOCATION_LABEL and it is assigned again.
-                    var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-                    ctrlmsg.LabelId = DeviceLabelId.USER_LABEL;
+                    ctrlmsg.LabelId = DeviceLabelId.LABEL_ID_USER;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-                    ctrlmsg.LabelId = DeviceLabelId.LOCATION_LABEL;
+                    ctrlmsg.LabelId = DeviceLabelId.LABEL_ID_DEVICE_LOCATION;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request vdc user labels
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_VDC_USER_LABELS_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_SERIAL_PORT_LABELS])
                 {
                     // The three VDC channel label requests reuse one message object, changing only
                     // LabelId between assignments. The count is fixed at three, however many VDC
                     // ports the device lists.
-                    var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-                    ctrlmsg.LabelId = DeviceLabelId.VDC_CHAN_0_LABEL;
+                    ctrlmsg.LabelId = DeviceLabelId.LABEL_ID_GPI_INPUT_PORT;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-                    ctrlmsg.LabelId = DeviceLabelId.VDC_CHAN_1_LABEL;
+                    ctrlmsg.LabelId = DeviceLabelId.LABEL_ID_UART0_INPUT_PORT;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-                    ctrlmsg.LabelId = DeviceLabelId.VDC_CHAN_2_LABEL;
+                    ctrlmsg.LabelId = DeviceLabelId.LABEL_ID_UART1_INPUT_PORT;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request audio in user labels
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_AUDIO_IN_USER_LABELS_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_INPUT_CHANNEL_LABELS])
                 {
                     // One request per audio input channel. Label ids are consecutive from
                     // AUDIO_IN_CHAN_0_LABEL, so with 16 channels ids base+0 through base+15 are
                     // requested. With a count of 0 nothing is sent.
-                    var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     for (byte i = 0; i < dev.AudioInput.ChannelCt.CurrentValue; ++i)
                     {
                         ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                         // The byte loop index is added to the enum base and cast back to
                         // DeviceLabelId; channel 5 asks for AUDIO_IN_CHAN_0_LABEL + 5.
-                        ctrlmsg.LabelId = (DeviceLabelId) (DeviceLabelId.AUDIO_IN_CHAN_0_LABEL + i);
+                        ctrlmsg.LabelId = (DeviceLabelId) (DeviceLabelId.LABEL_ID_AUDIO_INPUT_CHANNEL_01 + i);
                         root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                     }
                 }
 
                 // request A-Net port user labels
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_A_NET_PORT_USER_LABELS_MSG] &&
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_ANET_PORT_LABELS] &&
                     dev.Standard.AnetPortCt.CurrentValue > 2)
                 {
                     // Port labels are requested only when the device has more than two A-Net
                     // ports. With 4 ports, ids A_NET_PORT_0_LABEL + 0 through + 3 go out.
-                    var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     // SrcDestId is set once before the loop, since only LabelId changes between
                     // sends.
                     for (byte i = 0; i < dev.Standard.AnetPortCt.CurrentValue; i++)
                     {
-                        ctrlmsg.LabelId = (DeviceLabelId) (DeviceLabelId.A_NET_PORT_0_LABEL + i);
+                        ctrlmsg.LabelId = (DeviceLabelId) (DeviceLabelId.LABEL_ID_ANET_PORT_00 + i);
                         root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                     }
                 }
 
                 // request asi port user labels
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_ASI_USER_LABELS_MSG] &&
-                    dev.Standard.TypeId.CurrentValue == DeviceTypeId.BRIDGEMAX)
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_ASI_G1_PORT_LABELS] &&
+                    dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ASI_0)
                 {
                     // Only BRIDGEMAX devices get ASI label requests, always four: ASI_PORT_0_LABEL
                     // + 0 to + 3.
-                    var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     for (byte i = 0; i < 4; i++)
                     {
-                        ctrlmsg.LabelId = (DeviceLabelId) (DeviceLabelId.ASI_PORT_0_LABEL + i);
+                        ctrlmsg.LabelId = (DeviceLabelId) (DeviceLabelId.LABEL_ID_ASI_G1_PORT_00 + i);
                         root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                     }
                 }
 
                 // request managed mode status
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_MANAGED_MODE_FLAG_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANAGED_MODE_FLAG])
                 {
                     // Managed mode flag request.
-                    var ctrlmsg = new AppDeviceManagedModeFlagMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceManagedModeFlagMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request DIGIMAX or BRIDGEMAX meter values
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_REMOTE_AUDIO_METER_VALUES_MSG] &&
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_METER_FLAGS] &&
                     ByteArrayUtil.UnicodeToFloat(dev.Standard.FirmwareRevList[(int) FirmwareRevId.APP_FIRMWARE_REV])
                     >= 4.0)
                 {
                     // Meter config is requested only when the application firmware revision
                     // string, converted with UnicodeToFloat, is 4.0 or higher.
-                    var ctrlmsg = new AppDeviceRemoteAudioMeterConfigMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceRemoteAudioMeterConfigMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request input signal level configuration
-                if (flags[(int) DeviceDataChangedFlagId.APP_DEVICE_SIGNAL_LEVEL_CONFIG_MSG_ID] &&
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_SIGNAL_LEVEL_CFG] &&
                     ByteArrayUtil.UnicodeToFloat(dev.Standard.FirmwareRevList[(int) FirmwareRevId.APP_FIRMWARE_REV])
                     >= 4.0)
                 {
@@ -530,16 +530,16 @@ namespace Pro64AnetNim.NetworkMode
                     // false; DIGIMAX_A_NET passes both tests below and gets two, first with
                     // MeterFlag false and then true, from the same message object. Other types get
                     // none.
-                    var ctrlmsg = new AppDeviceSignalLevelConfigMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceSignalLevelConfigMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
-                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DIGIMAX_2 ||
-                        dev.Standard.TypeId.CurrentValue == DeviceTypeId.DIGIMAX_A_NET)
+                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MIC_IN_0 ||
+                        dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0)
                     {
                         ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                         ctrlmsg.MeterFlag = false;
                         root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                     }
-                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DIGIMAX_A_NET)
+                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0)
                     {
                         ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                         ctrlmsg.MeterFlag = true;
@@ -548,45 +548,45 @@ namespace Pro64AnetNim.NetworkMode
                 }
 
                 // request all frame routing information
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_ALL_FRAME_MODULE_ROUTING_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ALLFRAME_MODULE_ROUTING])
                 {
                     // All-frame module routing request.
-                    var ctrlmsg = new AppAllFrameModuleRoutingMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppAllFrameModuleRoutingMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request sample rate converter settings
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_SAMPLE_RATE_CONV_SETTINGS_MSG] &&
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_SAMPLE_RATE_CONVERTERS] &&
                     dev.Standard.GetFirmwareRev(FirmwareRevId.APP_FIRMWARE_REV) >= 5.0f)
                 {
                     // Here the revision comes from GetFirmwareRev and the threshold is 5.0, so
                     // devices below it get no sample rate converter request even when the bit is
                     // set.
-                    var ctrlmsg = new AppDeviceSRConvSettingsMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceSRConvSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request AES clock slip error status
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_AES_CLOCK_SLIP_STATUS] &&
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AES_CLOCK_SLIP_ERROR_STATUS] &&
                     dev.Standard.GetFirmwareRev(FirmwareRevId.APP_FIRMWARE_REV) >= 5.0f)
                 {
                     // AES clock slip status shares the 5.0 revision gate with the converter
                     // settings.
-                    var ctrlmsg = new AppDeviceAesClockSlipErrorStatusMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceAesClockSlipErrorStatusMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
                 // request unique id
-                if (flags[(int) DeviceDataChangedFlagId.PROCESS_DEVICE_UNIQUE_ID_MSG])
+                if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_UNIQUE_ID])
                 {
                     // Unique id request, the last request before all flags are cleared.
-                    var ctrlmsg = new AppDeviceUniqueIdMsg(CtrlBusMsgCmdId.SEND);
+                    var ctrlmsg = new AppDeviceUniqueIdMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
@@ -607,7 +607,7 @@ namespace Pro64AnetNim.NetworkMode
             // does nothing.
             if ((int) e.CurrentValue > 0 || (int) e.PreviousValue != 0)
             {
-                ((DeviceData) di.Parent.Device).ValidateAndSetDataChangedFlag(DeviceDataChangedFlagId.PROCESS_AUDIO_IN_USER_LABELS_MSG);
+                ((DeviceData) di.Parent.Device).ValidateAndSetDataChangedFlag(DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_INPUT_CHANNEL_LABELS);
             }
         }
 
@@ -672,7 +672,7 @@ namespace Pro64AnetNim.NetworkMode
                         // Unless mute-all is already on, mic inputs are deactivated before any
                         // settings are sent; the matching activate at the end restores them after
                         // the last update.
-                        ctrlmsg = new AppParamIdOnlyMsg(CtrlBusMsgCmdId.UPDATE, AppCtrlBusMsgParamId.DEACTIVATE_MIC_INPUTS);
+                        ctrlmsg = new AppParamIdOnlyMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE, AppCtrlBusMsgParamId.PARAM_ID_APP_AUDIO_HALT);
                         ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                         root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                     }
@@ -685,15 +685,15 @@ namespace Pro64AnetNim.NetworkMode
                     {
                         // Built with the same constant 3 and byte channel count as the status
                         // request.
-                        var micpremsg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.UPDATE, 3,
+                        var micpremsg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE, 3,
                             (byte) dev.AudioInput.ChannelCt.CurrentValue);
                         // A device takes at most 32 mic settings, so channels beyond that are
                         // never written; with 40 channels only 0–31 are filled.
                         const int MIC_PRE_MAX_SETTING_CT = 32; // max number of mic settings that can be passed to device
 
                         micpremsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-                        micpremsg.RemoteGroup = RemoteCtrlGroupId.DEFAULT;
-                        micpremsg.AudioType = (byte) RemoteMicAudioTypeId.MIC_INPUT;
+                        micpremsg.RemoteGroup = RemoteCtrlGroupId.REMOTE_GROUP_OFF;
+                        micpremsg.AudioType = (byte) AppMicPreAudioSettingsMsg.AUDIO_TYPE_CHANNELS;
                         for (ushort i = 0; i < dev.AudioInput.ChannelCt.CurrentValue; i++)
                         {
                             // Stops the loop at the settings limit rather than writing past the
@@ -711,16 +711,16 @@ namespace Pro64AnetNim.NetworkMode
                             // using the channel index as a string, and its bulk value is unboxed
                             // as bool.
                             micpremsg.MicPreAudioSettings[i].audioSettingFlags.Set(
-                                (int) MicPreAudioSettingStatusBitId.ENABLE_MIC_POLARITY_FLIP, (bool) dev.GetChildDataItem("AudioIn", "Channels",
+                                (int) MicPreAudioSettingFlagID.PHASE_ENABLE, (bool) dev.GetChildDataItem("AudioIn", "Channels",
                                     i + "", "MicPhaseFlag").GetBulkValue());
                             micpremsg.MicPreAudioSettings[i].audioSettingFlags.Set(
-                                (int) MicPreAudioSettingStatusBitId.ENABLE_MIC_LOW_CUT, (bool) dev.GetChildDataItem("AudioIn", "Channels",
+                                (int) MicPreAudioSettingFlagID.LOW_CUT_ENABLE, (bool) dev.GetChildDataItem("AudioIn", "Channels",
                                     i + "", "MicLowCutFlag").GetBulkValue());
-                            micpremsg.MicPreAudioSettings[i].audioSettingFlags.Set((int) MicPreAudioSettingStatusBitId.ENABLE_MIC_PAD, (bool) dev
+                            micpremsg.MicPreAudioSettings[i].audioSettingFlags.Set((int) MicPreAudioSettingFlagID.PAD_ENABLE, (bool) dev
                                 .GetChildDataItem("AudioIn", "Channels", i + "", "MicPadFlag").GetBulkValue());
-                            micpremsg.MicPreAudioSettings[i].audioSettingFlags.Set((int) MicPreAudioSettingStatusBitId.ENABLE_MIC_48V, (bool) dev
+                            micpremsg.MicPreAudioSettings[i].audioSettingFlags.Set((int) MicPreAudioSettingFlagID.PHANTOM_ENABLE, (bool) dev
                                 .GetChildDataItem("AudioIn", "Channels", i + "", "Mic48VFlag").GetBulkValue());
-                            micpremsg.MicPreAudioSettings[i].audioSettingFlags.Set((int) MicPreAudioSettingStatusBitId.MUTE_MIC_PRE, (bool) dev
+                            micpremsg.MicPreAudioSettings[i].audioSettingFlags.Set((int) MicPreAudioSettingFlagID.MUTE_ENABLE, (bool) dev
                                 .GetChildDataItem("AudioIn", "Channels", i + "", "MuteFlag").GetBulkValue());
                             // The stored gain is sent one higher: a stored 10 goes out as 11.
                             micpremsg.MicPreAudioSettings[i].gain = (byte) ((byte) dev.GetChildDataItem("AudioIn", "Channels", i + "", "MicGain")
@@ -733,7 +733,7 @@ namespace Pro64AnetNim.NetworkMode
                     // The bulk message gathers several sections. Each section sets its own
                     // applicability bit, and the message is sent only if at least one bit ends up
                     // set.
-                    var bulkmsg = new AppDeviceBulkConfigurationMsg(CtrlBusMsgCmdId.UPDATE);
+                    var bulkmsg = new AppDeviceBulkConfigurationMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                     bulkmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
 
@@ -748,7 +748,7 @@ namespace Pro64AnetNim.NetworkMode
                     {
                         // If any one of the six device config items is pending, all six are filled
                         // from their bulk values, not only the changed one.
-                        bulkmsg.ApplicabilityFlags.Set((int) DeviceBulkAppMsgHeaderId.FRAME_DEVICE_CONFIG, true);
+                        bulkmsg.ApplicabilityFlags.Set((int) ApplicabilityFlagID.MISC_MSG_DATA_APPLICABLE, true);
                         bulkmsg.EditLockFlag = dev.Standard.EditLockFlag.BulkValue;
                         bulkmsg.AppId = dev.Standard.AppId.BulkValue;
                         bulkmsg.ClkSource = dev.Clock.DesiredClkSource.BulkValue;
@@ -762,7 +762,7 @@ namespace Pro64AnetNim.NetworkMode
                             // A changed clock source also goes out as its own clock source UPDATE
                             // message. It is assigned here, before the bulk message that also
                             // carries it.
-                            var devclkfg = new AppDeviceClkSourceMsg(CtrlBusMsgCmdId.UPDATE);
+                            var devclkfg = new AppDeviceClkSourceMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                             devclkfg.ActualClkSource = dev.Clock.DesiredClkSource.BulkValue;
                             devclkfg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
@@ -797,7 +797,7 @@ namespace Pro64AnetNim.NetworkMode
                     // device's channel count are sent as inactive, unmuted and unlinked.
                     if (audioInCfgNeedsUpdate)
                     {
-                        bulkmsg.ApplicabilityFlags.Set((int) DeviceBulkAppMsgHeaderId.AUDIO_IN_CONFIG, true);
+                        bulkmsg.ApplicabilityFlags.Set((int) ApplicabilityFlagID.AUDIO_INPUT_MSG_DATA_APPLICABLE, true);
                         bulkmsg.AudioInputBaseSlot = dev.AudioInput.BaseSlot.BulkValue;
                         for (byte i = 0; i < 64; i++)
                         {
@@ -903,7 +903,7 @@ namespace Pro64AnetNim.NetworkMode
 
                         if (audioOutCfgNeedsUpdate)
                         {
-                            bulkmsg.ApplicabilityFlags.Set((int) DeviceBulkAppMsgHeaderId.AUDIO_OUT_CONFIG, true);
+                            bulkmsg.ApplicabilityFlags.Set((int) ApplicabilityFlagID.AUDIO_OUTPUT_MSG_DATA_APPLICABLE, true);
                             // The base slot and its extension go together, and the extension is
                             // taken from the ASI data.
                             bulkmsg.AudioOutputBaseSlot = dev.AudioOutput.BaseSlot.BulkValue;
@@ -957,7 +957,7 @@ namespace Pro64AnetNim.NetworkMode
                         }
                         if (vdcCfgNeedsUpdate)
                         {
-                            bulkmsg.ApplicabilityFlags.Set((int) DeviceBulkAppMsgHeaderId.VDC_CONFIG, true);
+                            bulkmsg.ApplicabilityFlags.Set((int) ApplicabilityFlagID.VDC_MSG_DATA_APPLICABLE, true);
                             // The section always covers three ports. Ports the device lists use
                             // their bulk values; missing ones are sent inactive with both slots at
                             // 255.
@@ -982,32 +982,32 @@ namespace Pro64AnetNim.NetworkMode
                     }
 
                     // only send message if something to update
-                    if (bulkmsg.ApplicabilityFlags.Get((int) DeviceBulkAppMsgHeaderId.AUDIO_IN_CONFIG) ||
-                        bulkmsg.ApplicabilityFlags.Get((int) DeviceBulkAppMsgHeaderId.AUDIO_OUT_CONFIG) ||
-                        bulkmsg.ApplicabilityFlags.Get((int) DeviceBulkAppMsgHeaderId.VDC_CONFIG) ||
-                        bulkmsg.ApplicabilityFlags.Get((int) DeviceBulkAppMsgHeaderId.FRAME_DEVICE_CONFIG))
+                    if (bulkmsg.ApplicabilityFlags.Get((int) ApplicabilityFlagID.AUDIO_INPUT_MSG_DATA_APPLICABLE) ||
+                        bulkmsg.ApplicabilityFlags.Get((int) ApplicabilityFlagID.AUDIO_OUTPUT_MSG_DATA_APPLICABLE) ||
+                        bulkmsg.ApplicabilityFlags.Get((int) ApplicabilityFlagID.VDC_MSG_DATA_APPLICABLE) ||
+                        bulkmsg.ApplicabilityFlags.Get((int) ApplicabilityFlagID.MISC_MSG_DATA_APPLICABLE))
                     {
                         // BRIDGEMAX devices get bulk message VERSION_2 and all other types
                         // VERSION_1; this is set only when the message is actually sent.
-                        if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.BRIDGEMAX)
+                        if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ASI_0)
                         {
-                            bulkmsg.MessageVersion = BmBulkConfigMsgVersionId.VERSION_2;
+                            bulkmsg.MessageVersion = AppDeviceBulkConfigurationMsg.CURRENT_MESSAGE_VERSION;
                         }
                         else
                         {
-                            bulkmsg.MessageVersion = BmBulkConfigMsgVersionId.VERSION_1;
+                            bulkmsg.MessageVersion = AppDeviceBulkConfigurationMsg.INITIAL_MESSAGE_VERSION;
                         }
                         root.Local.TxCtrlBusMsg.CurrentValue = bulkmsg;
                     }
 
                     // update RCI monitor output slot if needed
-                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.AMP_NET)
+                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0)
                     {
                         // Only AMP_NET devices send this. The slot and the sync mode flag always
                         // go out together, even when only one of them changed.
                         if (dev.Standard.RciMonitorOutputSlot.IsChangePending || dev.Standard.McsSyncModeFlag.IsChangePending)
                         {
-                            var monitormsg = new AppDeviceRciMonitorOutputSlotMsg(CtrlBusMsgCmdId.UPDATE);
+                            var monitormsg = new AppDeviceRciMonitorOutputSlotMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                             monitormsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                             monitormsg.RciMonitorOutputSlot = dev.Standard.RciMonitorOutputSlot.BulkValue;
@@ -1017,8 +1017,8 @@ namespace Pro64AnetNim.NetworkMode
                     }
 
                     // update Y2 settings if changed and device supports it
-                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DIGIMAX_Y2 ||
-                        dev.Standard.TypeId.CurrentValue == DeviceTypeId.HYDREMAX)
+                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0 ||
+                        dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1)
                     {
                         if (dev.Standard.Y2DB9CtrlFlag.IsChangePending || dev.Standard.Y2Ctrl01To16Flag.IsChangePending ||
                             dev.Standard.Y2Ctrl17To32Flag.IsChangePending || dev.Standard.Y2Ctrl33To48Flag.IsChangePending ||
@@ -1026,15 +1026,15 @@ namespace Pro64AnetNim.NetworkMode
                         {
                             // Only DIGIMAX_Y2 and HYDREMAX devices send this. Every write flag is
                             // set, so all five switch values are sent even if only one changed.
-                            var y2msg = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.UPDATE);
+                            var y2msg = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                             y2msg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                             y2msg.Y2SettingWriteFlags.SetAll(true);
-                            y2msg.Y2SettingValueFlags.Set((int) AnetTxControlSwitchId.DB9_CONNECTOR, dev.Standard.Y2DB9CtrlFlag.BulkValue);
-                            y2msg.Y2SettingValueFlags.Set((int) AnetTxControlSwitchId.MULTIFUNCTION_1_TO_16, dev.Standard.Y2Ctrl01To16Flag.BulkValue);
-                            y2msg.Y2SettingValueFlags.Set((int) AnetTxControlSwitchId.MULTIFUNCTION_17_TO_32, dev.Standard.Y2Ctrl17To32Flag.BulkValue);
-                            y2msg.Y2SettingValueFlags.Set((int) AnetTxControlSwitchId.MULTIFUNCTION_33_TO_48, dev.Standard.Y2Ctrl33To48Flag.BulkValue);
-                            y2msg.Y2SettingValueFlags.Set((int) AnetTxControlSwitchId.MULTIFUNCTION_49_TO_64, dev.Standard.Y2Ctrl49To64Flag.BulkValue);
+                            y2msg.Y2SettingValueFlags.Set((int) Y2SettingFlagID.CTRL_SOURCE, dev.Standard.Y2DB9CtrlFlag.BulkValue);
+                            y2msg.Y2SettingValueFlags.Set((int) Y2SettingFlagID.CTRL_01_16, dev.Standard.Y2Ctrl01To16Flag.BulkValue);
+                            y2msg.Y2SettingValueFlags.Set((int) Y2SettingFlagID.CTRL_17_32, dev.Standard.Y2Ctrl17To32Flag.BulkValue);
+                            y2msg.Y2SettingValueFlags.Set((int) Y2SettingFlagID.CTRL_33_48, dev.Standard.Y2Ctrl33To48Flag.BulkValue);
+                            y2msg.Y2SettingValueFlags.Set((int) Y2SettingFlagID.CTRL_49_64, dev.Standard.Y2Ctrl49To64Flag.BulkValue);
                             root.Local.TxCtrlBusMsg.CurrentValue = y2msg;
                         }
                     }
@@ -1044,7 +1044,7 @@ namespace Pro64AnetNim.NetworkMode
                     {
                         // Sent only if the device has merger ports and their configuration has a
                         // pending change.
-                        var mergermsg = new AppAnetMergerPortConfigMsg(CtrlBusMsgCmdId.UPDATE);
+                        var mergermsg = new AppAnetMergerPortConfigMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                         mergermsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                         mergermsg.MergerPortCfg = dev.Merger.MergerPortCfg.BulkValue;
@@ -1056,10 +1056,10 @@ namespace Pro64AnetNim.NetworkMode
                     {
                         // Device user label update, with its text converted from the bulk string
                         // using UnicodeToByteArray.
-                        var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.UPDATE);
+                        var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                         labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-                        labelmsg.LabelId = DeviceLabelId.USER_LABEL;
+                        labelmsg.LabelId = DeviceLabelId.LABEL_ID_USER;
                         labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) dev.Standard.UserLabel.BulkValue);
                         root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
                     }
@@ -1068,10 +1068,10 @@ namespace Pro64AnetNim.NetworkMode
                     if (dev.Standard.LocationLabel.IsChangePending)
                     {
                         // Location label update, built the same way as the user label.
-                        var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.UPDATE);
+                        var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                         labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-                        labelmsg.LabelId = DeviceLabelId.LOCATION_LABEL;
+                        labelmsg.LabelId = DeviceLabelId.LABEL_ID_DEVICE_LOCATION;
                         labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) dev.Standard.LocationLabel.BulkValue);
                         root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
                     }
@@ -1083,10 +1083,10 @@ namespace Pro64AnetNim.NetworkMode
                         // the request path's numbering, so channel 5 is AUDIO_IN_CHAN_0_LABEL + 5.
                         if (((AudioInputChanData) dev.AudioInput.Channels[i]).Label.IsChangePending)
                         {
-                            var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.UPDATE);
+                            var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                             labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-                            labelmsg.LabelId = (DeviceLabelId) (DeviceLabelId.AUDIO_IN_CHAN_0_LABEL + i);
+                            labelmsg.LabelId = (DeviceLabelId) (DeviceLabelId.LABEL_ID_AUDIO_INPUT_CHANNEL_01 + i);
                             labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) ((AudioInputChanData) dev.AudioInput.Channels[i])
                                                                                                .Label.BulkValue);
                             root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
@@ -1096,13 +1096,13 @@ namespace Pro64AnetNim.NetworkMode
                     // update VDC labels if needed
                     for (byte i = 0; i < dev.Vdc.PortList.Count; ++i)
                     {
-                        // VDC labels are numbered from VDC_CHAN_0_LABEL by position in PortList.
+                        // Ports 0 and 1 are the UARTs (labels after the GPI label) and port 2 is the GPIO.
                         if (((VDCPortData) dev.Vdc.PortList[i]).Label.IsChangePending)
                         {
-                            var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.UPDATE);
+                            var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                             labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-                            labelmsg.LabelId = (DeviceLabelId) (DeviceLabelId.VDC_CHAN_0_LABEL + i);
+                            labelmsg.LabelId = (DeviceLabelId) (DeviceLabelId.LABEL_ID_GPI_INPUT_PORT + (byte) ((i + 1) % 3));
                             labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) ((VDCPortData) dev.Vdc.PortList[i]).Label.BulkValue);
                             root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
                         }
@@ -1118,10 +1118,10 @@ namespace Pro64AnetNim.NetworkMode
                         {
                             if (((MergerPortData) dev.Merger.PortList[i]).Label.IsChangePending)
                             {
-                                var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.UPDATE);
+                                var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                                 labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-                                labelmsg.LabelId = (DeviceLabelId) (DeviceLabelId.A_NET_PORT_0_LABEL + i);
+                                labelmsg.LabelId = (DeviceLabelId) (DeviceLabelId.LABEL_ID_ANET_PORT_00 + i);
                                 labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) ((MergerPortData) dev.Merger.PortList[i]).Label.BulkValue);
                                 root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
                             }
@@ -1129,7 +1129,7 @@ namespace Pro64AnetNim.NetworkMode
                     }
 
                     // update ASI port labels if needed
-                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.BRIDGEMAX)
+                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ASI_0)
                     {
                         // For BRIDGEMAX, exactly four ASI ports are checked, so Asi.PortList must
                         // hold at least four entries.
@@ -1137,10 +1137,10 @@ namespace Pro64AnetNim.NetworkMode
                         {
                             if (((AsiPortData) dev.Asi.PortList[i]).Label.IsChangePending)
                             {
-                                var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.UPDATE);
+                                var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                                 labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-                                labelmsg.LabelId = (DeviceLabelId) (DeviceLabelId.ASI_PORT_0_LABEL + i);
+                                labelmsg.LabelId = (DeviceLabelId) (DeviceLabelId.LABEL_ID_ASI_G1_PORT_00 + i);
                                 labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) ((AsiPortData) dev.Asi.PortList[i]).Label.BulkValue);
                                 root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
                             }
@@ -1148,14 +1148,14 @@ namespace Pro64AnetNim.NetworkMode
                     }
 
                     // handle Digimax output gain if needed
-                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DIGIMAX_A_NET)
+                    if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0)
                     {
                         // Only DIGIMAX_A_NET devices send output gain and converter updates.
                         if (dev.AudioOutput.IsAnyOutputGainChanDataItemChangePending())
                         {
                             // When any output gain item is pending, the message carries level and
                             // attenuation for every channel, bounded by gainmsg.NumChans.
-                            var gainmsg = new AppDeviceOutputGainSettingsMsg(CtrlBusMsgCmdId.UPDATE, (byte) dev.AudioOutput.ChannelCt.CurrentValue, 0);
+                            var gainmsg = new AppDeviceOutputGainSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE, (byte) dev.AudioOutput.ChannelCt.CurrentValue, 0);
 
                             gainmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                             for (byte i = 0; i < gainmsg.NumChans; i++)
@@ -1172,7 +1172,7 @@ namespace Pro64AnetNim.NetworkMode
                             // Converter settings go by channel pair: the loop steps by 2 and
                             // writes index i / 2 from the even channel's flag. Channel 4 sets
                             // entry 2, and odd channels' flags are not read.
-                            var srcmsg = new AppDeviceSRConvSettingsMsg(CtrlBusMsgCmdId.UPDATE);
+                            var srcmsg = new AppDeviceSRConvSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                             srcmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                             for (byte i = 0; i < dev.AudioInput.ChannelCt.CurrentValue; i += 2)
@@ -1189,7 +1189,7 @@ namespace Pro64AnetNim.NetworkMode
                     {
                         // Reads mute-all again and, if it is off, reactivates the mic inputs
                         // deactivated at the start, after every update has been assigned.
-                        ctrlmsg = new AppParamIdOnlyMsg(CtrlBusMsgCmdId.UPDATE, AppCtrlBusMsgParamId.ACTIVATE_MIC_INPUTS);
+                        ctrlmsg = new AppParamIdOnlyMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE, AppCtrlBusMsgParamId.PARAM_ID_APP_AUDIO_RESUME);
                         ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                         root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                     }

@@ -39,21 +39,21 @@ namespace Pro64AnetNim.NetworkMode
             if (dev.AllowUserChangeProcessing.CurrentValue)
             {
                 var port = (MergerPortData)di.Parent;
-                var outMsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.REQUEST);
+                var outMsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                 // decode port number to label id
                 if (port.Id >= dev.Merger.PortList.Count)
                 {
                     // Port ids at or beyond the device's merger port count are rejected; for
                     // example, with 4 ports, id 3 passes and id 4 fails.
-                    di.OnError(ApiErrorId.SYSTEM_ERROR);
+                    di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                     return;
                 }
 
                 // assemble default outgoing message properties
                 outMsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                 // Merger label ids follow MRG_0 consecutively, so port 2 maps to MRG_0 + 2.
-                outMsg.LabelId = DeviceLabelId.MRG_0 + (byte)port.Id;
+                outMsg.LabelId = DeviceLabelId.LABEL_ID_ANET_PORT_00 + (byte)port.Id;
 
                 // assemble new label data
                 if (label != null)
@@ -93,12 +93,12 @@ namespace Pro64AnetNim.NetworkMode
             {
                 // A missing device, or one with no merger ports, gives SYSTEM_ERROR and no message
                 // is sent.
-                di.OnError(ApiErrorId.SYSTEM_ERROR);
+                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
 
             // create user message
-            var outMsg = new AppAnetMergerPortConfigMsg(CtrlBusMsgCmdId.REQUEST);
+            var outMsg = new AppAnetMergerPortConfigMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
             // assemble default outgoing message properties
             outMsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;

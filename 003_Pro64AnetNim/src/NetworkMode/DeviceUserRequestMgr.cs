@@ -80,23 +80,23 @@ namespace Pro64AnetNim.NetworkMode
       if (dev.AllowUserChangeProcessing.CurrentValue)
       {
         // Request AppId change using bus message...
-        AppDeviceAppIdMsg cbm = new AppDeviceAppIdMsg(CtrlBusMsgCmdId.WRITE);
+        AppDeviceAppIdMsg cbm = new AppDeviceAppIdMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
         // SrcDestId takes the target device's current network id. Every handler in this class
         // addresses its message this way.
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
         cbm.AppId = pendingValue;
         // Assigning to TxCtrlBusMsg is how every handler here hands a message off for sending, one
         // message per assignment.
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
 
         // Send command to NC also...
-        if (!di.Parent.Root.Network.NetworkManagerCompatible.CurrentValue)
+        if (!((RootDataStore)di.Parent.Root).Network.NetworkManagerCompatible.CurrentValue)
         {
           // A new object is built rather than reusing cbm, so the WRITE message that was already
           // handed off is not changed.
-          cbm = new AppDeviceAppIdMsg(CtrlBusMsgCmdId.SET);
+          cbm = new AppDeviceAppIdMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
           cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-          di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+          ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
         }
       }
     }
@@ -115,13 +115,13 @@ namespace Pro64AnetNim.NetworkMode
       if (dev.AllowUserChangeProcessing.CurrentValue)
       {
         // Request BeaconMode change using bus message...
-        AppDeviceBeaconFlagMsg cbm = new AppDeviceBeaconFlagMsg(CtrlBusMsgCmdId.WRITE);
+        AppDeviceBeaconFlagMsg cbm = new AppDeviceBeaconFlagMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         // No validation is done; any bool goes straight to the device, and the stored beacon flag
         // is not touched here.
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
         cbm.BeaconFlag = pendingValue;
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
       }
     }
 
@@ -139,12 +139,12 @@ namespace Pro64AnetNim.NetworkMode
       if (dev.AllowUserChangeProcessing.CurrentValue)
       {
         // Request EditLockFlag change using bus message...
-        AppDeviceEditLockFlagMsg cbm = new AppDeviceEditLockFlagMsg(CtrlBusMsgCmdId.WRITE);
+        AppDeviceEditLockFlagMsg cbm = new AppDeviceEditLockFlagMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         // Sent without further checks; the stored EditLockFlag is left for other code to update.
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
         cbm.EditLockFlag = pendingValue;
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
       }
     }
 
@@ -168,12 +168,12 @@ namespace Pro64AnetNim.NetworkMode
           // Accepted values are 0 through AllFrameModuleSlotList.Count inclusive, and 255 always
           // passes. For example, with 4 slots, 4 passes and 5 is rejected. A rejection reports
           // BAD_DATA_RESPONSE on this item and sends nothing.
-          di.OnError(ApiErrorId.BAD_DATA_RESPONSE);
+          di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
           return;
         }
 
         // Request modifications using bus message...
-        AppAllFrameModuleRoutingMsg cbm = new AppAllFrameModuleRoutingMsg(CtrlBusMsgCmdId.WRITE);
+        AppAllFrameModuleRoutingMsg cbm = new AppAllFrameModuleRoutingMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
         cbm.Uart0SrcSlot = pendingValue;
@@ -190,7 +190,7 @@ namespace Pro64AnetNim.NetworkMode
         }
         // Handed off only after the firmware check, so the message is complete when it leaves this
         // handler.
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
       }
     }
 
@@ -211,12 +211,12 @@ namespace Pro64AnetNim.NetworkMode
         if ((pendingValue > dev.Standard.AllFrameModuleSlotList.Count) && (pendingValue != byte.MaxValue))
         {
           // Same range rule as Uart0SrcSlot: 0 through the slot count, or 255.
-          di.OnError(ApiErrorId.BAD_DATA_RESPONSE);
+          di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
           return;
         }
 
         // Request modifications using bus message...
-        AppAllFrameModuleRoutingMsg cbm = new AppAllFrameModuleRoutingMsg(CtrlBusMsgCmdId.WRITE);
+        AppAllFrameModuleRoutingMsg cbm = new AppAllFrameModuleRoutingMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
         // Here Uart0SrcSlot and GpioSrcSlot take 254, and only Uart1SrcSlot carries the request.
@@ -230,7 +230,7 @@ namespace Pro64AnetNim.NetworkMode
           cbm.OldMessage = true;
           cbm.ExtClkSrcSlot = 254;
         }
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
       }
     }
 
@@ -251,12 +251,12 @@ namespace Pro64AnetNim.NetworkMode
         if ((pendingValue > dev.Standard.AllFrameModuleSlotList.Count) && (pendingValue != byte.MaxValue))
         {
           // Same range rule as the UART handlers, with the same error code.
-          di.OnError(ApiErrorId.BAD_DATA_RESPONSE);
+          di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
           return;
         }
 
         // Request modifications using bus message...
-        AppAllFrameModuleRoutingMsg cbm = new AppAllFrameModuleRoutingMsg(CtrlBusMsgCmdId.WRITE);
+        AppAllFrameModuleRoutingMsg cbm = new AppAllFrameModuleRoutingMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
         // Both UART fields take 254; GpioSrcSlot carries the requested slot.
@@ -268,7 +268,7 @@ namespace Pro64AnetNim.NetworkMode
           cbm.OldMessage = true;
           cbm.ExtClkSrcSlot = 254;
         }
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
       }
     }
 
@@ -286,13 +286,13 @@ namespace Pro64AnetNim.NetworkMode
       if (dev.AllowUserChangeProcessing.CurrentValue)
       {
         // Request modifications using bus message...
-        AppDeviceRemoteAudioMeterConfigMsg cbm = new AppDeviceRemoteAudioMeterConfigMsg(CtrlBusMsgCmdId.WRITE);
+        AppDeviceRemoteAudioMeterConfigMsg cbm = new AppDeviceRemoteAudioMeterConfigMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
         // Only InputMeterFlag is set on this message; SlotMeterFlag keeps whatever a new message
         // object holds.
         cbm.InputMeterFlag = pendingValue;
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
         // Unlike most handlers here, this one writes the requested value into the local store
         // right after handing off the message, without anything coming back from the device first.
         dev.Standard.InputMeterFlag.CurrentValue = pendingValue;
@@ -313,12 +313,12 @@ namespace Pro64AnetNim.NetworkMode
       if (dev.AllowUserChangeProcessing.CurrentValue)
       {
         // Request modifications using bus message...
-        AppDeviceRemoteAudioMeterConfigMsg cbm = new AppDeviceRemoteAudioMeterConfigMsg(CtrlBusMsgCmdId.WRITE);
+        AppDeviceRemoteAudioMeterConfigMsg cbm = new AppDeviceRemoteAudioMeterConfigMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
         // Mirrors the input meter handler; only SlotMeterFlag is set on the message.
         cbm.SlotMeterFlag = pendingValue;
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
         // The local store is updated directly here as well, right after the message is handed off.
         dev.Standard.SlotMeterFlag.CurrentValue = pendingValue;
       }
@@ -342,18 +342,18 @@ namespace Pro64AnetNim.NetworkMode
         {
           // A soft-standby change is refused while the stored hard-standby flag or the
           // thermal-error flag is set. Either one gives BAD_DATA_RESPONSE, and no message is sent.
-          di.OnError(ApiErrorId.BAD_DATA_RESPONSE);
+          di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
           return;
         }
 
         // Request Standby change using bus message...
-        AppAllFrameStatusMsg cbm = new AppAllFrameStatusMsg(CtrlBusMsgCmdId.WRITE);
+        AppAllFrameStatusMsg cbm = new AppAllFrameStatusMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
         // Only SoftStandbyFlag is set on the frame status message; no other status field is filled
         // here.
         cbm.SoftStandbyFlag = pendingValue;
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
       }
     }
 
@@ -371,12 +371,12 @@ namespace Pro64AnetNim.NetworkMode
       if (dev.AllowUserChangeProcessing.CurrentValue)
       {
         // Request modifications using bus message...
-        AppDeviceLabelsMsg cbm = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.WRITE);
+        AppDeviceLabelsMsg cbm = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
         // Both label handlers use one message type, and LabelId selects which label the text is
         // for.
-        cbm.LabelId = DeviceLabelId.USER_LABEL;
+        cbm.LabelId = DeviceLabelId.LABEL_ID_USER;
 
         // A null label is sent as an empty string, so the message always carries label text.
         if (pendingValue != null)
@@ -393,7 +393,7 @@ namespace Pro64AnetNim.NetworkMode
         // The label goes out as the byte array that UnicodeToByteArray produces, not as a .NET
         // string.
         cbm.LabelText = ByteArrayUtil.UnicodeToByteArray(pendingValue);
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
       }
     }
 
@@ -411,11 +411,11 @@ namespace Pro64AnetNim.NetworkMode
       if (dev.AllowUserChangeProcessing.CurrentValue)
       {
         // Request modifications using bus message...
-        AppDeviceLabelsMsg cbm = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.WRITE);
+        AppDeviceLabelsMsg cbm = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
         // Same trimming, truncation and null handling as UserLabel; only LabelId differs.
-        cbm.LabelId = DeviceLabelId.LOCATION_LABEL;
+        cbm.LabelId = DeviceLabelId.LABEL_ID_DEVICE_LOCATION;
 
         if (pendingValue != null)
         {
@@ -427,7 +427,7 @@ namespace Pro64AnetNim.NetworkMode
           pendingValue = "";
         }
         cbm.LabelText = ByteArrayUtil.UnicodeToByteArray(pendingValue);
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
       }
     }
 
@@ -451,29 +451,29 @@ namespace Pro64AnetNim.NetworkMode
         {
           // The check reads the stored McsSyncModeFlag, not a pending one. While it is true, any
           // manual slot request is refused with BAD_DATA_RESPONSE.
-          di.OnError(ApiErrorId.BAD_DATA_RESPONSE);
+          di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
           return;
         }
 
         // Check valid slot range...
-        if (newSlot >= SlotUtil.getAudioSlotCount(di.Parent.Root) && newSlot != byte.MaxValue)
+        if (newSlot >= SlotUtil.getAudioSlotCount((RootDataStore)di.Parent.Root) && newSlot != byte.MaxValue)
         {
           // Valid slots are 0 up to one less than SlotUtil.getAudioSlotCount, plus 255. For
           // example, with a count of 64, slot 63 passes and slot 64 gets OUT_OF_RANGE, a different
           // code from the sync-mode refusal.
-          di.OnError(ApiErrorId.OUT_OF_RANGE);
+          di.OnError(ApiErrorId.API_ERROR_INVALID_SLOT);
           return;
         }
 
         // Request modifications using bus message...
-        AppDeviceRciMonitorOutputSlotMsg cbm = new AppDeviceRciMonitorOutputSlotMsg(CtrlBusMsgCmdId.WRITE);
+        AppDeviceRciMonitorOutputSlotMsg cbm = new AppDeviceRciMonitorOutputSlotMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
         cbm.RciMonitorOutputSlot = newSlot;
         // Because this message carries both fields, every slot request also writes McsSyncModeFlag
         // as false.
         cbm.McsSyncModeFlag = false;
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
       }
     }
 
@@ -493,7 +493,7 @@ namespace Pro64AnetNim.NetworkMode
         bool newFlag = pendingValue;
 
         // Request modifications using bus message...
-        AppDeviceRciMonitorOutputSlotMsg cbm = new AppDeviceRciMonitorOutputSlotMsg(CtrlBusMsgCmdId.WRITE);
+        AppDeviceRciMonitorOutputSlotMsg cbm = new AppDeviceRciMonitorOutputSlotMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
         // The message is built before the comparison, but it is dropped if the flag is unchanged.
@@ -506,7 +506,7 @@ namespace Pro64AnetNim.NetworkMode
           // the slot field set to 254. Requesting the current value sends nothing and reports no
           // error.
           cbm.RciMonitorOutputSlot = 254;
-          di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+          ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
         }
       }
     }
@@ -527,14 +527,14 @@ namespace Pro64AnetNim.NetworkMode
         RemoteCtrlGroupId newRemoteGrp = pendingValue;
 
         // Request modifications using bus message...
-        AppMicPreRemoteCtrlGroupMsg cbm = new AppMicPreRemoteCtrlGroupMsg(CtrlBusMsgCmdId.WRITE);
+        AppMicPreRemoteCtrlGroupMsg cbm = new AppMicPreRemoteCtrlGroupMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         // Sent as a mic-pre message, with the group taken directly from the request.
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
         cbm.RemoteCtrlGroup = newRemoteGrp;
 
         // Send to device...
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
       }
     }
 
@@ -555,10 +555,10 @@ namespace Pro64AnetNim.NetworkMode
         if (pendingValue)
         {
           // Request factory default restoration using bus message...
-          AppDeviceRestoreFactoryDefaultsMsg cbm = new AppDeviceRestoreFactoryDefaultsMsg(CtrlBusMsgCmdId.WRITE);
+          AppDeviceRestoreFactoryDefaultsMsg cbm = new AppDeviceRestoreFactoryDefaultsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
           // The restore message carries only the destination id.
           cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-          di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+          ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
         }
       }
     }
@@ -576,14 +576,14 @@ namespace Pro64AnetNim.NetworkMode
       DeviceData dev = (DeviceData)di.Parent.Device;
       // Only DESK_TOP_MIC_PRE devices store the id; for any other device type the request is
       // dropped without an error.
-      if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DESK_TOP_MIC_PRE)
+      if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MIC_IN_0)
       {
         // Reject invalid preset ID...
         if (pendingValue >= 16)
         {
           // Presets 0 through 15 are accepted. A value of 16 or more gives BAD_DATA_RESPONSE, and
           // the stored id stays as it was.
-          di.OnError(ApiErrorId.BAD_DATA_RESPONSE);
+          di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
           return;
         }
         dev.Standard.PresetId.CurrentValue = pendingValue;
@@ -607,15 +607,15 @@ namespace Pro64AnetNim.NetworkMode
         if (pendingValue)
         {
           // Request preset recall using bus message...
-          AppMicPreAudioPresetRecallMsg cbm = new AppMicPreAudioPresetRecallMsg(CtrlBusMsgCmdId.WRITE);
+          AppMicPreAudioPresetRecallMsg cbm = new AppMicPreAudioPresetRecallMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
           cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-          // The remote group is fixed at GROUP_F; the device's RemoteCtrlGroup setting is not
-          // read.
-          cbm.RemoteGroup = RemoteCtrlGroupId.GROUP_F;
+          // The remote group is fixed at REMOTE_GROUP_OFF; the device's RemoteCtrlGroup setting is
+          // not read.
+          cbm.RemoteGroup = RemoteCtrlGroupId.REMOTE_GROUP_OFF;
           // The preset number comes from the stored PresetId, so PresetId has to be set before a
           // recall is triggered.
           cbm.Preset = dev.Standard.PresetId.CurrentValue;
-          di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+          ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
 
           // Clear request trigger...
           dev.Standard.PresetRecall.CurrentValue = false;
@@ -641,13 +641,13 @@ namespace Pro64AnetNim.NetworkMode
         if (pendingValue)
         {
           // Request preset save using bus message...
-          AppMicPreAudioPresetSaveMsg cbm = new AppMicPreAudioPresetSaveMsg(CtrlBusMsgCmdId.WRITE);
+          AppMicPreAudioPresetSaveMsg cbm = new AppMicPreAudioPresetSaveMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
           cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-          cbm.RemoteGroup = RemoteCtrlGroupId.GROUP_F;
+          cbm.RemoteGroup = RemoteCtrlGroupId.REMOTE_GROUP_OFF;
           // The stored PresetId picks which preset the device saves into, with the same fixed
-          // GROUP_F group as recall.
+          // REMOTE_GROUP_OFF group as recall.
           cbm.Preset = dev.Standard.PresetId.CurrentValue;
-          di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+          ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
 
           // Also clear request trigger...
           dev.Standard.PresetSave.CurrentValue = false;
@@ -671,7 +671,7 @@ namespace Pro64AnetNim.NetworkMode
         bool newFlag = pendingValue;
 
         // Request modifications using bus message...
-        AppDeviceY2SettingsMsg cbm = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.WRITE);
+        AppDeviceY2SettingsMsg cbm = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
 
@@ -683,7 +683,7 @@ namespace Pro64AnetNim.NetworkMode
         // writing.
         cbm.Y2SettingValueFlags.Set(0, newFlag);
 
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
       }
     }
 
@@ -703,7 +703,7 @@ namespace Pro64AnetNim.NetworkMode
         bool newFlag = pendingValue;
 
         // Request modifications using bus message...
-        AppDeviceY2SettingsMsg cbm = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.WRITE);
+        AppDeviceY2SettingsMsg cbm = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
 
@@ -712,7 +712,7 @@ namespace Pro64AnetNim.NetworkMode
         cbm.Y2SettingWriteFlags.Set(1, true);
         cbm.Y2SettingValueFlags.Set(1, newFlag);
 
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
       }
     }
 
@@ -732,7 +732,7 @@ namespace Pro64AnetNim.NetworkMode
         bool newFlag = pendingValue;
 
         // Request modifications using bus message...
-        AppDeviceY2SettingsMsg cbm = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.WRITE);
+        AppDeviceY2SettingsMsg cbm = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
         
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
 
@@ -741,7 +741,7 @@ namespace Pro64AnetNim.NetworkMode
         cbm.Y2SettingWriteFlags.Set(2, true);
         cbm.Y2SettingValueFlags.Set(2, newFlag);
 
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
       }
     }
 
@@ -761,7 +761,7 @@ namespace Pro64AnetNim.NetworkMode
         bool newFlag = pendingValue;
 
         // Request modifications using bus message...
-        AppDeviceY2SettingsMsg cbm = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.WRITE);
+        AppDeviceY2SettingsMsg cbm = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
 
@@ -770,7 +770,7 @@ namespace Pro64AnetNim.NetworkMode
         cbm.Y2SettingWriteFlags.Set(3, true);
         cbm.Y2SettingValueFlags.Set(3, newFlag);
 
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
       }
     }
 
@@ -790,7 +790,7 @@ namespace Pro64AnetNim.NetworkMode
         bool newFlag = pendingValue;
 
         // Request modifications using bus message...
-        AppDeviceY2SettingsMsg cbm = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.WRITE);
+        AppDeviceY2SettingsMsg cbm = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
 
@@ -799,7 +799,7 @@ namespace Pro64AnetNim.NetworkMode
         cbm.Y2SettingWriteFlags.Set(4, true);
         cbm.Y2SettingValueFlags.Set(4, newFlag);
 
-        di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+        ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
       }
     }
 
@@ -823,7 +823,7 @@ namespace Pro64AnetNim.NetworkMode
           bool newFlag = pendingValue;
 
           // Request modifications using bus message...
-          AppDeviceY2SettingsMsg cbm = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.WRITE);
+          AppDeviceY2SettingsMsg cbm = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
           cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
 
@@ -832,7 +832,7 @@ namespace Pro64AnetNim.NetworkMode
           cbm.Y2SettingWriteFlags.Set(7, true);
           cbm.Y2SettingValueFlags.Set(7, newFlag);
 
-          di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+          ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
         }
         else
         {
@@ -841,7 +841,7 @@ namespace Pro64AnetNim.NetworkMode
           // off is ignored without an error.
           if (pendingValue)
           {
-            dev.Standard.Y2PadDefeatFlag.OnError(ApiErrorId.ACTION_DENIED);
+            dev.Standard.Y2PadDefeatFlag.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
           }
         }
       }
@@ -879,11 +879,11 @@ namespace Pro64AnetNim.NetworkMode
             // Otherwise ClkMasterAllowedFlag must be set, and the network's control master must
             // not be an accessory point box or an internet gateway device; those two types give
             // BAD_DATA_RESPONSE. If neither flag is set, nothing is sent and no error is raised.
-            ctrlMstDev = di.Parent.Root.Network.ControlMasterDev.CurrentValue;
-            if ((ctrlMstDev.Standard.TypeId.CurrentValue == DeviceTypeId.ACCESSORY_POINT_BOX)
-              || (ctrlMstDev.Standard.TypeId.CurrentValue == DeviceTypeId.INTERNET_GATEWAY_DEVICE))
+            ctrlMstDev = ((RootDataStore)di.Parent.Root).Network.ControlMasterDev.CurrentValue;
+            if ((ctrlMstDev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MERGER_0)
+              || (ctrlMstDev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MERGER_1))
             {
-              di.OnError(ApiErrorId.BAD_DATA_RESPONSE);
+              di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
             }
             else
             {
@@ -892,7 +892,7 @@ namespace Pro64AnetNim.NetworkMode
             }
           }
         }
-        else if (dev != di.Parent.Root.Network.ControlMasterDev.CurrentValue)
+        else if (dev != ((RootDataStore)di.Parent.Root).Network.ControlMasterDev.CurrentValue)
         {
           // Giving up clock master is allowed on any device other than the network's
           // ControlMasterDev.
@@ -903,19 +903,19 @@ namespace Pro64AnetNim.NetworkMode
         {
           // The control master device itself cannot give up clock master, so a false request on it
           // is refused.
-          di.OnError(ApiErrorId.BAD_DATA_RESPONSE);
+          di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
         }
 
         if (sendCmd)
         {
           // Request modifications using bus message...
-          AppDeviceClkMasterFlagMsg cbm = new AppDeviceClkMasterFlagMsg(CtrlBusMsgCmdId.WRITE);
+          AppDeviceClkMasterFlagMsg cbm = new AppDeviceClkMasterFlagMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
           // Whenever sendCmd is true, the newFlag written here equals the requested pendingValue.
           cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
           cbm.ClkMasterFlag = newFlag;
 
-          di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+          ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
         }
       }
     }
@@ -942,18 +942,18 @@ namespace Pro64AnetNim.NetworkMode
         if (dev != null)
         {
           // Special edge case for PTP clock
-          if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.PTP_CLOCK)
+          if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0)
           {
             // Internal clock source
-            if (newClkSrc == DeviceClkSource.INTERNAL)
+            if (newClkSrc == DeviceClkSource.CLK_SRC_PRO64)
             {
               // For PTP_CLOCK devices, INTERNAL is always accepted, whatever modules are fitted.
               allowedSrc = true;
             }
             // PTP AoIP source
-            else if ((DeviceClkSource.SLOT0 <= newClkSrc)
-                     && newClkSrc < DeviceClkSource.SLOT0 + dev.Standard.AllFrameModuleSlotList.Count
-                     && dev.Standard.AllFrameModuleSlotList[(byte)(newClkSrc - (byte)DeviceClkSource.SLOT0)].ModuleType.CurrentValue == ModuleTypeId.AOIP_PRO64_MODULE)
+            else if ((DeviceClkSource.CLK_SRC_WCLK_MODULE_00 <= newClkSrc)
+                     && (int)newClkSrc < (int)DeviceClkSource.CLK_SRC_WCLK_MODULE_00 + dev.Standard.AllFrameModuleSlotList.Count
+                     && ((AllFrameModuleSlotData)dev.Standard.AllFrameModuleSlotList[(byte)(newClkSrc - (byte)DeviceClkSource.CLK_SRC_WCLK_MODULE_00)]).ModuleType.CurrentValue == ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT)
             {
               // A slot source is accepted when it lies from SLOT0 to SLOT0 plus the slot count
               // minus one, and the module at that index is AOIP_PRO64_MODULE. For example, with 4
@@ -961,9 +961,9 @@ namespace Pro64AnetNim.NetworkMode
               // indexed only after the bounds hold.
               allowedSrc = true;
             }
-            else if ((DeviceClkSource.SLOT0_OPTN0 <= newClkSrc)
-                     && newClkSrc < DeviceClkSource.SLOT0_OPTN0 + dev.Standard.AllFrameModuleSlotList.Count
-                     && dev.Standard.AllFrameModuleSlotList[(byte)(newClkSrc - (byte)DeviceClkSource.SLOT0_OPTN0)].ModuleType.CurrentValue == ModuleTypeId.AOIP_PRO64_MODULE)
+            else if ((DeviceClkSource.CLK_SRC_AES3_CH_01_02 <= newClkSrc)
+                     && (int)newClkSrc < (int)DeviceClkSource.CLK_SRC_AES3_CH_01_02 + dev.Standard.AllFrameModuleSlotList.Count
+                     && ((AllFrameModuleSlotData)dev.Standard.AllFrameModuleSlotList[(byte)(newClkSrc - (byte)DeviceClkSource.CLK_SRC_AES3_CH_01_02)]).ModuleType.CurrentValue == ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT)
             {
               // The SLOT0_OPTN0 range follows the same rule from its own base: SLOT0_OPTN0+n maps
               // to slot index n.
@@ -979,19 +979,19 @@ namespace Pro64AnetNim.NetworkMode
 
           if (allowedSrc)
           {
-            AppDeviceClkSourceMsg cbm = new AppDeviceClkSourceMsg(CtrlBusMsgCmdId.WRITE);
+            AppDeviceClkSourceMsg cbm = new AppDeviceClkSourceMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
             cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
             // The requested source is written as ActualClkSource in the outgoing message.
             cbm.ActualClkSource = newClkSrc;
 
-            di.Parent.Root.Local.TxCtrlBusMsg.CurrentValue = cbm;
+            ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = cbm;
           }
           else
           {
             // A source that fails its rule is refused with INVALID_ARGUMENT, which differs from
             // the error codes the other checks in this class use.
-            di.OnError(ApiErrorId.INVALID_ARGUMENT);
+            di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
           }
         }
       }

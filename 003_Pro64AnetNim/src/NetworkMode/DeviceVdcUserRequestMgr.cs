@@ -49,28 +49,28 @@ namespace Pro64AnetNim.NetworkMode
                 // other than A, B or C gives INVALID_LABEL and a SYSTEM_ERROR without sending
                 // anything.
                 var port = (VDCPortData)di.Parent;
-                var outMsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.REQUEST);
+                var outMsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                 // decode port number to label id
                 switch (port.Id)
                 {
-                    case VDCPortId.VDC_A:
-                        outMsg.LabelId = DeviceLabelId.VDC_A;
+                    case VDCPortId.VDC_UART_0:
+                        outMsg.LabelId = DeviceLabelId.LABEL_ID_UART0_INPUT_PORT;
                         break;
-                    case VDCPortId.VDC_B:
-                        outMsg.LabelId = DeviceLabelId.VDC_B;
+                    case VDCPortId.VDC_UART_1:
+                        outMsg.LabelId = DeviceLabelId.LABEL_ID_UART1_INPUT_PORT;
                         break;
-                    case VDCPortId.VDC_C:
-                        outMsg.LabelId = DeviceLabelId.VDC_C;
+                    case VDCPortId.VDC_GPIO:
+                        outMsg.LabelId = DeviceLabelId.LABEL_ID_GPI_INPUT_PORT;
                         break;
                     default:
-                        outMsg.LabelId = DeviceLabelId.INVALID_LABEL;
+                        outMsg.LabelId = DeviceLabelId.INVALID_LABEL_ID;
                         break;
                 }
 
-                if (outMsg.LabelId == DeviceLabelId.INVALID_LABEL)
+                if (outMsg.LabelId == DeviceLabelId.INVALID_LABEL_ID)
                 {
-                    di.OnError(ApiErrorId.SYSTEM_ERROR);
+                    di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                     return;
                 }
 
@@ -118,7 +118,7 @@ namespace Pro64AnetNim.NetworkMode
                 // port supported by target?
                 if (!SlotUtil.IsVdcPortCapable(dev, port.Id))
                 {
-                    di.OnError(ApiErrorId.NOT_SUPPORTED);
+                    di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
                     return;
                 }
 
@@ -127,17 +127,17 @@ namespace Pro64AnetNim.NetworkMode
                 {
                     // Slots 14 and above are rejected without sending a message; for example, 13
                     // passes and 14 fails.
-                    di.OnError(ApiErrorId.INVALID_VALUE);
+                    di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                     return;
                 }
 
                 // assemble and route message
-                var outMsg = new AppDeviceVDCPortConfigMsg(CtrlBusMsgCmdId.REQUEST);
+                var outMsg = new AppDeviceVDCPortConfigMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                 // assemble default outgoing message properties
                 outMsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                 outMsg.PortId = port.Id;
-                outMsg.PortOperation = VdcPortOperationId.RX_SLOT;
+                outMsg.PortOperation = VdcPortOperationId.RX_OPERATION;
                 // The port's current Rx active flag is sent unchanged, so this request alters only
                 // the slot.
                 outMsg.PortActiveFlag = port.RxActiveFlag.CurrentValue;
@@ -167,7 +167,7 @@ namespace Pro64AnetNim.NetworkMode
                 // port supported by target?
                 if (!SlotUtil.IsVdcPortCapable(dev, port.Id))
                 {
-                    di.OnError(ApiErrorId.NOT_SUPPORTED);
+                    di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
                     return;
                 }
 
@@ -178,24 +178,24 @@ namespace Pro64AnetNim.NetworkMode
                     // port may be moved onto a slot that SlotUtil.IsVdcSlotOwned reports as owned.
                     // This check runs before the range check, so an out-of-range slot may be
                     // rejected by either one.
-                    di.OnError(ApiErrorId.INVALID_VALUE);
+                    di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                     return;
                 }
 
                 // specified slot running on target?
                 if (slot >= 14)
                 {
-                    di.OnError(ApiErrorId.INVALID_VALUE);
+                    di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                     return;
                 }
 
                 // assemble and route message
-                var outMsg = new AppDeviceVDCPortConfigMsg(CtrlBusMsgCmdId.REQUEST);
+                var outMsg = new AppDeviceVDCPortConfigMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                 // assemble default outgoing message properties
                 outMsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                 outMsg.PortId = port.Id;
-                outMsg.PortOperation = VdcPortOperationId.TX_SLOT;
+                outMsg.PortOperation = VdcPortOperationId.TX_OPERATION;
                 // The current Tx active flag is sent unchanged, so only the slot changes.
                 outMsg.PortActiveFlag = port.TxActiveFlag.CurrentValue;
                 outMsg.Slot = slot;
@@ -224,17 +224,17 @@ namespace Pro64AnetNim.NetworkMode
                 // port supported by target?
                 if (!SlotUtil.IsVdcPortCapable(dev, port.Id))
                 {
-                    di.OnError(ApiErrorId.NOT_SUPPORTED);
+                    di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
                     return;
                 }
 
                 // assemble and route message
-                var outMsg = new AppDeviceVDCPortConfigMsg(CtrlBusMsgCmdId.REQUEST);
+                var outMsg = new AppDeviceVDCPortConfigMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                 // assemble default outgoing message properties
                 outMsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                 outMsg.PortId = port.Id;
-                outMsg.PortOperation = VdcPortOperationId.RX_SLOT;
+                outMsg.PortOperation = VdcPortOperationId.RX_OPERATION;
                 // The new flag is paired with the port's current RxSlot; unlike the slot handlers,
                 // this handler applies no range check to that slot.
                 outMsg.PortActiveFlag = pendingVal;
@@ -264,7 +264,7 @@ namespace Pro64AnetNim.NetworkMode
                 // port supported by target?
                 if (!SlotUtil.IsVdcPortCapable(dev, port.Id))
                 {
-                    di.OnError(ApiErrorId.NOT_SUPPORTED);
+                    di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
                     return;
                 }
 
@@ -273,7 +273,7 @@ namespace Pro64AnetNim.NetworkMode
                 {
                     // Any flag change requires the stored Tx slot to be below 14, even when the
                     // flag is being cleared.
-                    di.OnError(ApiErrorId.INVALID_VALUE);
+                    di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                     return;
                 }
 
@@ -282,17 +282,17 @@ namespace Pro64AnetNim.NetworkMode
                 {
                     // Only turning the flag on is checked against ownership; for example, clearing
                     // the flag on an owned slot 3 is still sent.
-                    di.OnError(ApiErrorId.INVALID_VALUE);
+                    di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                     return;
                 }
 
                 // assemble and route message
-                var outMsg = new AppDeviceVDCPortConfigMsg(CtrlBusMsgCmdId.REQUEST);
+                var outMsg = new AppDeviceVDCPortConfigMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                 // assemble default outgoing message properties
                 outMsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                 outMsg.PortId = port.Id;
-                outMsg.PortOperation = VdcPortOperationId.TX_SLOT;
+                outMsg.PortOperation = VdcPortOperationId.TX_OPERATION;
                 outMsg.PortActiveFlag = pendingVal;
                 // The new flag is paired with the current TxSlot, so the slot itself is unchanged.
                 outMsg.Slot = port.TxSlot.CurrentValue;

@@ -58,7 +58,7 @@ namespace Pro64AnetNim.NetworkMode
                 {
                     // The bits are handled in a fixed order: 0, 5, 10, 6, 7, 11 and finally 1.
                     // Each one writes its query to TxCtrlBusMsg.
-                    var msg = new AppDeviceAutoModeFlagMsg(CtrlBusMsgCmdId.Query);
+                    var msg = new AppDeviceAutoModeFlagMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
                     msg.SrcDestId = (ushort)0;
                     ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = msg;
 
@@ -68,7 +68,7 @@ namespace Pro64AnetNim.NetworkMode
 
                 if (flags[5])
                 {
-                    var msg = new AppUserNetworkMuteFlagMsg(CtrlBusMsgCmdId.Query);
+                    var msg = new AppUserNetworkMuteFlagMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
                     msg.SrcDestId = (ushort)0;
                     ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = msg;
 
@@ -77,7 +77,7 @@ namespace Pro64AnetNim.NetworkMode
 
                 if (flags[10])
                 {
-                    var msg = new AppSAValueSelectMsg(CtrlBusMsgCmdId.Query);
+                    var msg = new AppSAValueSelectMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
                     msg.SrcDestId = (ushort)0;
                     ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = msg;
 
@@ -87,7 +87,7 @@ namespace Pro64AnetNim.NetworkMode
                 //ensure slot data is valid before processing device msg
                 if (flags[6])
                 {
-                    var msg = new AppSerialSlotDataTypeMsg(CtrlBusMsgCmdId.Query);
+                    var msg = new AppSerialSlotDataTypeMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
                     msg.SrcDestId = (ushort)0;
                     ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = msg;
 
@@ -97,7 +97,7 @@ namespace Pro64AnetNim.NetworkMode
                 //ensure slot data is valid before processing device msg
                 if (flags[7])
                 {
-                    var msg = new AppSerialSlotOwnerListMsg(CtrlBusMsgCmdId.Query);
+                    var msg = new AppSerialSlotOwnerListMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
                     msg.SrcDestId = (ushort)0;
                     ((RootDataStore) di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = msg;
 
@@ -107,7 +107,7 @@ namespace Pro64AnetNim.NetworkMode
                 //ensure slot data is valid before processing device msg
                 if (flags[11])
                 {
-                    var msg = new AppAudioSlotOwnerListMsg(CtrlBusMsgCmdId.Query);
+                    var msg = new AppAudioSlotOwnerListMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
                     msg.SrcDestId = (ushort)0;
                     // The audio slot owner list query starts from slot 0.
                     msg.SlotStart = 0;
@@ -120,7 +120,7 @@ namespace Pro64AnetNim.NetworkMode
                 //known.
                 if (flags[1])
                 {
-                    var msg = new AppClkMasterIdMsg(CtrlBusMsgCmdId.Query);
+                    var msg = new AppClkMasterIdMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
                     msg.SrcDestId = (ushort)0;
                     ((RootDataStore) di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = msg;
 
@@ -128,7 +128,7 @@ namespace Pro64AnetNim.NetworkMode
                     // id, but only when a clock master is known.
                     if (((RootDataStore) di.Parent.Root).Network.ClockMasterDev.CurrentValue != null)
                     {
-                        var msg2 = new AppDeviceSampleRateMsg(CtrlBusMsgCmdId.Query);
+                        var msg2 = new AppDeviceSampleRateMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
                         msg2.SrcDestId = ((RootDataStore)di.Parent.Root).Network.ClockMasterDev.CurrentValue.Standard.NetworkId.CurrentValue;
                         ((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = msg2;
                     }
@@ -153,7 +153,7 @@ namespace Pro64AnetNim.NetworkMode
                 ((RootDataStore)di.Parent.Root).Network.AudioSlotList.ResetEntries();
                 ((RootDataStore)di.Parent.Root).Network.ClockMasterDev.CurrentValue = null;
                 ((RootDataStore)di.Parent.Root).Network.MuteAllFlag.CurrentValue = false;
-                ((RootDataStore)di.Parent.Root).Network.SampleRate.CurrentValue  = SampleRateId.NotSet;
+                ((RootDataStore)di.Parent.Root).Network.SampleRate.CurrentValue  = SampleRateId.SAMPLE_RATE_NONE;
                 ((RootDataStore)di.Parent.Root).Network.SerialSlotList.ResetEntries();
                 ((RootDataStore)di.Parent.Root).Network.ActiveAudioInChanList.Clear();
                 ((RootDataStore)di.Parent.Root).Network.ActiveAudioOutChanList.Clear();

@@ -12,7 +12,6 @@ namespace Pro64AnetNim.NetworkMode
 	using Pro64ANetCom.CtrlBusMsg;
 
 	using Pro64ANetUtil;
-	using DeviceDataCollection = Pro64ANetUtil.Tlc.BaseLib.ObservableDictionaryCollection<System.String, Pro64AnetNim.DeviceData>;
 
 	/// <summary>
 	/// Manager for handling User Network Control Requests
@@ -47,7 +46,7 @@ namespace Pro64AnetNim.NetworkMode
 			// pending value to be a bool.
 			bool value = (bool)e.PendingValue;
 
-			AppDeviceAutoModeFlagMsg msg = new AppDeviceAutoModeFlagMsg(CtrlBusMsgCmdId.Set);
+			AppDeviceAutoModeFlagMsg msg = new AppDeviceAutoModeFlagMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
 			// SrcDestId 0 is used by every network-wide request here; only the sample-rate request
 			// addresses a specific device by its network id.
@@ -61,7 +60,7 @@ namespace Pro64AnetNim.NetworkMode
 			bool value = (bool)e.PendingValue;
 
 			// Unlike the other flags, mute is sent with the Event command id rather than Set.
-			AppUserNetworkMuteFlagMsg msg = new AppUserNetworkMuteFlagMsg(CtrlBusMsgCmdId.Event);
+			AppUserNetworkMuteFlagMsg msg = new AppUserNetworkMuteFlagMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
 			msg.SrcDestId = 0;
 			msg.NetworkMute = value;
@@ -72,7 +71,7 @@ namespace Pro64AnetNim.NetworkMode
 		{
 			bool value = (bool)e.PendingValue;
 
-			AppSAValueSelectMsg msg = new AppSAValueSelectMsg(CtrlBusMsgCmdId.Set);
+			AppSAValueSelectMsg msg = new AppSAValueSelectMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
 			msg.SrcDestId = 0;
 			msg.StoredValueFlag = value;
@@ -86,7 +85,7 @@ namespace Pro64AnetNim.NetworkMode
 			/* NIM does not store this flag */
 			if (value == true)
 			{
-				AppCalcSAValuesMsg msg = new AppCalcSAValuesMsg(CtrlBusMsgCmdId.Set);
+				AppCalcSAValuesMsg msg = new AppCalcSAValuesMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
 				msg.SrcDestId = 0;
 				((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = msg;
@@ -103,10 +102,10 @@ namespace Pro64AnetNim.NetworkMode
 			// example, a master on an external source with no pending source change gets
 			// API_ERR_PEND_CHANGE_PROCESSOR.
 			if ((master == null) ||
-				((master.Clock.ActualClkSource.CurrentValue != DeviceClkSource.Internal) && 
+				((master.Clock.ActualClkSource.CurrentValue != DeviceClkSource.CLK_SRC_PRO64) && 
 				(!master.Clock.DesiredClkSource.IsChangePending)))
 			{
-				di.OnError(ApiErrorId.API_ERR_PEND_CHANGE_PROCESSOR);
+				di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
 				return;
 			}
 
@@ -114,43 +113,43 @@ namespace Pro64AnetNim.NetworkMode
 			bool isValueInArray = false;
 			switch (newSR)
 			{
-				case SampleRateId.Rate_32000:
-					if (master.Clock.SampleRateCapableFlags.Get((int)(SampleRateId.Rate_32000) - 1))
+				case SampleRateId.SAMPLE_RATE_044_1:
+					if (master.Clock.SampleRateCapableFlags.Get((int)(SampleRateId.SAMPLE_RATE_044_1) - 1))
 					{
 						isValueInArray = true;
 					}
 					break;
 
-				case SampleRateId.Rate_44100:
-					if (master.Clock.SampleRateCapableFlags.Get((int)(SampleRateId.Rate_44100) - 1))
+				case SampleRateId.SAMPLE_RATE_048_0:
+					if (master.Clock.SampleRateCapableFlags.Get((int)(SampleRateId.SAMPLE_RATE_048_0) - 1))
 					{
 						isValueInArray = true;
 					}
 					break;
 
-				case SampleRateId.Rate_48000:
-					if (master.Clock.SampleRateCapableFlags.Get((int)(SampleRateId.Rate_48000) - 1))
+				case SampleRateId.SAMPLE_RATE_088_2:
+					if (master.Clock.SampleRateCapableFlags.Get((int)(SampleRateId.SAMPLE_RATE_088_2) - 1))
 					{
 						isValueInArray = true;
 					}
 					break;
 
-				case SampleRateId.Rate_88200:
-					if (master.Clock.SampleRateCapableFlags.Get((int)(SampleRateId.Rate_88200) - 1))
+				case SampleRateId.SAMPLE_RATE_096_0:
+					if (master.Clock.SampleRateCapableFlags.Get((int)(SampleRateId.SAMPLE_RATE_096_0) - 1))
 					{
 						isValueInArray = true;
 					}
 					break;
 
-				case SampleRateId.Rate_96000:
-					if (master.Clock.SampleRateCapableFlags.Get((int)(SampleRateId.Rate_96000) - 1))
+				case SampleRateId.SAMPLE_RATE_176_4:
+					if (master.Clock.SampleRateCapableFlags.Get((int)(SampleRateId.SAMPLE_RATE_176_4) - 1))
 					{
 						isValueInArray = true;
 					}
 					break;
 
-				case SampleRateId.Rate_176400:
-					if (master.Clock.SampleRateCapableFlags.Get((int)(SampleRateId.Rate_176400) - 1))
+				case SampleRateId.SAMPLE_RATE_192_0:
+					if (master.Clock.SampleRateCapableFlags.Get((int)(SampleRateId.SAMPLE_RATE_192_0) - 1))
 					{
 						isValueInArray = true;
 					}
@@ -161,12 +160,12 @@ namespace Pro64AnetNim.NetworkMode
 			{
 				// The Set goes to the clock master's network id and is followed by a Get to the
 				// same master, whose id is read again from ClockMasterDev.
-				AppDeviceSampleRateMsg msg = new AppDeviceSampleRateMsg(CtrlBusMsgCmdId.Set);
+				AppDeviceSampleRateMsg msg = new AppDeviceSampleRateMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 				msg.SrcDestId = master.Standard.NetworkId.CurrentValue;
 				msg.SampleRate = newSR;
 				((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = msg;
 
-				AppDeviceSampleRateMsg msg2 = new AppDeviceSampleRateMsg(CtrlBusMsgCmdId.Get);
+				AppDeviceSampleRateMsg msg2 = new AppDeviceSampleRateMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 				msg2.SrcDestId = ((RootDataStore)di.Parent.Root).Network.ClockMasterDev.CurrentValue.Standard.NetworkId.CurrentValue;
 				((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = msg2;
 				((RootDataStore)di.Parent.Root).Local.TxCtrlBusMsg.CurrentValue = msg2;
@@ -175,7 +174,7 @@ namespace Pro64AnetNim.NetworkMode
 			else
 			{
 				// An unsupported rate is reported on the item instead of sending any message.
-				di.OnError(ApiErrorId.API_ERR_INV_SAMPLE_RATE);
+				di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);
 			}
 		}
 	}

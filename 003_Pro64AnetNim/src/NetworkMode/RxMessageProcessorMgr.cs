@@ -107,7 +107,7 @@ namespace Pro64AnetNim.NetworkMode
 
             // Only get-parameter messages are treated as replies that can settle an outstanding
             // status request.
-            if ((msg.CmdId == CtrlBusMsgCmdId.AppGetParam) || (msg.CmdId == CtrlBusMsgCmdId.CoreGetParam))
+            if ((msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP) || (msg.CmdId == CtrlBusMsgCmdId.CMD_ID_CORE_STATUS_REP))
             {
                 // Scans from the newest entry back and removes only the first match it finds, so a
                 // second identical request stays outstanding for a later reply. The backward order

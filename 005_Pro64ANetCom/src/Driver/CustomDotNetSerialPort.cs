@@ -20,15 +20,6 @@ namespace Pro64ANetCom.Driver
         private Pro64DeviceComErrorType _lastError = Pro64DeviceComErrorType.ERR_NONE;
         // The log writing delegate.
         private PostLoggingEventDelegate _logWriterDelegate;
-        // Mono never raises DataReceived; this thread tells ComInterface of received bytes instead.
-        private Thread _rxThread;
-
-        private static readonly bool _isMono = Type.GetType("Mono.Runtime") != null;
-        private static bool _modemLinesMapped;
-
-        [DllImport("__Internal")]
-        private static extern void mono_dllmap_insert(IntPtr assembly, string dll, string func, string tdll, string tfunc);
-
         // Mono's SerialPort never raises DataReceived, and its Open fails on a pseudo terminal
         // because it sets the DTR and RTS lines, which a pseudo terminal lacks. There the device
         // file is opened directly, and a receive thread queues the bytes and signals ComInterface.
@@ -278,45 +269,6 @@ namespace Pro64ANetCom.Driver
         }
 
         #endregion
-
-        /// <summary>
-        /// Mono opens a port by setting its DTR and RTS lines, which a pseudo-terminal lacks, so the
-        /// open fails there. Once, before the first open, Mono's native call that sets a line is
-        /// pointed at isatty, which succeeds on any terminal. This program never asks for those
-        /// lines.
-        /// </summary>
-        private static void mapModemLines()
-        {
-            if (_isMono && !_modemLinesMapped && Environment.OSVersion.Platform == PlatformID.Unix)
-            {
-                mono_dllmap_insert(IntPtr.Zero, "MonoPosixHelper", "set_signal", "libMonoPosixHelper.so", "isatty");
-                mono_dllmap_insert(IntPtr.Zero, "MonoPosixHelper", null, "libMonoPosixHelper.so", null);
-                _modemLinesMapped = true;
-            }
-        }
-
-        /// <summary>
-        /// Polls the receive buffer while the port is open, as FtdiSerialPort's thread waits for
-        /// its driver event; it ends when the port closes.
-        /// </summary>
-        private void rxThreadProc()
-        {
-            try
-            {
-                while (IsOpen)
-                {
-                    if (BytesToRead > 0)
-                    {
-                        ComInterface.RxDataReceived(PortName);
-                    }
-                    Thread.Sleep(10);
-                }
-            }
-            catch (Exception)
-            {
-                // The port was closed under the loop.
-            }
-        }
 
         #region Event Handlers
 

@@ -1,0 +1,95 @@
+using System;
+using Pro64ANetUtil;
+using Pro64AnetNim;
+using Xunit;
+
+public class Pro64AnetNimTests
+{
+    // An offline data model with two 16-channel input devices at 48 kHz, as a project load makes.
+    private static Pro64AnetNimApi offlineApi(out DeviceData dev1, out DeviceData dev2)
+    {
+        Pro64AnetNimApi api = new Pro64AnetNimApi();
+        api.ExecMode = ApiExecMode.API_EXEC_LOCAL_MODE;
+        api.DS.Network.SampleRate.SetCurrentValue(SampleRateId.SAMPLE_RATE_048_0);
+        dev1 = api.DS.DeviceList.AddDevice(DeviceTypeId.DEVICE_TYPE_ANALOG_IN_0, "6416i", Guid.NewGuid(), DateTime.UtcNow);
+        dev2 = api.DS.DeviceList.AddDevice(DeviceTypeId.DEVICE_TYPE_ANALOG_IN_0, "6416i", Guid.NewGuid(), DateTime.UtcNow);
+        return api;
+    }
+
+    private static AudioInputChanData chan(DeviceData dev, int i)
+    {
+        return (AudioInputChanData)dev.AudioInput.Channels[i];
+    }
+
+    [Fact]
+    public void ExecMode_Local_StartsDemoProcessor()
+    {
+        Pro64AnetNimApi api = new Pro64AnetNimApi();
+        Assert.Equal(NetworkPresentId.NO_DEVICE_PRESENT, api.DS.Local.NetworkPresent.GetCurrentValue());
+
+        api.ExecMode = ApiExecMode.API_EXEC_LOCAL_MODE;
+
+        // The demo processor presents a synced network: there is no link to wait for offline.
+        Assert.Equal(NetworkPresentId.NETWORK_INFO_READY, api.DS.Local.NetworkPresent.GetCurrentValue());
+        Assert.Equal(100, api.DS.Local.NetworkSyncProgress.GetCurrentValue());
+    }
+
+    [Fact]
+    public void DemoMode_PendingChange_BecomesCurrent()
+    {
+        DeviceData dev1, dev2;
+        offlineApi(out dev1, out dev2);
+
+        chan(dev1, 3).AnetSlot.Value = (byte)20;
+        chan(dev1, 3).ActiveFlag.Value = true;
+
+        Assert.Equal((byte)20, chan(dev1, 3).AnetSlot.Value);
+        Assert.True(chan(dev1, 3).ActiveFlag.Value);
+        Assert.False(chan(dev1, 3).ActiveFlag.IsChangePending);
+    }
+
+    [Fact]
+    public void DemoMode_SlotInUse_ActivationRefusedWithChangeDenied()
+    {
+        DeviceData dev1, dev2;
+        Pro64AnetNimApi api = offlineApi(out dev1, out dev2);
+        api.DS.Network.AutoModeFlag.SetCurrentValue(true);
+        chan(dev1, 0).AnetSlot.Value = (byte)5;
+        chan(dev1, 0).ActiveFlag.Value = true;
+        chan(dev2, 0).AnetSlot.Value = (byte)5;
+
+        ApiErrorId? error = null;
+        chan(dev2, 0).ActiveFlag.DataItemChangedEvent.AddEventHandler(new CustomEventHandlerProxy((s, a) =>
+        {
+            IDataItemChangeEventArgs e = (IDataItemChangeEventArgs)a;
+            if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGE_ERROR)
+                error = e.ErrorId;
+        }));
+        chan(dev2, 0).ActiveFlag.Value = true;
+
+        Assert.Equal(ApiErrorId.API_ERROR_CHANGE_DENIED, error);
+        Assert.False(chan(dev2, 0).ActiveFlag.Value);
+        Assert.True(chan(dev1, 0).ActiveFlag.Value);
+    }
+
+    [Fact]
+    public void DemoMode_SlotBeyondRateSlotCount_RefusedAsInvalidSlot()
+    {
+        DeviceData dev1, dev2;
+        Pro64AnetNimApi api = offlineApi(out dev1, out dev2);
+        api.DS.Network.SampleRate.SetCurrentValue(SampleRateId.SAMPLE_RATE_096_0);   // 32 slots
+        chan(dev1, 1).AnetSlot.Value = (byte)40;
+
+        ApiErrorId? error = null;
+        chan(dev1, 1).ActiveFlag.DataItemChangedEvent.AddEventHandler(new CustomEventHandlerProxy((s, a) =>
+        {
+            IDataItemChangeEventArgs e = (IDataItemChangeEventArgs)a;
+            if (e.ChangeType == DataItemChangeTypeId.PENDING_CHANGE_ERROR)
+                error = e.ErrorId;
+        }));
+        chan(dev1, 1).ActiveFlag.Value = true;
+
+        Assert.Equal(ApiErrorId.API_ERROR_INVALID_SLOT, error);
+        Assert.False(chan(dev1, 1).ActiveFlag.Value);
+    }
+}
