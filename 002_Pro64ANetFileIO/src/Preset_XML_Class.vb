@@ -56,8 +56,8 @@ Public Class Preset_XML_Class
     Private mClkMasterAllowedFlagTag As Boolean
     Private mClkMasterFlagTag As Boolean
     ''' <summary>
-    ''' Stores the device's DesiredClkSource. Compare checks this value for MADI_CFG_ROUTER and
-    ''' EXPANDER_IO devices; the actual source sits in the next field and is only recorded.
+    ''' Stores the device's DesiredClkSource. Compare checks this value for 6416dio and
+    ''' AllFrame devices; the actual source sits in the next field and is only recorded.
     ''' </summary>
     Private mClkSourceTag As DeviceClkSource
     Private mClkSourceActualTag As DeviceClkSource
@@ -86,7 +86,7 @@ Public Class Preset_XML_Class
     Private mUserDataTag As Object
     Private mUserLabelTextTag As String
     ''' <summary>
-    ''' The Y2 flags hold device values only for ANET_TO_MADI_BRIDGE and BEAMFORMER types. Every
+    ''' The Y2 flags hold device values only for 6416Y2 and 6416Y2R types. Every
     ''' capture resets them to False first.
     ''' </summary>
     Private mY2My16ModeFlagTag As Boolean
@@ -333,7 +333,7 @@ Public Class Preset_XML_Class
 
         ' Y2 card settings exist only on these two device types. Both type tests are evaluated
         ' because the code uses Or rather than OrElse.
-        If ((device.TypeId = DeviceTypeId.ANET_TO_MADI_BRIDGE) Or (device.TypeId = DeviceTypeId.BEAMFORMER)) Then
+        If ((device.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) Or (device.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1)) Then
             Y2My16ModeFlagTag = device.Y2My16ModeFlag
             Y2SwitchBypassFlagTag = device.Y2SwitchBypassFlag
             Y2DB9CtrlFlagTag = device.Y2DB9CtrlFlag
@@ -461,14 +461,14 @@ Public Class Preset_XML_Class
                 ' Skips the lookup when the stored port index is not below the device's port
                 ' count, so PeerDevices is never indexed past its ports.
                 If (SrcSlot < device.AnetPortCt) Then
-                    parentDev = device.PeerDevices.Item(SrcSlot)
+                    parentDev = device.PeerDevices(SrcSlot)
                     ParentDeviceTag.PGuid = parentDev.UniqueId
                     ParentDeviceTag.PDevType = parentDev.TypeId
                     ParentDeviceTag.PAppID = parentDev.AppId
                     ParentDeviceTag.PLocation = parentDev.LocationLabel
 
                     For DevPort = 0 To CByte(parentDev.AnetPortCt - 1)
-                        If (parentDev.PeerDevices.Item(DevPort).UniqueId = Me.UniqueIDTag) Then
+                        If (parentDev.PeerDevices(DevPort).UniqueId = Me.UniqueIDTag) Then
                             ParentDeviceTag.PPort = DevPort
                             Exit For
                         End If
@@ -554,7 +554,7 @@ Public Class Preset_XML_Class
                     .audioOutChannelSlotMappingTag = audioOutChan.AnetSlot
                     .audioOutChannelStereoLinkTag = audioOutChan.StereoLinkFlag
                     ' Level and attenuation are captured for every output. TransferDevToNIM
-                    ' writes them back only to gain-capable EXPANDER_IO channels.
+                    ' writes them back only to gain-capable AllFrame channels.
                     .audioOutLevelTag = audioOutChan.GainLevelVal
                     .audioOutAttenuationTag = audioOutChan.AttenVal
 
@@ -625,7 +625,7 @@ Public Class Preset_XML_Class
         Dim errStr As String
 
         'Overrides by device type
-        If ((device.TypeId = DeviceTypeId.ANET_TO_MADI_BRIDGE) Or (device.TypeId = DeviceTypeId.BEAMFORMER)) Then
+        If ((device.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) Or (device.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1)) Then
             ' Both checks run and log independently, so a device failing both produces two log
             ' lines before the transfer is abandoned.
             If (device.Y2My16ModeFlag <> Y2My16ModeFlagTag) Then
@@ -659,13 +659,13 @@ Public Class Preset_XML_Class
                 device.EditLockFlag = EditLockFlagTag
 
                 ' Remote control group is written only to mic-control-capable devices, and
-                ' MC2_56MK3 alone gets the RCI monitor slot and MCS sync mode. Compare checks
+                ' RCI alone gets the RCI monitor slot and MCS sync mode. Compare checks
                 ' the same values under the same conditions.
                 If (device.MicCtrlCapableFlag = True) Then
                     device.RemoteCtrlGroup = Me.RemoteCtrlGroupTag
                 End If
 
-                If (device.TypeId = DeviceTypeId.MC2_56MK3) Then
+                If (device.TypeId = DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0) Then
                     device.RciMonitorOutputSlot = RciMonitorOutputSlotTag
                     device.McsSyncModeFlag = Me.McsSyncModeFlagTag
                 End If
@@ -706,7 +706,7 @@ Public Class Preset_XML_Class
 
                     ' The DB9 control flag is project-only and Y2-capable-only, matching the
                     ' project-only DB9 check in Compare.
-                    If (((device.TypeId = DeviceTypeId.ANET_TO_MADI_BRIDGE) Or (device.TypeId = DeviceTypeId.BEAMFORMER))) Then
+                    If (((device.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) Or (device.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1))) Then
                         device.Y2DB9CtrlFlag = Y2DB9CtrlFlagTag
                     End If
 
@@ -730,7 +730,7 @@ Public Class Preset_XML_Class
 
                             'Invalidate settings inconsistent with a Control Master
                             If (device.CtrlMasterFlag = True) Then
-                                If (device.VdcPorts(i).PortType = VDCDataType.VDC_RS232) Then
+                                If (device.VdcPorts(i).PortType = VDCDataType.SERIAL_PORT_TYPE_RSXXX) Then
                                     If ((Me.VdcPorts(i).TxActiveFlagTag = True) Or (Me.VdcPorts(i).RxActiveFlagTag = True)) Then
                                         device.VdcPorts(i).RxActiveFlag = False
                                         device.VdcPorts(i).TxActiveFlag = False
@@ -811,7 +811,7 @@ Public Class Preset_XML_Class
                         End If
 
                         'SET SRC for DIO Chnl
-                        If (device.TypeId = DeviceTypeId.EXPANDER_IO) Then
+                        If (device.TypeId = DeviceTypeId.DEVICE_TYPE_ALLFRAME_0) Then
                             If (device.AudioInChans.Item(i).DioFlag = True) Then
                                 device.AudioInChans.Item(i).SampleRateConverterFlag = Me.AudioInChans.Item(i).audioInChannelSRCFlagTag
                             End If
@@ -824,12 +824,12 @@ Public Class Preset_XML_Class
             If (device.AudioOutChannelCt >= 1) And (device.AudioOutChannelCt <= DEVICE_CHAN_MAX) Then 'Constrained by Anet to 64 channels per device, not 256.
 
                 device.AudioOutManualAnetRxCfg = Me.AudioOutManualAnetRxCfgTag
-                ' MC2_56MK3 devices never get an output base slot written, which is why
+                ' RCI devices never get an output base slot written, which is why
                 ' Compare ignores the base slot for that type.
-                If (device.TypeId <> DeviceTypeId.MC2_56MK3) Then
-                    ' A stored 255 on an ASI_TO_MADI_ROUTER is replaced by 0 in this object
+                If (device.TypeId <> DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0) Then
+                    ' A stored 255 on an ASI is replaced by 0 in this object
                     ' before it is written, so the device and the preset agree afterwards.
-                    If (device.TypeId = DeviceTypeId.ASI_TO_MADI_ROUTER And Me.AudioOutBaseSlotTag = 255) Then
+                    If (device.TypeId = DeviceTypeId.DEVICE_TYPE_ASI_0 And Me.AudioOutBaseSlotTag = 255) Then
                         Me.AudioOutBaseSlotTag = 0 'set to Zero if its 255.  This occurs when a new device is added to the system.
                         errStr = "ASI Output Base slot had been invalid.  Setting to 0."
                         FileIOUtilLogDebug(errStr)
@@ -863,7 +863,7 @@ Public Class Preset_XML_Class
                         End If
 
                         'ADDED for network config/settings change -- they repair LINKAGE after changes in INPUT DEVICE and ANET GRID and RECONFIGURE OF ANET CONNECTION
-                        If (device.TypeId = DeviceTypeId.EXPANDER_IO) Then
+                        If (device.TypeId = DeviceTypeId.DEVICE_TYPE_ALLFRAME_0) Then
                             If (device.AudioOutChans.Item(i).GainCapableFlag = True) Then
                                 device.AudioOutChans.Item(i).GainLevelVal = Me.AudioOutChans.Item(i).audioOutLevelTag
                                 device.AudioOutChans.Item(i).AttenVal = Me.AudioOutChans.Item(i).audioOutAttenuationTag
@@ -875,7 +875,7 @@ Public Class Preset_XML_Class
 
             ' The four Y2 channel-block control flags are written for both scene and non-scene
             ' transfers on Y2-capable types.
-            If ((device.TypeId = DeviceTypeId.ANET_TO_MADI_BRIDGE) Or (device.TypeId = DeviceTypeId.BEAMFORMER)) Then
+            If ((device.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) Or (device.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1)) Then
                 device.Y2Ctrl01To16Flag = Y2Ctrl01To16FlagTag
                 device.Y2Ctrl17To32Flag = Y2Ctrl17To32FlagTag
                 device.Y2Ctrl33To48Flag = Y2Ctrl33To48FlagTag
@@ -883,10 +883,10 @@ Public Class Preset_XML_Class
 
             End If
 
-            ' A BEAMFORMER remote control group outside 1..4 is forced to 1 on both the device
+            ' A 6416Y2R remote control group outside 1..4 is forced to 1 on both the device
             ' and this object. For example, a device reporting 0 ends up with group 1 on both
             ' sides.
-            If device.TypeId = DeviceTypeId.BEAMFORMER Then
+            If device.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1 Then
                 If (device.RemoteCtrlGroup < 1) Or (device.RemoteCtrlGroup > 4) Then
                     device.RemoteCtrlGroup = 1
                     RemoteCtrlGroupTag = 1
@@ -976,8 +976,8 @@ Public Class Preset_XML_Class
     Public Function isDeviceOutputActiveReadOnly(ByVal devType As DeviceTypeId) As Boolean
         Dim outFlag As Boolean = False
         Select Case devType
-            Case DeviceTypeId.ANET_TO_MADI_BRIDGE, DeviceTypeId.BEAMFORMER, _
-                 DeviceTypeId.ASI_TO_MADI_ROUTER, DeviceTypeId.MC2_56MK3
+            Case DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0, DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1, _
+                 DeviceTypeId.DEVICE_TYPE_ASI_0, DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0
                 outFlag = True
         End Select
         Return outFlag
@@ -1002,7 +1002,7 @@ Public Class Preset_XML_Class
         ' may set it to DIFFERENT.
         Compare = FileIOCompareSts.IDENTICAL
 
-        If ((devOrig.TypeId = DeviceTypeId.ANET_TO_MADI_BRIDGE) Or (devOrig.TypeId = DeviceTypeId.BEAMFORMER)) Then
+        If ((devOrig.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) Or (devOrig.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1)) Then
             If ((devOrig.Y2My16ModeFlag <> Y2My16ModeFlagTag) Or (devOrig.Y2SwitchBypassFlag = False)) Then
                 'skip the comparing of a Y2 card not controllable
                 skipFlag = False
@@ -1083,11 +1083,11 @@ Public Class Preset_XML_Class
 
                             ' routDiff is Boolean and baseDiff an Integer, and Or combines
                             ' them as numbers. With routDiff False and baseDiff 1, 0 Or 1
-                            ' gives 1, which the If treats as True. MC2_56MK3 forces baseDiff
+                            ' gives 1, which the If treats as True. RCI forces baseDiff
                             ' to 0 because its base slot is never written.
                             Dim routDiff As Boolean = (.AudioOutManualAnetRxCfg <> AudioOutManualAnetRxCfgTag)
                             Dim baseDiff As Integer
-                            If ((.TypeId = DeviceTypeId.MC2_56MK3) Or (.AudioOutBaseSlot = AudioOutBaseSlotTag)) Then
+                            If ((.TypeId = DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0) Or (.AudioOutBaseSlot = AudioOutBaseSlotTag)) Then
                                 baseDiff = 0
                             Else
                                 baseDiff = 1
@@ -1108,7 +1108,7 @@ Public Class Preset_XML_Class
                                 If (Compare = FileIOCompareSts.IDENTICAL) Then
                                     If (.AudioOutChans.Item(i).PresentFlag = True) Then
                                         ' Writable types are compared on both active flag and
-                                        ' slot, then on gain for EXPANDER_IO. Read-only types
+                                        ' slot, then on gain for AllFrame. Read-only types
                                         ' are compared on slot alone, since their active state
                                         ' is taken from the device anyway.
                                         If (isDeviceOutputActiveReadOnly(.TypeId) = False) Then
@@ -1117,7 +1117,7 @@ Public Class Preset_XML_Class
                                                 FileIOUtilLogDebug("Dev Diff output chan " + (i + 1).ToString + " " + devOrig.DeviceLabel)
                                                 Compare = FileIOCompareSts.DIFFERENT
                                             Else
-                                                If (.TypeId = DeviceTypeId.EXPANDER_IO) Then
+                                                If (.TypeId = DeviceTypeId.DEVICE_TYPE_ALLFRAME_0) Then
                                                     If (.AudioOutChans.Item(i).GainCapableFlag = True) Then
                                                         If (.AudioOutChans.Item(i).GainLevelVal <> Me.AudioOutChans.Item(i).audioOutLevelTag) Or _
                                                             (.AudioOutChans.Item(i).AttenVal <> Me.AudioOutChans.Item(i).audioOutAttenuationTag) Then 'Check DIO Gain levels
@@ -1146,7 +1146,7 @@ Public Class Preset_XML_Class
                     If (Compare = FileIOCompareSts.IDENTICAL) Then
                         ' The four Y2 channel-block flags are compared only on the two
                         ' Y2-capable types, mirroring the transfer.
-                        If (((.TypeId = DeviceTypeId.ANET_TO_MADI_BRIDGE) Or (.TypeId = DeviceTypeId.BEAMFORMER))) Then
+                        If (((.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) Or (.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1))) Then
                             If (.Y2Ctrl01To16Flag <> Y2Ctrl01To16FlagTag) Or (.Y2Ctrl17To32Flag <> Y2Ctrl17To32FlagTag) Or _
                                 (.Y2Ctrl33To48Flag <> Y2Ctrl33To48FlagTag) Or (.Y2Ctrl49To64Flag <> Y2Ctrl49To64FlagTag) Then
                                 FileIOUtilLogDebug("Dev Diff Y2 ctrl: " + devOrig.DeviceLabel)
@@ -1166,9 +1166,9 @@ Public Class Preset_XML_Class
                     End If
 
                     If (Compare = FileIOCompareSts.IDENTICAL) Then
-                        ' RCI monitor slot and MCS sync mode are checked only for MC2_56MK3,
+                        ' RCI monitor slot and MCS sync mode are checked only for RCI,
                         ' the one type that receives them.
-                        If ((.TypeId = DeviceTypeId.MC2_56MK3)) Then
+                        If ((.TypeId = DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0)) Then
                             If ((.RciMonitorOutputSlot <> RciMonitorOutputSlotTag) Or (.McsSyncModeFlag <> McsSyncModeFlagTag)) Then
                                 FileIOUtilLogDebug("Dev Diff RCI: " + devOrig.DeviceLabel)
                                 Compare = FileIOCompareSts.DIFFERENT
@@ -1177,10 +1177,10 @@ Public Class Preset_XML_Class
                     End If
                     'Compare Clk Source
                     If (Compare = FileIOCompareSts.IDENTICAL) Then
-                        ' Desired clock source is compared only for MADI_CFG_ROUTER and
-                        ' EXPANDER_IO devices, against the value captured from
+                        ' Desired clock source is compared only for 6416dio and
+                        ' AllFrame devices, against the value captured from
                         ' DesiredClkSource.
-                        If ((.TypeId = DeviceTypeId.MADI_CFG_ROUTER) Or (.TypeId = DeviceTypeId.EXPANDER_IO)) Then
+                        If ((.TypeId = DeviceTypeId.DEVICE_TYPE_DIGITAL_IN_OUT_0) Or (.TypeId = DeviceTypeId.DEVICE_TYPE_ALLFRAME_0)) Then
                             If (.DesiredClkSource <> ClkSourceTag) Then
                                 FileIOUtilLogDebug("Dev Diff ClkSrc: " + devOrig.DeviceLabel)
                                 Compare = FileIOCompareSts.DIFFERENT
@@ -1247,7 +1247,7 @@ Public Class Preset_XML_Class
                         If (Compare = FileIOCompareSts.IDENTICAL) Then
                             ' The DB9 control flag is compared under the same project-only,
                             ' Y2-type condition under which the transfer writes it.
-                            If ((.TypeId = DeviceTypeId.ANET_TO_MADI_BRIDGE) Or (.TypeId = DeviceTypeId.BEAMFORMER)) Then
+                            If ((.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) Or (.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1)) Then
                                 If (.Y2DB9CtrlFlag <> Y2DB9CtrlFlagTag) Then
                                     FileIOUtilLogError("Y2 DB9 Ctrl Flag " + devOrig.DeviceLabel)
                                     Compare = FileIOCompareSts.DIFFERENT
@@ -1256,7 +1256,7 @@ Public Class Preset_XML_Class
                         End If
 
                         If (Compare = FileIOCompareSts.IDENTICAL) Then
-                            If (.TypeId = DeviceTypeId.EXPANDER_IO) Then
+                            If (.TypeId = DeviceTypeId.DEVICE_TYPE_ALLFRAME_0) Then
                                 'Added check on #of modules/slots
                                 'always populated for #of slots
 
@@ -1617,7 +1617,7 @@ Public Class Preset_XML_Class
     End Property
 
     ''' <summary>
-    ''' Forced to 1 by TransferDevToNIM when a BEAMFORMER's group lies outside 1..4.
+    ''' Forced to 1 by TransferDevToNIM when a 6416Y2R's group lies outside 1..4.
     ''' </summary>
     Public Property RemoteCtrlGroupTag() As RemoteCtrlGroupId
         Get
@@ -1776,7 +1776,7 @@ Public Class Preset_XML_Class
 
     ''' <summary>
     ''' Two stored values are handled specially in TransferDevToNIM: 255 on an
-    ''' ASI_TO_MADI_ROUTER is reset to 0, and 254 switches on the per-port ASI base slot copy.
+    ''' ASI is reset to 0, and 254 switches on the per-port ASI base slot copy.
     ''' </summary>
     Public Property AudioOutBaseSlotTag() As Byte
         Get

@@ -10,7 +10,7 @@ Public Class Project_XML_Class
 
     ''' <summary>
     ''' Name of the per-project preset folder. VerifyPresets, CreateNewProj and
-    ''' CopyScenesPresets all build its path as project folder &amp; "\" &amp; this name, so
+    ''' CopyScenesPresets all join it to the project folder, so
     ''' renaming it changes where every one of them looks.
     ''' </summary>
     Friend Const DIRECTORY_NAME_DEVICE_PRESETS As String = "Device Presets"
@@ -417,8 +417,8 @@ skipdev:
                     End If
 
 
-                    Dim project_presets_directory As String = projPath & "\" & DIRECTORY_NAME_DEVICE_PRESETS
-                    Dim presetpath As String = project_presets_directory & "\" & presetEntry.PresetPath
+                    Dim project_presets_directory As String = Path.Combine(projPath, DIRECTORY_NAME_DEVICE_PRESETS)
+                    Dim presetpath As String = Path.Combine(project_presets_directory, presetEntry.PresetPath)
 
                     ' Reset for each device so that one device's found folder does not count
                     ' for the next.
@@ -494,7 +494,7 @@ skipdev:
                                 ' The expected file is Preset_<nn>_<name>.nmd. For example,
                                 ' slot 2 named "Main" must be Preset_03_Main.nmd inside the
                                 ' device folder.
-                                If Not File.Exists(presetpath & "\" & presetStr) Then
+                                If Not File.Exists(Path.Combine(presetpath, presetStr)) Then
 
                                     ' The slot is first cleared to the empty marker. If a file
                                     ' with the same slot number but a different name exists,
@@ -605,9 +605,7 @@ skipdev:
             Dim dir_info As DirectoryInfo = Directory.CreateDirectory(rootdir)
         End If
 
-        ' Paths are joined with "\", so rootdir should not end with a separator if doubled
-        ' separators are to be avoided.
-        rootpath = rootdir & "\" & projname
+        rootpath = Path.Combine(rootdir, projname)
 
         ' If the project folder with the project name doesn't exist, create it and
         ' its subsequent subdirectories
@@ -619,18 +617,18 @@ skipdev:
             Dim dir_info As DirectoryInfo = Directory.CreateDirectory(rootpath)
             ' Create the project subdirectories Project Settings, Log Files, & Project Scenes
 
-            dir_info = Directory.CreateDirectory(rootpath & "\Project Settings")
+            dir_info = Directory.CreateDirectory(Path.Combine(rootpath, "Project Settings"))
             ' Log Files is created inside Project Settings, which was made on the line before.
-            dir_info = Directory.CreateDirectory(rootpath & "\Project Settings\Log Files")
+            dir_info = Directory.CreateDirectory(Path.Combine(rootpath, "Project Settings", "Log Files"))
 
-            Dim filename As String = rootpath & "\Project Scenes"    'D:\pro64 Projects\My New Project\Project Scenes
+            Dim filename As String = Path.Combine(rootpath, "Project Scenes")    'D:\pro64 Projects\My New Project\Project Scenes
 
             dir_info = Directory.CreateDirectory(filename)
 
 
             ' Create the \Device Presets directory and a directory within for every device in the NIM
             '   device list. 
-            filename = rootpath & "\" & DIRECTORY_NAME_DEVICE_PRESETS      'D:\pro64 Projects\My New Project\Device Presets
+            filename = Path.Combine(rootpath, DIRECTORY_NAME_DEVICE_PRESETS)      'D:\pro64 Projects\My New Project\Device Presets
 
             ' This folder is created even when the network has no devices, and it is then left
             ' empty.
@@ -647,7 +645,7 @@ skipdev:
 
                 ' Each device folder is named TypeDescription_AppId_UniqueIndex. VerifyPresets
                 ' rebuilds the same pattern when a device has no stored PresetPath.
-                Dim nimdevname As String = filename & "\" & nimdevice.TypeDescription & "_" & nimdevice.AppId.ToString & "_" & uniqueidxstring
+                Dim nimdevname As String = Path.Combine(filename, nimdevice.TypeDescription & "_" & nimdevice.AppId.ToString & "_" & uniqueidxstring)
 
                 dir_info = Directory.CreateDirectory(nimdevname)
 
@@ -770,11 +768,11 @@ skipdev:
     Public Function CopyScenesPresets(ByVal previouspath As String, ByVal newprojdir As String) As String
         Dim exceptionstring As String = ""
         Try
-            Dim directory As String = previouspath & "\" & Project_XML_Class.DIRECTORY_NAME_DEVICE_PRESETS
+            Dim directory As String = Path.Combine(previouspath, Project_XML_Class.DIRECTORY_NAME_DEVICE_PRESETS)
 
             Dim projdirectory As String
 
-            projdirectory = newprojdir & "\" & Project_XML_Class.DIRECTORY_NAME_DEVICE_PRESETS
+            projdirectory = Path.Combine(newprojdir, Project_XML_Class.DIRECTORY_NAME_DEVICE_PRESETS)
 
             ' The VisualBasic FileSystem.CopyDirectory creates the destination folder if
             ' needed and merges into one that already exists. With overwrite True, same-named
@@ -782,9 +780,9 @@ skipdev:
             Microsoft.VisualBasic.FileIO.FileSystem.CopyDirectory(sourceDirectoryName:=directory, destinationDirectoryName:=projdirectory, overwrite:=True)
 
 
-            Dim scenedirectory As String = previouspath & "\Project Scenes"
+            Dim scenedirectory As String = Path.Combine(previouspath, "Project Scenes")
 
-            projdirectory = newprojdir & "\Project Scenes"
+            projdirectory = Path.Combine(newprojdir, "Project Scenes")
 
             Microsoft.VisualBasic.FileIO.FileSystem.CopyDirectory(sourceDirectoryName:=scenedirectory, destinationDirectoryName:=projdirectory, overwrite:=True)
 

@@ -1,8 +1,6 @@
 Option Strict On
 Option Explicit On
 
-Imports Pro64_A_Net_Util
-Imports Pro64_A_Net_NIM_NMI
 
 
 ''' <summary>

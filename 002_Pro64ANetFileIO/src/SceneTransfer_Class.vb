@@ -248,7 +248,7 @@ Public Class SceneTransfer_Class
             Dim myClkMaster As NMIDevice
             Dim nimClkMasterDevId As Integer
             Dim sceneClkMasterDevId As Integer
-            ' For MY16 and MY8 audio platform devices, the scene's clock source replaces the
+            ' For 6416dio and AllFrame devices, the scene's clock source replaces the
             ' device's desired one, and only when the two differ. The clock master is handled
             ' first, and the loop below handles every other device.
             myClkMaster = FileIOUtil.myNim.ClockMasterDev
@@ -256,7 +256,7 @@ Public Class SceneTransfer_Class
             ' SceneToNimMap takes a NIM device position and gives back the matching scene device
             ' index.
             sceneClkMasterDevId = scene.SceneToNimMap(nimClkMasterDevId).SceneDevIndex
-            If myClkMaster.TypeId = DeviceTypeId.PLATFORM_MY16_AUDIO OrElse myClkMaster.TypeId = DeviceTypeId.PLATFORM_MY8_AUD_A Then
+            If myClkMaster.TypeId = DeviceTypeId.DEVICE_TYPE_DIGITAL_IN_OUT_0 OrElse myClkMaster.TypeId = DeviceTypeId.DEVICE_TYPE_ALLFRAME_0 Then
                 If (myClkMaster.DesiredClkSource <> scene.SceneDevices(sceneClkMasterDevId).ClkSourceTag) Then
                     myClkMaster.DesiredClkSource = scene.SceneDevices(sceneClkMasterDevId).ClkSourceTag
                 End If
@@ -266,7 +266,7 @@ Public Class SceneTransfer_Class
                 Dim myDevice As NMIDevice
                 myDevice = FileIOUtil.myNim.DeviceList(nimDevId)
                 If myDevice IsNot FileIOUtil.myNim.ClockMasterDev Then
-                    If myDevice.TypeId = DeviceTypeId.PLATFORM_MY16_AUDIO OrElse myDevice.TypeId = DeviceTypeId.PLATFORM_MY8_AUD_A Then
+                    If myDevice.TypeId = DeviceTypeId.DEVICE_TYPE_DIGITAL_IN_OUT_0 OrElse myDevice.TypeId = DeviceTypeId.DEVICE_TYPE_ALLFRAME_0 Then
                         Dim sceneDevIdx As Integer
                         sceneDevIdx = scene.SceneToNimMap(nimDevId).SceneDevIndex
                         If (myDevice.DesiredClkSource <> scene.SceneDevices(sceneDevIdx).ClkSourceTag) Then
@@ -276,15 +276,15 @@ Public Class SceneTransfer_Class
                 End If
             Next
             ' The sample rate is applied only for a project load. Offline it is always set. Online
-            ' it is set only when the scene's clock master is neither DY64 nor X1 and uses
-            ' VDEV_CLK_SRC_INT, because the Not covers all three tests.
+            ' it is set only when the scene's clock master is neither 6416Y2 nor 6416Y2R and uses
+            ' CLK_SRC_PRO64, because the Not covers all three tests.
             If projFlag = True Then
-                If FileIOUtil.myNim.ExecMode = ApiExecMode.NIM_OFFLINE Then
+                If FileIOUtil.myNim.ExecMode = ApiExecMode.API_EXEC_LOCAL_MODE Then
                     FileIOUtil.myNim.SampleRate = scene.SampleRateTag
                 Else
-                    If Not (scene.SceneDevices(sceneClkMasterDevId).TypeIdTag = DeviceTypeId.PLATFORM_DY64 Or _
-                       scene.SceneDevices(sceneClkMasterDevId).TypeIdTag = DeviceTypeId.PLATFORM_X1 Or _
-                       scene.SceneDevices(sceneClkMasterDevId).ClkSourceTag <> DeviceClkSource.VDEV_CLK_SRC_INT) Then
+                    If Not (scene.SceneDevices(sceneClkMasterDevId).TypeIdTag = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0 Or _
+                       scene.SceneDevices(sceneClkMasterDevId).TypeIdTag = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1 Or _
+                       scene.SceneDevices(sceneClkMasterDevId).ClkSourceTag <> DeviceClkSource.CLK_SRC_PRO64) Then
                         FileIOUtil.myNim.SampleRate = scene.SampleRateTag
                     End If
                 End If
@@ -350,9 +350,9 @@ Public Class SceneTransfer_Class
         ' errors. For example, at 96 kHz the limit is 31, so a channel mapped to slot 40 claims
         ' nothing.
         audioResIdxHigh = MAX_AUDIO_SLOT_IDX
-        If (scene.SampleRateTag = SampleRateId.RATE_88_2K) Or (scene.SampleRateTag = SampleRateId.RATE_96K) Then
+        If (scene.SampleRateTag = SampleRateId.SAMPLE_RATE_088_2) Or (scene.SampleRateTag = SampleRateId.SAMPLE_RATE_096_0) Then
             audioResIdxHigh = MAX_AUDIO_SLOT_IDX_CLK_X2
-        ElseIf (scene.SampleRateTag = SampleRateId.RATE_176_4K) Or (scene.SampleRateTag = SampleRateId.RATE_192K) Then
+        ElseIf (scene.SampleRateTag = SampleRateId.SAMPLE_RATE_176_4) Or (scene.SampleRateTag = SampleRateId.SAMPLE_RATE_192_0) Then
             audioResIdxHigh = MAX_AUDIO_SLOT_IDX_CLK_X4
         End If
 
@@ -375,12 +375,12 @@ Public Class SceneTransfer_Class
                                 If resTbl(resIdx).sceneDev = RESOURCE_UNUSED Then
                                     sceneDevIdx = scene.SceneToNimMap(devIdx).NimDevIndex
                                     resTbl(resIdx).sceneDev = sceneDevIdx
-                                    ' A DY64 or X1 whose NIM mode flag differs from the scene's,
+                                    ' A 6416Y2 or 6416Y2R whose NIM mode flag differs from the scene's,
                                     ' or whose switch bypass is off, puts the slot back to unused.
                                     ' A later scene device can then still claim that slot without
                                     ' a contention error.
-                                    If (FileIOUtil.myNim.DeviceList(sceneDevIdx).TypeId = DeviceTypeId.PLATFORM_DY64) Or _
-                                        (FileIOUtil.myNim.DeviceList(sceneDevIdx).TypeId = DeviceTypeId.PLATFORM_X1) Then
+                                    If (FileIOUtil.myNim.DeviceList(sceneDevIdx).TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) Or _
+                                        (FileIOUtil.myNim.DeviceList(sceneDevIdx).TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1) Then
                                         If ((FileIOUtil.myNim.DeviceList(sceneDevIdx).Y2My16ModeFlag <> audioScene.Y2My16ModeFlagTag) Or _
                                             (FileIOUtil.myNim.DeviceList(sceneDevIdx).Y2SwitchBypassFlag = False)) Then
                                             resTbl(resIdx).sceneDev = RESOURCE_UNUSED
@@ -405,19 +405,19 @@ Public Class SceneTransfer_Class
                         If resTbl(resIdx).sceneDev = RESOURCE_UNUSED Then
                             sceneDevIdx = scene.SceneToNimMap(devIdx).NimDevIndex
                             resTbl(resIdx).sceneDev = sceneDevIdx ' set scene device index
-                            ' Same DY64/X1 rule as for audio slots: a mode mismatch or bypass off
+                            ' Same 6416Y2/6416Y2R rule as for audio slots: a mode mismatch or bypass off
                             ' leaves the port unclaimed.
-                            If ((FileIOUtil.myNim.DeviceList(sceneDevIdx).TypeId = DeviceTypeId.PLATFORM_DY64) Or _
-                                (FileIOUtil.myNim.DeviceList(sceneDevIdx).TypeId = DeviceTypeId.PLATFORM_X1)) AndAlso _
+                            If ((FileIOUtil.myNim.DeviceList(sceneDevIdx).TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) Or _
+                                (FileIOUtil.myNim.DeviceList(sceneDevIdx).TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1)) AndAlso _
                             ((FileIOUtil.myNim.DeviceList(sceneDevIdx).Y2My16ModeFlag <> audioScene.Y2My16ModeFlagTag) Or _
                              (FileIOUtil.myNim.DeviceList(sceneDevIdx).Y2SwitchBypassFlag = False)) Then
                                 resTbl(resIdx).sceneDev = RESOURCE_UNUSED
                             End If
-                            ' On the control master, a MADI64 port anywhere in the scene device
+                            ' On the control master, a RS-232 port anywhere in the scene device
                             ' clears this port's claim too, whatever this port's own type.
                             If (FileIOUtil.myNim.DeviceList(sceneDevIdx).CtrlMasterFlag = True) Then
                                 For myTempPortId As Integer = 0 To (audioScene.VdcPorts.Count - 1)
-                                    If (audioScene.VdcPorts(myTempPortId).PortTypeTag = VDCDataType.MADI64) Then
+                                    If (audioScene.VdcPorts(myTempPortId).PortTypeTag = VDCDataType.SERIAL_PORT_TYPE_RSXXX) Then
                                         resTbl(resIdx).sceneDev = RESOURCE_UNUSED
                                     End If
                                 Next
@@ -468,9 +468,9 @@ Public Class SceneTransfer_Class
             ' devIdx is used directly as a NIM device index. The caller has already checked that
             ' the scene and NIM counts are equal.
             myNimDev = FileIOUtil.myNim.DeviceList(devIdx)
-            ' A DY64 or X1 without switch bypass is left out entirely. Its active slots are
+            ' A 6416Y2 or 6416Y2R without switch bypass is left out entirely. Its active slots are
             ' neither recorded as held nor flagged for deallocation.
-            If (myNimDev.TypeId = DeviceTypeId.PLATFORM_DY64 Or myNimDev.TypeId = DeviceTypeId.PLATFORM_X1) _
+            If (myNimDev.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0 Or myNimDev.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1) _
                 AndAlso Not (myNimDev.Y2SwitchBypassFlag = True) Then
                 includeMixer = False
             End If
@@ -574,7 +574,7 @@ Public Class SceneTransfer_Class
         Dim contentionSts As SceneContentionStsType
 
         FileIOUtilLogDebug("Scene Transfer Start")
-        If FileIOUtil.myNim.ExecMode = ApiExecMode.NIM_ONLINE Then
+        If FileIOUtil.myNim.ExecMode = ApiExecMode.API_EXEC_LIVE_MODE Then
             ' Attempt to dealloc the contentions -- State Machine exit will be controlled by event handler
             contentionSts = DeallocOnlineResourceContentions(resourceTbl, True)
             If (contentionSts = SceneContentionStsType.CONTENTION_REMOVAL_MOVING) Then

@@ -116,7 +116,7 @@ Public Class Scene_List_Class
 
         Dim sceneListSts As ValidationStsType = ValidationStsType.VALIDATION_SUCCESS
         Dim sceneXml As New Scene_XML_Class
-        Dim sceneDir As String = projPath & "\" & DIRECTORY_NAME_PROJECT_SCENES
+        Dim sceneDir As String = IO.Path.Combine(projPath, DIRECTORY_NAME_PROJECT_SCENES)
         Dim i As Integer
         Dim sceneXmlFiles As System.IO.FileInfo()
         Dim sceneXmlEntry As System.IO.FileInfo
@@ -202,7 +202,7 @@ FOUND_FILE:
                     End If
                     ' Runs for every matched file, so validity is refreshed on each call.
                     ' Exceptions here are not caught and end the scan.
-                    sceneXml = sceneXml.LoadFromXml(Of Scene_XML_Class)(sceneDir & "\" & xmlFilename)
+                    sceneXml = sceneXml.LoadFromXml(Of Scene_XML_Class)(IO.Path.Combine(sceneDir, xmlFilename))
                     projXmlSts = sceneXml.ValidateScene(False)
                     ' Statuses below 10 set the flag and others clear it; the method's result is
                     ' unaffected.

@@ -400,8 +400,8 @@ Public Class Scene_XML_Class
                 ' depends on the map built above.
                 devType = myNim.DeviceList.Item(i).TypeId
 
-                If (devType = Pro64ANetUtil.DeviceTypeId.CONSOLE_Y2) Or
-                    (devType = Pro64ANetUtil.DeviceTypeId.CONSOLE_Y2CORE) Then
+                If (devType = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) Or
+                    (devType = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1) Then
                     Dim proj_idx As Integer = SceneToNimMap(i).SceneDevIndex
                     Dim label As String = myNim.DeviceList.Item(i).DeviceLabel
 
@@ -422,7 +422,7 @@ Public Class Scene_XML_Class
 
                 ' AllFrame checks: a unit in standby gives only a warning and its slots are not
                 ' inspected.
-                If (devType = Pro64ANetUtil.DeviceTypeId.C25VDC) Then
+                If (devType = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ALLFRAME_0) Then
 
                     Dim proj_idx As Integer = SceneToNimMap(i).SceneDevIndex
                     Dim currPrjDev As Preset_XML_Class = SceneDevices.Item(proj_idx)
@@ -462,8 +462,8 @@ Public Class Scene_XML_Class
                 ' Applies only in auto mode. A saved output base slot equal to ASI_SUPPORTED_IDX
                 ' needs the device's firmware revision text to compare at or above "4.42", or the
                 ' check ends with the unsupported-matrixing error.
-                If (devType = Pro64ANetUtil.DeviceTypeId.GRAPH_PL) Then
-                    If (myNim.ExecMode = Pro64ANetUtil.ApiExecMode.AUTO_MODE) Then
+                If (devType = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ASI_0) Then
+                    If (myNim.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE) Then
                         Dim ASI_SUPPORTED_IDX As Integer = &HFE
                         Dim proj_idx As Integer = SceneToNimMap(i).SceneDevIndex
                         Dim currPrjDev As Preset_XML_Class = SceneDevices.Item(proj_idx)
@@ -579,7 +579,7 @@ Public Class Scene_XML_Class
             nimdev.Y2My16ModeFlag = SceneDevices.Item(i).Y2My16ModeFlagTag
             nimdev.Y2SwitchBypassFlag = True
 
-            If (nimdev.TypeId = Pro64ANetUtil.DeviceTypeId.C25VDC) Then
+            If (nimdev.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ALLFRAME_0) Then
                 ' Only as many slots as both sides have are copied, so a saved scene with a
                 ' different slot count cannot index past either list.
                 Dim num_slots = Math.Min(nimdev.AllFrameModuleSlots.Count, SceneDevices(i).AllFrameModuleSlots.Count)
@@ -591,14 +591,14 @@ Public Class Scene_XML_Class
                 End If
 
             End If
-            ' This runs after the slots are copied because the C25VDC defaults read the module
+            ' This runs after the slots are copied because the AllFrame defaults read the module
             ' types to set the clock-master and mic-control flags.
             SetCreatedDeviceDefaults(nimdev)
 
             'Enable audio output port for devices designed to be source audio
-            If (nimdev.TypeId = Pro64ANetUtil.DeviceTypeId.CONSOLE_Y2) Or
-                (nimdev.TypeId = Pro64ANetUtil.DeviceTypeId.CONSOLE_Y2CORE) Or
-                (nimdev.TypeId = Pro64ANetUtil.DeviceTypeId.AMPLIFIER) Then
+            If (nimdev.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) Or
+                (nimdev.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1) Or
+                (nimdev.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0) Then
                 ' Source devices get all their output channels marked active, from 0 to
                 ' AudioOutChannelCt minus 1. A count of 0 leaves them all as they are.
                 For k As Integer = 0 To (nimdev.AudioOutChannelCt - 1) Step 1
@@ -629,19 +629,19 @@ Public Class Scene_XML_Class
         Next
 
         i = 0
-        ' Fallback when the scene saved no master: the first CTRL_CAPABLE device becomes control
-        ' master. If no clock master was saved, it becomes clock master too. Example: [GRAPH_PL,
-        ' C26] with no saved masters gives C26 both roles. The loop reads myNim.DeviceList by
+        ' Fallback when the scene saved no master: the first CTRL_MASTER_CLK_MASTER_CAPABLE device becomes control
+        ' master. If no clock master was saved, it becomes clock master too. Example: [ASI,
+        ' 6416o] with no saved masters gives 6416o both roles. The loop reads myNim.DeviceList by
         ' scene index, so it needs the created items in scene order.
         Do While (Not ctrlMasterSel Or Not clkMasterSel) And i < nimDevQty
 
-            If Not ctrlMasterSel And (myNim.DeviceList.Item(i).CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_CAPABLE) Then
+            If Not ctrlMasterSel And (myNim.DeviceList.Item(i).CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE) Then
                 myNim.DeviceList.Item(i).CtrlMasterFlag = True
                 ctrlMasterSel = True
             End If
 
             ' Only a device that is already control master can be given the clock role here. If no
-            ' device is CTRL_CAPABLE, both roles stay unassigned.
+            ' device is CTRL_MASTER_CLK_MASTER_CAPABLE, both roles stay unassigned.
             If Not clkMasterSel And myNim.DeviceList.Item(i).CtrlMasterFlag Then
                 myNim.DeviceList.Item(i).ClkMasterFlag = True
                 clkMasterSel = True
@@ -654,7 +654,7 @@ Public Class Scene_XML_Class
 
     ''' <summary>
     ''' Sets the capability flags that a live device would report, based on type. Most types allow
-    ''' sample-rate indices 0 to 5, and PANEL1 and CodecMerge are left unchanged. Unknown types are
+    ''' sample-rate indices 0 to 5, and ChipSet and mixer are left unchanged. Unknown types are
     ''' logged and keep their current values.
     ''' </summary>
     Public Sub SetCreatedDeviceDefaults(nimdev As NMIDevice)
@@ -664,9 +664,9 @@ Public Class Scene_XML_Class
 
         Select Case (type_id)
 
-            Case Pro64ANetUtil.DeviceTypeId.C26A
+            Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ANALOG_IN_0
 
-                nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_CAPABLE
+                nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE
                 nimdev.ClkMasterAllowedFlag = False
                 nimdev.MicCtrlCapableFlag = False
                 For i = 0 To 5
@@ -676,13 +676,13 @@ Public Class Scene_XML_Class
                 nimdev.VdcFunctionalPortFlags(1) = True
                 nimdev.VdcFunctionalPortFlags(2) = True
 
-            Case Pro64ANetUtil.DeviceTypeId.PANEL1
+            Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CHIPSET_0
 
 
 
-            Case Pro64ANetUtil.DeviceTypeId.C26
+            Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ANALOG_OUT_0
 
-                nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_CAPABLE
+                nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE
                 nimdev.ClkMasterAllowedFlag = False
                 nimdev.MicCtrlCapableFlag = False
                 For i = 0 To 5
@@ -692,33 +692,33 @@ Public Class Scene_XML_Class
                 nimdev.VdcFunctionalPortFlags(1) = True
                 nimdev.VdcFunctionalPortFlags(2) = True
 
-            Case Pro64ANetUtil.DeviceTypeId.GRAPH_PL
+            Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ASI_0
 
-                nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.NO_CTRL_CLK_MAST
+                nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_SLAVE_CLK_SLAVE_CAPABLE
                 nimdev.ClkMasterAllowedFlag = False
                 nimdev.MicCtrlCapableFlag = False
                 For i = 0 To 5
                     nimdev.SampleRateCapableFlags(i) = True
                 Next
 
-            Case Pro64ANetUtil.DeviceTypeId.DSP2
+            Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ANALOG_IN_OUT_0
 
-                nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_CAPABLE
+                nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE
                 nimdev.MicCtrlCapableFlag = False
 
-            Case Pro64ANetUtil.DeviceTypeId.CONSOLE_Y2 'Mixer (always card)
+            Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0 'Mixer (always card)
 
                 nimdev.MicCtrlCapableFlag = False
                 CreateConsoleCardCommonDefaults(nimdev)
 
-            Case Pro64ANetUtil.DeviceTypeId.CONSOLE_Y2CORE 'Mixer (always card)
+            Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1 'Mixer (always card)
 
                 nimdev.MicCtrlCapableFlag = True
                 CreateConsoleCardCommonDefaults(nimdev)
 
-            Case Pro64ANetUtil.DeviceTypeId.C26VDC
+            Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_DIGITAL_IN_OUT_0
 
-                nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_CAPABLE
+                nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE
                 nimdev.ClkMasterAllowedFlag = True
                 nimdev.MicCtrlCapableFlag = False
                 For i = 0 To 5
@@ -733,15 +733,15 @@ Public Class Scene_XML_Class
                 nimdev.ClkSourceCapableFlags(1) = True
 
 
-            Case Pro64ANetUtil.DeviceTypeId.C16AVDC
+            Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MERGER_0
                 CreateMergerCommonDefaults(nimdev)
 
-            Case Pro64ANetUtil.DeviceTypeId.C16AVDCP
+            Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MERGER_1
                 CreateMergerCommonDefaults(nimdev)
 
-            Case Pro64ANetUtil.DeviceTypeId.ST224
+            Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MIC_IN_0
 
-                nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_CAPABLE
+                nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE
                 nimdev.ClkMasterAllowedFlag = False
                 nimdev.MicCtrlCapableFlag = True
                 For i = 0 To 5
@@ -751,11 +751,11 @@ Public Class Scene_XML_Class
                 nimdev.VdcFunctionalPortFlags(1) = True
                 nimdev.VdcFunctionalPortFlags(2) = True
 
-            Case Pro64ANetUtil.DeviceTypeId.CodecMerge
+            Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MIXER_0
 
 
-            Case Pro64ANetUtil.DeviceTypeId.AMPLIFIER
-                nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.NO_CTRL_CLK_MAST
+            Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0
+                nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_SLAVE_CLK_SLAVE_CAPABLE
                 nimdev.ClkMasterAllowedFlag = False
                 nimdev.MicCtrlCapableFlag = True
                 For i = 0 To 5
@@ -763,20 +763,20 @@ Public Class Scene_XML_Class
                 Next
 
 
-            ' C25VDC capabilities depend on the modules fitted: clock master is allowed if any
-            ' slot holds MODULE_TYPE_ANY, and mic control if any slot holds a digital codec. Only
+            ' AllFrame capabilities depend on the modules fitted: clock master is allowed if any
+            ' slot holds a digital I/O module, and mic control if any slot holds a mic input module. Only
             ' sample-rate indices 0 to 3 are enabled.
-            Case Pro64ANetUtil.DeviceTypeId.C25VDC
+            Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ALLFRAME_0
 
-                nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_CAPABLE
+                nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE
 
                 Dim anyModFlag As Boolean = False
                 Dim micCtrlFlag As Boolean = False
                 For i = 0 To nimdev.AllFrameModuleSlots.Count - 1 Step 1
                     Select Case nimdev.AllFrameModuleSlots.Item(i).ModuleType
-                        Case Pro64ANetUtil.ModuleTypeId.MODULE_TYPE_ANY
+                        Case Pro64ANetUtil.ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT
                             anyModFlag = True
-                        Case Pro64ANetUtil.ModuleTypeId.MODULE_DIGITAL_CODEC
+                        Case Pro64ANetUtil.ModuleTypeId.MODULE_MIC_INPUT
                             micCtrlFlag = True
                     End Select
                     ' This is true only when both kinds of module have been seen, so the slot scan
@@ -811,7 +811,7 @@ Public Class Scene_XML_Class
     Public Sub CreateConsoleCardCommonDefaults(nimdev As NMIDevice)
 
         Dim i As Integer
-        nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_CAPABLE
+        nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE
         nimdev.ClkMasterAllowedFlag = False
         Dim sr_rt_high As Integer
         ' In MY16 mode only sample-rate indices 0 and 1 are enabled; otherwise indices 0 to 3 are.
@@ -841,7 +841,7 @@ Public Class Scene_XML_Class
     Public Sub CreateMergerCommonDefaults(nimdev As NMIDevice)
 
         Dim i As Integer
-        nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.NO_CTRL_CLK_MAST
+        nimdev.CtrlClkMasterCapabilty = Pro64ANetUtil.CtrlClkMasterCapableID.CTRL_SLAVE_CLK_SLAVE_CAPABLE
         nimdev.ClkMasterAllowedFlag = False
         nimdev.MicCtrlCapableFlag = False
         For i = 0 To 5
@@ -877,7 +877,7 @@ Public Class Scene_XML_Class
         Dim retsts As FileIOCompareSts = FileIOCompareSts.IDENTICAL
 
 
-        If myNim.ExecMode = Pro64ANetUtil.ApiExecMode.MANUAL_MODE Then
+        If myNim.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LOCAL_MODE Then
             If Not (myNim.SampleRate = Me.SampleRateTag) Then
                 FileIOUtilLogDebug("Compare: Sample Rate differs.")
                 retsts = FileIOCompareSts.DIFFERENT
@@ -902,9 +902,9 @@ Public Class Scene_XML_Class
                     ' The sample rate is compared only when the clock master is neither console
                     ' type and its clock source is internal. In every other case the rate follows
                     ' a source that this scene does not record.
-                    If (Not (SceneDevices(proj_idx).TypeIdTag = Pro64ANetUtil.DeviceTypeId.CONSOLE_Y2 Or
-                        SceneDevices(proj_idx).TypeIdTag = Pro64ANetUtil.DeviceTypeId.CONSOLE_Y2CORE Or
-                        Not (SceneDevices(proj_idx).ClkSourceTag = Pro64ANetUtil.DeviceClkSource.DEVICE_CLK_SOURCE_INTERNAL))) Then
+                    If (Not (SceneDevices(proj_idx).TypeIdTag = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0 Or
+                        SceneDevices(proj_idx).TypeIdTag = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1 Or
+                        Not (SceneDevices(proj_idx).ClkSourceTag = Pro64ANetUtil.DeviceClkSource.CLK_SRC_PRO64))) Then
                         If Not (myNim.SampleRate = Me.SampleRateTag) Then
                             FileIOUtilLogDebug("Compare: Sample Rate differs.")
                             retsts = FileIOCompareSts.DIFFERENT

@@ -402,8 +402,8 @@ Public Class UI_Device_Class
                 ' built; AppID 3 becoming 5 turns Amp_3_1 into Amp_5_1.
                 If .PresetPath <> expectedPresetDir Then
                     If renameDirFlag Then
-                        currentPresetPath = projPath & "\Device Presets\" & .PresetPath
-                        expectedPresetPath = projPath & "\Device Presets\" & expectedPresetDir
+                        currentPresetPath = Path.Combine(projPath, "Device Presets", .PresetPath)
+                        expectedPresetPath = Path.Combine(projPath, "Device Presets", expectedPresetDir)
                         If System.IO.Directory.Exists(currentPresetPath) And .PresetPath <> Nothing Then
                             'current path exists and needs to be replaced. 
                             If System.IO.Directory.Exists(expectedPresetPath) Then
@@ -424,7 +424,7 @@ Public Class UI_Device_Class
                     ' The stored name is updated whether or not any folder was renamed or created.
                     .PresetPath = expectedPresetDir
                 Else
-                    expectedPresetPath = projPath & "\Device Presets\" & expectedPresetDir
+                    expectedPresetPath = Path.Combine(projPath, "Device Presets", expectedPresetDir)
                     ' Even when the name already matches, a missing folder is created when
                     ' renaming is allowed, so each device ends up with a folder on disk.
                     If renameDirFlag And Not System.IO.Directory.Exists(expectedPresetPath) Then
@@ -755,9 +755,9 @@ Public Class UI_Device_Class
                 End If
                 If Compare = FileIOCompareSts.IDENTICAL Then
                     With myNim.DeviceList.Item(nimIdx)
-                        ' Zone views are compared only for DMX_AMP devices; for other types,
+                        ' Zone views are compared only for ASI devices; for other types,
                         ' changes to them never make the result DIFFERENT.
-                        If .TypeId = DeviceTypeId.DMX_AMP Then
+                        If .TypeId = DeviceTypeId.DEVICE_TYPE_ASI_0 Then
                             If nDev.ASIZoneView1 <> tmpDev.ASIZoneView1 Then
                                 FileIOUtilLogDebug("Compare: ASI Zone View (1) differs for device. Dev: " & idx.ToString)
                                 Compare = FileIOCompareSts.DIFFERENT

@@ -152,15 +152,15 @@ Module XMLUtil
                 'Project file version 3.6 moved clock source definitions..
                 If TypeOf LoadedObject Is Preset_XML_Class Then
 
-                    UpdatePresetData(LoadedObject)
+                    UpdatePresetData(CObj(LoadedObject))
 
                 ElseIf TypeOf LoadedObject Is Scene_XML_Class Then
 
-                    UpdateSceneData(LoadedObject)
+                    UpdateSceneData(CObj(LoadedObject))
 
                 ElseIf TypeOf LoadedObject Is Project_XML_Class Then
 
-                    UpdateProjectData(LoadedObject)
+                    UpdateProjectData(CObj(LoadedObject))
 
                 End If
 
@@ -180,14 +180,14 @@ Module XMLUtil
             'Project file version 3.6 moved clock source definitions..
             If .FileFormatIDTag < New Version(3, 0, 0, 8).ToString Then
 
-                If .TypeIdTag = DeviceTypeId.DEVICE_TIO Then 'TIO device type is fixed...
+                If .TypeIdTag = DeviceTypeId.DEVICE_TYPE_DIGITAL_IN_OUT_0 Then 'TIO device type is fixed...
 
                     'Assign valid clock source codes.
-                    If .ClkSourceTag = DeviceClkSource.DEVICE_NO_CLOCK_SOURCE Then
-                        .ClkSourceTag = DeviceClkSource.DEVICE_INTERNAL_CLOCK_SOURCE
+                    If .ClkSourceTag = DeviceClkSource.INVALID_CLK_SRC Then
+                        .ClkSourceTag = DeviceClkSource.CLK_SRC_PRO64
 
-                    ElseIf .ClkSourceTag = DeviceClkSource.DEVICE_EXTERNAL_CLOCK_SOURCE Then
-                        .ClkSourceTag = DeviceClkSource.DEVICE_EXTERNAL2_CLOCK_SOURCE
+                    ElseIf .ClkSourceTag = DeviceClkSource.CLK_SRC_WCLK Then
+                        .ClkSourceTag = DeviceClkSource.CLK_SRC_WCLK_MODULE_00
 
                     End If
                 End If

@@ -944,7 +944,7 @@ Partial Public Class ASIDeviceOverviewControl
 
                 ' Matrixed is selected by its item text, because its list position is not derived
                 ' from the enum.
-                Case AsiPortBaseSlot.Matrixed
+                Case AsiPortBaseSlot.ASI_PORT_BASE_SLOT_MATRIX
 
                     ' Selects the appended Matrixed entry.
                     deviceComboBox.SelectedItem = "Matrixed"
@@ -952,10 +952,10 @@ Partial Public Class ASIDeviceOverviewControl
                     deviceComboBox.Text = "Matrixed"
 
                 ' The four slot values map to the four computed range entries in list order.
-                Case AsiPortBaseSlot.slot1, _
-                     AsiPortBaseSlot.slot2, _
-                     AsiPortBaseSlot.slot3, _
-                     AsiPortBaseSlot.slot4
+                Case AsiPortBaseSlot.ASI_PORT_BASE_SLOT_0, _
+                     AsiPortBaseSlot.ASI_PORT_BASE_SLOT_16, _
+                     AsiPortBaseSlot.ASI_PORT_BASE_SLOT_32, _
+                     AsiPortBaseSlot.ASI_PORT_BASE_SLOT_48
 
                     ' Relies on slot1 to slot4 converting to 1 to 4. For example, slot3 gives 3 −
                     ' 1 = 2, the third range entry, the inverse of the +1 in the selection
@@ -1349,7 +1349,7 @@ Partial Public Class ASIDeviceOverviewControl
             ' Compares the device's AppFirmwareRev with 4.42 rendered as text. The alert is shown
             ' only while the NMI is in Connected mode; in any other mode the check is skipped.
             If (Me.deviceForm.NimDevice.AppFirmwareRev < 4.42!.ToString()) AndAlso _
-               (Me.deviceForm.NimNMI.ExecMode = ApiExecMode.Connected) Then
+               (Me.deviceForm.NimNMI.ExecMode = ApiExecMode.API_EXEC_LIVE_MODE) Then
 
                 ' warn the user of necessary retrofit and return to entry point 
                 NetworkManagerMessageBox.ShowMB( _

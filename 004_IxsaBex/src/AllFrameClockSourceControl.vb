@@ -121,18 +121,18 @@ Public Class AllFrameClockSourceControl
         If selectedDeviceClkValue <> currentClkSourceValue Then
             ' Only sources between the SlotA and SlotF AES values get the converter check; Network
             ' and word clock sources skip it.
-            If selectedDeviceClkValue >= DeviceClkSource.Io32BnchClkSlotABit0AndBit1_AesDigClk And selectedDeviceClkValue <= DeviceClkSource.Io32BnchClkSlotFBit0AndBit1_AesDigClk Then
+            If selectedDeviceClkValue >= DeviceClkSource.CLK_SRC_AES3_CH_01_02 And selectedDeviceClkValue <= DeviceClkSource.CLK_SRC_AES3_CH_21_22 Then
                 ' Check if you are trying to Sync Master Clock to an AES range ClkSrc that without an SRC on the associated Audio Stream - Disallow without SRC 
                 Dim moduleSlotNumber As Byte
                 ' Turns the AES source back into the first of two AudioInChans indices. For A to C
                 ' the index is the offset from SlotA times 4. For D to F it is the offset from
                 ' SlotD times 4 plus 2. A source one above SlotA gives 4, so channels 4 and 5 are
                 ' checked; SlotD itself gives 2, so channels 2 and 3 are checked.
-                If selectedDeviceClkValue <= DeviceClkSource.Io32BnchClkSlotCBit0AndBit1_AesDigClk Then
-                    moduleSlotNumber = selectedDeviceClkValue - DeviceClkSource.Io32BnchClkSlotABit0AndBit1_AesDigClk
+                If selectedDeviceClkValue <= DeviceClkSource.CLK_SRC_AES3_CH_09_10 Then
+                    moduleSlotNumber = selectedDeviceClkValue - DeviceClkSource.CLK_SRC_AES3_CH_01_02
                     moduleSlotNumber *= 4
                 Else
-                    moduleSlotNumber = selectedDeviceClkValue - DeviceClkSource.Io32BnchClkSlotDBit0AndBit1_AesDigClk
+                    moduleSlotNumber = selectedDeviceClkValue - DeviceClkSource.CLK_SRC_AES3_CH_13_14
                     moduleSlotNumber *= 4
                     moduleSlotNumber += 2
                 End If
@@ -286,7 +286,7 @@ Public Class AllFrameClockSourceControl
     Private Sub AddNetworkClkSourceToDictionary()
         Dim ClkDictionaryEntry As ClkDictionaryEntryType
         ' Clock Source
-        ClkDictionaryEntry.deviceClkSrcValue = DeviceClkSource.ClkSlaveToLockRate
+        ClkDictionaryEntry.deviceClkSrcValue = DeviceClkSource.CLK_SRC_PRO64
         ClkDictionaryEntry.deviceClkSrcDescString = "Network"
         ' Network needs no module, so every device offers at least this source.
         AddNewEntryToDictionary(ClkDictionaryEntry)
@@ -301,11 +301,11 @@ Public Class AllFrameClockSourceControl
         Dim ClkDictionaryEntry As ClkDictionaryEntryType
 
         Select Case moduleType
-            Case ModuleTypeId.NoModule
+            Case ModuleTypeId.MODULE_EMPTY_SLOT
 
-            Case ModuleTypeId.Io32
+            Case ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT
                 'DeviceClkSource.Io32BnchClkSlotABit0AndBit1_AesDigClk through DeviceClkSource.Io32BnchClkSlotFBit0AndBit1_AesDigClk
-                Dim baseIndex As Byte = DeviceClkSource.Io32BnchClkSlotABit0AndBit1_AesDigClk '32
+                Dim baseIndex As Byte = DeviceClkSource.CLK_SRC_AES3_CH_01_02 '32
                 ' The AES source for a slot is the SlotA value plus the slot index; slot 2 gives
                 ' SlotA plus 2 and the label "AES :C".
                 Dim clkSrcValue As Byte = baseIndex + CByte(moduleIndex)
@@ -315,7 +315,7 @@ Public Class AllFrameClockSourceControl
                 AddNewEntryToDictionary(ClkDictionaryEntry)
 
                 '-32 Module
-                baseIndex = DeviceClkSource.Io32BnchClkSlotAWordClk
+                baseIndex = DeviceClkSource.CLK_SRC_WCLK_MODULE_00
                 ' The word clock source follows the same pattern from the SlotA word clock value,
                 ' giving labels "WORD :A" onward.
                 clkSrcValue = baseIndex + CByte(moduleIndex)

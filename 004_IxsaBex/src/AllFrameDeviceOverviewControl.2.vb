@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 Imports IxsaBex.DeviceDetailsUtil
-Imports Pro64ANetUtil.MicPreRemoteControlGroupUtil
+Imports IxsaBex.MicPreRemoteControlGroupUtil
 Imports Pro64AnetNim.DataInterface.NetworkManager
 
 Partial Public Class AllFrameDeviceOverviewControl
@@ -545,7 +545,7 @@ Partial Public Class AllFrameDeviceOverviewControl
                 sItemText = theComboBox.Items.Item(CInt(eRmtCtrlGroupId) - 1).ToString
                 theComboBox.Text = sItemText
                 theComboBox.Visible = True
-            ElseIf deviceForm.NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.Pro64Device_ModularAudioMicPre Then
+            ElseIf deviceForm.NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MIC_IN_0 Then
                 sItemText = theComboBox.Items.Item(4).ToString
                 theComboBox.Text = sItemText
                 theComboBox.Visible = True

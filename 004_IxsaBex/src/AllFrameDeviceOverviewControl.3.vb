@@ -45,7 +45,7 @@ Partial Public Class AllFrameDeviceOverviewControl
             If (inputSlotRangeComboBox.SelectedItem.ToString <> _
                 "Matrixed" And (deviceForm.NimDevice.AudioInBaseSlot <> _
                 inputSlotRangeComboBox.SelectedIndex * deviceForm.NimDevice.AudioInChannelCt)) OrElse (inputSlotRangeComboBox.SelectedItem.ToString = "Matrixed" And _
-                (deviceForm.NimDevice.AudioInBaseSlotRange <> Pro64ANetUtil.BaseSlotRangeId.BASE_SLOT_RANGE_MATRIXED)) Then
+                (deviceForm.NimDevice.AudioInBaseSlotRange <> Pro64ANetUtil.BaseSlotRangeId.BASE_SLOT_MATRIX_MODE)) Then
 
                 ' The prompt appears only when the selection really differs. For a numbered entry,
                 ' the computed base slot must differ from AudioInBaseSlot. For Matrixed, the
@@ -113,7 +113,7 @@ Partial Public Class AllFrameDeviceOverviewControl
             If (outputSlotRangeComboBox.SelectedItem.ToString <> _
                 "Matrixed" And (deviceForm.NimDevice.AudioOutBaseSlot <> _
                 outputSlotRangeComboBox.SelectedIndex * deviceForm.NimDevice.AudioOutChannelCt)) OrElse (outputSlotRangeComboBox.SelectedItem.ToString = "Matrixed" And _
-                (deviceForm.NimDevice.AudioOutBaseSlotRange <> Pro64ANetUtil.BaseSlotRangeId.BASE_SLOT_RANGE_MATRIXED)) Then
+                (deviceForm.NimDevice.AudioOutBaseSlotRange <> Pro64ANetUtil.BaseSlotRangeId.BASE_SLOT_MATRIX_MODE)) Then
 
                 dlgRslt = NetworkManagerMessageBox.ShowMB(Me.ParentForm, "Change the Output Slot Range?", "Change Slot Range", _
                                         NMMessageBoxButtons.YesNo, NMMessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
@@ -425,14 +425,14 @@ Partial Public Class AllFrameDeviceOverviewControl
             ElseIf (deviceForm.DevicePanelList(2).Visible) Then
                 ' Set focus to the last visible control in the Output subpanel going in
                 ' reverse priority order from right (last) to left.
-                Dim outputCtrl As DeviceOutputsControl
+                Dim outputCtrl As DeviceAudioOutputsControl
                 outputCtrl = deviceForm.DeviceOutputsCtrl
                 outputCtrl.SetInputFocus(False)
 
             ElseIf (deviceForm.DevicePanelList(1).Visible) Then
                 ' Set focus to the last visible control in the Input subpanel going in
                 ' reverse priority order from right (last) to left.
-                Dim inputCtrl As DeviceInputsControl
+                Dim inputCtrl As DeviceAudioLineInputsControl
                 inputCtrl = deviceForm.DeviceInputsCtrl
                 inputCtrl.SetInputFocus(False)
 
@@ -480,13 +480,13 @@ Partial Public Class AllFrameDeviceOverviewControl
                 ' forward to the first control in the next panel.
                 If (deviceForm.DevicePanelList(1).Visible) Then
 
-                    Dim inputCtrl As DeviceInputsControl
+                    Dim inputCtrl As DeviceAudioLineInputsControl
                     inputCtrl = deviceForm.DeviceInputsCtrl
                     inputCtrl.SetInputFocus(True)
 
                 ElseIf (deviceForm.DevicePanelList(2).Visible) Then
 
-                    Dim outputCtrl As DeviceOutputsControl
+                    Dim outputCtrl As DeviceAudioOutputsControl
                     outputCtrl = deviceForm.DeviceOutputsCtrl
                     outputCtrl.SetInputFocus(True)
 
@@ -752,7 +752,7 @@ Partial Public Class AllFrameDeviceOverviewControl
                     ' the clock sources for dio modules are set in two byte sets of bits.
                     ' so the lower 4 bits represent the 4 channels on the primary and 
                     ' the upper 4 bits represent the channels on the secondary.
-                    If .DesiredClkSource <> Pro64ANetUtil.DeviceClkSource.DEVICE_CLOCK_SOURCE_BRC Then
+                    If .DesiredClkSource <> Pro64ANetUtil.DeviceClkSource.CLK_SRC_PRO64 Then
 
                         ' A slot matches when DesiredClkSource minus 32, or minus 16, equals its
                         ' index. For slot 2 that is a desired source of 34 or 18. The warning then

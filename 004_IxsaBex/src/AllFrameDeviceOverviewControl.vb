@@ -1,6 +1,4 @@
 Imports System.Windows.Forms
-Imports Pro64_Device_Control
-Imports Pro64_Custom_Controls
 
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _

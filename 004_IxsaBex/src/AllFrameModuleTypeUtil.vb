@@ -195,10 +195,10 @@ Module AllFrameModuleTypeUtil
 
         For s = 0 To (device.AllFrameModuleSlots.Count - 1)
 
-            If ((device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_VOYAGER_AF) And _
-                ((device.AllFrameModuleSlots(s).ModuleType = Pro64ANetUtil.ModuleTypeId.MODULE_TYPE_MIC_PRE) OrElse _
-                (device.AllFrameModuleSlots(s).ModuleType = Pro64ANetUtil.ModuleTypeId.MODULE_TYPE_ANALOG_INPUT) OrElse _
-                (device.AllFrameModuleSlots(s).ModuleType = Pro64ANetUtil.ModuleTypeId.MODULE_TYPE_DIGITAL_IO))) Then
+            If ((device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ALLFRAME_0) And _
+                ((device.AllFrameModuleSlots(s).ModuleType = Pro64ANetUtil.ModuleTypeId.MODULE_MIC_INPUT) OrElse _
+                (device.AllFrameModuleSlots(s).ModuleType = Pro64ANetUtil.ModuleTypeId.MODULE_ANALOG_INPUT) OrElse _
+                (device.AllFrameModuleSlots(s).ModuleType = Pro64ANetUtil.ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT))) Then
 
                 inputModuleCount = inputModuleCount + 1
 
@@ -233,9 +233,9 @@ Module AllFrameModuleTypeUtil
 
         For s = 0 To (device.AllFrameModuleSlots.Count - 1)
 
-            If ((device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_VOYAGER_AF) And _
-                ((device.AllFrameModuleSlots(s).ModuleType = Pro64ANetUtil.ModuleTypeId.MODULE_TYPE_ANALOG_OUTPUT) OrElse _
-                (device.AllFrameModuleSlots(s).ModuleType = Pro64ANetUtil.ModuleTypeId.MODULE_TYPE_DIGITAL_IO))) Then
+            If ((device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ALLFRAME_0) And _
+                ((device.AllFrameModuleSlots(s).ModuleType = Pro64ANetUtil.ModuleTypeId.MODULE_ANALOG_OUTPUT) OrElse _
+                (device.AllFrameModuleSlots(s).ModuleType = Pro64ANetUtil.ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT))) Then
 
                 outputModuleCount = outputModuleCount + 1
 

@@ -76,7 +76,7 @@ Public Class AllFrameStandbyControl
                 Dim standbyHardFlag As Boolean = .StandbyHardFlag
 
                 'We can only perform controls when mode is manual
-                Dim manualMode As Boolean = (Not standbyHardFlag AndAlso deviceForm.NimNMI.ExecMode = Pro64ANetUtil.ApiExecMode.ManualMode)
+                Dim manualMode As Boolean = (Not standbyHardFlag AndAlso deviceForm.NimNMI.ExecMode <> Pro64ANetUtil.ApiExecMode.API_EXEC_MODE_NONE)
 
 
                 'set the hardware standby mode indicator image
@@ -108,7 +108,7 @@ Public Class AllFrameStandbyControl
 
         If deviceForm.NimNMI IsNot Nothing AndAlso deviceForm.NimDevice IsNot Nothing Then
 
-            If deviceForm.NimNMI.ExecMode = Pro64ANetUtil.ApiExecMode.InitialMode Then
+            If deviceForm.NimNMI.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_MODE_NONE Then
                 'User can't perform controls when the ExecMode is different from ManualMode
                 Return
             End If
@@ -116,7 +116,7 @@ Public Class AllFrameStandbyControl
             ' Clicking the button that is already checked writes nothing, and neither does any
             ' mode other than ManualMode; a hard standby also blocks this path because disabled
             ' buttons raise no Click.
-            If deviceForm.NimNMI.ExecMode = Pro64ANetUtil.ApiExecMode.ManualMode AndAlso rdoBtn.Checked = False Then
+            If deviceForm.NimNMI.ExecMode <> Pro64ANetUtil.ApiExecMode.API_EXEC_MODE_NONE AndAlso rdoBtn.Checked = False Then
 
                 Dim newstate = True
 

@@ -272,7 +272,7 @@ Public Class CommonDeviceOverviewControl
                 DeviceDetailsUtil.DeviceDetailsUtil_RefreshANetRXModeLabelText(outputPortLabel, deviceForm.NimNMI, deviceForm.NimDevice)
                 remoteControlGroupComboBox_Refreshtext()
 
-                If deviceForm.NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MIC_PRE Then
+                If deviceForm.NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MIC_IN_0 Then
                     mControlPictureBox.Visible = True
 
                     ' for the mic pre, remove the last item (option "Control Group Off")
@@ -453,8 +453,8 @@ Public Class CommonDeviceOverviewControl
             Else
                 ' For Ethernet switch and mic pre devices, inactive outputs are drawn in the
                 ' active colour too, so their outputs always look active whatever the flag says.
-                If (deviceForm.NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ENET_SWITCH) _
-                Or (deviceForm.NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MIC_PRE) Then
+                If (deviceForm.NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0) _
+                Or (deviceForm.NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MIC_IN_0) Then
                     tmpLabel.BackColor = IxsaBexConstants.deviceDetailsAudioOutActiveColor
                 Else
                     tmpLabel.BackColor = Color.Transparent
@@ -503,12 +503,12 @@ Public Class CommonDeviceOverviewControl
                     remoteCtrlGroupIndex = deviceForm.NimDevice.RemoteCtrlGroup
                     ' Group ids from one to the maximum map to list entries at id minus one. For
                     ' example, group 3 shows the entry at index 2, "Control Group 3".
-                    If (remoteCtrlGroupIndex > Pro64ANetUtil.RemoteCtrlGroupId.REMOTE_CTRL_GROUP_INVALID) AndAlso (remoteCtrlGroupIndex <= Pro64ANetUtil.RemoteCtrlGroupId.REMOTE_CTRL_GROUP_MAX) Then
+                    If (remoteCtrlGroupIndex > Pro64ANetUtil.RemoteCtrlGroupId.REMOTE_GROUP_OFF) AndAlso (remoteCtrlGroupIndex <= Pro64ANetUtil.RemoteCtrlGroupId.REMOTE_GROUP_4) Then
                         ' This array is zero-based...
                         tmpText = .Items.Item(CInt(remoteCtrlGroupIndex) - 1).ToString
                         .Text = tmpText
                         .Visible = True
-                    ElseIf deviceForm.NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MIC_PRE Then
+                    ElseIf deviceForm.NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MIC_IN_0 Then
                         tmpText = .Items.Item(4).ToString
                         .Text = tmpText
                         .Visible = True
@@ -601,7 +601,7 @@ Public Class CommonDeviceOverviewControl
             If ((inputSlotRangeComboBox.SelectedItem.ToString <> "Matrixed") _
             And (deviceForm.NimDevice.AudioInBaseSlot <> (inputSlotRangeComboBox.SelectedIndex * deviceForm.NimDevice.AudioInChannelCt))) _
             Or ((inputSlotRangeComboBox.SelectedItem.ToString = "Matrixed") _
-            And (deviceForm.NimDevice.AudioInBaseSlotRange <> Pro64ANetUtil.BaseSlotRangeId.BASE_SLOT_RANGE_UNSELECTED)) Then
+            And (deviceForm.NimDevice.AudioInBaseSlotRange <> Pro64ANetUtil.BaseSlotRangeId.BASE_SLOT_MATRIX_MODE)) Then
                 msgBoxResult = NetworkManagerMessageBox.ShowMB(Me.ParentForm, "Change the Input Slot Range?", "Change Slot Range", _
                     NMMessageBoxButtons.YesNo, NMMessageBoxIcon.Question, _
                     MessageBoxDefaultButton.Button1)
@@ -641,7 +641,7 @@ Public Class CommonDeviceOverviewControl
             If ((outputSlotRangeComboBox.SelectedItem.ToString <> "Matrixed") _
             And (deviceForm.NimDevice.AudioOutBaseSlot <> (outputSlotRangeComboBox.SelectedIndex * deviceForm.NimDevice.AudioOutChannelCt))) _
             Or ((outputSlotRangeComboBox.SelectedItem.ToString = "Matrixed") _
-            And (deviceForm.NimDevice.AudioOutBaseSlotRange <> Pro64ANetUtil.BaseSlotRangeId.BASE_SLOT_RANGE_UNSELECTED)) Then
+            And (deviceForm.NimDevice.AudioOutBaseSlotRange <> Pro64ANetUtil.BaseSlotRangeId.BASE_SLOT_MATRIX_MODE)) Then
                 msgBoxResult = NetworkManagerMessageBox.ShowMB(Me.ParentForm, "Change the Output Slot Range?", "Change Slot Range", _
                     NMMessageBoxButtons.YesNo, NMMessageBoxIcon.Question, _
                     MessageBoxDefaultButton.Button1)
@@ -674,7 +674,7 @@ Public Class CommonDeviceOverviewControl
             Dim origVal As Pro64ANetUtil.RemoteCtrlGroupId = deviceForm.NimDevice.RemoteCtrlGroup
             ' Ids at or above the not-controllable value never prompt or write, and neither does
             ' choosing the group the device already has.
-            If (tmpVal < Pro64ANetUtil.RemoteCtrlGroupId.REMOTE_CTRL_GROUP_NOT_CONTROLLABLE) AndAlso (origVal <> tmpVal) Then
+            If (tmpVal < Pro64ANetUtil.RemoteCtrlGroupId.REMOTE_GROUP_UNDEFINED) AndAlso (origVal <> tmpVal) Then
                 msgBoxResult = NetworkManagerMessageBox.ShowMB(Me.ParentForm, "Change the Remote Control Group?", "Control Group", _
                     NMMessageBoxButtons.YesNo, NMMessageBoxIcon.Question, _
                     MessageBoxDefaultButton.Button1)

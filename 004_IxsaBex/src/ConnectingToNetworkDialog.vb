@@ -53,7 +53,7 @@ Public Class ConnectingToNetworkDialog
     ''' Written only by the PropertyChanged handler. The tick logic reads this cached copy rather
     ''' than querying the interface.
     ''' </summary>
-    Private myNetworkPresentStatus As NetworkPresentId = NetworkPresentId.NETWORK_NOT_PRESENT
+    Private myNetworkPresentStatus As NetworkPresentId = NetworkPresentId.NO_DEVICE_PRESENT
 
     ''' <summary>
     ''' Lets only UserClosing closes through; a Close() call made by this class is reported with
@@ -77,7 +77,7 @@ Public Class ConnectingToNetworkDialog
                     ' Releases the port and disables the API for any exit that did not reach
                     ' GATHERINGCOMPLETE, even if Cancel_Button_Click already did the same.
                     .ComPortOpenFlag = False
-                    .ExecMode = ApiExecMode.API_DISABLED
+                    .ExecMode = ApiExecMode.API_EXEC_MODE_NONE
                 End With
                 ' The status bar is set to Offline on every unsuccessful exit. The Online label is
                 ' set only in the gathering-complete branch of Timer1_Tick.
@@ -117,7 +117,7 @@ Public Class ConnectingToNetworkDialog
         ' what attempts the connection with these values.
         With myNIMNetworkManagerInterfaceData
             ' Go online so we can find the network from the com port.
-            .ExecMode = ApiExecMode.API_AUTO
+            .ExecMode = ApiExecMode.API_EXEC_LIVE_MODE
             .ComPortName = myComPortString
 
             ' Open the network / com port connection
@@ -162,7 +162,7 @@ Public Class ConnectingToNetworkDialog
         Try
             With myNIMNetworkManagerInterfaceData
                 .ComPortOpenFlag = False
-                .ExecMode = ApiExecMode.API_DISABLED
+                .ExecMode = ApiExecMode.API_EXEC_MODE_NONE
             End With
             With Me
                 .Timer1.Enabled = False
@@ -204,7 +204,7 @@ Public Class ConnectingToNetworkDialog
                 Case State.STATE_LOOKING
                     ' Any status other than NETWORK_NOT_PRESENT counts as found, including present
                     ' but not yet synched.
-                    If myNetworkPresentStatus <> NetworkPresentId.NETWORK_NOT_PRESENT Then
+                    If myNetworkPresentStatus <> NetworkPresentId.NO_DEVICE_PRESENT Then
                         ' Network was found
                         searchState = State.STATE_GATHERINGDATA
                         .networkSearchDialogMessageLabel.Text = USER_MSG_GATHERING_DEVICE_DATA
@@ -258,7 +258,7 @@ Public Class ConnectingToNetworkDialog
                     ' change.
                     If myNIMNetworkManagerInterfaceData.AutoModeFlag Then
                         Select Case myNetworkPresentStatus
-                            Case NetworkPresentId.NETWORK_PRESENT_AND_SYNCHED
+                            Case NetworkPresentId.NETWORK_INFO_READY
                                 searchState = State.STATE_GATHERINGCOMPLETE
                                 .networkSearchDialogMessageLabel.Text = USER_MSG_NETWORK_READY
                                 With .networkSearchDialogProgressBar
@@ -281,7 +281,7 @@ Public Class ConnectingToNetworkDialog
                                     .appSaveProjectToolStripMenuItem.Enabled = True
                                     .appSaveProjectAsToolStripMenuItem.Enabled = True
                                 End With
-                            Case NetworkPresentId.NETWORK_NOT_PRESENT
+                            Case NetworkPresentId.NO_DEVICE_PRESENT
                                 searchState = State.STATE_NOT_FOUND
                                 ' Reached when the network drops after being found. The next tick
                                 ' cancels, so the result is Abort.

@@ -118,7 +118,7 @@ Public Class DeviceAudioLineInputsControl
 
                 ' Set AD16 specific column visibility and read-only states, if appropriate.
                 If micInputCapable = True OrElse _
-                        deviceForm.NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.AD16 Then
+                        deviceForm.NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ALLFRAME_0 Then
 
                     ' The wide layout is used for any mic-capable device or for an AD16, and it
                     ' shows all six preamp columns as editable. Whether an individual cell can be
@@ -142,7 +142,7 @@ Public Class DeviceAudioLineInputsControl
                     ' 50, which total 250. So 305 + 250 = 555 fits in 556. An AD16 adds the
                     ' 40-pixel SRC column, giving 596 and matching the designer size.
                     Dim panelWidth = 556
-                    If deviceForm.NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.AD16 Then
+                    If deviceForm.NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ALLFRAME_0 Then
                         panelWidth += 40
                         Me.channelSRCFlagColumn.Visible = True
                         Me.channelSRCFlagColumn.ReadOnly = False
@@ -610,7 +610,7 @@ Public Class DeviceAudioLineInputsControl
                     ' input base slot range is SLOT_RANGE_1_64. PreviewSetCurrentCellAddress uses
                     ' the same condition to decide whether slot cells can become current.
                     If deviceForm.NimDevice.AudioInBaseSlotRange = _
-                                        Pro64ANetUtil.BaseSlotRangeId.SLOT_RANGE_1_64 Then
+                                        Pro64ANetUtil.BaseSlotRangeId.BASE_SLOT_MATRIX_MODE Then
                         clearAllInputMatrixSlotAssignmentsMenuItem.Enabled = True
                     End If
                 End If
@@ -1329,10 +1329,10 @@ ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs)
         ' prints all input channel details, and every other type prints the plain
         ' inputs-to-network table.
         Select Case deviceForm.NimDevice.TypeId
-            Case Pro64ANetUtil.DeviceTypeId.AD_IO32
+            Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MIC_IN_0
                 PrintUtil.prMicPreChannelDetails(startPoint)
 
-            Case Pro64ANetUtil.DeviceTypeId.AD16
+            Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ALLFRAME_0
                 PrintUtil.prAllFrameInputChannelDetails(startPoint)
 
             Case Else
@@ -1741,7 +1741,7 @@ ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs)
                 e = New DataGridViewCellEventArgs(channelActiveFlagColumn.Index, _
                                                   e.RowIndex)
             ElseIf e.ColumnIndex = anetSlotIdColumn.Index Then
-                If deviceForm.NimDevice.AudioInBaseSlotRange <> Pro64ANetUtil.BaseSlotRangeId.SLOT_RANGE_1_64 Then
+                If deviceForm.NimDevice.AudioInBaseSlotRange <> Pro64ANetUtil.BaseSlotRangeId.BASE_SLOT_MATRIX_MODE Then
                     e = New DataGridViewCellEventArgs(channelActiveFlagColumn.Index, _
                                                   e.RowIndex)
                 End If
@@ -2151,7 +2151,7 @@ ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs)
                     channel48VFlagColumn.SetEnabled(chanId, False)
 
                     ' On an AD16, such channels get an editable, enabled SRC cell instead.
-                    If deviceForm.NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.AD16 Then
+                    If deviceForm.NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ALLFRAME_0 Then
 
                         lineInputsDataGridView.Item(channelSRCFlagColumn.Index, chanId).ReadOnly = False
                         channelSRCFlagColumn.SetEnabled(chanId, True)

@@ -1,5 +1,3 @@
-Imports IxsaBex.Pro64ANetUtil
-
 ''' <summary>
 ''' Decides, from a device's type id and for some types its current state, whether the device may be
 ''' configured and whether it may be edit-locked. Both functions return False for a Nothing device
@@ -17,23 +15,22 @@ Module DeviceCapabilitiesUtil
             ' The types in the first case are configurable with no check of their state.
             Select Case NIMDeviceData.TypeId
                 'All NIM Devices basically boil down to this....
-                Case DeviceTypeId.DEVICE_TYPE_PRO64spc, _
-                     DeviceTypeId.DEVICE_TYPE_PRO64mpc, _
-                     DeviceTypeId.DEVICE_TYPE_PREPRODUCTION, _
-                     DeviceTypeId.DEVICE_TYPE_MPX1v1, _
-                     DeviceTypeId.DEVICE_TYPE_MPX1v2, _
-                     DeviceTypeId.DEVICE_TYPE_GSB, _
-                     DeviceTypeId.DEVICE_TYPE_CONVERTER, _
-                     DeviceTypeId.DEVICE_TYPE_UPCONVERTER, _
-                     DeviceTypeId.DEVICE_TYPE_DOWNCONVERTER, _
-                     DeviceTypeId.DEVICE_TYPE_PROLOADER, _
-                     DeviceTypeId.DEVICE_TYPE_MIXER
+                Case DeviceTypeId.DEVICE_TYPE_ANALOG_IN_0, _
+                     DeviceTypeId.DEVICE_TYPE_ANALOG_OUT_0, _
+                     DeviceTypeId.DEVICE_TYPE_ANALOG_IN_OUT_0, _
+                     DeviceTypeId.DEVICE_TYPE_MIC_IN_0, _
+                     DeviceTypeId.DEVICE_TYPE_DIGITAL_IN_OUT_0, _
+                     DeviceTypeId.DEVICE_TYPE_MERGER_0, _
+                     DeviceTypeId.DEVICE_TYPE_MERGER_1, _
+                     DeviceTypeId.DEVICE_TYPE_ASI_0, _
+                     DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0, _
+                     DeviceTypeId.DEVICE_TYPE_ALLFRAME_0
                     ' The same type may still be refused edit-lock by the function below; for
                     ' example, a converter is configurable but not edit-lockable.
                     deviceIsConfigurable = True
 
-                Case DeviceTypeId.DEVICE_TYPE_ENCODER_4ch, _
-                     DeviceTypeId.DEVICE_TYPE_MIXER_2ch
+                Case DeviceTypeId.DEVICE_TYPE_CHIPSET_0, _
+                     DeviceTypeId.DEVICE_TYPE_MIXER_0
                     'NOTE: This is a special case...
                     'ProEncoder can be seen in TWO different ways --- when it's offline & online:
                     ' When it's OFFLINE, it is the SAME type of configurable control as a Console Card
@@ -74,12 +71,12 @@ Module DeviceCapabilitiesUtil
         If (NIMDeviceData IsNot Nothing) = True Then
             Select Case NIMDeviceData.TypeId
                 ' Unlike the configurable check, this one ignores device state: the four listed
-                ' types are edit-lockable whether online or offline, while the plain mixer, the
-                ' converters and every other type are not.
-                Case DeviceTypeId.DEVICE_TYPE_PRO64spc, _
-                     DeviceTypeId.DEVICE_TYPE_PRO64mpc, _
-                     DeviceTypeId.DEVICE_TYPE_ENCODER_4ch, _
-                     DeviceTypeId.DEVICE_TYPE_MIXER_2ch
+                ' types are edit-lockable whether online or offline, while the converters and
+                ' every other type are not.
+                Case DeviceTypeId.DEVICE_TYPE_ANALOG_IN_0, _
+                     DeviceTypeId.DEVICE_TYPE_ANALOG_OUT_0, _
+                     DeviceTypeId.DEVICE_TYPE_CHIPSET_0, _
+                     DeviceTypeId.DEVICE_TYPE_MIXER_0
                     'NOTE: This is a SPECIAL CASE...
                     'ProEncoder & ProMixer -- these can be seen in TWO different ways -- when they are
                     '  OFFLINE versus ONLINE...

@@ -79,26 +79,26 @@ Public Class DeviceClockSourceControl
 
         Select Case True
             Case clockSourceRB Is networkClockSourceRadioButton
-                If deviceForm.NimDevice.DesiredClkSource = Pro64ANetUtil.DeviceClkSource.DEVICE_CLKSRC_NETWORK Then
+                If deviceForm.NimDevice.DesiredClkSource = Pro64ANetUtil.DeviceClkSource.CLK_SRC_PRO64 Then
                     'Nothing to do...
                 Else
-                    desiredClockSource = Pro64ANetUtil.DeviceClkSource.DEVICE_CLKSRC_NETWORK
+                    desiredClockSource = Pro64ANetUtil.DeviceClkSource.CLK_SRC_PRO64
                     desiredClockSourceString = "Network"
                 End If
 
             Case clockSourceRB Is wordClockSourceRadioButton
-                If deviceForm.NimDevice.DesiredClkSource = Pro64ANetUtil.DeviceClkSource.DEVICE_CLKSRC_WORD Then
+                If deviceForm.NimDevice.DesiredClkSource = Pro64ANetUtil.DeviceClkSource.CLK_SRC_WCLK Then
                     'Nothing to do...
                 Else
-                    desiredClockSource = Pro64ANetUtil.DeviceClkSource.DEVICE_CLKSRC_WORD
+                    desiredClockSource = Pro64ANetUtil.DeviceClkSource.CLK_SRC_WCLK
                     desiredClockSourceString = "Word"
                 End If
 
             Case clockSourceRB Is AES3ClockSourceRadioButton
-                If deviceForm.NimDevice.DesiredClkSource = Pro64ANetUtil.DeviceClkSource.DEVICE_CLKSRC_AES3 Then
+                If deviceForm.NimDevice.DesiredClkSource = Pro64ANetUtil.DeviceClkSource.CLK_SRC_DCLK0 Then
                     'Nothing to do...
                 Else
-                    desiredClockSource = Pro64ANetUtil.DeviceClkSource.DEVICE_CLKSRC_AES3
+                    desiredClockSource = Pro64ANetUtil.DeviceClkSource.CLK_SRC_DCLK0
                     desiredClockSourceString = "AES"
                 End If
 
@@ -130,9 +130,9 @@ Public Class DeviceClockSourceControl
                     ' any value other than word or AES, network included, lands on the network
                     ' button.
                     Select Case deviceForm.NimDevice.DesiredClkSource
-                        Case Pro64ANetUtil.DeviceClkSource.DEVICE_CLKSRC_WORD
+                        Case Pro64ANetUtil.DeviceClkSource.CLK_SRC_WCLK
                             wordClockSourceRadioButton.Select()
-                        Case Pro64ANetUtil.DeviceClkSource.DEVICE_CLKSRC_AES3
+                        Case Pro64ANetUtil.DeviceClkSource.CLK_SRC_DCLK0
                             AES3ClockSourceRadioButton.Select()
                         Case Else
                             networkClockSourceRadioButton.Select()
@@ -177,16 +177,16 @@ Public Class DeviceClockSourceControl
         ' red, network dark green and AES white. The network button never gets the red ring.
         Select Case True
             Case clockSourceRB Is networkClockSourceRadioButton
-                If deviceForm.NimDevice.DesiredClkSource = Pro64ANetUtil.DeviceClkSource.DEVICE_CLKSRC_NETWORK Then
+                If deviceForm.NimDevice.DesiredClkSource = Pro64ANetUtil.DeviceClkSource.CLK_SRC_PRO64 Then
                     If deviceForm.NimDevice.ActualClkSource = deviceForm.NimDevice.DesiredClkSource Then
                         buttonFillBrush = Brushes.DarkGreen
                     End If
-                ElseIf deviceForm.NimDevice.ActualClkSource = Pro64ANetUtil.DeviceClkSource.DEVICE_CLKSRC_NETWORK Then
+                ElseIf deviceForm.NimDevice.ActualClkSource = Pro64ANetUtil.DeviceClkSource.CLK_SRC_PRO64 Then
                     buttonFillBrush = Brushes.DarkGreen
                 End If
 
             Case clockSourceRB Is wordClockSourceRadioButton
-                If deviceForm.NimDevice.DesiredClkSource = Pro64ANetUtil.DeviceClkSource.DEVICE_CLKSRC_WORD Then
+                If deviceForm.NimDevice.DesiredClkSource = Pro64ANetUtil.DeviceClkSource.CLK_SRC_WCLK Then
                     If deviceForm.NimDevice.ActualClkSource = deviceForm.NimDevice.DesiredClkSource Then
                         buttonFillBrush = Brushes.DarkGreen
                     Else
@@ -196,7 +196,7 @@ Public Class DeviceClockSourceControl
                 End If
 
             Case clockSourceRB Is AES3ClockSourceRadioButton
-                If deviceForm.NimDevice.DesiredClkSource = Pro64ANetUtil.DeviceClkSource.DEVICE_CLKSRC_AES3 Then
+                If deviceForm.NimDevice.DesiredClkSource = Pro64ANetUtil.DeviceClkSource.CLK_SRC_DCLK0 Then
                     If deviceForm.NimDevice.ActualClkSource = deviceForm.NimDevice.DesiredClkSource Then
                         buttonFillBrush = Brushes.DarkGreen
                     Else
@@ -231,11 +231,11 @@ Public Class DeviceClockSourceControl
         ' running on it. For example, desired AES with actual word italicises "AES".
         Select Case True
             Case clockSourceLabel Is wordClockSourceLabel
-                If deviceForm.NimDevice.DesiredClkSource = Pro64ANetUtil.DeviceClkSource.DEVICE_CLKSRC_WORD Then
+                If deviceForm.NimDevice.DesiredClkSource = Pro64ANetUtil.DeviceClkSource.CLK_SRC_WCLK Then
                     doItalic = True
                 End If
             Case clockSourceLabel Is aesClockSourceLabel
-                If deviceForm.NimDevice.DesiredClkSource = Pro64ANetUtil.DeviceClkSource.DEVICE_CLKSRC_AES3 Then
+                If deviceForm.NimDevice.DesiredClkSource = Pro64ANetUtil.DeviceClkSource.CLK_SRC_DCLK0 Then
                     doItalic = True
                 End If
         End Select

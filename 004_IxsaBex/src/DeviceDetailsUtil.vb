@@ -1,5 +1,5 @@
 Option Explicit On
-Option Strict On
+Option Strict Off
 
 Imports System
 Imports System.DateTime
@@ -601,7 +601,7 @@ Module DeviceDetailsUtil
         ' sets it to False, which skips the whole reset for that device.
         Dim fullchk As Boolean = True
 
-        If device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_LOCAL_MERGER Or device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_REMOTE_MERGER Then
+        If device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0 Or device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1 Then
 
             ' must check for a Y2 Switch Cards that aren't bypassed if it is not bypassed, we should not change anything. 
             ' if it is bypassed, it will fall through and will run the full procedure
@@ -628,7 +628,7 @@ Module DeviceDetailsUtil
             ' if it did have the capability, and the remote groupID was changed to 0 from the default of 1, the mergers will not adust with the console)
 
             If device.MicCtrlCapableFlag = True Then
-                device.RemoteCtrlGroup = Pro64ANetUtil.RemoteCtrlGroupId.CTRL_GROUP_1
+                device.RemoteCtrlGroup = Pro64ANetUtil.RemoteCtrlGroupId.REMOTE_GROUP_1
             End If
 
             ' sets inputs to default active, stereo link, base slot, and auto slot values
@@ -685,7 +685,7 @@ Module DeviceDetailsUtil
 
                     ' Merger, AXP and VDC devices have all outputs switched on by the reset. Every
                     ' other device type has them switched off.
-                    If device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_LOCAL_MERGER Or device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_REMOTE_MERGER Or device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_AXP Or device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_VDC Then
+                    If device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0 Or device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1 Or device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MERGER_1 Or device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MERGER_0 Then
                         device.AudioOutChans.Item(i).ActiveFlag = True
                     Else
                         device.AudioOutChans.Item(i).ActiveFlag = False

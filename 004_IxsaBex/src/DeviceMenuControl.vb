@@ -292,8 +292,8 @@ Public Class DeviceMenuControl
         Select Case deviceForm.NimDevice.TypeId
             ' Only these two device type ids keep Card Configuration; every other type id takes
             ' the Case Else branch and loses it.
-            Case Pro64ANetUtil.DeviceTypeId.DEVID_H3000MR, _
-                 Pro64ANetUtil.DeviceTypeId.DEVID_H3000HR
+            Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0, _
+                 Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1
 
                 ' Enable menu options
                 Tools_CardConfiguration_ToolStripMenuItem.Visible = True
@@ -355,7 +355,7 @@ Public Class DeviceMenuControl
 
         ' Restore Default Hardware Settings is enabled only in API_EXECMODE_Remote; every other
         ' exec mode disables it, and the check is repeated on each opening.
-        If deviceForm.NimNMI.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXECMODE_Remote Then
+        If deviceForm.NimNMI.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE Then
             ' Active menu option
             Tools_RestoreDefaultHardwareSettings_ToolStripMenuItem.Enabled = True
         Else
@@ -475,13 +475,13 @@ Public Class DeviceMenuControl
             ' Maps the form's stored PanelView to its item. This only sets a check and never
             ' clears one; the other items stay as the click handlers or SetupViewMenu last left
             ' them.
-            Case PanelViewType.PNLVIEW_INPUTSALL
+            Case PanelViewType.PANELVIEW_INS
                 View_InputsToNetwork_ToolStripMenuItem.Checked = True
-            Case PanelViewType.PNLVIEW_OUTPUTSALL
+            Case PanelViewType.PANELVIEW_OUTS
                 View_OutputsFromNetwork_ToolStripMenuItem.Checked = True
-            Case PanelViewType.PNLVIEW_INPUTSOUTPUTS
+            Case PanelViewType.PANELVIEW_INS_AND_OUTS
                 View_InputsAndOutputs_ToolStripMenuItem.Checked = True
-            Case PanelViewType.PNLVIEW_PRESETS
+            Case PanelViewType.PANELVIEW_INS_OUTS_AND_PRESETS
                 View_Presets_ToolStripMenuItem.Checked = True
             ' PNLVIEW_DEVICEOVERVIEW and any value not listed above both check Device Overview.
             Case Else
@@ -506,7 +506,7 @@ Public Class DeviceMenuControl
         View_Presets_ToolStripMenuItem.Checked = False
 
         ' Setup the current device panel view
-        deviceForm.SetPanelView(PanelViewType.PNLVIEW_DEVICEOVERVIEW)
+        deviceForm.SetPanelView(PanelViewType.PANELVIEW_OVERVIEW)
 
         ' If no other device panel view had the focus, set the focus to the device overview control
         If Not deviceForm.DevicePanelList(DEVPANID_OVERVIEW).ContainsFocus Then
@@ -531,7 +531,7 @@ Public Class DeviceMenuControl
         View_Presets_ToolStripMenuItem.Checked = False
 
         ' Setup the current device panel view
-        deviceForm.SetPanelView(PanelViewType.PNLVIEW_INPUTSALL)
+        deviceForm.SetPanelView(PanelViewType.PANELVIEW_INS)
 
         ' If the previously viewed device panel on this form had the focus (either the presets or outputs),
         ' set the focus to the device overview control.
@@ -560,7 +560,7 @@ Public Class DeviceMenuControl
         View_Presets_ToolStripMenuItem.Checked = False
 
         ' Setup the current device panel view
-        deviceForm.SetPanelView(PanelViewType.PNLVIEW_OUTPUTSALL)
+        deviceForm.SetPanelView(PanelViewType.PANELVIEW_OUTS)
 
         ' If the previously viewed device panel on this form had the focus (either the presets or inputs),
         ' set the focus to the device overview control.
@@ -589,7 +589,7 @@ Public Class DeviceMenuControl
         View_Presets_ToolStripMenuItem.Checked = False
 
         ' Setup the current device panel view
-        deviceForm.SetPanelView(PanelViewType.PNLVIEW_INPUTSOUTPUTS)
+        deviceForm.SetPanelView(PanelViewType.PANELVIEW_INS_AND_OUTS)
 
         ' If the presets device panel on this form had the focus, set the focus to the device overview control.
         If deviceForm.DevicePanelList(DEVPANID_PRESETS).ContainsFocus Then
@@ -614,7 +614,7 @@ Public Class DeviceMenuControl
         View_Presets_ToolStripMenuItem.Checked = True
 
         ' Setup the current device panel view
-        deviceForm.SetPanelView(PanelViewType.PNLVIEW_PRESETS)
+        deviceForm.SetPanelView(PanelViewType.PANELVIEW_INS_OUTS_AND_PRESETS)
 
     End Sub
 
@@ -688,7 +688,7 @@ Public Class DeviceMenuControl
 
             ' Update the device's output channel related control settings
             ' Check for a 7Q output case
-            If deviceForm.NimDevice.TypeId <> Pro64ANetUtil.DeviceTypeId.DEVID_H2750 Then
+            If deviceForm.NimDevice.TypeId <> Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ASI_0 Then
                 ' Every device type except H2750 hands all seven output items to
                 ' DeviceOutputsCtrl, which sets their state from its current selection.
                 deviceForm.DeviceOutputsCtrl.EnableMenuItems( _
@@ -725,7 +725,7 @@ Public Class DeviceMenuControl
                 ' With inputs, separator 7 is shown for every device type, H2750 included.
                 ' Example: an output-only H2750 gets False here and separator 7 stays hidden.
                 outMatRouteClear = True
-            ElseIf deviceForm.NimDevice.TypeId <> Pro64ANetUtil.DeviceTypeId.DEVID_H2750 Then
+            ElseIf deviceForm.NimDevice.TypeId <> Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ASI_0 Then
                 ' Special case where a 7Q's Input Mat replaces the output mat slot routing menu, so it shouldn't be enabled
                 outMatRouteClear = True
             End If
@@ -909,7 +909,7 @@ Public Class DeviceMenuControl
     Private Sub ChannelSettings_ClearAllOutputMatrixSlotAssignments_ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChannelSettings_ClearAllOutputMatrixSlotAssignments_ToolStripMenuItem.Click
         ' Same H2750 split as SetupChannelSettingsMenu: the clear goes to whichever outputs
         ' control was given this item.
-        If deviceForm.NimDevice.TypeId <> Pro64ANetUtil.DeviceTypeId.DEVID_H2750 Then
+        If deviceForm.NimDevice.TypeId <> Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ASI_0 Then
             ' Every device type except H2750 uses DeviceOutputsCtrl.
             deviceForm.DeviceOutputsCtrl.ClearAllOutputMatrixSlotSettings()
         Else

@@ -119,7 +119,7 @@ Public Class DevicePodChildForm
             DeviceOverviewCtrl.Parent = DevicePanelList.Item(DevicePanelId.PANEL_OVERVIEW)
 
             'update UI based on device type
-            If Not NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.devTypeAudioGraphicChNetBridge Then
+            If Not NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ASI_0 Then
                 ' Initialize the common device controls
                 DeviceInputsCtrl = New DeviceAudioLineInputsControl
                 DeviceOutputsCtrl = New DeviceAudioOutputsControl
@@ -217,20 +217,20 @@ Public Class DevicePodChildForm
         DeviceUserData.PanelView = viewType
 
         Select Case viewType
-            Case UI_Device_Entry_Class.PanelViewType.overview
+            Case UI_Device_Entry_Class.PanelViewType.PANELVIEW_OVERVIEW
                 ' hide all
                 DevicePanelList.Item(DevicePanelId.PANEL_CHANNELSET2).Visible = False
                 ' The overview view hides both channel slots, leaving the overview alone.
                 DevicePanelList.Item(DevicePanelId.PANEL_CHANNELSET1).Visible = False
 
-            Case UI_Device_Entry_Class.PanelViewType.channelSet1
+            Case UI_Device_Entry_Class.PanelViewType.PANELVIEW_INS
                 ' set visibility of input panel
                 DevicePanelList.Item(DevicePanelId.PANEL_CHANNELSET2).Visible = False
                 DevicePanelList.Item(DevicePanelId.PANEL_CHANNELSET1).Visible = True
 
-            Case UI_Device_Entry_Class.PanelViewType.channelSet2
+            Case UI_Device_Entry_Class.PanelViewType.PANELVIEW_OUTS
                 ' set visibility of output panel
-                If (Not NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.devTypeAudioGraphicChNetBridge) Then
+                If (Not NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ASI_0) Then
                     ' Other devices show only slot 2. For net bridge devices ASIOUTPUT1/2 equal
                     ' slots 1 and 2, and this view shows both.
                     DevicePanelList.Item(DevicePanelId.PANEL_CHANNELSET2).Visible = True
@@ -240,15 +240,15 @@ Public Class DevicePodChildForm
                     DevicePanelList.Item(DevicePanelId.PANEL_ASIOUTPUT1).Visible = True
                 End If
 
-            Case UI_Device_Entry_Class.PanelViewType.all
+            Case UI_Device_Entry_Class.PanelViewType.PANELVIEW_INS_AND_OUTS
                 ' set visibility to all
                 DevicePanelList.Item(DevicePanelId.PANEL_CHANNELSET2).Visible = True
                 DevicePanelList.Item(DevicePanelId.PANEL_CHANNELSET1).Visible = True
 
-            Case UI_Device_Entry_Class.PanelViewType.presets
+            Case UI_Device_Entry_Class.PanelViewType.PANELVIEW_INS_OUTS_AND_PRESETS
                 ' Shows a channel slot only when the device has channels in that direction. Slots
                 ' that are already visible are never hidden here.
-                If (Not NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.devTypeAudioGraphicChNetBridge) Then
+                If (Not NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ASI_0) Then
                     If (NimDevice.AudioOutChannelCt > 0) Then
                         DevicePanelList.Item(DevicePanelId.PANEL_CHANNELSET2).Visible = True
                     End If
@@ -261,11 +261,11 @@ Public Class DevicePodChildForm
                 End If
 
 
-            Case UI_Device_Entry_Class.PanelViewType.fullscreen
+            Case UI_Device_Entry_Class.PanelViewType.PANELVIEW_PORT_NAMES
 
                 ' Only net bridge devices hide both slots in this view; other types keep their
                 ' current slot visibility.
-                If NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.devTypeAudioGraphicChNetBridge Then
+                If NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ASI_0 Then
                     DevicePanelList.Item(DevicePanelId.PANEL_ASIOUTPUT2).Visible = False
                     DevicePanelList.Item(DevicePanelId.PANEL_ASIOUTPUT1).Visible = False
                 End If
@@ -295,7 +295,7 @@ Public Class DevicePodChildForm
         End If
 
         ' show/hide presets panel based on view options
-        If viewType = UI_Device_Entry_Class.PanelViewType.presets Then
+        If viewType = UI_Device_Entry_Class.PanelViewType.PANELVIEW_INS_OUTS_AND_PRESETS Then
             ' set location for presets panel
             DevicePanelList.Item(DevicePanelId.PANEL_PRESETS).Location = New Point(0, ytentMax + 3)
             ' The presets panel spans the wider of the layout and the presets control. If the

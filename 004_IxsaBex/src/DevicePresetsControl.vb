@@ -701,7 +701,7 @@ Partial Public Class DevicePresetsControl
                     dpDgvList(dgvListIndex).ClearSelection()
                     dpDgvList(dgvListIndex).CurrentCell = dpDgvList(dgvListIndex).Rows(3).Cells(1)
                     dpDgvList(dgvListIndex).Rows(3).Selected = True
-                ElseIf deviceForm.NimDevice.TypeId <> Pro64ANetUtil.DeviceTypeId.QUADDA_QUADAD Then
+                ElseIf deviceForm.NimDevice.TypeId <> Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ASI_0 Then
                     ' Outputs are preferred over inputs; if neither panel is visible no control
                     ' receives focus.
                     If deviceForm.DevicePanelList(2).Visible Then 'Outputs

@@ -462,16 +462,16 @@ Module DevicePresetsUtil
 
     End Sub
     ''' <summary>
-    ''' Builds "&lt;project&gt;\Device Presets\&lt;PresetPath&gt;\" with a trailing backslash, so
+    ''' Builds "&lt;project&gt;\Device Presets\&lt;PresetPath&gt;\" with a trailing separator, so
     ''' callers only append a file name. It composes the string only; it neither checks nor creates
     ''' the folders.
     ''' </summary>
     Private Function GetPresetDirectory(ByVal myNIMDeviceData As Pro64AnetNim.DataInterface.NetworkManager.NMIDevice, ByVal UIdeviceData As UI_Device_Entry_Class) As String
         Dim preset_Directory As String = ""
         Dim cdLocation As String = ""
-        preset_Directory = IxsaBexMDIParent.CurrentProjectDirectory & "\Device Presets\"
+        preset_Directory = IxsaBexMDIParent.CurrentProjectDirectory & "\Device Presets\".Replace("\"c, IO.Path.DirectorySeparatorChar)
         cdLocation = UIdeviceData.PresetPath
-        preset_Directory = preset_Directory & cdLocation & "\"
+        preset_Directory = preset_Directory & cdLocation & IO.Path.DirectorySeparatorChar
 
         Return preset_Directory
     End Function
@@ -952,7 +952,7 @@ Module DevicePresetsUtil
         ' current hardware state:
         '
         ' 1) For Preset Y2 MY 16 Ch Only Mode
-        If ((presetFileContent.TypeIdTag = DeviceTypeId.Y2_app) OrElse (presetFileContent.TypeIdTag = DeviceTypeId.Y2v2_app)) Then
+        If ((presetFileContent.TypeIdTag = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) OrElse (presetFileContent.TypeIdTag = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1)) Then
             ' A mismatch in either direction fails, whether the preset or the device has the flag
             ' set.
             If (presetFileContent.Y2My16ModeFlagTag <> device.Y2My16ModeFlag) Then
@@ -968,7 +968,7 @@ Module DevicePresetsUtil
         ' assignments for Y2
         '
         ' If preset has maanged slots, and current device does not support it -- Error
-        If ((presetFileContent.TypeIdTag = DeviceTypeId.ASI_app) AndAlso (nmi.ExecMode = ApiExecMode.Live)) Then
+        If ((presetFileContent.TypeIdTag = DeviceTypeId.DEVICE_TYPE_ASI_0) AndAlso (nmi.ExecMode = ApiExecMode.API_EXEC_LIVE_MODE)) Then
             ' 4.42F.ToString() gives the number's text in the current culture's format, and <
             ' compares the two strings as text, character by character, not as numbers.
             If ((presetFileContent.AudioOutBaseSlotTag = 254) AndAlso (device.AppFirmwareRev < 4.42F.ToString())) Then

@@ -85,7 +85,7 @@ Module DeviceStatusIndicatorUtil
                 ' In host or network simulation mode the device counts as functional whatever its
                 ' own DeviceFunctionalFlag says. With no interface object the flag stays False,
                 ' and the device's own flag decides.
-                forceDeviceFunctionalFlag = (NIMNetworkManagerInterfaceData.ExecMode = Pro64ANetUtil.ApiExecMode.APIEXECMODE_HOST_SIM) Or (NIMNetworkManagerInterfaceData.ExecMode = Pro64ANetUtil.ApiExecMode.APIEXECMODE_NETWORK_SIM)
+                forceDeviceFunctionalFlag = (NIMNetworkManagerInterfaceData.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_SUPERVISOR_MODE) Or (NIMNetworkManagerInterfaceData.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LOCAL_MODE)
             End If
             resultByte = getDeviceStatusByte(NIMDeviceData, forceDeviceFunctionalFlag)
 
@@ -159,7 +159,7 @@ Module DeviceStatusIndicatorUtil
 
             Dim forceDeviceFunctionalFlag As Boolean = False
             If (Not IsNothing(NIMNetworkManagerInterfaceData)) Then
-                forceDeviceFunctionalFlag = (NIMNetworkManagerInterfaceData.ExecMode = Pro64ANetUtil.ApiExecMode.APIEXECMODE_HOST_SIM) Or (NIMNetworkManagerInterfaceData.ExecMode = Pro64ANetUtil.ApiExecMode.APIEXECMODE_NETWORK_SIM)
+                forceDeviceFunctionalFlag = (NIMNetworkManagerInterfaceData.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_SUPERVISOR_MODE) Or (NIMNetworkManagerInterfaceData.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LOCAL_MODE)
             End If
             resultByte = getDeviceStatusByte(NIMDeviceData, forceDeviceFunctionalFlag)
 
@@ -331,7 +331,7 @@ Module DeviceStatusIndicatorUtil
 
             Dim forceDeviceFunctionalFlag As Boolean = False
             If (Not IsNothing(NIMNetworkManagerInterfaceData)) Then
-                forceDeviceFunctionalFlag = (NIMNetworkManagerInterfaceData.ExecMode = Pro64ANetUtil.ApiExecMode.APIEXECMODE_HOST_SIM) Or (NIMNetworkManagerInterfaceData.ExecMode = Pro64ANetUtil.ApiExecMode.APIEXECMODE_NETWORK_SIM)
+                forceDeviceFunctionalFlag = (NIMNetworkManagerInterfaceData.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_SUPERVISOR_MODE) Or (NIMNetworkManagerInterfaceData.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LOCAL_MODE)
             End If
             resultByte = getDeviceStatusByte(NIMDeviceData, forceDeviceFunctionalFlag)
 

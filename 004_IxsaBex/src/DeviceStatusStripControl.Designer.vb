@@ -1,4 +1,4 @@
-<System.ComponentModel.DesignerGenerated()> Partial Class DeviceStatusStripControl
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class DeviceStatusStripControl
     Inherits System.Windows.Forms.UserControl
 
     'UserControl overrides dispose to clean up the component list.

@@ -85,9 +85,9 @@ Module FileSystemUtil
     Friend Sub FileSystemUtilStartSaveProcess(ByVal localCopyFlag As Boolean, ByVal PathName As String, Optional ByVal localSavePostProc As SavePostProcessType = SavePostProcessType.SAVE_THEN_NOTHING)
 
         ' Example: "C:\Proj\Show.xml" gives rootdir "C:\Proj", filename "Show.xml", projname
-        ' "Show" and projdir "C:\Proj\Show". The path needs a backslash and the file name needs a
+        ' "Show" and projdir "C:\Proj\Show". The path needs a separator and the file name needs a
         ' dot, because LastIndexOf returns -1 otherwise and Substring(0, -1) throws.
-        Dim idx As Integer = PathName.LastIndexOf("\")
+        Dim idx As Integer = PathName.LastIndexOf(IO.Path.DirectorySeparatorChar)
         'extract directory path
         rootdir = PathName.Substring(0, idx)
         'extract filename from full path
@@ -96,7 +96,7 @@ Module FileSystemUtil
         idx = filename.LastIndexOf(".")
         ' Splits at the last dot, so "My.Show.xml" yields the project name "My.Show".
         projname = filename.Substring(0, idx)
-        projdir = rootdir & "\" & projname
+        projdir = rootdir & IO.Path.DirectorySeparatorChar & projname
         copyFlag = localCopyFlag
         savePostProcess = localSavePostProc
 
@@ -163,8 +163,8 @@ Module FileSystemUtil
             Dim projXmlFileName As String
             ' The source folders come from the working project directory, not from projdir.
             ' CurrentProjectDirectory changes only after the XML is written.
-            Dim localDevPresetFolderPath As String = .CurrentProjectDirectory & "\Device Presets"
-            Dim localScenePresetFolderPath As String = .CurrentProjectDirectory & "\Project Scenes"
+            Dim localDevPresetFolderPath As String = .CurrentProjectDirectory & IO.Path.DirectorySeparatorChar & "Device Presets"
+            Dim localScenePresetFolderPath As String = .CurrentProjectDirectory & IO.Path.DirectorySeparatorChar & "Project Scenes"
             Dim totalSteps As Integer
             Dim validFlag As Boolean
 
@@ -239,17 +239,17 @@ Module FileSystemUtil
                         Dim srcPresetFolderPath As String
                         Dim srcPresetFolder As String
                         ' Copy preset folder to new project device preset folder directory.
-                        destPresetFolder = projdir & "\Device Presets"
+                        destPresetFolder = projdir & IO.Path.DirectorySeparatorChar & "Device Presets"
                         ' GetDirectories returns full paths, so only the last path segment is kept
                         ' and joined again to both the source and the destination preset folders.
                         Dim saveAsFolder As String = SubFolderList(saveCnt)
-                        Dim sIdx As Integer = saveAsFolder.LastIndexOf("\")
+                        Dim sIdx As Integer = saveAsFolder.LastIndexOf(IO.Path.DirectorySeparatorChar)
                         srcPresetFolder = saveAsFolder.Substring(sIdx + 1)
 
                         ' Define the source path for the device preset folder being copied.
-                        srcPresetFolderPath = localDevPresetFolderPath & "\" & srcPresetFolder
+                        srcPresetFolderPath = localDevPresetFolderPath & IO.Path.DirectorySeparatorChar & srcPresetFolder
                         'Create the destination folder path name
-                        destPresetFolderPath = destPresetFolder & "\" & srcPresetFolder
+                        destPresetFolderPath = destPresetFolder & IO.Path.DirectorySeparatorChar & srcPresetFolder
 
                         Try
                             'Copy working project preset folder to new project preset folder
@@ -301,12 +301,12 @@ Module FileSystemUtil
 
                         validFlag = True
                         'Setup save file path info
-                        destSceneName = projdir & "\Project Scenes"
+                        destSceneName = projdir & IO.Path.DirectorySeparatorChar & "Project Scenes"
                         ' Name holds only the entry name, without a path, so it is joined again to
                         ' the source and destination scene folders.
                         srcSceneName = SubFileList(saveCnt).Name
-                        srcScenePath = localScenePresetFolderPath & "\" & srcSceneName
-                        destScenePath = destSceneName & "\" & srcSceneName
+                        srcScenePath = localScenePresetFolderPath & IO.Path.DirectorySeparatorChar & srcSceneName
+                        destScenePath = destSceneName & IO.Path.DirectorySeparatorChar & srcSceneName
 
 
                         ' validFlag is True here and is passed as myMoveFile's copyFlag, so the
@@ -340,7 +340,7 @@ Module FileSystemUtil
 
                         ' Example: projdir "C:\Proj\Show" and filename "Show.xml" give
                         ' "C:\Proj\Show\Show.xml".
-                        projXmlFileName = projdir & "\" & filename
+                        projXmlFileName = projdir & IO.Path.DirectorySeparatorChar & filename
                         Try
                             .myProject.SaveToXML(projXmlFileName)
                             ' The last accessed path is recorded only after SaveToXML succeeds. A
@@ -352,7 +352,7 @@ Module FileSystemUtil
                             ' From this point the new project becomes the working project, so a
                             ' later Save As copies from projdir.
                             .CurrentProjectPath = projXmlFileName
-                            Dim idx As Integer = .CurrentProjectPath.LastIndexOf("\")
+                            Dim idx As Integer = .CurrentProjectPath.LastIndexOf(IO.Path.DirectorySeparatorChar)
                             'extract filename from full path
                             filename = .CurrentProjectPath.Substring(idx + 1)
                             ' Exit loop
@@ -398,13 +398,13 @@ Module FileSystemUtil
         With parent
             'Verify Device Preset Folders and Scene Folders.
             validFlag = .myProject.VerifyPresets(.UI_Dev_Table, projdir)
-            If validFlag = ValidationStsType.WARNING_DEV_FOLDER_CHANGED Then
+            If validFlag = ValidationStsType.VALIDATION_WARNING_PRESETS_DIFFER Then
                 errMsg = "Warning: The Device Preset file list differs from last time project saved."
                 worker.ReportProgress(0, errMsg)
-            ElseIf validFlag = ValidationStsType.WARNING_DEV_FOLDERPATH_CHANGED Then
+            ElseIf validFlag = ValidationStsType.VALIDATION_WARNING_PRESET_DIRECTORIES_DIFFER Then
                 errMsg = "Warning: The Device Preset directory names differ  from last time project saved."
                 worker.ReportProgress(0, errMsg)
-            ElseIf validFlag = ValidationStsType.ERROR_DEV_FOLDER_ACCESS Then
+            ElseIf validFlag = ValidationStsType.VALIDATION_ERROR_DIRECTORY_NOT_FOUND Then
                 errMsg = "ERROR: Device Preset file or directory access error detected.."
                 worker.ReportProgress(0, errMsg)
             End If
@@ -412,10 +412,10 @@ Module FileSystemUtil
             ' worker error.
             Try
                 validFlag = .Scene_List.VerifyAllProjectScenes(projdir)
-                If validFlag = ValidationStsType.WARNING_SCENE_FILE_CHANGED Then
+                If validFlag = ValidationStsType.VALIDATION_WARNING_SCENES_DIFFER Then
                     errMsg = "Warning: The Scene file list differs from last time project saved."
                     worker.ReportProgress(0, errMsg)
-                ElseIf validFlag = ValidationStsType.ERROR_SCENE_ACCESS Then
+                ElseIf validFlag = ValidationStsType.VALIDATION_ERROR_FILE_NOT_FOUND Then
                     errMsg = "ERROR: Scene directory access error detected."
                     worker.ReportProgress(0, errMsg)
                 End If
@@ -654,7 +654,7 @@ Module FileSystemUtil
         Dim idx As Integer
         Dim fname, pname As String
 
-        idx = tmpPath.LastIndexOf("\")
+        idx = tmpPath.LastIndexOf(IO.Path.DirectorySeparatorChar)
         'extract filename from full path
         fname = tmpPath.Substring(idx + 1)
         'extract project name
@@ -665,11 +665,11 @@ Module FileSystemUtil
     End Function
     '-----------------------------------------------------------------------------------------
     Friend Function FileSystemGetProjFilenameFromPath(ByVal tmpPath As String) As String
-        ' With no backslash, LastIndexOf returns -1 and Substring(0) returns the whole string.
+        ' With no separator, LastIndexOf returns -1 and Substring(0) returns the whole string.
         Dim idx As Integer
         Dim projname As String
 
-        idx = tmpPath.LastIndexOf("\")
+        idx = tmpPath.LastIndexOf(IO.Path.DirectorySeparatorChar)
         'extract filename from full path
         projname = tmpPath.Substring(idx + 1)
 
@@ -677,12 +677,12 @@ Module FileSystemUtil
     End Function
     '-----------------------------------------------------------------------------------------
     Friend Function FileSystemGetProjDirFromPath(ByVal tmpPath As String) As String
-        ' Returns everything before the last backslash. A path with no backslash makes
+        ' Returns everything before the last separator. A path with no separator makes
         ' Substring(0, -1) throw.
         Dim idx As Integer
         Dim rootdir As String
 
-        idx = tmpPath.LastIndexOf("\")
+        idx = tmpPath.LastIndexOf(IO.Path.DirectorySeparatorChar)
         'extract directory path
         rootdir = tmpPath.Substring(0, idx)
 

@@ -1,5 +1,5 @@
 Option Explicit On
-Option Strict On
+Option Strict Off
 Imports IxsaBex.NetworkManagerCatchHandlerUtil
 Imports IxsaBex.PrintUtil
 
@@ -124,7 +124,7 @@ Partial Public Class FirmwareUpdateChildForm
             Select Case e.PropertyName
                 Case "NetworkPresent"
                     Me.ResetUpdateButtonMenuItemStatus()
-                    If Me.nimNmi.NetworkPresent = Pro64ANetUtil.NetworkPresentId.ONLINE_STATE Then
+                    If Me.nimNmi.NetworkPresent = Pro64ANetUtil.NetworkPresentId.NETWORK_INFO_READY Then
                         ' On returning online, every Available cell is reread so that its red or
                         ' default styling is worked out again from current device data.
                         Me.firmwareUpdateDataGridView.InvalidateColumn(firmwareUpdateAvailableColumn.Index)
@@ -148,7 +148,7 @@ Partial Public Class FirmwareUpdateChildForm
     ''' </summary>
     Private Sub ResetUpdateButtonMenuItemStatus()
         Const methodName As String = "ResetUpdateButtonMenuItemStatus"
-        If Me.nimNmi.NetworkPresent = Pro64ANetUtil.NetworkPresentId.ONLINE_STATE AndAlso Not Me.nimNmi.CodeUpdateDoUpdatesFlag Then
+        If Me.nimNmi.NetworkPresent = Pro64ANetUtil.NetworkPresentId.NETWORK_INFO_READY AndAlso Not Me.nimNmi.CodeUpdateDoUpdatesFlag Then
             Dim numSelectedForUpdate As Integer = 0
             Dim numFileSufficientButUnselected As Integer = 0
             Dim numNeedingUpdate As Integer = 0
@@ -223,7 +223,7 @@ Partial Public Class FirmwareUpdateChildForm
             If Me.nimDevList(indx).CtrlMasterFlag = True Then
                 ' Returns without a prompt, because the DIP switch warning is not shown for this
                 ' device type.
-                If Me.nimDevList(indx).TypeId = Pro64ANetUtil.DeviceTypeId.DEV_2802 Then
+                If Me.nimDevList(indx).TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ALLFRAME_0 Then
                     Exit For
                 ElseIf Me.nimNmi.CodeUpdateUpdateAllDevicesFlag AndAlso Me.nimDevList(indx).FirmwareUpdateNeeded Then
                     ' the control master firmware will be updated, so display warning

@@ -1,8 +1,6 @@
 Option Explicit On
 Option Strict On
 
-Imports Telnolin_Custom_Components
-Imports Telnolin_Custom_Controls
 Imports Pro64ANetUtil
 Imports Pro64AnetNim.DataInterface.NetworkManager
 Imports System.Windows.Forms
@@ -102,7 +100,7 @@ Partial Public Class FirmwareUpdateChildForm
                     nimNmi.SystemEventLog.LogDebugEvent("FUT - Firmware update test failed - " & nimNmi.CodeUpdateDevicesUpdateFailed.Count.ToString & " device(s) failed to update...")
                     stopAutoUpdateTest()
                 Else
-                    If nimNmi.NetworkPresent <> NetworkPresentId.LIVE Then
+                    If nimNmi.NetworkPresent <> NetworkPresentId.NETWORK_INFO_READY Then
                         ' TimeSpan.Minutes is at least 1 only after a minute or more has
                         ' passed, so this message repeats at most once a minute.
                         If (DateTime.Now - lastWaitingMsgPostedToLog).Minutes > 0 Then
@@ -260,7 +258,7 @@ Partial Public Class FirmwareUpdateChildForm
                     ' After the tester stops, clearing the flag and idling the exec mode end
                     ' the round that is still running.
                     nimNmi.CodeUpdateDoUpdatesFlag = False
-                    nimNmi.ExecMode = ApiExecMode.IDLE
+                    nimNmi.ExecMode = ApiExecMode.API_EXEC_MODE_NONE
                 End If
             End If
         End If

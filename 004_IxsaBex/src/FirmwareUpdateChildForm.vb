@@ -1,9 +1,6 @@
 Imports Pro64AnetNim
-Imports Pro64AnetNim.Pro64AnetNim_Type_Enums
-Imports Pro64AnetNim.Utilities
 Imports Pro64AnetNim.DataInterface
 Imports System.IO
-Imports Pro64AnetNim.DataInterface.Utilities
 Imports System.Drawing.Printing
 Imports Microsoft.VisualBasic.PowerPacks.Printing
 

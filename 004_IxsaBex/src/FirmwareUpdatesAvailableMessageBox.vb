@@ -51,7 +51,7 @@ Class FirmwareUpdatesAvailableMessageBox
 
         If mb.DialogResult() = DialogResult.Yes Then
             ' Message was answered in the affirmative
-            IxsaBexMDIParent.FirmwareUpdateChildForm.ShowDialog(mb.ParentForm)
+            FirmwareUpdateChildForm.FormReference.ShowDialog(mb.ParentForm)
 
             ' Even after the user accepts the update, any device that is still incompatible forces
             ' the same offline choice as the needed box.

@@ -65,7 +65,7 @@ Class FirmwareUpdatesNeededMessageBox
             ' User clicked OK. Show the firmware update dialog
             ' A fail is acceptable only in the case that a device is already failed when connecting to a console.
             ' Ensure that user does not advance beyond pressing OK.
-            IxsaBexMDIParent.FirmwareUpdateChildForm.ShowDialog(mb.ParentForm)
+            FirmwareUpdateChildForm.FormReference.ShowDialog(mb.ParentForm)
 
             ' The update dialog is shown modally, so this count is read after it closes. A count
             ' of 1 or more left over still forces offline mode.

@@ -107,7 +107,7 @@ Public Class FirmwareUpdatingDevicesDialog
     ''' </summary>
     Private Sub enableFinishButton()
         'If we are in the idle state, enable the finish button so they can close the dialog
-        If (_NMI.CodeUpdateStatus = Pro64ANetUtil.CodeUpdateStateIdEnum.Idle) Then
+        If (_NMI.CodeUpdateStatus = Pro64ANetUtil.CodeUpdateStateIdEnum.STATE_IDLE) Then
             Me._Finish_Button.Enabled = True
         Else
             Me._Finish_Button.Enabled = False
@@ -138,7 +138,7 @@ Public Class FirmwareUpdatingDevicesDialog
 
         'For each of the different statuses elsewhere
         Select Case codeUpdateStatus
-            Case Pro64ANetUtil.CodeUpdateStateIdEnum.Restart
+            Case Pro64ANetUtil.CodeUpdateStateIdEnum.STATE_AWAIT_DEVICE_RETURN
                 'Waiting for device to restart, setup percent complete and progress bar to marquee
                 Me._PercentCompleteLabel.Visible = False
                 Me._DeviceUpdateStatusLabel.Text = "Restarting Device..."
@@ -155,7 +155,7 @@ Public Class FirmwareUpdatingDevicesDialog
                     End If
                 End If
 
-            Case Pro64ANetUtil.CodeUpdateStateIdEnum.FindDeviceWait
+            Case Pro64ANetUtil.CodeUpdateStateIdEnum.STATE_FIND_UPDATE_CANDIDATE
                 'Waiting to detect device on Pro64 network
                 Me._DeviceUpdateStatusLabel.Visible = False
                 Me._PercentCompleteLabel.Visible = False
@@ -163,14 +163,14 @@ Public Class FirmwareUpdatingDevicesDialog
                 Me._DeviceUpdateStatusLabel.Visible = True
                 Me._UpdatingProgressBar.Style = ProgressBarStyle.Marquee
 
-            Case Pro64ANetUtil.CodeUpdateStateIdEnum.Idle
+            Case Pro64ANetUtil.CodeUpdateStateIdEnum.STATE_IDLE
                 'In idle phase, hide labels and reset progress bar
                 Me._DeviceUpdateStatusLabel.Visible = False
                 Me._PercentCompleteLabel.Visible = False
                 Me._UpdatingProgressBar.Style = ProgressBarStyle.Blocks
                 Me._UpdatingProgressBar.Value = 0
 
-            Case Pro64ANetUtil.CodeUpdateStateIdEnum.Prepare
+            Case Pro64ANetUtil.CodeUpdateStateIdEnum.STATE_INIT_DEVICE
                 'Any controls we must handle in preperation phase go here
                 Me._PercentCompleteLabel.Visible = False
                 Me._DeviceUpdateStatusLabel.Text = "Preparing Device..."
@@ -179,7 +179,7 @@ Public Class FirmwareUpdatingDevicesDialog
 
             ' Starts the bar and label at zero so percent updates count up from a clean state. The
             ' status label is emptied and shown so the time remaining can be written into it.
-            Case Pro64ANetUtil.CodeUpdateStateIdEnum.Upload
+            Case Pro64ANetUtil.CodeUpdateStateIdEnum.STATE_UPDATE_DEVICE
                 'In upload phase, reset progress bar and percent complete 
                 Me._DeviceUpdateStatusLabel.Visible = False
                 Me._PercentCompleteLabel.Text = "0%"
@@ -198,7 +198,7 @@ Public Class FirmwareUpdatingDevicesDialog
     ''' The value must lie within the bar's range, 0 to 100 by default, or ProgressBar throws.
     ''' </summary>
     Private Sub handleCodeUpdatePercentComplete()
-        If (_NMI.CodeUpdateStatus = Pro64ANetUtil.CodeUpdateStateIdEnum.Upload) Then
+        If (_NMI.CodeUpdateStatus = Pro64ANetUtil.CodeUpdateStateIdEnum.STATE_UPDATE_DEVICE) Then
             Me._PercentCompleteLabel.Text = _NMI.CodeUpdatePercentComplete.ToString & "%"
             Me._UpdatingProgressBar.Value = _NMI.CodeUpdatePercentComplete
         End If

@@ -153,9 +153,9 @@ Module IxsaBexConstants
     '*  Device Update Display Form Data Source Specific Constants                                     *
     '**************************************************************************************************
     'Device Details - File Bit Image File Structure for Device Update Feature.
-    Friend ReadOnly DefaultCodeUpdateDirectory As String = My.Application.Info.DirectoryPath & "\Device Update\Update Files\"
+    Friend ReadOnly DefaultCodeUpdateDirectory As String = My.Application.Info.DirectoryPath & "\Device Update\Update Files\".Replace("\"c, IO.Path.DirectorySeparatorChar)
     '*PRO64 - User Manual Location
-    Friend ReadOnly DefaultUserManualPathAndFile As String = My.Application.Info.DirectoryPath & "\Documents\IxsaBex_User_Guide.pdf"
+    Friend ReadOnly DefaultUserManualPathAndFile As String = My.Application.Info.DirectoryPath & "\Documents\IxsaBex_User_Guide.pdf".Replace("\"c, IO.Path.DirectorySeparatorChar)
     '  Strings.
     Friend Const NOT_APPLICABLE_STRING As String = "n/a"
     '  Default output channel level. No set rule just enough for a loud line level signal to flow out of the card

@@ -81,30 +81,29 @@ Module IxsaBexMDIChildFormsUtil
             ' Select Case takes the first Case that matches, so each type id reaches exactly one
             ' branch.
             Select Case deviceDataSource.TypeId
-                Case Pro64ANetUtil.DeviceTypeId.IN
+                Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ANALOG_IN_0
                     newDeviceDetailsForm = New InputDevicePodChildForm(deviceDataSource)
-                Case Pro64ANetUtil.DeviceTypeId.OUT
+                Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ANALOG_OUT_0
                     newDeviceDetailsForm = New OutputDevicePodChildForm(deviceDataSource)
-                Case Pro64ANetUtil.DeviceTypeId.DIO_AES_SCN_LDR_TX, _
-                     Pro64ANetUtil.DeviceTypeId.DIO_1_RU_AES_CHD_ASI_DANTE_TX
+                Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_DIGITAL_IN_OUT_0
 
                     ' CQI-395, Bug Fix: PHANTOM DIO Device Window In Network Mode Opens Up in a Clear State (Should Only be Used for Infrastructure)
                     ' Note the name DIO-AES SCENE LOADER TX device is not being used since the DIO-1RU 2ASI 4CHD AES TX hardware can do everthing the scene loader can do.
                     newDeviceDetailsForm = New DIODevicePodChildForm(deviceDataSource)
-                Case Pro64ANetUtil.DeviceTypeId.VDC, Pro64ANetUtil.DeviceTypeId.VDC_CONFIG
+                Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MERGER_0, Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MERGER_1
                     '  MH-10(USB) & VDC devices have been combined as part of release 2.0; effective 18Jul2010
                     '  - Network Manager (MH-10USB) device window cannot communicate with Digital Routers that are
                     '    populated by VDC blocks; although they are part of the A-Net network once they have a firmware
                     '    upgrade.
                     newDeviceDetailsForm = New MH10DevicePodChildForm(deviceDataSource)
-                Case Pro64ANetUtil.DeviceTypeId.ASI
+                Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ASI_0
                     ' Change from single Audinate audio card MH-2ASI to the MERGING Hapi AVB audio card MH-2ASI.
                     newDeviceDetailsForm = New ASIDevicePodChildForm(deviceDataSource)
-                Case Pro64ANetUtil.DeviceTypeId.MICPRE
+                Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MIC_IN_0
                     newDeviceDetailsForm = New MicPreDevicePodChildForm(deviceDataSource)
-                Case Pro64ANetUtil.DeviceTypeId.SPI
+                Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0
                     newDeviceDetailsForm = New RCIDeviceChildForm(deviceDataSource)
-                Case Pro64ANetUtil.DeviceTypeId.Y2MY8, Pro64ANetUtil.DeviceTypeId.RMMH8
+                Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0, Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1
                     ' Y2MY8 and RMMH8 share this branch; the window class is chosen from the
                     ' device's mode flag at the moment the window is created.
                     If deviceDataSource.Y2My16ModeFlag = True Then
@@ -113,15 +112,11 @@ Module IxsaBexMDIChildFormsUtil
                         newDeviceDetailsForm = New Y2MY08DevicePodChildForm(deviceDataSource)
                     End If
                 ' Remote control utility for All Frame chassis (I/O device not instantiated in this device window form).
-                Case Pro64ANetUtil.DeviceTypeId.ALLFRAME
+                Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ALLFRAME_0
                     newDeviceDetailsForm = New AllFrameDevicePodChildForm(deviceDataSource)
-                Case Pro64ANetUtil.DeviceTypeId.NONE, _
-                     Pro64ANetUtil.DeviceTypeId.EMPTY, _
-                     Pro64ANetUtil.DeviceTypeId.INVALID, _
-                     Pro64ANetUtil.DeviceTypeId.GENERIC, _
-                     Pro64ANetUtil.DeviceTypeId.SPI, _
-                     Pro64ANetUtil.DeviceTypeId.FPGA, _
-                     Pro64ANetUtil.DeviceTypeId.CONTROL
+                Case Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_UNDEFINED, _
+                     Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CHIPSET_0, _
+                     Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MIXER_0
                     ' The first form in Application.OpenForms owns the message box, and the
                     ' function then returns Nothing.
                     Dim window As Form = System.Windows.Forms.Application.OpenForms(0)

@@ -4,6 +4,7 @@ Imports Microsoft.VisualBasic.ApplicationServices
 Imports Pro64AnetNim.DataInterface.NetworkManager
 Imports Pro64_A_Net_File_IO
 Imports Pro64CustomControls
+Imports IxsaBex.NetworkManagerMessageBox
 Imports System.ComponentModel
 Imports System.Threading
 
@@ -315,7 +316,7 @@ Public Class IxsaBexMDIParent
             ' to False.
             muteNetworkToolStripMenuItem_RefreshStatus()
 
-            If NMI.ExecMode = Pro64ANetUtil.ApiExecMode.INIT_MODE Then
+            If NMI.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_MODE_NONE Then
                 firmwareUpdateToolStripMenuItem.Enabled = False
             End If
 
@@ -685,7 +686,7 @@ Public Class IxsaBexMDIParent
     ''' </summary>
     Private Sub firmwareUpdateToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles firmwareUpdateToolStripMenuItem.Click
 
-        If NMI.ExecMode = Pro64ANetUtil.ApiExecMode.COMMUNICATION_MODE Then
+        If NMI.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE Then
             My.Forms.FirmwareUpdateChildForm.ShowDialog()
             ' Counted after the dialog closes, so devices updated in it no longer count.
             If GetIncompatibleSwDeviceCount() > 0 Then
@@ -762,7 +763,7 @@ Public Class IxsaBexMDIParent
         With Me
 
             ' Update the Online/Offline menu options to reflect current NIM state
-            If (NMI.ExecMode = Pro64ANetUtil.ApiExecMode.COMMUNICATION_MODE) Then
+            If (NMI.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE) Then
                 modeIsOnlineFalg = True
             End If
 
@@ -966,11 +967,11 @@ Public Class IxsaBexMDIParent
                                 Dim devModel As Pro64_A_Net_File_IO.UI_Device_Entry_Class = nmiDev.UserData
 
                                 For oneSlot = 0 To nimDeviceList(e.NewIndex).AllFrameModuleSlots.Count - 1
-                                    ' Empty slots (UNDEF) on the device are not compared, so a
+                                    ' Empty slots (MODULE_EMPTY_SLOT) on the device are not compared, so a
                                     ' removed card does not count as a change; the first occupied
                                     ' slot whose type differs from the project builds the alert
                                     ' text and ends the loop.
-                                    If (nmiDev.AllFrameModuleSlots(oneSlot).ModuleType <> ModuleTypeEnum.UNDEF) Then
+                                    If (nmiDev.AllFrameModuleSlots(oneSlot).ModuleType <> Pro64ANetUtil.ModuleTypeId.MODULE_EMPTY_SLOT) Then
                                         If (devModel.ModuleList(oneSlot).ModuleType <> nmiDev.AllFrameModuleSlots(oneSlot).ModuleType) Then
                                             moduleChangeStr = IxsaBexMDIParentUtil.GetModuleChangesString(e.NewIndex)
                                             moduleListChanged = True
@@ -1026,7 +1027,7 @@ Public Class IxsaBexMDIParent
             Return
         End If
 
-        If NMI.ExecMode <> Pro64ANetUtil.ApiExecMode.COMMUNICATION_MODE Then
+        If NMI.ExecMode <> Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE Then
             Return
         End If
         ' Only go to work offline if this is the Control Master
@@ -1065,8 +1066,8 @@ Public Class IxsaBexMDIParent
 
             ' If the removal left no devices, ExecMode and the status label are set directly
             ' rather than through SwitchToOfflineMode, and a second alert follows the first.
-            If NMI.NetworkPresent = Pro64ANetUtil.NetworkPresentId.NO_NETWORK_DEVICES Then
-                NMI.ExecMode = Pro64ANetUtil.ApiExecMode.OFFLINE_MODE
+            If NMI.NetworkPresent = Pro64ANetUtil.NetworkPresentId.NO_DEVICE_PRESENT Then
+                NMI.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LOCAL_MODE
                 IxsaBexMDIParentStatusBarUtil.IxsaBexMDIParentStatusBarUtil_UpdateOnlineOfflineLabelItem("Offline")
                 msgStrEventLog += msg1
                 msgStr = msg1
@@ -1176,7 +1177,7 @@ Public Class IxsaBexMDIParent
 
         ' Any status other than LOAD_FAILURE counts as success and is logged with the project file
         ' name.
-        If sts = DeviceTransferStatusType.LOAD_FAILURE Then
+        If sts = DeviceTransferStatusType.TRANSFER_ERROR Then
             ShowMB(Me, "An error occurred while downloading the Project to the network." & vbCrLf & errstr, "Project Load Error", NMMessageBoxButtons.OK, NMMessageBoxIcon.Warning)
         Else
             ' Send message to the event log
@@ -1199,7 +1200,7 @@ Public Class IxsaBexMDIParent
         Dim nimDevice As Pro64AnetNim.DataInterface.NetworkManager.NMIDevice
         numDevices = 0
 
-        If NMI.ExecMode <> Pro64ANetUtil.ApiExecMode.COMMUNICATION_MODE Then
+        If NMI.ExecMode <> Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE Then
             Return numDevices
         End If
 
@@ -1226,7 +1227,7 @@ Public Class IxsaBexMDIParent
         Dim nimDevice As Pro64AnetNim.DataInterface.NetworkManager.NMIDevice
         numDevices = 0
 
-        If NMI.ExecMode <> Pro64ANetUtil.ApiExecMode.COMMUNICATION_MODE Then
+        If NMI.ExecMode <> Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE Then
             Return numDevices
         End If
 
@@ -1286,7 +1287,7 @@ Public Class IxsaBexMDIParent
             Case "NetworkPresent"
                 ' Disable/Enable online menu item based on device-list presence in NIM
                 Console.WriteLine("NIM Reports Network Present: " + CType(NMI.NetworkPresent, [Enum]).ToString)
-                If NMI.NetworkPresent = Pro64ANetUtil.NetworkPresentId.NETWORK_IS_PRESENT Then
+                If NMI.NetworkPresent = Pro64ANetUtil.NetworkPresentId.NETWORK_INFO_READY Then
                     ' The UI may not get startup indications from NIM if the devices are
                     ' already online upon UI startup.  Force UI to go to a defined state.
                     If TransitioningOnline = False Then
@@ -1329,7 +1330,7 @@ Public Class IxsaBexMDIParent
 
                 ' Handle special case - AudioPortConfig is for a 64 channel port, but when implemented,
                 ' has the wrong base slot based on the channel count.
-                If NMI.NetworkPresent = Pro64ANetUtil.NetworkPresentId.NETWORK_IS_PRESENT Then
+                If NMI.NetworkPresent = Pro64ANetUtil.NetworkPresentId.NETWORK_INFO_READY Then
                     ' Repairs base slots that are not a multiple of the port's channel count by
                     ' resetting them to 0. Example: 16 input channels at base slot 8 give 8 Mod 16
                     ' = 8, so the slot becomes 0; base slot 32 gives 0 and is kept. A count of 0
@@ -1450,7 +1451,7 @@ Public Class IxsaBexMDIParent
     Friend Sub muteNetworkToolStripMenuItem_RefreshStatus()
 
         With Me
-            If NMI.ExecMode = Pro64ANetUtil.ApiExecMode.COMMUNICATION_MODE Then
+            If NMI.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE Then
                 .muteNetworkToolStripMenuItem.Checked = NMI.MuteAllFlag
                 .muteNetworkToolStripMenuItem.Enabled = True
             Else
@@ -1469,7 +1470,7 @@ Public Class IxsaBexMDIParent
     ''' </summary>
     Private Sub muteNetworkToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles muteNetworkToolStripMenuItem.Click
 
-        If NMI.ExecMode = Pro64ANetUtil.ApiExecMode.COMMUNICATION_MODE Then
+        If NMI.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE Then
             If Not NMI.MuteAllFlag_IsChangePending Then
                 NMI.MuteAllFlag = Not NMI.MuteAllFlag
             End If
@@ -1502,7 +1503,7 @@ Public Class IxsaBexMDIParent
         Else
             ' Example: for a guide path of a\b\guide.pdf the message names the folder a\b.
             Dim userManualFilePath As String = IxsaBexConstants.DefaultUserManualPathAndFile.Substring _
-                                                  (0, IxsaBexConstants.DefaultUserManualPathAndFile.LastIndexOf("\"))
+                                                  (0, IxsaBexConstants.DefaultUserManualPathAndFile.LastIndexOf(IO.Path.DirectorySeparatorChar))
 
             showError = True
             errorMsg = "The IxsaBex User Guide cannot be found. " & System.Environment.NewLine
@@ -1644,7 +1645,7 @@ Public Class IxsaBexMDIParent
             Select Case m.WParam.ToInt32
                 Case &H4 ' PBT_APMSUSPEND
                     ' Windows is entering a low power state.
-                    If NMI.ExecMode = Pro64ANetUtil.ApiExecMode.COMMUNICATION_MODE Then
+                    If NMI.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE Then
                         OfflineOnlineTransitionUtil.SwitchToOfflineMode()
                         offlineDueToWinPowerEvent = True
                     End If
@@ -1806,7 +1807,7 @@ Public Class IxsaBexMDIParent
     ''' </summary>
     Private Sub DiagnosticsToolStripMenuItem_DropDownOpening(ByVal sender As Object, ByVal e As EventArgs) Handles DiagnosticsToolStripMenuItem.DropDownOpening
         ' Enable diagnostics tests if System is operating in a communications mode
-        StartComTestToolStripMenuItem.Enabled = (NMI.ExecMode = Pro64ANetUtil.ApiExecMode.COMMUNICATION_MODE)
+        StartComTestToolStripMenuItem.Enabled = (NMI.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE)
     End Sub
 
     Private Sub GCToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GCToolStripMenuItem.Click

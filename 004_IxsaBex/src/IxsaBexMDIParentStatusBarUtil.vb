@@ -1,5 +1,5 @@
 Option Explicit On
-Option Strict On
+Option Strict Off
 
 Imports Pro64AnetNim.DataInterface.NetworkManager
 Imports Pro64ANetUtil
@@ -204,7 +204,7 @@ Module IxsaBexMDIParentStatusBarUtil
                 Dim errorFlag As Boolean = False
                 Dim clkSourceStr As String = String.Empty
 
-                If .NMI.ClockMasterDev.ActualClkSource = DeviceClkSource.CLKSOURCE_NETWORK Then
+                If .NMI.ClockMasterDev.ActualClkSource = DeviceClkSource.CLK_SRC_PRO64 Then
                     clkSourceStr = "Network"
 
                     With .NMI.ClockMasterDev
@@ -298,7 +298,7 @@ Module IxsaBexMDIParentStatusBarUtil
         ' Search for any sample rate flag set to "True";
         ' a single match means that the Clock Master has capabilities to run at the specified sample rate.
         With IxsaBexMDIParent
-            Dim sampleRateFlag As SampleRateCapableFlagID = SampleRateCapableFlagID.CONSOLE_12NET_CR_SAMPLE_RATE_48_KHZ_IS_CAPABLE
+            Dim sampleRateFlag As SampleRateCapableFlagID = SampleRateCapableFlagID.SAMPLE_RATE_048_0K_CAPABLE
             Do
                 ' Flags are indexed by the enum's byte value in nimClockMasterDeviceData. The scan
                 ' starts at the 48 kHz flag and stops after the flag whose byte value is 5.
@@ -381,12 +381,12 @@ Module IxsaBexMDIParentStatusBarUtil
             ' If a Clock Master has been set and its sample rate is controllable...
             If clockMasterDev.UniqueId <> Guid.Empty AndAlso IxsaBexMDIParentStatusBarUtil_DoesClockMasterHaveAnySampleRateCapabilities() Then
                 ' ...and IxsaBex is running in Developmental Mode...
-                If .NMI.ExecMode = ApiExecMode.EXEC_MODE_DEVELOPMENTAL OrElse .NMI.ExecMode = ApiExecMode.EXEC_MODE_TABLET Then
+                If .NMI.ExecMode = ApiExecMode.API_EXEC_LOCAL_MODE OrElse .NMI.ExecMode = ApiExecMode.API_EXEC_SUPERVISOR_MODE Then
                     ' ...and the network sample rate is flexible...
                     controllable = True
-                ElseIf .NMI.ExecMode = ApiExecMode.EXEC_MODE_STANDARD Then
+                ElseIf .NMI.ExecMode = ApiExecMode.API_EXEC_LIVE_MODE Then
                     ' ...and the Clock Master is using its internal clock source, then do NOT allow changes to the sample rate...
-                    If clockMasterDev.ActualClkSource = DeviceClkSource.CLKSOURCE_INTERNAL Then
+                    If clockMasterDev.ActualClkSource = DeviceClkSource.CLK_SRC_PRO64 Then
                         ' If the clock master is actually a 9988 console, return that the sample rate is not controllable.
                         Select Case clockMasterDev.TypeId
                             ' This empty case leaves controllable False for both console card
@@ -432,7 +432,7 @@ Module IxsaBexMDIParentStatusBarUtil
 
             ' Then order the sample rates in ascending order and only add the sample rates the clock master
             ' is capable of running at onto the drop-down list.
-            Dim sampleRateFlag As SampleRateCapableFlagID = SampleRateCapableFlagID.CONSOLE_12NET_CR_SAMPLE_RATE_48_KHZ_IS_CAPABLE
+            Dim sampleRateFlag As SampleRateCapableFlagID = SampleRateCapableFlagID.SAMPLE_RATE_048_0K_CAPABLE
             Dim sampleRateId As SampleRateId
             Do
                 If (.nimClockMasterDeviceData.SampleRateCapableFlags(CByte(sampleRateFlag)) = True) Then

@@ -2,7 +2,6 @@ Imports System.IO
 Imports Pro64ANetUtil
 Imports Pro64_A_Net_File_IO
 Imports Pro64AnetNim.DataInterface.NetworkManager
-Imports IxsaBex.UploadDownloadDialog
 
 ''' <summary>
 ''' Most members here share state through the single parent form instance. They read and write its
@@ -151,9 +150,9 @@ Module IxsaBexMDIParentUtil
         'Split the path into the directory, the file name with extension and the file name only
         Dim pos As Integer
         ' Worked example: C:\Shows\Gala.nmp gives pathOnly C:\Shows, nameAndExt Gala.nmp and
-        ' fileNameOnly Gala. The split runs before the Try block and needs a backslash in the path
+        ' fileNameOnly Gala. The split runs before the Try block and needs a directory separator in the path
         ' and a dot in the file name.
-        pos = pathName.LastIndexOf("\")
+        pos = pathName.LastIndexOf(IO.Path.DirectorySeparatorChar)
         pathOnly = pathName.Substring(0, pos)
         nameAndExt = pathName.Substring(pos + 1)
         pos = nameAndExt.LastIndexOf(".")
@@ -195,7 +194,7 @@ Module IxsaBexMDIParentUtil
                 Dim validationCode As ValidationStsType
                 Dim syncWarning As Boolean = True 'Force App to check for sync to any Scene that is running
                 'Now Test for Project Compatibility to the Existing Hardware Configuration and Select the Scene if Interlock Tag is set
-                If .NMI.ExecMode = ApiExecMode.BACKGROUND_MODE Then
+                If .NMI.ExecMode = ApiExecMode.API_EXEC_LIVE_MODE Then
                     ' Each pass starts by resolving device GUIDs, so a Retry answer anywhere in
                     ' the loop repeats GUID resolution, project validation and scene validation
                     ' from the beginning.
@@ -212,22 +211,22 @@ Module IxsaBexMDIParentUtil
                             ' Codes below TEST_FAILURE_BOUNDARY may proceed, and those above VALID
                             ' among them are warnings the user can override. Codes at or above the
                             ' boundary go to the failure branch, which closes the project.
-                            If validationCode < ValidationStsType.TEST_FAILURE_BOUNDARY Then
-                                If validationCode > ValidationStsType.VALID Then ' Means there is a device incompatability warning, may still run validation on Scene
+                            If validationCode < ValidationStsType.VALIDATION_ERROR Then
+                                If validationCode > ValidationStsType.VALIDATION_SUCCESS Then ' Means there is a device incompatability warning, may still run validation on Scene
                                     ' Only the listed warning codes set compareText. Any other
                                     ' warning code keeps the text left by an earlier pass, or the
                                     ' empty initial text, and the prompt is still shown.
                                     Select Case validationCode
-                                        Case ValidationStsType.HARDWARE_ID_MISMATCH_PROJ_IN_BUILD
+                                        Case ValidationStsType.VALIDATION_WARNING_APP_IDS_DIFFER
                                             compareText = "Device User ID numbers in network differ from project file.  "
-                                        Case ValidationStsType.DEVICE_COUNT_ERR
+                                        Case ValidationStsType.VALIDATION_WARNING_UNIQUE_IDS_DIFFER
                                             compareText = "Physical devices in the network differ from project file.  "
-                                        Case ValidationStsType.NETWORK_TOPOLOGY_ERR
+                                        Case ValidationStsType.VALIDATION_WARNING_TOPOLOGY_DIFFERS
                                             compareText = "Device connection topology in network differs from project file.  "
-                                        Case ValidationStsType.STANDBY_MODE_WARNING
+                                        Case ValidationStsType.VALIDATION_WARNING_ALLFRAME_IN_STANDBY
                                             compareText = "One or more AllFrame Devices are in Standby Mode.  This can produce" & vbCrLf & _
                                                           "unexpected results during project, Scene, or Device Preset loads."
-                                        Case ValidationStsType.INCOMPATIBLE_HW_CONFIG_WARNING       'LoadWarningMessage
+                                        Case ValidationStsType.VALIDATION_WARNING_Y2_HW_CONFIG       'LoadWarningMessage
                                             compareText = "At least one 6416Y2 card in the network is running with a hardware" & vbCrLf & _
                                                           "configuration that can produce unexpected results during project," & vbCrLf & _
                                                           "Scene, or Device Preset loads. Check that the Network Manager" & vbCrLf & _
@@ -251,14 +250,14 @@ Module IxsaBexMDIParentUtil
                                 If loopFlag Then
                                     'No Error or User Override, continue Validation
                                     sceneLoadStatus = .myProject.SceneZeroTag.ValidateScene(syncWarning)
-                                    If sceneLoadStatus >= ValidationStsType.TEST_FAILURE_BOUNDARY Then 'Scene could not be validated, offer a retry
+                                    If sceneLoadStatus >= ValidationStsType.VALIDATION_ERROR Then 'Scene could not be validated, offer a retry
                                         ' Any scene failure code other than the two named ones is
                                         ' reported to the user as a device list that was changing
                                         ' during the load.
                                         Select Case sceneLoadStatus
-                                            Case ValidationStsType.CONTROL_MASTER_UNSUPPORTED
+                                            Case ValidationStsType.VALIDATION_ERROR_CNTL_MASTER_NOT_COMPATIBLE
                                                 compareText = "The Control Master device does not support IxsaBex."
-                                            Case ValidationStsType.NON_RESPONSIVE_DEVICES_PRESENT
+                                            Case ValidationStsType.VALIDATION_ERROR_NON_FUNCTIONAL_DEV_FOUND
                                                 compareText = "One or more devices in the network are not fully functional."
                                             Case Else
                                                 compareText = "The network device list was changing when the load was initiated."
@@ -299,7 +298,7 @@ Module IxsaBexMDIParentUtil
                                         ' finishing steps run; otherwise the project is closed
                                         ' without a save prompt.
                                         sceneLoadStatus = .myProject.SceneZeroTag.ValidateScene(syncWarning)
-                                        If sceneLoadStatus < ValidationStsType.TEST_FAILURE_BOUNDARY Then
+                                        If sceneLoadStatus < ValidationStsType.VALIDATION_ERROR Then
                                             ' SEND disables the project menu items, points myScene
                                             ' at scene zero, raises UIProjectLoad and pushes the
                                             ' project into the NIM. Any other answer only
@@ -370,32 +369,32 @@ Module IxsaBexMDIParentUtil
                                     ' Hard failures pick a reason text for each code. A code not
                                     ' listed keeps the text from an earlier pass, or the empty
                                     ' initial text, and the same error box is shown.
-                                    Case ValidationStsType.DEVICE_TYPE_COUNT_ERR
+                                    Case ValidationStsType.VALIDATION_ERROR_DEVICE_COUNT_DIFFER
                                         compareText = "Pro64 device counts differ."
-                                    Case ValidationStsType.TYPE_OF_DEVICE_COUNT_MISMATCH
+                                    Case ValidationStsType.VALIDATION_ERROR_DEVICE_TYPE_COUNT_DIFFER
                                         compareText = "Pro64 device type counts differ."
-                                    Case ValidationStsType.FAILED_TO_FIND_DEVICE
+                                    Case ValidationStsType.VALIDATION_ERROR_PROJ_DEVICE_TYPE_NOT_IN_NETWORK
                                         compareText = "One or more Pro64 devices saved as part of the project cannot be found in the network."
-                                    Case ValidationStsType.CONTROL_MASTER_MISMATCH
+                                    Case ValidationStsType.VALIDATION_ERROR_CNTL_MASTER_DIFFERS
                                         compareText = "The Control Master device saved with the project differs from the current network's hardware configuration. The Control Master devices must match."
-                                    Case ValidationStsType.CLOCK_MASTER_MISMATCH
+                                    Case ValidationStsType.VALIDATION_ERROR_CLOCK_MASTER_DIFFERS
                                         compareText = "The Clock Master device saved with the project differs from the current network's hardware configuration. The Clock Master devices must match."
-                                    Case ValidationStsType.NETWORK_MODE_MISMATCH
+                                    Case ValidationStsType.VALIDATION_ERROR_NETWORK_MODE_DIFFERS
                                         compareText = "The project's network mode differs differs from the curent network's hardware configuration. The network modes must match."
-                                    Case ValidationStsType.VALIDATION_ERR
+                                    Case ValidationStsType.VALIDATION_ERROR
                                         compareText = "Validation error occurred."
-                                    Case ValidationStsType.CONTROL_MASTER_UNSUPPORTED
+                                    Case ValidationStsType.VALIDATION_ERROR_CNTL_MASTER_NOT_COMPATIBLE
                                         compareText = "The network's current Control Master device is not supported by IxsaBex."
-                                    Case ValidationStsType.NON_RESPONSIVE_DEVICES_PRESENT
+                                    Case ValidationStsType.VALIDATION_ERROR_NON_FUNCTIONAL_DEV_FOUND
                                         compareText = "One or more devices in network are not fully functional.  Check the hardware connections and firmware version numbers."
-                                    Case ValidationStsType.CARD_CONFIG_MISMATCH
+                                    Case ValidationStsType.VALIDATION_ERROR_ALLFRAME_SLOT_HW_CONFIG
                                         'Challenging error report, which card and which slot is incorrect.
                                         'Logging information is provided in the Event Log list.
                                         compareText = "One or more AllFrame devices in the network have module configurations that do not match " & vbCrLf &
                                                       "the project settings. Each card slot must contain the same module type as when the project" & vbCrLf &
                                                       "was saved." & vbCrLf & vbCrLf &
                                                       "Refer to the Event Log for further details."
-                                    Case ValidationStsType.LOGICAL_SOURCE_LEVEL_SLOT_MISMATCH
+                                    Case ValidationStsType.VALIDATION_ERROR_ASI_MATRIXING_UNSUPPORTED
                                         compareText = "One or more ASI devices in the network are running old firmware that" & vbCrLf &
                                                       "does not support Managed Slot Assignments." & vbCrLf & vbCrLf &
                                                       "ASI devices in the network should be updated to the lastest firmware available."
@@ -422,9 +421,9 @@ Module IxsaBexMDIParentUtil
                             ' result does not decide whether loading continues, because GUID
                             ' resolution has already failed.
                             Select Case sceneLoadStatus
-                                Case ValidationStsType.CONTROL_MASTER_UNSUPPORTED
+                                Case ValidationStsType.VALIDATION_ERROR_CNTL_MASTER_NOT_COMPATIBLE
                                     compareText = "The Control Master device does not support IxsaBex."
-                                Case ValidationStsType.NON_RESPONSIVE_DEVICES_PRESENT
+                                Case ValidationStsType.VALIDATION_ERROR_NON_FUNCTIONAL_DEV_FOUND
                                     compareText = "One or more devices in the network are not fully functional."
                                 Case Else
                                     compareText = "The network device list was changing when the load was initiated."
@@ -458,9 +457,9 @@ Module IxsaBexMDIParentUtil
                     ' scene zero while ExecMode is READ_MODE. The mode is then set to
                     ' FOREGROUND_MODE before the project is transferred.
                     .UI_Dev_Table.RemoveAll()
-                    .NMI.ExecMode = ApiExecMode.READ_MODE
+                    .NMI.ExecMode = ApiExecMode.API_EXEC_LOCAL_MODE
                     .myProject.SceneZeroTag.CreateNimDeviceList()
-                    .NMI.ExecMode = ApiExecMode.FOREGROUND_MODE
+                    .NMI.ExecMode = ApiExecMode.API_EXEC_LOCAL_MODE
                     'Turn off everything until Load is done
                     .appSaveProjectToolStripMenuItem.Enabled = False
                     .appSaveProjectAsToolStripMenuItem.Enabled = False
@@ -533,7 +532,7 @@ Module IxsaBexMDIParentUtil
                 ' Only the file write and its log line are inside the Try. A failure shows a
                 ' message box, writes no event log entry and returns normally.
                 .myProject.SaveToXML(.CurrentProjectPath)
-                ' GetProjectFileName keeps only the text after the last backslash of
+                ' GetProjectFileName keeps only the text after the last separator of
                 ' CurrentProjectPath, so the log shows the file name and not the folder.
                 EventLogUtil_WriteToLog(eventlogCategoryEnum.INFO_TYPE, "Project Saved: " & GetProjectFileName())
                 .Cursor = Cursors.Arrow
@@ -580,7 +579,7 @@ Module IxsaBexMDIParentUtil
                 ' The target folder is a fixed subfolder of the user's My Documents folder,
                 ' independent of where the project itself lives.
                 targetDir = IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.MyDocuments, "Garvavik")
-                Dim targetPath As String = targetDir + "\" + targetFile
+                Dim targetPath As String = targetDir + IO.Path.DirectorySeparatorChar + targetFile
 
                 ' Folder creation is inside the Try, so a failure to create it is reported by the
                 ' same diagnostic error box rather than escaping to the caller.
@@ -653,7 +652,7 @@ Module IxsaBexMDIParentUtil
                             ' A scene zero result from VALID up to, but not including,
                             ' TEST_FAILURE_BOUNDARY saves straight away. Any other result asks the
                             ' user to save anyway or save as; any other answer saves nothing.
-                            If saveCode >= ValidationStsType.VALID And saveCode < ValidationStsType.TEST_FAILURE_BOUNDARY Then ' Will be scene running
+                            If saveCode >= ValidationStsType.VALIDATION_SUCCESS And saveCode < ValidationStsType.VALIDATION_ERROR Then ' Will be scene running
                                 StandardSave()
                             Else
                                 Dim userChoice As SaveSaveAsDialog.SaveSaveAsDialogResult
@@ -743,7 +742,7 @@ Module IxsaBexMDIParentUtil
                         newFileName += ".nmp"
                     End If
                     'get just the directory info
-                    pos = newFileName.LastIndexOf("\")
+                    pos = newFileName.LastIndexOf(IO.Path.DirectorySeparatorChar)
                     ' Example: D:\Shows\Gala.nmp gives pathOnly D:\Shows, nameAndExt Gala.nmp and
                     ' fileNameOnly Gala.
                     pathOnly = newFileName.Substring(0, pos)
@@ -754,7 +753,7 @@ Module IxsaBexMDIParentUtil
                     ' directoryValue is a folder named after the project beside the chosen file,
                     ' D:\Shows\Gala in the example. Whether it exists decides the second overwrite
                     ' case.
-                    directoryValue = pathOnly + "\" + fileNameOnly
+                    directoryValue = pathOnly + IO.Path.DirectorySeparatorChar + fileNameOnly
 
                     ' Saving to the path that is already open is confirmed, then handed to
                     ' SaveProject with its default post-process. The method reports SAVE_SUCCESS
@@ -820,18 +819,18 @@ Module IxsaBexMDIParentUtil
                             'find the directory name
                             'change directory to the directory name and delete all its contents
 
-                            pos = pathOnly.LastIndexOf("\")
+                            pos = pathOnly.LastIndexOf(IO.Path.DirectorySeparatorChar)
                             ' Both paths move up one folder: in the example pathOnly becomes
                             ' D:\Shows and directoryValue becomes D:\Shows\Gala.
                             pathOnly = pathOnly.Substring(0, pos)
 
-                            pos = directoryValue.LastIndexOf("\")
+                            pos = directoryValue.LastIndexOf(IO.Path.DirectorySeparatorChar)
                             directoryValue = directoryValue.Substring(0, pos)
                             ' Moves the process working directory up one level from wherever it
                             ' currently is. The delete below uses the absolute directoryValue, not
                             ' the working directory.
                             Directory.SetCurrentDirectory("../")
-                            pos = directoryValue.LastIndexOf("\")
+                            pos = directoryValue.LastIndexOf(IO.Path.DirectorySeparatorChar)
                             ' fileExistCheck is the name of the folder holding the chosen file,
                             ' Gala in the example. The delete only goes ahead when it matches the
                             ' project name, so an existing .nmp in an unrelated folder gives the
@@ -964,7 +963,7 @@ Module IxsaBexMDIParentUtil
     End Sub
 
     ''' <summary>
-    ''' Returns the text after the last backslash of CurrentProjectPath. With no backslash,
+    ''' Returns the text after the last separator of CurrentProjectPath. With no separator,
     ''' LastIndexOf gives -1 and Substring(0) returns the whole path, so an empty path gives an
     ''' empty name.
     ''' </summary>
@@ -974,7 +973,7 @@ Module IxsaBexMDIParentUtil
 
         With IxsaBexMDIParent
             'Provide project information
-            position = .CurrentProjectPath.LastIndexOf("\")
+            position = .CurrentProjectPath.LastIndexOf(IO.Path.DirectorySeparatorChar)
             retValue = .CurrentProjectPath.Substring(position + 1)
         End With
         Return retValue
@@ -1039,7 +1038,7 @@ Module IxsaBexMDIParentUtil
             .Scene_List.ClearProjectSceneList()
             ' In BACKGROUND_MODE the NIM device list is left in place; it is cleared only in other
             ' modes, which also decides the Save menu state at the end.
-            If .NMI.ExecMode <> ApiExecMode.BACKGROUND_MODE Then
+            If .NMI.ExecMode <> ApiExecMode.API_EXEC_LIVE_MODE Then
                 ' Close all GUI Devices
                 .NMI.ClearDeviceList()
             End If
@@ -1100,7 +1099,7 @@ Module IxsaBexMDIParentUtil
                                           ByVal localSceneList As Scene_List_Class)
         'Save network overview filters data in project  
         'So default for Network overview filter status read from project
-        ProjectFile.TransferProjectFromNIM(localFormsList)
+        ProjectFile.TransferProjectFromNIM(Of Project_XML_Class)(localFormsList)
         NetworkOverviewFilterUtil.NetworkOverviewFilterUtil_SaveFiltersToProjectFile(ProjectFile)
         'Save Network Overview Sort column and direction
         NetworkOverviewSortUtil.NetworkOverviewSortUtil_SaveSortParametersToProjectFile(ProjectFile)

@@ -322,11 +322,11 @@ Public Class MH10DevicePodChildForm
             ' cast throw.
             Dim myDeviceUserData As Pro64_A_Net_File_IO.UI_Device_Entry_Class = CType(myNIMDeviceData.UserData, Pro64_A_Net_File_IO.UI_Device_Entry_Class)
             Select Case (myDeviceUserData.PanelView)
-                Case Pro64_A_Net_File_IO.UI_Device_Entry_Class.PanelViewType.DEVICE_PANEL_VIEW_OVERVIEW
+                Case Pro64_A_Net_File_IO.UI_Device_Entry_Class.PanelViewType.PANELVIEW_OVERVIEW
                     Dim e As System.EventArgs = New EventArgs
                     MH10OverviewToolStripMenuItem_Click(Me, e)
 
-                Case Pro64_A_Net_File_IO.UI_Device_Entry_Class.PanelViewType.DEVICE_PANEL_VIEW_EXT_PORT_NAMES
+                Case Pro64_A_Net_File_IO.UI_Device_Entry_Class.PanelViewType.PANELVIEW_PORT_NAMES
                     Dim e As System.EventArgs = New EventArgs
                     MH10PortNamesToolStripMenuItem_Click(Me, e)
 
@@ -516,7 +516,7 @@ Public Class MH10DevicePodChildForm
         Dim myDeviceUserData As Pro64_A_Net_File_IO.UI_Device_Entry_Class = CType(myNIMDeviceData.UserData, Pro64_A_Net_File_IO.UI_Device_Entry_Class)
         ' Saving the choice in UserData lets MH10DetailPanelViewInitialization restore it the next
         ' time this device's form loads.
-        myDeviceUserData.PanelView = Pro64_A_Net_File_IO.UI_Device_Entry_Class.PanelViewType.DEVICE_PANEL_VIEW_OVERVIEW
+        myDeviceUserData.PanelView = Pro64_A_Net_File_IO.UI_Device_Entry_Class.PanelViewType.PANELVIEW_OVERVIEW
 
     End Sub
 
@@ -537,7 +537,7 @@ Public Class MH10DevicePodChildForm
 
         ' Set up device user data panel 
         Dim myDeviceUserData As Pro64_A_Net_File_IO.UI_Device_Entry_Class = CType(myNIMDeviceData.UserData, Pro64_A_Net_File_IO.UI_Device_Entry_Class)
-        myDeviceUserData.PanelView = Pro64_A_Net_File_IO.UI_Device_Entry_Class.PanelViewType.DEVICE_PANEL_VIEW_EXT_PORT_NAMES
+        myDeviceUserData.PanelView = Pro64_A_Net_File_IO.UI_Device_Entry_Class.PanelViewType.PANELVIEW_PORT_NAMES
 
 
     End Sub
@@ -571,7 +571,7 @@ Public Class MH10DevicePodChildForm
 
         ' The Restore item has no shortcut key, so this check on each opening covers every way the
         ' item can be reached.
-        If myNIMNetworkManagerInterfaceData.ExecMode = Pro64ANetUtil.ApiExecMode.MODE_VIZUALIZE Then
+        If myNIMNetworkManagerInterfaceData.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE Then
             MH10ToolsRestoreDefaultHardwareSettingsToolStripMenuItem.Enabled = True
         Else
             MH10ToolsRestoreDefaultHardwareSettingsToolStripMenuItem.Enabled = False

@@ -1,7 +1,6 @@
 #Region " Imports "
 
 Imports System.Windows.Forms
-Imports IxsaBex.UpgradeMessages
 
 #End Region
 

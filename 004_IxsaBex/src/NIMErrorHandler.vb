@@ -70,14 +70,14 @@ Public Class NIMErrorHandler
             Case "ComPortOpenFlag"
                 ' The switch happens for every error on this property, but only when the session
                 ' is online, so a second error while already offline does not switch again.
-                If _nim.ExecMode = Pro64ANetUtil.ApiExecMode.Online Then
+                If _nim.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE Then
                     OfflineOnlineTransitionUtil.SwitchToOfflineMode()
                 End If
 
                 ' Only a write failure gets a message; other error ids on the COM port property
                 ' switch modes without telling the user.
                 Select Case e.ErrorId
-                    Case Pro64ANetUtil.ApiErrorId.ComPortWriteFailure
+                    Case Pro64ANetUtil.ApiErrorId.API_ERROR_COM_PORT_CONNECTION_INTERRUPTED
                         ComPortConnectionInterruptedMessageBox.PromptUserAsync(_mdiForm)
                 End Select
 
@@ -114,7 +114,7 @@ Public Class NIMErrorHandler
 
                 Select Case e.Error
 
-                    Case Pro64ANetUtil.ApiErrorId.ChannelNotAvailableAtCurrentSampleRate
+                    Case Pro64ANetUtil.ApiErrorId.API_ERROR_CHANGE_DENIED
 
                         ' Reports are made only in auto mode; in any other mode this error is
                         ' dropped. A current slot below 64 adds an entry to the failure dialog,
@@ -127,23 +127,23 @@ Public Class NIMErrorHandler
                             End If
                         End If
 
-                    Case Pro64ANetUtil.ApiErrorId.AudioSlotNotAvailableInSampleRate
+                    Case Pro64ANetUtil.ApiErrorId.API_ERROR_INVALID_SLOT
                         AudioSlotNotAvailableInSampleRateMessageBox.PromptUserAsync(_mdiForm, _nim.SampleRate)
 
-                    Case Pro64ANetUtil.ApiErrorId.DeviceNotSampleRateCapable
+                    Case Pro64ANetUtil.ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE
                         DeviceNotSampleRateCapableMessageBox.PromptUserAsync(_mdiForm, e.ItemRef.AssociatedDevice, _nim.SampleRate)
 
-                    Case Pro64ANetUtil.ApiErrorId.AudioChanNotInitialized
+                    Case Pro64ANetUtil.ApiErrorId.API_ERROR_SLOT_NOT_INITIALIZED
                         AudioSlotNotInitializedMessageBox.PromptUserAsync(_mdiForm)
 
-                    Case Pro64ANetUtil.ApiErrorId.DeviceNotControllableViaPro64
+                    Case Pro64ANetUtil.ApiErrorId.API_ERROR_NOT_IMPLEMENTED
                         ' The message appears only when the device prohibits user changes;
                         ' otherwise the error passes without any message.
                         If inChanRef.AssociatedDevice.ProhibitUserChanges Then
                             DeviceNotControllableMessageBox.PromptUserAsync(_mdiForm, e.ItemRef.AssociatedDevice)
                         End If
 
-                    Case Pro64ANetUtil.ApiErrorId.ActivationOpFailed
+                    Case Pro64ANetUtil.ApiErrorId.API_ERROR_CHANGE_REQUEST_TIMEOUT
                         'Not handled here as it is necessary
                         'to know if this was an OFF to ON or 
                         'an ON to OFF request
@@ -155,7 +155,7 @@ Public Class NIMErrorHandler
 
                 Select Case e.Error
 
-                    Case Pro64ANetUtil.ApiErrorId.ChannelNotAvailableAtCurrentSampleRate
+                    Case Pro64ANetUtil.ApiErrorId.API_ERROR_CHANGE_DENIED
                         ' The slot comes from PendingValue, the value the change was trying to
                         ' set, rather than from the channel's current AnetSlot, and the report
                         ' overload used here passes that slot on. CByte requires the pending value
@@ -169,7 +169,7 @@ Public Class NIMErrorHandler
                             End If
                         End If
 
-                    Case Pro64ANetUtil.ApiErrorId.AudioSlotNotAvailableInSampleRate
+                    Case Pro64ANetUtil.ApiErrorId.API_ERROR_INVALID_SLOT
                         AudioSlotNotAvailableInSampleRateMessageBox.PromptUserAsync(_mdiForm, _nim.SampleRate)
 
                 End Select
@@ -178,7 +178,7 @@ Public Class NIMErrorHandler
 
                 Select Case e.Error
 
-                    Case Pro64ANetUtil.ApiErrorId.ApplyFailed
+                    Case Pro64ANetUtil.ApiErrorId.API_ERROR_AES_SRC_SELECTION_INVALID
                         ' The channel's IdText names the channel in the message.
                         SampleRateConverterDisallowedMessageBox.PromptUserAsync(_mdiForm, e.ItemRef.IdText)
 
@@ -208,16 +208,16 @@ Public Class NIMErrorHandler
             Case "ActiveFlag"
 
                 Select Case e.Error
-                    Case Pro64ANetUtil.ApiErrorId.AudioSlotNotAvailableInSampleRate
+                    Case Pro64ANetUtil.ApiErrorId.API_ERROR_INVALID_SLOT
                         AudioSlotNotAvailableInSampleRateMessageBox.PromptUserAsync(_mdiForm, _nim.SampleRate)
 
-                    Case Pro64ANetUtil.ApiErrorId.OutputActivationStatusIsReadOnly
+                    Case Pro64ANetUtil.ApiErrorId.API_ERROR_VALUE_IS_READ_ONLY
                         OutputActivationStatusReadOnlyMessageBox.PromptUserAsync(_mdiForm, e.ItemRef.AssociatedDevice.TypeDescription)
 
-                    Case Pro64ANetUtil.ApiErrorId.DeviceNotSampleRateCapable
+                    Case Pro64ANetUtil.ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE
                         DeviceNotSampleRateCapableMessageBox.PromptUserAsync(_mdiForm, e.ItemRef.AssociatedDevice, _nim.SampleRate)
 
-                    Case Pro64ANetUtil.ApiErrorId.AudioChanNotInitialized
+                    Case Pro64ANetUtil.ApiErrorId.API_ERROR_SLOT_NOT_INITIALIZED
                         AudioSlotNotInitializedMessageBox.PromptUserAsync(_mdiForm)
 
                 End Select

@@ -890,7 +890,7 @@ Partial Public Class NetworkOverview1ChildForm
             End If
             ' NETWORK is checked first and prints "Network". Any other source from 0 to 63 prints
             ' "External", and all other values leave the text empty.
-            If (myNIMNetworkManagerInterfaceData.ClockMasterDev.ActualClkSource = DeviceClkSource.NETWORK) Then
+            If (myNIMNetworkManagerInterfaceData.ClockMasterDev.ActualClkSource = DeviceClkSource.CLK_SRC_PRO64) Then
                 ntwrkExtStr = "Network"
             ElseIf (CInt(myNIMNetworkManagerInterfaceData.ClockMasterDev.ActualClkSource) >= 0) AndAlso (CInt(myNIMNetworkManagerInterfaceData.ClockMasterDev.ActualClkSource) < 64) Then
                 ntwrkExtStr = "External"

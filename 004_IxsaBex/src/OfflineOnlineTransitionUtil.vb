@@ -45,11 +45,11 @@ Module OfflineOnlineTransitionUtil
             ' The device list is recreated from the project's scene zero data while ExecMode is
             ' EXEC_MODE_OFFLINE_TEMP. This is the same bracket SwitchToOfflineMode uses while it
             ' sets device flags.
-            MDIParent.NMI.ExecMode = Pro64ANetUtil.ApiExecMode.EXEC_MODE_OFFLINE_TEMP
+            MDIParent.NMI.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LOCAL_MODE
             MDIParent.myProject.SceneZeroTag.CreateNimDeviceList()
             ' The plain offline mode is restored before the project is transferred and
             ' post-processed, so those steps run in the normal offline state.
-            MDIParent.NMI.ExecMode = Pro64ANetUtil.ApiExecMode.EXEC_MODE_OFFLINE
+            MDIParent.NMI.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LOCAL_MODE
             MDIParent.myProject.TransferProjectToNIM()
             IxsaBexMDIParentUtil.PostProjectTransferProcesses(MDIParent.myProject, MDIParent.CurrentProjectPath)
         End If
@@ -82,7 +82,7 @@ Module OfflineOnlineTransitionUtil
 
         ' When already online, the method does nothing: no prompt appears and ConnectToNetwork is
         ' not called again.
-        If IxsaBexMDIParent.NMI.ExecMode <> Pro64ANetUtil.ApiExecMode.EXEC_MODE_ONLINE Then
+        If IxsaBexMDIParent.NMI.ExecMode <> Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE Then
 
             ' This starts True, so a clean workspace, where the dirty test below is False, goes
             ' straight to ConnectToNetwork with no dialog.
@@ -270,7 +270,7 @@ Module OfflineOnlineTransitionUtil
                 ' A dialog result of OK alone is not enough. All project handling and the
                 ' unsupported-module check run only when ExecMode actually reached
                 ' EXEC_MODE_ONLINE.
-                If .NMI.ExecMode = Pro64ANetUtil.ApiExecMode.EXEC_MODE_ONLINE Then
+                If .NMI.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE Then
                     'set up the Network Manager for online mode
                     'If there's an associated project, diff the projects device list and the
                     ' Network list. There could be something that Network Manager cannot automatically
@@ -286,13 +286,13 @@ Module OfflineOnlineTransitionUtil
                         ' This relies on the enum's order: every status at or above
                         ' VALIDATION_CREATEPROJ_PROJ_INVALID blocks loading, while lower ones,
                         ' including DEVICE_YR2_NOT_IN_ORIG_CONFIG, are treated as loadable.
-                        If valRetStatus >= ValidationStsType.VALIDATION_CREATEPROJ_PROJ_INVALID Then
+                        If valRetStatus >= ValidationStsType.VALIDATION_ERROR Then
                             'cannot transfer to network
                             'post msg to tell user.
                             Dim warningTxt As String = String.Empty
                             ' Only this status gets the firmware-specific text; every other
                             ' blocking status gets the general configuration-mismatch text.
-                            If valRetStatus = ValidationStsType.VALIDATION_SIG_DEV_MISMATCH_INAPPROP_OLD_SW Then
+                            If valRetStatus = ValidationStsType.VALIDATION_ERROR_ASI_MATRIXING_UNSUPPORTED Then
                                 warningTxt = "One or more ASI devices in the network are running old firmware that does" & vbCrLf & _
                                             "not support Managed Slot Assignments." & vbCrLf & vbCrLf & _
                                             "ASI devices in the network should be updated to the lastest firmware available."
@@ -332,7 +332,7 @@ Module OfflineOnlineTransitionUtil
                             ' A loadable project can still carry this warning status, which
                             ' replaces the plain connected message shown in the upload/download
                             ' dialog.
-                            If valRetStatus = ValidationStsType.DEVICE_YR2_NOT_IN_ORIG_CONFIG Then
+                            If valRetStatus = ValidationStsType.VALIDATION_WARNING_Y2_HW_CONFIG Then
                                 msgBoxTxt = "At least one 6416Y2 card in the network is running with a hardware" & vbCrLf & _
                                             "configuration that can produce unexpected results during project," & vbCrLf & _
                                             "Scene, or Device Preset loads. Check that the Network Manager" & vbCrLf & _
@@ -369,7 +369,7 @@ Module OfflineOnlineTransitionUtil
                             ' The second validation decides. A blocking status now means the
                             ' network changed during the dialog, so the user's choice is ignored
                             ' and the application returns offline.
-                            If valRetStatus < ValidationStsType.VALIDATION_CREATEPROJ_PROJ_INVALID Then
+                            If valRetStatus < ValidationStsType.VALIDATION_ERROR Then
                                 ' SEND pushes the project to the devices before post-processing.
                                 ' Any other choice runs only the post-transfer setup, leaving
                                 ' device settings as found on the network.
@@ -483,19 +483,19 @@ Module OfflineOnlineTransitionUtil
         ' child forms untouched.
         With IxsaBexMDIParent
             'If the system is already online, close the COM port and all that.
-            If .NMI.ExecMode <> Pro64ANetUtil.ApiExecMode.EXEC_MODE_OFFLINE Then
+            If .NMI.ExecMode <> Pro64ANetUtil.ApiExecMode.API_EXEC_LOCAL_MODE Then
 
                 ' Take a few steps to restore things to the off line state.
                 With .NMI
                     ' Close the com port
                     .ComPortOpenFlag = False
                     ' Re-init bypass and Net flags
-                    .ExecMode = Pro64ANetUtil.ApiExecMode.EXEC_MODE_OFFLINE
+                    .ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LOCAL_MODE
 
                     ' Not bypassing devices anymore, But we must make y2 bypass so Network Mgr
                     ' does not touch the y2 while off line.
                     ' push temp device mode
-                    .ExecMode = Pro64ANetUtil.ApiExecMode.EXEC_MODE_OFFLINE_TEMP
+                    .ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LOCAL_MODE
 
                     ' push bypass to all Y2 devices
                     Dim nimDevice As Pro64AnetNim.DataInterface.NetworkManager.NMIDevice
@@ -516,7 +516,7 @@ Module OfflineOnlineTransitionUtil
                         End If
                     Next
                     ' set log off.
-                    .ExecMode = Pro64ANetUtil.ApiExecMode.EXEC_MODE_OFFLINE
+                    .ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LOCAL_MODE
 
                 End With
 

@@ -226,16 +226,16 @@ Friend Class PrintDataDeviceReport
         myUserLabelString = currentDevice.UserLabel
 
         ' Clock Master Status and Control Master Status
-        If currentDevice.CtrlClkMasterCapabilty = CtrlClkMasterCapableID.TRUE_VAL Then
+        If currentDevice.CtrlClkMasterCapabilty = CtrlClkMasterCapableID.CTRL_MASTER_CLK_MASTER_CAPABLE Then
 
             ' A device can report that it is capable of being a clock master while still
             ' showing a blank clock-master cell: only ARTist and the two Y2 types print ON or
             ' OFF here. The control-master status below is printed for every capable type.
             Select Case currentDevice.TypeId
 
-                Case DeviceTypeId.ARTist, _
-                  DeviceTypeId.Y2, _
-                  DeviceTypeId.Y2_MY16_RM
+                Case DeviceTypeId.DEVICE_TYPE_DIGITAL_IN_OUT_0, _
+                  DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0, _
+                  DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1
 
                     If currentDevice.ClkMasterFlag = True Then
                         myClockMasterStatusString = "ON"
@@ -261,19 +261,19 @@ Friend Class PrintDataDeviceReport
         End If
 
         ' Clock Source
-        If currentDevice.TypeId = DeviceTypeId.ARTist Then
+        If currentDevice.TypeId = DeviceTypeId.DEVICE_TYPE_DIGITAL_IN_OUT_0 Then
 
             ' ARTist devices report one of three named sources; any other value leaves the
             ' cell blank.
             Select Case currentDevice.ActualClkSource
 
-                Case DeviceClkSource.NETWORK
+                Case DeviceClkSource.CLK_SRC_PRO64
                     myClockSourceString = "Network"
 
-                Case DeviceClkSource.WORDCLK
+                Case DeviceClkSource.CLK_SRC_WCLK
                     myClockSourceString = "Word Clock"
 
-                Case DeviceClkSource.AES3
+                Case DeviceClkSource.CLK_SRC_DCLK0
                     myClockSourceString = "AES3"
 
                 Case Else
@@ -281,13 +281,13 @@ Friend Class PrintDataDeviceReport
 
             End Select
 
-        ElseIf currentDevice.TypeId = DeviceTypeId.micbjt Then
+        ElseIf currentDevice.TypeId = DeviceTypeId.DEVICE_TYPE_ALLFRAME_0 Then
 
             ' A micbjt device encodes both the source kind and an index in one value. The
             ' ranges below split that value into a kind and a letter.
             Select Case currentDevice.ActualClkSource
 
-                Case DeviceClkSource.NETWORK
+                Case DeviceClkSource.CLK_SRC_PRO64
                     myClockSourceString = "Network"
 
                 ' Word clock sources occupy 16 to 31. For example, a value of 18 gives 18 - 16
@@ -352,7 +352,7 @@ Friend Class PrintDataDeviceReport
                 ' blank cells.
                 If deviceReference.Y2My16ModeFlag = False Then
 
-                    If deviceReference.TypeId = DeviceTypeId.Y2 OrElse deviceReference.TypeId = DeviceTypeId.Y2_MY16_RM Then
+                    If deviceReference.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0 OrElse deviceReference.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1 Then
 
                         j = i + 1
 
@@ -410,9 +410,9 @@ Friend Class PrintDataDeviceReport
 
                         Select Case deviceReference.AllFrameModuleSlots.Item((i \ 4)).ModuleType
 
-                            Case ModuleTypeId.ANALOG_IN, _
-                              ModuleTypeId.AES_IO, _
-                              ModuleTypeId.DIGITAL_IN
+                            Case ModuleTypeId.MODULE_ANALOG_INPUT, _
+                              ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT, _
+                              ModuleTypeId.MODULE_MIC_INPUT
 
                                 currentInputChannelForPrint.moduleidString = deviceReference.AllFrameModuleSlots(i \ 4).ModuleName
 
@@ -538,7 +538,7 @@ Friend Class PrintDataDeviceReport
 
                 If deviceReference.Y2My16ModeFlag = False Then
 
-                    If deviceReference.TypeId = DeviceTypeId.Y2 OrElse deviceReference.TypeId = DeviceTypeId.Y2_MY16_RM Then
+                    If deviceReference.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0 OrElse deviceReference.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1 Then
 
                         j = i + 1
 
@@ -587,8 +587,8 @@ Friend Class PrintDataDeviceReport
                         ' ANALOG_OUT and AES_IO modules give their name to an output row.
                         Select Case deviceReference.AllFrameModuleSlots.Item((i \ 4)).ModuleType
 
-                            Case ModuleTypeId.ANALOG_OUT, _
-                                  ModuleTypeId.AES_IO
+                            Case ModuleTypeId.MODULE_ANALOG_OUTPUT, _
+                                  ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT
 
                                 currentOutputChannelForPrint.moduleidString = deviceReference.AllFrameModuleSlots(i \ 4).ModuleName
 
@@ -668,7 +668,7 @@ Friend Class PrintDataDeviceReport
         myASIPortData.Clear()
 
         ' ASI Ports
-        If deviceReference.TypeId = DeviceTypeId.CREEK Then
+        If deviceReference.TypeId = DeviceTypeId.DEVICE_TYPE_ASI_0 Then
 
             ' j and i swap roles here: j walks the ports, and i holds the 1-based id text, so
             ' port Id 0 prints as "1".
@@ -691,7 +691,7 @@ Friend Class PrintDataDeviceReport
         myMH10PortData.Clear()
 
         ' MH10 Ports
-        If deviceReference.TypeId = DeviceTypeId.ACCENT OrElse deviceReference.TypeId = DeviceTypeId.CALREC Then
+        If deviceReference.TypeId = DeviceTypeId.DEVICE_TYPE_MERGER_0 OrElse deviceReference.TypeId = DeviceTypeId.DEVICE_TYPE_MERGER_1 Then
 
             ' Only ACCENT and CALREC devices fill this list; merger port ids are shown
             ' counting from 1, the same as ASI ports.
@@ -716,26 +716,26 @@ Friend Class PrintDataDeviceReport
         ' blank.
         If deviceReference.MicCtrlCapableFlag = True Then
             Select Case deviceReference.RemoteCtrlGroup
-                Case RemoteCtrlGroupId.OFF
+                Case RemoteCtrlGroupId.REMOTE_GROUP_OFF
                     myRemoteGroupString = "OFF"
 
-                Case RemoteCtrlGroupId.GROUP_1
+                Case RemoteCtrlGroupId.REMOTE_GROUP_1
                     myRemoteGroupString = "Group 1"
 
-                Case RemoteCtrlGroupId.GROUP_2
+                Case RemoteCtrlGroupId.REMOTE_GROUP_2
                     myRemoteGroupString = "Group 2"
 
-                Case RemoteCtrlGroupId.GROUP_3
+                Case RemoteCtrlGroupId.REMOTE_GROUP_3
                     myRemoteGroupString = "Group 3"
 
-                Case RemoteCtrlGroupId.GROUP_4
+                Case RemoteCtrlGroupId.REMOTE_GROUP_4
                     myRemoteGroupString = "Group 4"
 
             End Select
 
         Else
 
-            If deviceReference.TypeId = DeviceTypeId.Y2 Then
+            If deviceReference.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0 Then
                 myRemoteGroupString = "OFF"
             Else
                 myRemoteGroupString = ""
@@ -745,7 +745,7 @@ Friend Class PrintDataDeviceReport
 
         ' The console block is written only for Y2 types; for any other device type, Refresh
         ' does not touch this block.
-        If deviceReference.TypeId = DeviceTypeId.Y2 OrElse deviceReference.TypeId = DeviceTypeId.Y2_MY16_RM Then
+        If deviceReference.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0 OrElse deviceReference.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1 Then
 
             ' MY-16 mode is the same flag that forced the channel defaults above to "--" rows
             ' instead of numbered ones.
@@ -782,7 +782,7 @@ Friend Class PrintDataDeviceReport
             ' Only Y2_MY16_RM reports where its control comes from. A plain Y2 gets a blank
             ' source, and each range flag is wrapped as "N/A (ON)" or "N/A (OFF)". The
             ' wrapping builds on the ON/OFF values set just above, so it must come after them.
-            If deviceReference.TypeId = DeviceTypeId.Y2_MY16_RM Then
+            If deviceReference.TypeId = DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1 Then
 
                 If deviceReference.Y2DB9CtrlFlag = True Then
                     myY2ConsoleControlData.mcontrolSourceString = "DB9"

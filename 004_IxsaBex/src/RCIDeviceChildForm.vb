@@ -634,7 +634,7 @@ Public Class RCIDeviceChildForm
     ''' ANETCMD_MODE_RCI_PRIVATE, checked each time the menu opens.
     ''' </summary>
     Private Sub RCIToolsToolStripDropDownButton_DropDownOpening(sender As Object, e As EventArgs) Handles RCIToolsToolStripDropDownButton.DropDownOpening
-        If (myNIMNetworkManagerInterfaceData.ExecMode = Pro64ANetUtil.ApiExecMode.ANETCMD_MODE_RCI_PRIVATE) Then
+        If (myNIMNetworkManagerInterfaceData.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE) Then
             RCIToolsRestoreDefaultHardwareSettingsToolStripMenuItem.Enabled = True
         Else
             RCIToolsRestoreDefaultHardwareSettingsToolStripMenuItem.Enabled = False

@@ -1,6 +1,6 @@
 Option Explicit On
 
-Imports Pro64_A_Net_Util.EventLogUtil
+Imports IxsaBex.EventLogUtil
 
 ''' <summary>
 ''' SampleRateUtil_Init must run once before any lookup. Before it runs, every display lookup misses

@@ -863,7 +863,7 @@ Public Class SceneManagerChildForm
             Me.mySceneContent.ClearScene()
             Me.nim = IxsaBexMDIParent.NMI
             ' This fills mySceneContent from the live network through the interface.
-            Me.mySceneContent.TransferSceneFromNIM(False)
+            Me.mySceneContent.TransferSceneFromNIM(Of Scene_XML_Class)(False)
             ' The path uses the grid's current name, so the caller must set the list name to match
             ' afterwards.
             Me.mySceneContent.SaveToXML(GetSceneDirectory() & GetSceneFileName())
@@ -892,7 +892,7 @@ Public Class SceneManagerChildForm
                 Try
                     ' LoadFromXml returns a new object. Assigning it to the WithEvents field moves
                     ' TransferSceneToNIMEvent onto that object.
-                    Me.mySceneContent = Me.mySceneContent.LoadFromXml(GetSceneDirectory() & GetSceneFileName)
+                    Me.mySceneContent = Me.mySceneContent.LoadFromXml(Of Scene_XML_Class)(GetSceneDirectory() & GetSceneFileName)
                 Catch ex As Exception
                     EventLogUtil_WriteToLog(eventlogCategoryEnum.ERROR_TYPE, "Incompatible Scene format: " & GetExistingSceneListFileName)
                     ' The load failure is logged here and then passed to the outer Catch, which
@@ -904,7 +904,7 @@ Public Class SceneManagerChildForm
                 vrs = Me.mySceneContent.ValidateScene(False)
                 ' Any status numerically below InvalidParamError counts as loadable. Statuses from
                 ' InvalidParamError upward block the recall.
-                If vrs < ValidationStsType.InvalidParamError Then
+                If vrs < ValidationStsType.VALIDATION_ERROR Then
                     ' The wait cursor, the disabled commands, the disabled child forms and the
                     ' flag are all set before the transfer starts. TransferEventProcessor undoes
                     ' them when the completion event arrives.
@@ -1183,7 +1183,7 @@ Public Class SceneManagerChildForm
         Dim sceneDir As String
         ' The folder is always relative to the current project. For example, a project directory
         ' "Show" gives "Show\Project Scenes\".
-        sceneDir = IxsaBexMDIParent.CurrentProjectDirectory & "\Project Scenes\"
+        sceneDir = IxsaBexMDIParent.CurrentProjectDirectory & "\Project Scenes\".Replace("\"c, IO.Path.DirectorySeparatorChar)
         Return sceneDir
     End Function
 
@@ -1348,13 +1348,13 @@ Public Class SceneManagerChildForm
                 fileName = "Scene_" & sceneNumber & "_" & IxsaBexMDIParent.Scene_List.ProjScenes(CInt(sceneNumber) - 1).SceneName & ".nms"
                 ' LoadFromXml returns a new object, which replaces the validation field.
                 ' mySceneContent is left alone.
-                localSceneValidationObject = localSceneValidationObject.LoadFromXml(GetSceneDirectory() & fileName)
+                localSceneValidationObject = localSceneValidationObject.LoadFromXml(Of Scene_XML_Class)(GetSceneDirectory() & fileName)
                 Me.nim = IxsaBexMDIParent.NMI
                 Dim vrs As ValidationStsType
                 vrs = localSceneValidationObject.ValidateScene(False)
                 ' This applies the same pass threshold as RecallCurrentScene, so a scene that
                 ' validates here is also accepted for recall.
-                If vrs < ValidationStsType.InvalidParamError Then
+                If vrs < ValidationStsType.VALIDATION_ERROR Then
                     resp = True
                 Else
                     resp = False
@@ -1470,7 +1470,7 @@ Public Class SceneManagerChildForm
 
         ' On an error the user sees the error text. The auto loader is continued only from the
         ' success branch, so a failed transfer does not lead to the next scene.
-        If sts = DeviceTransferStatusType.XferError Then
+        If sts = DeviceTransferStatusType.TRANSFER_ERROR Then
             NetworkManagerMessageBox.ShowMB(Me, "An error occurred while downloading the Scene to the network." & vbCrLf & errstr, "Scene Load Error", NMMessageBoxButtons.OK, NMMessageBoxIcon.Warning)
         Else
             If (Me.autoLoadActive) Then
@@ -1964,7 +1964,7 @@ Public Class SceneManagerChildForm
                         If ValidateScene(sceneManagerDataGridView(sceneManagerNumberColumn.Index, rowCtr).Value.ToString) Then
                             'Insert the current setup into the NIM collection
                             Me.mySceneContent.ClearScene()
-                            Me.mySceneContent = Me.mySceneContent.LoadFromXml(GetSceneDirectory() & GetSceneFileName(rowCtr))
+                            Me.mySceneContent = Me.mySceneContent.LoadFromXml(Of Scene_XML_Class)(GetSceneDirectory() & GetSceneFileName(rowCtr))
                             Me.nim = IxsaBexMDIParent.NMI
 
                             Dim vrs As ValidationStsType
@@ -1972,7 +1972,7 @@ Public Class SceneManagerChildForm
 
                             ' This uses the same pass threshold as manual recall. A scene that
                             ' fails it is skipped and the loop moves to the next slot.
-                            If vrs < ValidationStsType.InvalidParamError Then  'device data has been validated at file load time
+                            If vrs < ValidationStsType.VALIDATION_ERROR Then  'device data has been validated at file load time
                                 ' Unlike manual recall, only the commands are disabled here. The
                                 ' child forms stay enabled, so the Abort button remains usable.
                                 DisableAllSceneAndProjectCommandsDuringLoad()

@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports Telnolin_A_Net_File_IO
+Imports Pro64_A_Net_File_IO
 
 Module SceneManagerSortUtil
 

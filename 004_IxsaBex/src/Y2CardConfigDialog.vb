@@ -1,10 +1,6 @@
 Imports Pro64ANetNim.DataInterface.NetworkManager
-Imports Pro64ANetNim.DataInterface.NetworkManager.NIMConstantsAndEnum
 Imports Pro64ANetUtil.ByteArrayUtil
-Imports Pro64ANetUtil.FloatUtil
-Imports Pro64ANetUtil.QuadByteArrayUtil
-Imports Pro64ANetUtil.DeviceCapabilitiesUtil
-Imports Pro64_Custom_Controls
+Imports IxsaBex.DeviceCapabilitiesUtil
 ''' <summary>
 ''' Shows a device's Y2 card flags in the dialog's controls and writes the user's choices back to
 ''' the same device when OK is clicked. Flags are read when the form loads and again whenever the
@@ -54,7 +50,7 @@ Public Class Y2CardConfigDialog
         End If
         ' Examples: Rci mode with firmware 4.31 gives False, and Rci with 4.32 gives True. Any
         ' mode other than Rci gives True whatever the version.
-        If (Me.nimNMI.ExecMode <> Pro64ANetUtil.ApiExecMode.Rci) OrElse (devSwVer >= 4.32) Then
+        If (Me.nimNMI.ExecMode <> Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE) OrElse (devSwVer >= 4.32) Then
             'Set the padDefeatCapable Flag for firmware 4.32+ devices or any MCS device.
             padDefeatCapableFlag = True
         End If
@@ -90,7 +86,7 @@ Public Class Y2CardConfigDialog
     ''' </summary>
     Private Sub mControlSettingsLabel_Refresh()
         If Not (Me.nimDevice Is Nothing) Then
-            If (Me.nimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.Head6460) Then
+            If (Me.nimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1) Then
                 'The Head6460 will always be in "on" mode.
                 Me.mControlSettingsOnLabel.BackColor = Color.Lime
                 Me.mControlSettingsOffLabel.BackColor = Color.Transparent
@@ -113,7 +109,7 @@ Public Class Y2CardConfigDialog
                 Dim isPadDefeat As Boolean = Me.nimDevice.Y2PadDefeatFlag
                 Me.padModeSettingAutoRadioButton.Checked = Not isPadDefeat
                 Me.padModeSettingManualRadioButton.Checked = isPadDefeat
-                If (Pro64ANetUtil.DeviceCapabilitiesUtil.DeviceCapabilitiesUtil_isDeviceConfigurable(Me.nimDevice) = True) Then
+                If (DeviceCapabilitiesUtil.DeviceCapabilitiesUtil_isDeviceConfigurable(Me.nimDevice) = True) Then
                     isCapable = True
                 End If
             Else
@@ -153,9 +149,9 @@ Public Class Y2CardConfigDialog
             Me.mControlSettingsRadioButton2.Checked = Not isRearPanel
             ' Only a configurable Head6460 enables the serial interface buttons. The OK handler
             ' checks that enabled state before it writes Y2DB9CtrlFlag.
-            If (Me.nimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.Head6460) Then
+            If (Me.nimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1) Then
                 'Check to see if the device is configurable.
-                If (Pro64ANetUtil.DeviceCapabilitiesUtil.DeviceCapabilitiesUtil_isDeviceConfigurable(Me.nimDevice) = True) Then
+                If (DeviceCapabilitiesUtil.DeviceCapabilitiesUtil_isDeviceConfigurable(Me.nimDevice) = True) Then
                     isCapable = True
                 End If
             End If
@@ -178,7 +174,7 @@ Public Class Y2CardConfigDialog
         Dim isCapable As Boolean = False
         If Not (CCSCheckBox Is Nothing) Then
             CCSCheckBox.Checked = flagState
-            If (Pro64ANetUtil.DeviceCapabilitiesUtil.DeviceCapabilitiesUtil_isDeviceConfigurable(Me.nimDevice) = True) Then
+            If (DeviceCapabilitiesUtil.DeviceCapabilitiesUtil_isDeviceConfigurable(Me.nimDevice) = True) Then
                 isCapable = True
             End If
             If (isCapable = True) Then

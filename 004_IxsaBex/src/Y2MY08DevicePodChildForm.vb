@@ -1,6 +1,5 @@
 Imports System
 Imports Pro64AnetNim.DataInterface.NetworkManager
-Imports Pro64AnetNim.DataInterface.NiMUtilities
 Imports System.ComponentModel
 Imports System.Drawing.Printing
 Imports System.Windows.Forms

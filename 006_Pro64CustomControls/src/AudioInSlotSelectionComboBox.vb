@@ -109,7 +109,7 @@ Public Class AudioInSlotSelectionComboBox
     End Property
     Public Overrides Property Font() As System.Drawing.Font
         Get
-            Return _SlotTextEntryBox.Font
+            Return MyBase.Font
         End Get
         Set(ByVal value As System.Drawing.Font)
             MyBase.Font = value

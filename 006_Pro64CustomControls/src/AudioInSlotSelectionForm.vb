@@ -122,7 +122,7 @@ Public Class AudioInSlotSelectionForm
                 ' Assumes AudioSlotList and the button dictionary both hold an entry for every
                 ' index from 0 to MAX_AUDIO_SLOT_VALUE.
                 Dim slotInfo As NMIAudioSlotInfo = DeviceResources.NMI.AudioSlotList(i)
-                If slotInfo.AllocationStatus = AudioSlotAllocationStatus.InUse Then
+                If slotInfo.AllocationStatus = AudioSlotAllocationStatus.AUDIO_SLOT_ALLOCATED Then
                     _slotSelectButtons(i).SlotInUse = True
                     ' The owner text is the channel label plus the device label, or "Ch" with the
                     ' channel id when no label is set.

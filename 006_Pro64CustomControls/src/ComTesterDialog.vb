@@ -59,7 +59,7 @@ Public Class ComTesterDialog
     Private Sub StartStopButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles StartStopButton.Click
         If _initialized = True AndAlso _nim IsNot Nothing Then
             ' In any other execution mode the click does nothing.
-            If _nim.ExecMode = ApiExecMode.Local Then
+            If _nim.ExecMode = ApiExecMode.API_EXEC_LIVE_MODE Then
                 _nim.ComTestActive = Not _nim.ComTestActive
             End If
         End If

@@ -320,6 +320,10 @@ Public Class DGV_AudioOutSlotSelectionComboBoxCell
           ' The picker is rendered into the shared bitmap, and that region is then copied onto
           ' the grid at the cell's location.
           paintingSlotSelectionComboBox.DrawToBitmap(renderingBitmap, AoslotSelectBoxGfxBounds)
+          ' Mono's DrawToBitmap paints the control alone, so its children are drawn one by one.
+          For Each child As Control In paintingSlotSelectionComboBox.Controls
+            If child.Visible Then child.DrawToBitmap(renderingBitmap, child.Bounds)
+          Next
           graphics.DrawImage(renderingBitmap, New Rectangle(valBounds.Location, valBounds.Size), AoslotSelectBoxGfxBounds, GraphicsUnit.Pixel)
         End If
 
@@ -406,13 +410,14 @@ Public Class DGV_AudioOutSlotSelectionComboBoxCell
       ByVal isFirstDisplayedColumn As Boolean, _
       ByVal isFirstDisplayedRow As Boolean)
 
-    ' Let the DataGridViewCell class handle the positioning of the editing panel.
-    Dim editingControlBounds As Rectangle = PositionEditingPanel(cellBounds, cellClip, cellStyle, singleVerticalBorderAdded, _
+    ' Let the DataGridViewCell class position the editing panel and control (Mono lacks
+    ' PositionEditingPanel), then take the control's bounds from there.
+    MyBase.PositionEditingControl(setLocation, setSize, cellBounds, cellClip, cellStyle, singleVerticalBorderAdded, _
         singleHorizontalBorderAdded, isFirstDisplayedColumn, isFirstDisplayedRow)
+    Dim editingControlBounds As Rectangle = DataGridView.EditingControl.Bounds
     ' Adjust the position of the editing control within the editing panel.
     editingControlBounds = GetAdjustedEditingControlBounds(editingControlBounds, cellStyle)
-    ' The bounds come from PositionEditingPanel and are applied to the editing control inside
-    ' the panel the grid places over the cell.
+    ' The adjusted bounds are applied to the editing control where the base placed it.
     DataGridView.EditingControl.Location = New Point(editingControlBounds.X, editingControlBounds.Y)
     DataGridView.EditingControl.Size = New Size(editingControlBounds.Width, editingControlBounds.Height)
   End Sub

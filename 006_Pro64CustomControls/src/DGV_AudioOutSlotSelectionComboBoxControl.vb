@@ -43,16 +43,19 @@ Public Class DGV_AudioOutSlotSelectionComboBoxControl
   End Property
 
   ''' <summary>
-  ''' The getter returns Text whatever the context. The setter copies the value's string into Text
-  ''' and then calls CommitText.
+  ''' The getter returns Text whatever the context. The setter copies a changed value's string
+  ''' into Text and then calls CommitText; Mono hands back the unchanged text as the edit begins,
+  ''' which must not commit and end the edit.
   ''' </summary>
   Public Property EditingControlFormattedValue() As Object Implements IDataGridViewEditingControl.EditingControlFormattedValue
     Get
       Return GetEditingControlFormattedValue(DataGridViewDataErrorContexts.Formatting)
     End Get
     Set(ByVal value As Object)
-      Me.Text = value.ToString()
-      CommitText()
+      If Me.Text <> value.ToString() Then
+        Me.Text = value.ToString()
+        CommitText()
+      End If
     End Set
   End Property
 
@@ -207,7 +210,7 @@ Public Class DGV_AudioOutSlotSelectionComboBoxControl
   Protected Overrides Function ProcessKeyEventArgs(ByRef m As System.Windows.Forms.Message) As Boolean
     ' Returning True reports the message as handled, so this control's own KeyDown, KeyPress and
     ' KeyUp processing does not run for it.
-    SendMessage(Me._SlotTextEntryBox.Handle, m.Msg, m.WParam, m.LParam)
+    Me._SlotTextEntryBox.WindowTarget.OnMessage(Message.Create(Me._SlotTextEntryBox.Handle, m.Msg, m.WParam, m.LParam))
     Return True
   End Function
 End Class

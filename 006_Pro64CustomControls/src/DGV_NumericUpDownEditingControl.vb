@@ -221,7 +221,7 @@ Public Class DGV_NumericUpDownEditingControl
         Dim textBox As TextBox = CType(Me.Controls(1), TextBox)
 
         If Not (textBox Is Nothing) Then
-            SendMessage(textBox.Handle, m.Msg, m.WParam, m.LParam)
+            textBox.WindowTarget.OnMessage(Message.Create(textBox.Handle, m.Msg, m.WParam, m.LParam))
             Return True
         End If
 
@@ -242,15 +242,16 @@ Public Class DGV_NumericUpDownEditingControl
 
         If Not (textBox Is Nothing) Then
             ' perform mouse wheel actions for the cell editing
-            Dim handledMouseEventArgs As HandledMouseEventArgs = CType(e, HandledMouseEventArgs)
-            handledMouseEventArgs.Handled = True
+            ' Mono passes a plain MouseEventArgs, which has no Handled flag.
+            Dim handledMouseEventArgs As HandledMouseEventArgs = TryCast(e, HandledMouseEventArgs)
+            If handledMouseEventArgs IsNot Nothing Then handledMouseEventArgs.Handled = True
 
             ' A positive Delta, such as 120 for one notch away from the user, acts as Up. Zero
             ' or a negative Delta acts as Down.
             If e.Delta > 0 Then
-                SendMessage(textBox.Handle, WM_KEYDOWN, CType(VK_UP, IntPtr), CType(0, IntPtr))
+                textBox.WindowTarget.OnMessage(Message.Create(textBox.Handle, WM_KEYDOWN, CType(VK_UP, IntPtr), CType(0, IntPtr)))
             Else
-                SendMessage(textBox.Handle, WM_KEYDOWN, CType(VK_DOWN, IntPtr), CType(0, IntPtr))
+                textBox.WindowTarget.OnMessage(Message.Create(textBox.Handle, WM_KEYDOWN, CType(VK_DOWN, IntPtr), CType(0, IntPtr)))
             End If
         End If
 
@@ -293,6 +294,9 @@ Public Class DGV_NumericUpDownEditingControl
         Set(ByVal value As Object)
             ' The value must not be Nothing, because ToString is called on it.
             Me.Text = value.ToString()
+            ' Mono reads and hands back the value after PrepareEditingControlForEdit, which drops
+            ' the selection; it is selected again so the first typed digit replaces the value.
+            Me.Select(0, Me.Text.Length)
         End Set
     End Property
 

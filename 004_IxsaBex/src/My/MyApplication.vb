@@ -67,7 +67,7 @@ Namespace My
         Private Sub MyApplication_UnhandledException(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs) Handles Me.UnhandledException
             ' Both dump files share this prefix, which is stamped to the second, so the .txt and
             ' .xml of one crash pair up.
-            Dim dumpFileNamePrefix As String = My.Computer.FileSystem.SpecialDirectories.Temp & "\" & "GarvavikIxsaBexException-" & DateTime.Now.ToString("yyyyMMddHHmmss")
+            Dim dumpFileNamePrefix As String = My.Computer.FileSystem.SpecialDirectories.Temp & IO.Path.DirectorySeparatorChar & "GarvavikIxsaBexException-" & DateTime.Now.ToString("yyyyMMddHHmmss")
 
             ' The error text is written before the state dump, so it is kept even if the dump
             ' fails.
