@@ -165,8 +165,8 @@ namespace Pro64AnetNim
          */
         public AudioOutputChanData GetAudioOutputChan(int offset, ModuleTypeId type, DeviceData dev)
         {
-            // Only dantePro64Aout and dantePro64AninDio map to output channels, so a DIO module
-            // covers the same four indices in both the input and output lists.
+            // Only MODULE_ANALOG_OUTPUT and MODULE_DIGITAL_INPUT_OUTPUT map to output channels, so
+            // a DIO module covers the same four indices in both the input and output lists.
             AudioOutputChanData chan = null;
 
             ModuleTypeId theType = (ModuleTypeId)type;
@@ -281,7 +281,7 @@ namespace Pro64AnetNim
                         }
                     }
                     // Lowers the gain-adjustable output count by 4, matching the increase when a
-                    // dantePro64Aout module arrives.
+                    // MODULE_ANALOG_OUTPUT module arrives.
                     dev.Standard.OutputGainAdjustableChannelCt.CurrentValue -= 4;
                     break;
 
@@ -337,7 +337,7 @@ namespace Pro64AnetNim
 
             }
 
-            // For example, slot 1 going from dantePro64AninTwsl to dantePro64Aout first clears
+            // For example, slot 1 going from MODULE_MIC_INPUT to MODULE_ANALOG_OUTPUT first clears
             // PresentFlag and MicPreFlag on inputs 4 to 7 and lowers MicInputChannelCt by 4. Then
             // it sets PresentFlag and GainCapableFlag on outputs 4 to 7 and raises
             // OutputGainAdjustableChannelCt by 4.

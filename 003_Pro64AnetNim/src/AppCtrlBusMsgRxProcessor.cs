@@ -410,7 +410,7 @@ namespace Pro64AnetNim
                 {
                     device.ValidateAndSetDataChangedFlag(DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_SLOT_MAP);
                 }
-                // if SPA38T (ASI device), update output slot extension (usually 0 or 1)
+                // if DEVICE_TYPE_ASI_0 (ASI device), update output slot extension (usually 0 or 1)
                 else if (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ASI_0)
                 {
                     device.Asi.EncodedOutputBaseSlotExtension = msg.OutputSlotExtenstion;

@@ -224,7 +224,7 @@ namespace Pro64AnetNim {
     public bool IsChannelSampleRateConverterCapable() {
       bool sampleRateConverterCapable = false;
 
-      // Only the Nark75 device type is checked; every other type returns false.
+      // Only the DEVICE_TYPE_ALLFRAME_0 device type is checked; every other type returns false.
       if (((DeviceData) Device).Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0 &&
         DioFlag.CurrentValue ) {
         sampleRateConverterCapable = true;

@@ -267,9 +267,9 @@ namespace Pro64AnetNim
             if (_deviceReportedActiveInChans.Count > 0)
             {
                 // Setting the owner equal to the chosen source lets the refresh below find them
-                // equal and report PENDING instead of VALIDATE, even in SERVICE mode. Example:
-                // active inputs from devices A and then B give source A, owner A and status
-                // PENDING.
+                // equal and report PENDING instead of VALIDATE, even in API_EXEC_LIVE_MODE mode.
+                // Example: active inputs from devices A and then B give source A, owner A and
+                // status PENDING.
                 _autoModeSourceChannel.CurrentValue = (AudioInputChanData) _deviceReportedActiveInChans[0];
                 _autoModeSourceDevice.CurrentValue = (DeviceData) _deviceReportedActiveInChans[0].Device;
                 _ctrlMasterReportedAudioSlotOwnerDevice.CurrentValue = _autoModeSourceDevice.CurrentValue;       // auto select normal mode by making Control Master owner == Audio Slot Source
@@ -303,8 +303,8 @@ namespace Pro64AnetNim
         {
             // The owner is cleared along with the source, so after the refresh a remaining active
             // input from another device no longer matches the owner. Example: owner A is removed
-            // while B stays active, which gives source B, owner null and VALIDATE in SERVICE mode,
-            // or PENDING in any other mode.
+            // while B stays active, which gives source B, owner null and VALIDATE in
+            // API_EXEC_LIVE_MODE mode, or PENDING in any other mode.
             if (dev == _ctrlMasterReportedAudioSlotOwnerDevice.CurrentValue ||
                 dev == _autoModeSourceDevice.CurrentValue)
             {
@@ -388,9 +388,9 @@ namespace Pro64AnetNim
                 // no source means the slot is unused
                 if (_autoModeSourceDevice.CurrentValue == null)
                 {
-                    // Reached when the source equals the owner or the exec mode is not SERVICE.
-                    // Outside SERVICE mode the owner is ignored, and the status depends only on
-                    // whether a source exists.
+                    // Reached when the source equals the owner or the exec mode is not
+                    // API_EXEC_LIVE_MODE. Outside API_EXEC_LIVE_MODE mode the owner is ignored, and
+                    // the status depends only on whether a source exists.
                     _autoModeAllocationStatus.CurrentValue = AudioSlotAllocationStatus.AUDIO_SLOT_DEALLOCATED;
                 }
                 else
@@ -402,9 +402,9 @@ namespace Pro64AnetNim
             }
             else
             {
-                // Reached only in SERVICE mode when the source and the owner differ. Example: the
-                // source is device A while the owner is still reported as B, or a source exists
-                // while the owner is null.
+                // Reached only in API_EXEC_LIVE_MODE mode when the source and the owner differ.
+                // Example: the source is device A while the owner is still reported as B, or a
+                // source exists while the owner is null.
                 _autoModeAllocationStatus.CurrentValue = AudioSlotAllocationStatus.AUDIO_SLOT_OWNERSHIP_INDETERMINATE;
             }
 

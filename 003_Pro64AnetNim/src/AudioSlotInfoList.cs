@@ -18,7 +18,7 @@ namespace Pro64AnetNim
             // populate list with 64 AudioSlotInfo objects
             for ( int i = 0; i < AudioDataConst.MAX_AUDIO_SLOTS; i++ )
             {
-                // Slot ids are added in order from 0 to MAX_NUM_AUDIO_SLOT - 1.
+                // Slot ids are added in order from 0 to MAX_AUDIO_SLOTS - 1.
                 base.Add(new AudioSlotInfo(i));
             }
 

@@ -52,7 +52,7 @@ namespace Pro64AnetNim
         public override void Init(IDataStore parent)
         {
             // The base store is initialised before the type id and description are written, and
-            // ValidateData later rejects any TypeId other than MDSA416m.
+            // ValidateData later rejects any TypeId other than DEVICE_TYPE_MIC_IN_0.
             base.Init(parent);
             Standard.TypeId.CurrentValue = DeviceTypeId.DEVICE_TYPE_MIC_IN_0;
             Standard.TypeDescription.CurrentValue = "6416m";

@@ -139,7 +139,7 @@ namespace Pro64AnetNim
                 throw new DeviceDataValidationException(this.Standard.AnetPortCt, StringTable.GetString(StringId.STRING_ANET_PORT_CT_INVALID));
             }
 
-            // The capability must be PeerCapable_LatentControlSync, the value written in
+            // The capability must be CTRL_MASTER_CLK_SLAVE_CAPABLE, the value written in
             // InitComplete.
             if (this.Standard.CtrlClkMasterCapabilty.CurrentValue != CtrlClkMasterCapableID.CTRL_MASTER_CLK_SLAVE_CAPABLE)
             {

@@ -1,5 +1,5 @@
 /*
- * Device data for the DTM_h_10 type, with 10 Anet ports and no audio channels. The constructor
+ * Device data for the DEVICE_TYPE_MERGER_0 type, with 10 Anet ports and no audio channels. The constructor
  * marks the audio and serial slot list notifications as valid. Init sets the type, description and
  * port count, and adds one merger port per port. InitComplete sets the clock capabilities.
  * ValidateData checks the same fixed shape and throws on the first mismatch.

@@ -23,7 +23,7 @@ namespace Pro64AnetNim
         T pendingValue;
         DateTime pendingChangeStartTime = new DateTime();
         /// <summary>
-        /// Seconds a requested change may wait before ServiceTimerTick reports API_ERR_AUTOCOMMIT
+        /// Seconds a requested change may wait before ServiceTimerTick reports API_ERROR_CHANGE_REQUEST_TIMEOUT
         /// and drops it.
         /// </summary>
         int pendingChangeTimeLimitSec = 5;
@@ -232,7 +232,7 @@ namespace Pro64AnetNim
 
         public override void OnError(ApiErrorId errorId)
         {
-            // API_ERR_OK is ignored entirely and leaves any pending change in place.
+            // API_ERROR_NONE is ignored entirely and leaves any pending change in place.
             if (errorId != ApiErrorId.API_ERROR_NONE)
             {
                 base.OnError(errorId);

@@ -174,8 +174,8 @@ namespace Pro64AnetNim
         internal static bool AutoCommit
         {
             // The flag is static, so one setting covers every data item of every device in the
-            // process. ReadOnlyDataItem.Value refuses direct writes with a NonAutoCommitSet error
-            // while it is false, which is the starting value.
+            // process. ReadOnlyDataItem.Value refuses direct writes with a
+            // API_ERROR_VALUE_IS_READ_ONLY error while it is false, which is the starting value.
             get { return _autoCommit; }
             set { _autoCommit = value;}
         }
@@ -265,9 +265,9 @@ namespace Pro64AnetNim
         /// <param name="errorId">the ApiErrorId for the error encountered</param>
         public virtual void OnError(ApiErrorId errorId)
         {
-            // NoErr is ignored. Any other id is first logged through the derived logEvent, then
-            // raised as one event carrying the pending value that failed together with the error
-            // id.
+            // API_ERROR_NONE is ignored. Any other id is first logged through the derived logEvent,
+            // then raised as one event carrying the pending value that failed together with the
+            // error id.
             if (errorId != ApiErrorId.API_ERROR_NONE)
             {
                 logEvent("raising error " + errorId.ToString());
@@ -598,8 +598,8 @@ namespace Pro64AnetNim
             get { return CurrentValue; }
             set
             {
-                // A direct write goes through only when the shared AutoCommit flag is on.
-                // Otherwise the value is dropped and an error event with NonAutoCommitSet is
+                // A direct write goes through only when the shared AutoCommit flag is on. Otherwise
+                // the value is dropped and an error event with API_ERROR_VALUE_IS_READ_ONLY is
                 // raised instead.
                 if (!AutoCommit)
                     OnError(ApiErrorId.API_ERROR_VALUE_IS_READ_ONLY);
@@ -1677,7 +1677,7 @@ namespace Pro64AnetNim
 			// create owned items
 			portList = new ObservableDataStoreCollection("Ports");
 			// The port collection and the config item are created before base.Init links this
-			// store, with the config starting at MERGER_UNDEFINED. The collection is initialized
+			// store, with the config starting at INVALID_MERGER_PORT_CFG. The collection is initialized
 			// afterwards, so it sees this store already linked.
 			mergerPortCfg = new DataItem<MergerPortCfgId>("MergerPortCfg", this, MergerPortCfgId.INVALID_MERGER_PORT_CFG);
 			

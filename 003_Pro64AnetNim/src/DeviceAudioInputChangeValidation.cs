@@ -225,7 +225,7 @@ namespace Pro64AnetNim
         /// The four mic flag validators and ValidateMicGain share one rule: the channel must be
         /// present and have MicPreFlag set, with either failure reported as NotAllowed.
         /// AllFrameModuleSlotData.moduleTypeChanged sets both flags for the channels of a
-        /// dantePro64AninTwsl module and clears them when that module goes.
+        /// MODULE_MIC_INPUT module and clears them when that module goes.
         /// </summary>
         public static void ValidateMicPhaseFlag(IDataItem di, IDataItemChangeEventArgs e)
         {

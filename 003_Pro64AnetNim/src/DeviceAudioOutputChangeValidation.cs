@@ -131,7 +131,8 @@ namespace Pro64AnetNim
                 return;
             }
 
-            // DTM_h_12 devices reject every slot change that passes the range checks.
+            // DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0 devices reject every slot change that passes
+            // the range checks.
             if (((DeviceData)di.Parent.Device).Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0)
             {
                 di.OnError(ApiErrorId.API_ERROR_DEVICE_NOT_CAPABLE);

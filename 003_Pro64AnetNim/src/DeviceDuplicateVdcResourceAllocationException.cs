@@ -11,7 +11,7 @@ namespace Pro64AnetNim
     public class DeviceDuplicateVdcResourceAllocationException : DeviceDataValidationException
     {
         /// <summary>
-        /// ErrorNtfyPort is only the initial value; the constructor always replaces it.
+        /// UNDEFINED_VDC_SERIAL_PORT is only the initial value; the constructor always replaces it.
         /// </summary>
         private VDCPortId portId = VDCPortId.UNDEFINED_VDC_SERIAL_PORT;
         private VDCPortId PortId

@@ -111,7 +111,7 @@ namespace Pro64AnetNim
             {
                 int ct = 0;
                 // ExecMode is looked up by its path from Root rather than through a typed member.
-                // The count stays 0 unless the tool runs in DeviceManagementTool mode and the port
+                // The count stays 0 unless the tool runs in API_EXEC_LIVE_MODE mode and the port
                 // is marked open, so ComInterface is not queried in other modes or while the port
                 // is closed.
                 if (((ApiExecMode)Root.GetChildDataItem(new string[] { "ExecMode" }).GetCurrentValue() == ApiExecMode.API_EXEC_LIVE_MODE) &&
@@ -200,8 +200,8 @@ namespace Pro64AnetNim
         {
             base.InitComplete();
 
-            // Both starting values produce no message: NotCommissioned matches neither Syncing nor
-            // Synced, and the connection-type handler needs ComPortOpenFlag true, which starts
+            // Both starting values produce no message: NO_DEVICE_PRESENT matches neither Syncing
+            // nor Synced, and the connection-type handler needs ComPortOpenFlag true, which starts
             // false.
             _networkPresent.ForceCurrentChanged();
             _comPortConnectionType.ForceCurrentChanged();
@@ -281,8 +281,8 @@ namespace Pro64AnetNim
         //===============================================================
         static private void _networkPresentChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
-            // Messages are posted only in DeviceManagementTool mode and only for Syncing and
-            // Synced; any other value, such as NotCommissioned, logs nothing. The value is read
+            // Messages are posted only in API_EXEC_LIVE_MODE mode and only for Syncing and
+            // Synced; any other value, such as NO_DEVICE_PRESENT, logs nothing. The value is read
             // back from the item, not taken from the event arguments.
             if((ApiExecMode) ((RootDataStore) di.Parent.Root).ExecMode.CurrentValue == ApiExecMode.API_EXEC_LIVE_MODE)
             {

@@ -217,9 +217,9 @@ namespace Pro64AnetNim
         /// <param name="e"></param>
         public override void OnDataItemChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
-            // Current changes and change requests are handled separately. Setting the CLOCK_MASTER
-            // bit goes through the BitArrayDataItem indexer, which fires its own change
-            // notification.
+            // Current changes and change requests are handled separately. Setting the
+            // NETWORK_DATA_FLAG_SAMPLE_RATE bit goes through the BitArrayDataItem indexer, which
+            // fires its own change notification.
             if (e.ChangeType == DataItemChangeTypeId.CURRENT_CHANGED)
             {
                 // if clock master device changed, set data changed flags

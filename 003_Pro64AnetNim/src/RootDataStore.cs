@@ -142,7 +142,7 @@ namespace Pro64AnetNim
         /// This method is static, so the root is found through the changed item's parent rather
         /// than through this. The old mode is shut down first, then the new one is started. For
         /// example, going from DemoMode to NetworkMode stops the demo processor, logs "Entering
-        /// Online mode" and starts the network processor. FocusedTest turns the static
+        /// Online mode" and starts the network processor. API_EXEC_SUPERVISOR_MODE turns the static
         /// DataItemBase.AutoCommit on when entered and off when left, which affects every data
         /// item. Other modes do nothing on either side.
         /// </summary>

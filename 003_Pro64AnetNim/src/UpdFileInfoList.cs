@@ -128,7 +128,7 @@ namespace Pro64AnetNim
             //treat Anet 2 as Anet 1 for firmware purposes
             DeviceTypeId compDevType = dev.Standard.TypeId.CurrentValue;
             List<UpdFileInfo> updFilesForDev = new List<UpdFileInfo>();
-            // Anet_2 devices are matched against Anet_1 update files.
+            // DEVICE_TYPE_MERGER_1 devices are matched against DEVICE_TYPE_MERGER_0 update files.
             if (compDevType == DeviceTypeId.DEVICE_TYPE_MERGER_1)
                 compDevType = DeviceTypeId.DEVICE_TYPE_MERGER_0;
 

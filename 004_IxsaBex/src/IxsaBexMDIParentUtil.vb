@@ -457,7 +457,7 @@ Module IxsaBexMDIParentUtil
                     ' scene zero while ExecMode is READ_MODE. The mode is then set to
                     ' FOREGROUND_MODE before the project is transferred.
                     .UI_Dev_Table.RemoveAll()
-                    .NMI.ExecMode = ApiExecMode.API_EXEC_LOCAL_MODE
+                    .NMI.ExecMode = ApiExecMode.API_EXEC_SUPERVISOR_MODE
                     .myProject.SceneZeroTag.CreateNimDeviceList()
                     .NMI.ExecMode = ApiExecMode.API_EXEC_LOCAL_MODE
                     'Turn off everything until Load is done

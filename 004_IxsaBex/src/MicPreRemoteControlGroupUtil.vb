@@ -50,19 +50,27 @@ Module MicPreRemoteControlGroupUtil
     End Function
 
     ''' <summary>
-    ''' Text for the network overview's control group column: "Group 1" to "Group 4", "Off" for a
-    ''' mic pre outside any group, and an empty string otherwise.
+    ''' Text for the network overview's control group column. Only the types that take part in
+    ''' remote control groups (mic pre, Y2 card with mic control, RCI, AllFrame) show one: "Group 1"
+    ''' to "Group 4", or "Off" for a mic pre outside any group. Every other case gives an empty
+    ''' string.
     ''' </summary>
     Friend Function MicPreRemoteControlGroupUtil_GetRemoteGroupDisplayText(ByVal deviceType As DeviceTypeUtil.DeviceTypeId, _
                                                                           ByVal groupId As MicPreRemoteControlGroupID) As String
         Dim displayText As String = ""
 
-        If groupId >= MicPreRemoteControlGroupID.REMOTE_CONTROL_GROUP_1 AndAlso _
-           groupId <= MicPreRemoteControlGroupID.REMOTE_CONTROL_GROUP_4 Then
-            displayText = "Group " & CInt(groupId).ToString
-        ElseIf deviceType = DeviceTypeUtil.DeviceTypeId.DEVICE_TYPE_MIC_IN_0 Then
-            displayText = "Off"
-        End If
+        Select Case deviceType
+            Case DeviceTypeUtil.DeviceTypeId.DEVICE_TYPE_MIC_IN_0, _
+                 DeviceTypeUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1, _
+                 DeviceTypeUtil.DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0, _
+                 DeviceTypeUtil.DeviceTypeId.DEVICE_TYPE_ALLFRAME_0
+                If groupId >= MicPreRemoteControlGroupID.REMOTE_CONTROL_GROUP_1 AndAlso _
+                   groupId <= MicPreRemoteControlGroupID.REMOTE_CONTROL_GROUP_4 Then
+                    displayText = "Group " & CInt(groupId).ToString
+                ElseIf deviceType = DeviceTypeUtil.DeviceTypeId.DEVICE_TYPE_MIC_IN_0 Then
+                    displayText = "Off"
+                End If
+        End Select
 
         Return displayText
     End Function

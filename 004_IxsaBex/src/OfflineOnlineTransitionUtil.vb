@@ -45,7 +45,7 @@ Module OfflineOnlineTransitionUtil
             ' The device list is recreated from the project's scene zero data while ExecMode is
             ' EXEC_MODE_OFFLINE_TEMP. This is the same bracket SwitchToOfflineMode uses while it
             ' sets device flags.
-            MDIParent.NMI.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LOCAL_MODE
+            MDIParent.NMI.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_SUPERVISOR_MODE
             MDIParent.myProject.SceneZeroTag.CreateNimDeviceList()
             ' The plain offline mode is restored before the project is transferred and
             ' post-processed, so those steps run in the normal offline state.
@@ -495,7 +495,7 @@ Module OfflineOnlineTransitionUtil
                     ' Not bypassing devices anymore, But we must make y2 bypass so Network Mgr
                     ' does not touch the y2 while off line.
                     ' push temp device mode
-                    .ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LOCAL_MODE
+                    .ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_SUPERVISOR_MODE
 
                     ' push bypass to all Y2 devices
                     Dim nimDevice As Pro64AnetNim.DataInterface.NetworkManager.NMIDevice

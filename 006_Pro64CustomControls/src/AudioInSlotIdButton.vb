@@ -149,6 +149,9 @@ Public Class AudioInSlotIdButton
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         Dim f As Rectangle
         MyBase.OnPaint(e)
+        ' Mono draws no caption on a button this low, so the caption is drawn here as well.
+        TextRenderer.DrawText(e.Graphics, MyBase.Text, Me.Font, Me.ClientRectangle, Me.ForeColor, _
+            TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine)
 
         ' The base paints first so the border lands on top. Width and height are reduced by one
         ' because DrawRectangle covers width plus one pixels; on a 28 by 18 button, the rectangle

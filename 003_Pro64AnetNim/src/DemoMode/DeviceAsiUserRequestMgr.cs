@@ -41,8 +41,8 @@ namespace Pro64AnetNim.DemoMode
             AsiPortData port = (AsiPortData)di.Parent;
             var dev = (DeviceData)di.Parent.Device;
 
-            // A port Id at or past PortList.Count is rejected with InvalidArgument and leaves the
-            // label unchanged.
+            // A port Id at or past PortList.Count is rejected with API_ERROR_CHANGE_DENIED and
+            // leaves the label unchanged.
             if (port.Id >= dev.Asi.PortList.Count)
             {
                 di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);

@@ -2,7 +2,7 @@
  * Handles user changes to a device's merger items by writing them straight into the data store,
  * without sending bus messages. Initialize limits the processor to paths containing "/Merger/" and
  * registers handlers for the port label and the merger port configuration. Each handler first
- * checks that the device and its ports still exist, and reports API_ERR_PEND_CHANGE_PROCESSOR
+ * checks that the device and its ports still exist, and reports API_ERROR_CHANGE_DENIED
  * otherwise.
  */
 namespace Pro64AnetNim.DemoMode

@@ -103,8 +103,9 @@ namespace Pro64AnetNim.DemoMode
             bool newValue = (bool)e.PendingValue;
             DeviceData device = (DeviceData)di.Parent.Device;
 
-            // A76N devices always accept this flag, and ANM1000 devices accept it only while a mic
-            // module is present. Any other type leaves the flag as it is without raising an error.
+            // A76N devices always accept this flag, and DEVICE_TYPE_ALLFRAME_0 devices accept it
+            // only while a mic module is present. Any other type leaves the flag as it is without
+            // raising an error.
             if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MIC_IN_0) ||
                 ((device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0) && device.Standard.isAnyMicModulePresent()))
             {
@@ -202,8 +203,8 @@ namespace Pro64AnetNim.DemoMode
             {
                 // The bound comes from the network's audio slot count rather than the device's own
                 // module slots. With 64 slots, 63 is accepted and 64 is rejected with
-                // SETTING_VALUE_INVALID unless it equals Unavailable. Non-A896R devices ignore the
-                // request silently.
+                // API_ERROR_CHANGE_DENIED unless it equals Unavailable. Non-
+                // DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0 devices ignore the request silently.
                 if (newValue >= SlotUtil.getAudioSlotCount((RootDataStore)di.Parent.Root) &&
                     (newValue != (Byte)AudioDataConst.INVALID_AUDIO_SLOT))
                 {
@@ -220,9 +221,9 @@ namespace Pro64AnetNim.DemoMode
             RemoteCtrlGroupId newValue = (RemoteCtrlGroupId)e.PendingValue;
             DeviceData device = (DeviceData)di.Parent.Device;
 
-            // Four device types accept a remote control group, and an ANM1000 qualifies only while
-            // a mic module is present, the same rule as the input meter flag. Other types drop the
-            // request without an error.
+            // Four device types accept a remote control group, and an DEVICE_TYPE_ALLFRAME_0
+            // qualifies only while a mic module is present, the same rule as the input meter flag.
+            // Other types drop the request without an error.
             if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0) ||
                 (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1) ||
                 (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MIC_IN_0) ||
@@ -479,10 +480,11 @@ namespace Pro64AnetNim.DemoMode
             // A request whose item has no owning device is dropped without any error.
             if(device != null)
             {
-                // ANM1000 devices accept AutoSource or a Dante module slot addressed by offset
-                // from either the MyDanteModule0 or the JbDanteModule0 base. The range tests come
-                // first and && short-circuits, so the list index is always in bounds. For example,
-                // with 3 slots, MyDanteModule0 + 2 checks slot 2 and MyDanteModule0 + 3 fails the
+                // DEVICE_TYPE_ALLFRAME_0 devices accept CLK_SRC_PRO64 or a Dante module slot
+                // addressed by offset from either the CLK_SRC_WCLK_MODULE_00 or the
+                // CLK_SRC_AES3_CH_01_02 base. The range tests come first and && short-circuits, so
+                // the list index is always in bounds. For example, with 3 slots,
+                // CLK_SRC_WCLK_MODULE_00 + 2 checks slot 2 and CLK_SRC_WCLK_MODULE_00 + 3 fails the
                 // range test.
                 if (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0)
                 {
@@ -500,8 +502,8 @@ namespace Pro64AnetNim.DemoMode
                              ((Byte)newValue < (Byte)DeviceClkSource.CLK_SRC_AES3_CH_01_02 + device.Standard.AllFrameModuleSlotList.Count) &&
                              ((AllFrameModuleSlotData)device.Standard.AllFrameModuleSlotList[(Byte)newValue - (Byte)DeviceClkSource.CLK_SRC_AES3_CH_01_02]).ModuleType.CurrentValue == ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT)
                     {
-                        // Same test against the JbDanteModule0 base, reaching the same module slot
-                        // list by offset from that value.
+                        // Same test against the CLK_SRC_AES3_CH_01_02 base, reaching the same
+                        // module slot list by offset from that value.
                         isAcceptable = true;
                     }
                 }

@@ -84,7 +84,7 @@ namespace Pro64AnetNim.DemoMode
         /// <summary>
         /// The order of steps matters: capability check, then removal on 255, then range and
         /// ownership checks, then the move of an active transmission. Example: an active port on
-        /// slot 3 that asks for unowned slot 7 frees slot 3 (VDC_OFF, no device or port) and fills
+        /// slot 3 that asks for unowned slot 7 frees slot 3 (UNDEFINED_SERIAL_PORT_TYPE, no device or port) and fills
         /// slot 7 with its PortType, device and port before TxSlot becomes 7.
         /// </summary>
         private static void txSlotChangeRequest(IDataItem di, IDataItemChangeEventArgs e)
@@ -163,7 +163,7 @@ namespace Pro64AnetNim.DemoMode
         /// <summary>
         /// Enabling requires the stored TxSlot to be unowned. Nothing happens if the flag already
         /// has the requested value. Otherwise the serial slot at TxSlot is either claimed with
-        /// PortType and this device, or set back to VDC_OFF with no device.
+        /// PortType and this device, or set back to UNDEFINED_SERIAL_PORT_TYPE with no device.
         /// </summary>
         private static void txActiveFlagChangeRequest(IDataItem di, IDataItemChangeEventArgs e)
         {

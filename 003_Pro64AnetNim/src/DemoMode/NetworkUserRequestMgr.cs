@@ -68,8 +68,8 @@ namespace Pro64AnetNim.DemoMode
         }
         private static void sampleRateChangeRequest(IDataItem di, IDataItemChangeEventArgs e)
         {
-            // The request is rejected with NM_FAILED_REQUEST when no clock-master device is set,
-            // because the capability check needs one.
+            // The request is rejected with API_ERROR_CHANGE_DENIED when no clock-master device is
+            // set, because the capability check needs one.
             DeviceData clockMaster = ((RootDataStore)(di.Parent.Root)).Network.ClockMasterDev.CurrentValue;
             if (clockMaster == null)
             {
@@ -163,8 +163,8 @@ namespace Pro64AnetNim.DemoMode
                         chan.ActiveFlag.PendingValue = false;
                     }
                 }//foreach channel
-                // Only RCI64 devices have their monitor output slot checked. An out-of-range slot
-                // is set pending to 255.
+                // Only DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0 devices have their monitor output
+                // slot checked. An out-of-range slot is set pending to 255.
                 if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0)
                 {
                     if (dev.Standard.RciMonitorOutputSlot.PendingValue >= dataCt)

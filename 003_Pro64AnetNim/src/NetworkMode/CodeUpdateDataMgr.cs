@@ -273,7 +273,7 @@ namespace Pro64AnetNim.NetworkMode
             else if (deviceFindSeconds > DEVICE_FIND_TIMEOUT)
             {
                 // updListCandidate is null here only when no pass ran with the network in
-                // COMM_SERVER_AND_NIM, because each such pass picks a candidate from the non-empty
+                // NETWORK_INFO_READY, because each such pass picks a candidate from the non-empty
                 // list.
                 if (updListCandidate != null)
                 {

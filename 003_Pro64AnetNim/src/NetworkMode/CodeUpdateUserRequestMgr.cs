@@ -1,7 +1,7 @@
 /*
  * Screens user requests for the update flags in the CodeUpdate node. Each pending handler compares
  * the requested value with current state and writes the current value itself, raising
- * UpdateImpossibleState on the item when a request cannot be accepted now.
+ * API_ERROR_CHANGE_DENIED on the item when a request cannot be accepted now.
  */
 using Pro64ANetUtil;
 using Pro64AnetNim;
@@ -27,8 +27,8 @@ namespace Pro64AnetNim.NetworkMode {
     private static void doUpdatesFlagChangeRequest(IDataItem di, IDataItemChangeEventArgs e) {
       bool pendingValue = (bool) e.PendingValue;
 
-      // Updates start only on a false-to-true request while NetworkPresent is MomNet; any other
-      // request, including true while already true, leaves the flag false.
+      // Updates start only on a false-to-true request while NetworkPresent is NETWORK_INFO_READY;
+      // any other request, including true while already true, leaves the flag false.
       if (!((RootDataStore) ((IDataNode) di).Parent.Root).CodeUpdate.DoUpdatesFlag.CurrentValue && pendingValue) {
         if (((RootDataStore) ((IDataNode) di).Parent.Root).Local.NetworkPresent.CurrentValue == NetworkPresentId.NETWORK_INFO_READY) {
           ((RootDataStore) ((IDataNode) di).Parent.Root).CodeUpdate.DoUpdatesFlag.CurrentValue = true;

@@ -143,10 +143,11 @@ namespace Pro64AnetNim.NetworkMode
               }
             }
 
-            // Only MGS485 connections reload the countdown, so on other connection types it stays
-            // at zero until a state is entered again. During a code update nothing is sent, but
-            // the countdown still restarts. Example: in StateNetworkSyncComplete the fifth tick
-            // after a reload sends a request with PublishChangesFlag true.
+            // Only NETWORK_DEVICE_CONNECTED connections reload the countdown, so on other
+            // connection types it stays at zero until a state is entered again. During a code
+            // update nothing is sent, but the countdown still restarts. Example: in
+            // StateNetworkSyncComplete the fifth tick after a reload sends a request with
+            // PublishChangesFlag true.
             publishTimer = DATA_CHANGE_PUBLISH_REQ_FREQ_SEC;
           }
         }

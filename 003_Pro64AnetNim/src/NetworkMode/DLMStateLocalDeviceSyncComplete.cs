@@ -1,5 +1,5 @@
 /*
- * Final state of a direct local connection. On entry it reports ConsumerReady and 100 percent
+ * Final state of a direct local connection. On entry it reports NETWORK_INFO_READY and 100 percent
  * progress, then sends an app-continue message to the device if the device's firmware and the
  * startup switches allow it. After that it only watches for the COM connection type to change.
  */

@@ -3,7 +3,7 @@
  * allowed to run and whose app revision is compatible with the control master's. Nothing is sent
  * if the last code update succeeded or failed, or if startup is turned off by environment variable
  * or command-line switch. The state then waits at least LIST_READY_DELAY_SEC ticks with an empty
- * transmit queue before setting NetworkPresent to ConsumerReady and progress to 100. Disconnect,
+ * transmit queue before setting NetworkPresent to NETWORK_INFO_READY and progress to 100. Disconnect,
  * connection reset and device entry/exit checks run first on every pass and leave the state.
  */
 namespace Pro64AnetNim.NetworkMode
@@ -60,8 +60,8 @@ namespace Pro64AnetNim.NetworkMode
                     // DeviceCanRun was taken from the device's own info status reply.
                     bool canRun = this.DS.Network.DeviceConnectionList[networkId].DeviceCanRun;
                     float devRev = ByteArrayUtil.UnicodeToFloat(device.Standard.FirmwareRevList[0]);
-                    // No device is started when the code update status is UpdateSuccessful or
-                    // UpdateError.
+                    // No device is started when the code update status is STATE_UPDATE_DEVICE or
+                    // STATE_INIT_DEVICE.
                     if ((this.DS.CodeUpdate.Status.CurrentValue != CodeUpdateStateIdEnum.STATE_UPDATE_DEVICE) && 
                         (this.DS.CodeUpdate.Status.CurrentValue != CodeUpdateStateIdEnum.STATE_INIT_DEVICE))
                     {
@@ -124,7 +124,7 @@ namespace Pro64AnetNim.NetworkMode
                 return;
             }
 
-            // Once ConsumerReady is set this block is skipped, so later passes do not write it
+            // Once NETWORK_INFO_READY is set this block is skipped, so later passes do not write it
             // again.
             if ((this.listReadyTimer == 0) &&
                 (this.DS.Local.NetworkPresent.CurrentValue != NetworkPresentId.NETWORK_INFO_READY))

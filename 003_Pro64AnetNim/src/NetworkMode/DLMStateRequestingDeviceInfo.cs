@@ -271,8 +271,8 @@ namespace Pro64AnetNim.NetworkMode
             if ((ctrlBusMsg != null) && (ctrlBusMsg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP))
             {
                 // The handler stores nothing itself; it only starts a processing pass. The pass
-                // runs on a UniqueDeviceName response in network-manager mode and on an
-                // AppRevision response otherwise.
+                // runs on a PARAM_ID_APP_DEVICE_UNIQUE_ID response in network-manager mode and on
+                // an PARAM_ID_APP_REVISION response otherwise.
                 if (this.DS.Network.NetworkManagerCompatible.CurrentValue)
                 {
                     if (ctrlBusMsg.AppParamId == AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_UNIQUE_ID)

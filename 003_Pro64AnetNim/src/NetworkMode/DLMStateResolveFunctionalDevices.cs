@@ -313,8 +313,10 @@ namespace Pro64AnetNim.NetworkMode
               // Ids missing from the reply are marked not functional.
               if (i < nonFunctionalDevMsg.NonFunctionalDeviceList.Count)
               {
-                // This looks a little out of place, but in the the 'NON_FUNCTIONAL_DEV' API we route the bits indicating
-                // if a device is non-functional into a 'DeviceConnectionInfo's 'Functional' flag as 'Functional = !NonFunctional'
+                // This looks a little out of place, but in the the
+                // 'PARAM_ID_APP_NONFUNCTIONAL_DEVICE_LIST' API we route the bits indicating if a
+                // device is non-functional into a 'DeviceConnectionInfo's 'Functional' flag as
+                // 'Functional = !NonFunctional'
                 DS.Network.DeviceConnectionList[enumIndex].Functional = !nonFunctionalDevMsg.NonFunctionalDeviceList[i];
               }
               else

@@ -1,5 +1,5 @@
 /*
- * Identifies the single device on a direct Type2Function COM connection. Entry clears network
+ * Identifies the single device on a direct LOCAL_UPDATE_DEVICE_CONNECTED COM connection. Entry clears network
  * settings and both device lists, then sends a device info request and arms a 5-second timer. Each
  * one-second tick counts the timer down, and a processing pass resends the request at zero, with
  * no retry limit. A status reply builds a one-entry connection list and a DeviceData record at

@@ -195,7 +195,7 @@ namespace Pro64AnetNim.NetworkMode
         /// <param name="e">Class containing the event parameters.</param>
         public override void RxCodeUpdateMsg_CurrentChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
-            // Only DeviceInfoStatusMsg is handled; other code update messages fall through and are
+            // Only DEVICE_INFO_STATUS is handled; other code update messages fall through and are
             // ignored.
             CodeUpdateMsgBase cuCmd = (CodeUpdateMsgBase)e.CurrentValue;
 

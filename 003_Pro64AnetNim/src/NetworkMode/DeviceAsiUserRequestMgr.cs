@@ -50,8 +50,9 @@ namespace Pro64AnetNim.NetworkMode
                 }
 
                 newMsg.SrcDestId = devDataStore.Standard.NetworkId.CurrentValue;
-                // The label id is offset from MixMonInput0 by the port index, so port 2 gives
-                // MixMonInput0 plus 2; the byte arithmetic relies on the sum staying below 256.
+                // The label id is offset from LABEL_ID_ASI_G1_PORT_00 by the port index, so port 2
+                // gives LABEL_ID_ASI_G1_PORT_00 plus 2; the byte arithmetic relies on the sum
+                // staying below 256.
                 newMsg.LabelId = (DeviceLabelId)((byte)DeviceLabelId.LABEL_ID_ASI_G1_PORT_00 + (byte)dataStore.Id);
 
                 // A null request sends an empty label; otherwise surrounding whitespace is removed

@@ -95,7 +95,7 @@ namespace Pro64AnetNim.NetworkMode
                 if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_TYPE])
                 {
                     // Device type request; the later frame module request sends nothing for a
-                    // device whose TypeId is not DIGIMAX_A_NET.
+                    // device whose TypeId is not DEVICE_TYPE_ALLFRAME_0.
                     var ctrlmsg = new AppDeviceTypeMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
@@ -116,8 +116,8 @@ namespace Pro64AnetNim.NetworkMode
                 if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ALLFRAME_MODULE_TYPES])
                 {
                     // The message is always built, but it is sent only when the device type is
-                    // DIGIMAX_A_NET. For any other type the bit is still cleared at the end, so no
-                    // request is ever made.
+                    // DEVICE_TYPE_ALLFRAME_0. For any other type the bit is still cleared at the
+                    // end, so no request is ever made.
                     var ctrlmsg = new AppAllFrameModuleTypeSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0)
@@ -312,7 +312,7 @@ namespace Pro64AnetNim.NetworkMode
                 // request UART configs
                 if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_UART_CFG_SETTINGS])
                 {
-                    // Walks the enum from FIRST_VDC_PORT_ID through SECOND_VDC_PORT_ID inclusive
+                    // Walks the enum from VDC_UART_0 through VDC_UART_1 inclusive
                     // (hence the + 1), sending one UART config request per port id.
                     for (var x = VDCPortId.VDC_UART_0; x < VDCPortId.VDC_UART_1 + 1; x++)
                     {
@@ -330,7 +330,7 @@ namespace Pro64AnetNim.NetworkMode
                 if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_Y2_SETTINGS])
                 {
                     // Y2 settings request; the commit path writes the same settings back only for
-                    // DIGIMAX_Y2 and HYDREMAX devices.
+                    // DEVICE_TYPE_CONSOLE_CARD_0 and DEVICE_TYPE_CONSOLE_CARD_1 devices.
                     var ctrlmsg = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
@@ -382,9 +382,9 @@ namespace Pro64AnetNim.NetworkMode
                 if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_OUTPUT_GAIN_CFG] &&
                     dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0)
                 {
-                    // Only DIGIMAX_A_NET devices get this request. It is sized by the output
-                    // channel count cast to byte, with 0 as the last argument, matching the commit
-                    // path.
+                    // Only DEVICE_TYPE_ALLFRAME_0 devices get this request. It is sized by the
+                    // output channel count cast to byte, with 0 as the last argument, matching the
+                    // commit path.
                     var ctrlmsg = new AppDeviceOutputGainSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ, (byte) dev.AudioOutput.ChannelCt.CurrentValue, 0);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
@@ -404,8 +404,8 @@ namespace Pro64AnetNim.NetworkMode
                 // request RCI Monitor Output slot
                 if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_RCI_MONITOR_OUTPUT_SLOT])
                 {
-                    // RCI monitor output slot request; the commit path updates it only for AMP_NET
-                    // devices.
+                    // RCI monitor output slot request; the commit path updates it only for
+                    // DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0 devices.
                     var ctrlmsg = new AppDeviceRciMonitorOutputSlotMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
@@ -415,8 +415,9 @@ namespace Pro64AnetNim.NetworkMode
                 // request device user labels
                 if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_DESCRIPTION_LABELS])
                 {
-                    // One message object serves both label requests: it is sent with USER_LABEL,
-                    // then its LabelId is changed to LOCATION_LABEL and it is assigned again.
+                    // One message object serves both label requests: it is sent with LABEL_ID_USER,
+                    // then its LabelId is changed to LABEL_ID_DEVICE_LOCATION and it is assigned
+                    // again.
                     var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
@@ -450,15 +451,15 @@ namespace Pro64AnetNim.NetworkMode
                 if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_INPUT_CHANNEL_LABELS])
                 {
                     // One request per audio input channel. Label ids are consecutive from
-                    // AUDIO_IN_CHAN_0_LABEL, so with 16 channels ids base+0 through base+15 are
-                    // requested. With a count of 0 nothing is sent.
+                    // LABEL_ID_AUDIO_INPUT_CHANNEL_01, so with 16 channels ids base+0 through
+                    // base+15 are requested. With a count of 0 nothing is sent.
                     var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     for (byte i = 0; i < dev.AudioInput.ChannelCt.CurrentValue; ++i)
                     {
                         ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                         // The byte loop index is added to the enum base and cast back to
-                        // DeviceLabelId; channel 5 asks for AUDIO_IN_CHAN_0_LABEL + 5.
+                        // DeviceLabelId; channel 5 asks for LABEL_ID_AUDIO_INPUT_CHANNEL_01 + 5.
                         ctrlmsg.LabelId = (DeviceLabelId) (DeviceLabelId.LABEL_ID_AUDIO_INPUT_CHANNEL_01 + i);
                         root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                     }
@@ -469,7 +470,7 @@ namespace Pro64AnetNim.NetworkMode
                     dev.Standard.AnetPortCt.CurrentValue > 2)
                 {
                     // Port labels are requested only when the device has more than two A-Net
-                    // ports. With 4 ports, ids A_NET_PORT_0_LABEL + 0 through + 3 go out.
+                    // ports. With 4 ports, ids LABEL_ID_ANET_PORT_00 + 0 through + 3 go out.
                     var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
@@ -486,8 +487,8 @@ namespace Pro64AnetNim.NetworkMode
                 if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_ASI_G1_PORT_LABELS] &&
                     dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ASI_0)
                 {
-                    // Only BRIDGEMAX devices get ASI label requests, always four: ASI_PORT_0_LABEL
-                    // + 0 to + 3.
+                    // Only DEVICE_TYPE_ASI_0 devices get ASI label requests, always four:
+                    // LABEL_ID_ASI_G1_PORT_00 + 0 to + 3.
                     var ctrlmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     ctrlmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
@@ -508,7 +509,7 @@ namespace Pro64AnetNim.NetworkMode
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
-                // request DIGIMAX or BRIDGEMAX meter values
+                // request DIGIMAX or DEVICE_TYPE_ASI_0 meter values
                 if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_METER_FLAGS] &&
                     ByteArrayUtil.UnicodeToFloat(dev.Standard.FirmwareRevList[(int) FirmwareRevId.APP_FIRMWARE_REV])
                     >= 4.0)
@@ -526,10 +527,10 @@ namespace Pro64AnetNim.NetworkMode
                     ByteArrayUtil.UnicodeToFloat(dev.Standard.FirmwareRevList[(int) FirmwareRevId.APP_FIRMWARE_REV])
                     >= 4.0)
                 {
-                    // The same firmware check applies. DIGIMAX_2 gets one request with MeterFlag
-                    // false; DIGIMAX_A_NET passes both tests below and gets two, first with
-                    // MeterFlag false and then true, from the same message object. Other types get
-                    // none.
+                    // The same firmware check applies. DEVICE_TYPE_MIC_IN_0 gets one request with
+                    // MeterFlag false; DEVICE_TYPE_ALLFRAME_0 passes both tests below and gets two,
+                    // first with MeterFlag false and then true, from the same message object. Other
+                    // types get none.
                     var ctrlmsg = new AppDeviceSignalLevelConfigMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ);
 
                     if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MIC_IN_0 ||
@@ -987,8 +988,9 @@ namespace Pro64AnetNim.NetworkMode
                         bulkmsg.ApplicabilityFlags.Get((int) ApplicabilityFlagID.VDC_MSG_DATA_APPLICABLE) ||
                         bulkmsg.ApplicabilityFlags.Get((int) ApplicabilityFlagID.MISC_MSG_DATA_APPLICABLE))
                     {
-                        // BRIDGEMAX devices get bulk message VERSION_2 and all other types
-                        // VERSION_1; this is set only when the message is actually sent.
+                        // DEVICE_TYPE_ASI_0 devices get bulk message CURRENT_MESSAGE_VERSION and
+                        // all other types INITIAL_MESSAGE_VERSION; this is set only when the
+                        // message is actually sent.
                         if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ASI_0)
                         {
                             bulkmsg.MessageVersion = AppDeviceBulkConfigurationMsg.CURRENT_MESSAGE_VERSION;
@@ -1003,8 +1005,9 @@ namespace Pro64AnetNim.NetworkMode
                     // update RCI monitor output slot if needed
                     if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0)
                     {
-                        // Only AMP_NET devices send this. The slot and the sync mode flag always
-                        // go out together, even when only one of them changed.
+                        // Only DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0 devices send this. The slot
+                        // and the sync mode flag always go out together, even when only one of them
+                        // changed.
                         if (dev.Standard.RciMonitorOutputSlot.IsChangePending || dev.Standard.McsSyncModeFlag.IsChangePending)
                         {
                             var monitormsg = new AppDeviceRciMonitorOutputSlotMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
@@ -1024,8 +1027,9 @@ namespace Pro64AnetNim.NetworkMode
                             dev.Standard.Y2Ctrl17To32Flag.IsChangePending || dev.Standard.Y2Ctrl33To48Flag.IsChangePending ||
                             dev.Standard.Y2Ctrl49To64Flag.IsChangePending)
                         {
-                            // Only DIGIMAX_Y2 and HYDREMAX devices send this. Every write flag is
-                            // set, so all five switch values are sent even if only one changed.
+                            // Only DEVICE_TYPE_CONSOLE_CARD_0 and DEVICE_TYPE_CONSOLE_CARD_1
+                            // devices send this. Every write flag is set, so all five switch values
+                            // are sent even if only one changed.
                             var y2msg = new AppDeviceY2SettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
                             y2msg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
@@ -1080,7 +1084,8 @@ namespace Pro64AnetNim.NetworkMode
                     for (byte i = 0; i < dev.AudioInput.ChannelCt.CurrentValue; ++i)
                     {
                         // One UPDATE per input channel with a pending label. The label id follows
-                        // the request path's numbering, so channel 5 is AUDIO_IN_CHAN_0_LABEL + 5.
+                        // the request path's numbering, so channel 5 is
+                        // LABEL_ID_AUDIO_INPUT_CHANNEL_01 + 5.
                         if (((AudioInputChanData) dev.AudioInput.Channels[i]).Label.IsChangePending)
                         {
                             var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
@@ -1131,8 +1136,8 @@ namespace Pro64AnetNim.NetworkMode
                     // update ASI port labels if needed
                     if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ASI_0)
                     {
-                        // For BRIDGEMAX, exactly four ASI ports are checked, so Asi.PortList must
-                        // hold at least four entries.
+                        // For DEVICE_TYPE_ASI_0, exactly four ASI ports are checked, so
+                        // Asi.PortList must hold at least four entries.
                         for (byte i = 0; i < 4; i++)
                         {
                             if (((AsiPortData) dev.Asi.PortList[i]).Label.IsChangePending)
@@ -1150,7 +1155,8 @@ namespace Pro64AnetNim.NetworkMode
                     // handle Digimax output gain if needed
                     if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0)
                     {
-                        // Only DIGIMAX_A_NET devices send output gain and converter updates.
+                        // Only DEVICE_TYPE_ALLFRAME_0 devices send output gain and converter
+                        // updates.
                         if (dev.AudioOutput.IsAnyOutputGainChanDataItemChangePending())
                         {
                             // When any output gain item is pending, the message carries level and

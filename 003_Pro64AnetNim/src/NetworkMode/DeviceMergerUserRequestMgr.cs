@@ -52,7 +52,8 @@ namespace Pro64AnetNim.NetworkMode
 
                 // assemble default outgoing message properties
                 outMsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-                // Merger label ids follow MRG_0 consecutively, so port 2 maps to MRG_0 + 2.
+                // Merger label ids follow LABEL_ID_ANET_PORT_00 consecutively, so port 2 maps to
+                // LABEL_ID_ANET_PORT_00 + 2.
                 outMsg.LabelId = DeviceLabelId.LABEL_ID_ANET_PORT_00 + (byte)port.Id;
 
                 // assemble new label data
@@ -91,8 +92,8 @@ namespace Pro64AnetNim.NetworkMode
             // sanity check
             if (dev == null || dev.Merger.PortList.Count == 0)
             {
-                // A missing device, or one with no merger ports, gives SYSTEM_ERROR and no message
-                // is sent.
+                // A missing device, or one with no merger ports, gives API_ERROR_CHANGE_DENIED and
+                // no message is sent.
                 di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }

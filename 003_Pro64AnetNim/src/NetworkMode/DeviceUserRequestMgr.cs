@@ -167,7 +167,7 @@ namespace Pro64AnetNim.NetworkMode
         {
           // Accepted values are 0 through AllFrameModuleSlotList.Count inclusive, and 255 always
           // passes. For example, with 4 slots, 4 passes and 5 is rejected. A rejection reports
-          // BAD_DATA_RESPONSE on this item and sends nothing.
+          // API_ERROR_CHANGE_DENIED on this item and sends nothing.
           di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
           return;
         }
@@ -340,8 +340,8 @@ namespace Pro64AnetNim.NetworkMode
         // Verify change is allowed...
         if (dev.Standard.StandbyHardFlag.CurrentValue || dev.Standard.ThermalErrorFlag.CurrentValue)
         {
-          // A soft-standby change is refused while the stored hard-standby flag or the
-          // thermal-error flag is set. Either one gives BAD_DATA_RESPONSE, and no message is sent.
+          // A soft-standby change is refused while the stored hard-standby flag or the thermal-
+          // error flag is set. Either one gives API_ERROR_CHANGE_DENIED, and no message is sent.
           di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
           return;
         }
@@ -358,7 +358,7 @@ namespace Pro64AnetNim.NetworkMode
     }
 
     /// <summary>
-    /// Processes change to UserLabel request.
+    /// Processes change to LABEL_ID_USER request.
     /// </summary>
     /// <param name="di">Pending change data item</param>
     /// <param name="e">"Item change" event arguments</param>
@@ -398,7 +398,7 @@ namespace Pro64AnetNim.NetworkMode
     }
 
     /// <summary>
-    /// Processes change to LocationLabel request.
+    /// Processes change to LABEL_ID_DEVICE_LOCATION request.
     /// </summary>
     /// <param name="di">Pending change data item</param>
     /// <param name="e">"Item change" event arguments</param>
@@ -414,7 +414,7 @@ namespace Pro64AnetNim.NetworkMode
         AppDeviceLabelsMsg cbm = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 
         cbm.SrcDestId = dev.Standard.NetworkId.CurrentValue;
-        // Same trimming, truncation and null handling as UserLabel; only LabelId differs.
+        // Same trimming, truncation and null handling as LABEL_ID_USER; only LabelId differs.
         cbm.LabelId = DeviceLabelId.LABEL_ID_DEVICE_LOCATION;
 
         if (pendingValue != null)
@@ -450,7 +450,7 @@ namespace Pro64AnetNim.NetworkMode
         if (dev.Standard.McsSyncModeFlag.CurrentValue)
         {
           // The check reads the stored McsSyncModeFlag, not a pending one. While it is true, any
-          // manual slot request is refused with BAD_DATA_RESPONSE.
+          // manual slot request is refused with API_ERROR_CHANGE_DENIED.
           di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
           return;
         }
@@ -459,8 +459,8 @@ namespace Pro64AnetNim.NetworkMode
         if (newSlot >= SlotUtil.getAudioSlotCount((RootDataStore)di.Parent.Root) && newSlot != byte.MaxValue)
         {
           // Valid slots are 0 up to one less than SlotUtil.getAudioSlotCount, plus 255. For
-          // example, with a count of 64, slot 63 passes and slot 64 gets OUT_OF_RANGE, a different
-          // code from the sync-mode refusal.
+          // example, with a count of 64, slot 63 passes and slot 64 gets API_ERROR_INVALID_SLOT, a
+          // different code from the sync-mode refusal.
           di.OnError(ApiErrorId.API_ERROR_INVALID_SLOT);
           return;
         }
@@ -574,15 +574,15 @@ namespace Pro64AnetNim.NetworkMode
       // message. It only stores the preset number, which PresetRecall and PresetSave read later.
       byte pendingValue = (byte)e.PendingValue;
       DeviceData dev = (DeviceData)di.Parent.Device;
-      // Only DESK_TOP_MIC_PRE devices store the id; for any other device type the request is
+      // Only DEVICE_TYPE_MIC_IN_0 devices store the id; for any other device type the request is
       // dropped without an error.
       if (dev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MIC_IN_0)
       {
         // Reject invalid preset ID...
         if (pendingValue >= 16)
         {
-          // Presets 0 through 15 are accepted. A value of 16 or more gives BAD_DATA_RESPONSE, and
-          // the stored id stays as it was.
+          // Presets 0 through 15 are accepted. A value of 16 or more gives API_ERROR_CHANGE_DENIED,
+          // and the stored id stays as it was.
           di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
           return;
         }
@@ -836,9 +836,9 @@ namespace Pro64AnetNim.NetworkMode
         }
         else
         {
-          // On older firmware, a request to turn pad defeat on is refused with ACTION_DENIED,
-          // reported on the device's Y2PadDefeatFlag item rather than on di. A request to turn it
-          // off is ignored without an error.
+          // On older firmware, a request to turn pad defeat on is refused with
+          // API_ERROR_CHANGE_DENIED, reported on the device's Y2PadDefeatFlag item rather than on
+          // di. A request to turn it off is ignored without an error.
           if (pendingValue)
           {
             dev.Standard.Y2PadDefeatFlag.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
@@ -876,9 +876,10 @@ namespace Pro64AnetNim.NetworkMode
           }
           else if (dev.Clock.ClkMasterAllowedFlag.CurrentValue)
           {
-            // Otherwise ClkMasterAllowedFlag must be set, and the network's control master must
-            // not be an accessory point box or an internet gateway device; those two types give
-            // BAD_DATA_RESPONSE. If neither flag is set, nothing is sent and no error is raised.
+            // Otherwise ClkMasterAllowedFlag must be set, and the network's control master must not
+            // be an accessory point box or an internet gateway device; those two types give
+            // API_ERROR_CHANGE_DENIED. If neither flag is set, nothing is sent and no error is
+            // raised.
             ctrlMstDev = ((RootDataStore)di.Parent.Root).Network.ControlMasterDev.CurrentValue;
             if ((ctrlMstDev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MERGER_0)
               || (ctrlMstDev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MERGER_1))
@@ -935,7 +936,7 @@ namespace Pro64AnetNim.NetworkMode
       {
         DeviceClkSource newClkSrc = pendingValue;
 
-        // Starts false, so a source that matches no rule ends in INVALID_ARGUMENT.
+        // Starts false, so a source that matches no rule ends in API_ERROR_CHANGE_DENIED.
         bool allowedSrc = false;
 
         // Request modifications using bus message...
@@ -947,7 +948,8 @@ namespace Pro64AnetNim.NetworkMode
             // Internal clock source
             if (newClkSrc == DeviceClkSource.CLK_SRC_PRO64)
             {
-              // For PTP_CLOCK devices, INTERNAL is always accepted, whatever modules are fitted.
+              // For DEVICE_TYPE_ALLFRAME_0 devices, INTERNAL is always accepted, whatever modules
+              // are fitted.
               allowedSrc = true;
             }
             // PTP AoIP source
@@ -955,18 +957,19 @@ namespace Pro64AnetNim.NetworkMode
                      && (int)newClkSrc < (int)DeviceClkSource.CLK_SRC_WCLK_MODULE_00 + dev.Standard.AllFrameModuleSlotList.Count
                      && ((AllFrameModuleSlotData)dev.Standard.AllFrameModuleSlotList[(byte)(newClkSrc - (byte)DeviceClkSource.CLK_SRC_WCLK_MODULE_00)]).ModuleType.CurrentValue == ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT)
             {
-              // A slot source is accepted when it lies from SLOT0 to SLOT0 plus the slot count
-              // minus one, and the module at that index is AOIP_PRO64_MODULE. For example, with 4
-              // slots, SLOT0+2 checks slot index 2. The range tests come first, so the list is
-              // indexed only after the bounds hold.
+              // A slot source is accepted when it lies from CLK_SRC_WCLK_MODULE_00 to
+              // CLK_SRC_WCLK_MODULE_00 plus the slot count minus one, and the module at that index
+              // is MODULE_DIGITAL_INPUT_OUTPUT. For example, with 4 slots, CLK_SRC_WCLK_MODULE_00+2
+              // checks slot index 2. The range tests come first, so the list is indexed only after
+              // the bounds hold.
               allowedSrc = true;
             }
             else if ((DeviceClkSource.CLK_SRC_AES3_CH_01_02 <= newClkSrc)
                      && (int)newClkSrc < (int)DeviceClkSource.CLK_SRC_AES3_CH_01_02 + dev.Standard.AllFrameModuleSlotList.Count
                      && ((AllFrameModuleSlotData)dev.Standard.AllFrameModuleSlotList[(byte)(newClkSrc - (byte)DeviceClkSource.CLK_SRC_AES3_CH_01_02)]).ModuleType.CurrentValue == ModuleTypeId.MODULE_DIGITAL_INPUT_OUTPUT)
             {
-              // The SLOT0_OPTN0 range follows the same rule from its own base: SLOT0_OPTN0+n maps
-              // to slot index n.
+              // The CLK_SRC_AES3_CH_01_02 range follows the same rule from its own base:
+              // CLK_SRC_AES3_CH_01_02+n maps to slot index n.
               allowedSrc = true;
             }
           }
@@ -989,8 +992,8 @@ namespace Pro64AnetNim.NetworkMode
           }
           else
           {
-            // A source that fails its rule is refused with INVALID_ARGUMENT, which differs from
-            // the error codes the other checks in this class use.
+            // A source that fails its rule is refused with API_ERROR_CHANGE_DENIED, which differs
+            // from the error codes the other checks in this class use.
             di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
           }
         }

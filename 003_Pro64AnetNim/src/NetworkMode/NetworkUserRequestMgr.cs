@@ -100,7 +100,7 @@ namespace Pro64AnetNim.NetworkMode
 			// The request is rejected when there is no clock master, or when the master runs from
 			// a non-internal clock source and no change of its desired source is pending; for
 			// example, a master on an external source with no pending source change gets
-			// API_ERR_PEND_CHANGE_PROCESSOR.
+			// API_ERROR_CHANGE_DENIED.
 			if ((master == null) ||
 				((master.Clock.ActualClkSource.CurrentValue != DeviceClkSource.CLK_SRC_PRO64) && 
 				(!master.Clock.DesiredClkSource.IsChangePending)))
