@@ -10,7 +10,7 @@ for dll in tests/*/bin/Debug/*Tests.dll; do
   [ -f "$dll" ] || continue
   xml="$(dirname "$dll")/result.xml"
   rm -f "$xml"
-  xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none -xml "$xml" || status=1
+  timeout 1500 xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none -xml "$xml" || status=1
   [ -f "$xml" ] || { status=1; failed=$((failed + 1)); continue; }
   p=$(grep -o '<assembly [^>]*' "$xml" | grep -o ' passed="[0-9]*"' | grep -o '[0-9]*')
   f=$(grep -o '<assembly [^>]*' "$xml" | grep -o ' failed="[0-9]*"' | grep -o '[0-9]*')

@@ -525,8 +525,8 @@ namespace Pro64AnetNim
         }//OnDataItemChanged()
 
         /// <summary>
-        /// The pending path is accepted only if the directory exists; otherwise API_ERROR_INVALID_PATH
-        /// is reported and the current path stays the same.
+        /// The pending path is accepted only if the directory exists; otherwise
+        /// API_ERROR_INVALID_PATH is reported and the current path stays the same.
         /// </summary>
         static private void updDirPathPendingChanged(IDataItem di, IDataItemChangeEventArgs e)
         {

@@ -164,9 +164,9 @@ namespace Pro64AnetNim
 
         /// <summary>
         /// Returns true only for a channel of this device, only while the desired clock source is
-        /// CLK_SRC_DCLK0, and only for channel ids 0 and 1. For example, with CLK_SRC_DCLK0 selected, channel 1
-        /// of this device gives true and channel 2 gives false. A channel from another device
-        /// always gives false.
+        /// CLK_SRC_DCLK0, and only for channel ids 0 and 1. For example, with CLK_SRC_DCLK0
+        /// selected, channel 1 of this device gives true and channel 2 gives false. A channel from
+        /// another device always gives false.
         /// </summary>
         internal override bool IsChanCurrentClockSource(AudioInputChanData chan)
         {

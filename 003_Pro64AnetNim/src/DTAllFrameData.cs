@@ -37,9 +37,9 @@ namespace Pro64AnetNim
         /// </summary>
         public DTAllFrameData() // constructor
         {
-            // Each flag is indexed by its DataItemTypeId cast to int, so the base array must be at
-            // least as long as the largest id used here. Entries not listed are left as the base
-            // set them.
+            // Each flag is indexed by its DeviceDataChangedFlagId cast to int, so the base array
+            // must be at least as long as the largest id used here. Entries not listed are left as
+            // the base set them.
             validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_BASE_AUDIO_SLOT] = true;
             validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_SLOT_MAP] = true;
             validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_ACTIVE_AUDIO_INPUT_CHANNELS] = true;

@@ -1,8 +1,8 @@
 /*
- * Device data for the DEVICE_TYPE_MERGER_0 type, with 10 Anet ports and no audio channels. The constructor
- * marks the audio and serial slot list notifications as valid. Init sets the type, description and
- * port count, and adds one merger port per port. InitComplete sets the clock capabilities.
- * ValidateData checks the same fixed shape and throws on the first mismatch.
+ * Device data for the DEVICE_TYPE_MERGER_0 type, with 10 Anet ports and no audio channels. The
+ * constructor marks the merger port and A-Net port label flags as valid. Init sets the type,
+ * description and port count, and adds one merger port per port. InitComplete sets the clock
+ * capabilities. ValidateData checks the same fixed shape and throws on the first mismatch.
  */
 using System;
 using Pro64ANetUtil;
@@ -15,7 +15,7 @@ namespace Pro64AnetNim
          public DTMh10Data()
             : base()
         {
-            // validDataChangedFlags is indexed by DeviceNtfyMsgTypeId values.
+            // validDataChangedFlags is indexed by DeviceDataChangedFlagId values.
             validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_MANUAL_MODE_MERGER_PORT_CFG] = true;
             validDataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_DEVICE_ANET_PORT_LABELS] = true;
         }

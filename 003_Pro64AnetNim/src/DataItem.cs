@@ -23,8 +23,8 @@ namespace Pro64AnetNim
         T pendingValue;
         DateTime pendingChangeStartTime = new DateTime();
         /// <summary>
-        /// Seconds a requested change may wait before ServiceTimerTick reports API_ERROR_CHANGE_REQUEST_TIMEOUT
-        /// and drops it.
+        /// Seconds a requested change may wait before ServiceTimerTick reports
+        /// API_ERROR_CHANGE_REQUEST_TIMEOUT and drops it.
         /// </summary>
         int pendingChangeTimeLimitSec = 5;
         bool blockOnPendingChanges;

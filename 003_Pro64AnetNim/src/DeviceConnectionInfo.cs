@@ -1,6 +1,6 @@
 /*
  * Tracks one device's discovery status, parent link and communication state. Setting DeviceType,
- * Functional, INVALID_CONNECTION, ParentNetworkId or ParentPort to a different value sets DeviceChanged.
+ * Functional, CommError, ParentNetworkId or ParentPort to a different value sets DeviceChanged.
  * Any write to DeviceChanged drops the cached DeviceObj and clears DeviceResolved, so the device
  * has to be resolved again. Presence depends only on having a parent network id.
  */

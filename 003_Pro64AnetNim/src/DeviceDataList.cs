@@ -252,8 +252,8 @@ namespace Pro64AnetNim
                 List<DeviceData> foundDevices = this.FindDevicesByImmutableAttribs(givenDev.Standard.TypeId.CurrentValue,
                                           givenDev.Standard.ParentPort.CurrentValue,
                                           givenDev.Standard.HopsToCtrlMaster.CurrentValue);
-                // ** fix for dart controller merger bug ** ** if devType is DEVICE_TYPE_MERGER_0
-                // and no device is found, search for a contrl merger with same parport and hops **
+                // ** fix for dart controller merger bug **
+                // ** if devType is DEVICE_TYPE_MERGER_0 and no device is found, search for a contrl merger with same parport and hops **
                 if (foundDevices.Count == 0 && givenDev.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MERGER_0)
                 {
                     // When a DEVICE_TYPE_MERGER_0 has no match, a two-port controller merger with

@@ -105,7 +105,7 @@ namespace Pro64AnetNim
             calcSAValuesFlag = new DataItem<bool>("CalcSAValuesFlag", this, false);
             clockMasterDev = new ReadOnlyDataItem<DeviceData>("ClockMasterDev", this, null);
             controlMasterDev = new ReadOnlyDataItem<DeviceData>("ControlMasterDev", this, null);
-            // One bit for each DataChangedIndex value below END.
+            // One bit for each NetworkDataChangedFlagId value below MAX_NETWORK_DATA_FLAG.
             dataChangedFlags = new BitArrayDataItem("DataChangedFlags", this, (int)NetworkDataChangedFlagId.MAX_NETWORK_DATA_FLAG);
             // ForceCurrentChanges is set on this item so that flag writes are raised as current
             // changes.

@@ -66,14 +66,15 @@ namespace Pro64AnetNim
             localDataStore = new LocalData();
             networkDataStore = new NetworkData();
             deviceList = new DeviceDataList("Devices", false);
-            // ExecMode starts at StopProcessing, which neither switch in execModeChanged acts on,
-            // so no mode processor runs until the mode is changed.
+            // ExecMode starts at API_EXEC_MODE_NONE, which neither switch in execModeChanged acts
+            // on, so no mode processor runs until the mode is changed.
             execMode = new ReadOnlyDataItem<ApiExecMode>("ExecMode", this, ApiExecMode.API_EXEC_MODE_NONE);
             currentTime = new ReadOnlyDataItem<DateTime>("CurrentTime", this, DateTime.Now);
 
-            // The dummy channels use index 255 and the dummy port uses VDCPortId.UNDEFINED_VDC_SERIAL_PORT. Below,
-            // the dummy device gets NetworkId and AppId 65535 and a false functional flag. These
-            // writes must happen before InitComplete makes the dummies ReadOnly.
+            // The dummy channels use index 255 and the dummy port uses
+            // VDCPortId.UNDEFINED_VDC_SERIAL_PORT. Below, the dummy device gets NetworkId and AppId
+            // 65535 and a false functional flag. These writes must happen before InitComplete makes
+            // the dummies ReadOnly.
             _dummyDevice = new DeviceData();
             _dummyAudioInChan = new AudioInputChanData(255);
             _dummyAudioOutChan = new AudioOutputChanData(255);
@@ -141,10 +142,10 @@ namespace Pro64AnetNim
         /// <summary>
         /// This method is static, so the root is found through the changed item's parent rather
         /// than through this. The old mode is shut down first, then the new one is started. For
-        /// example, going from DemoMode to NetworkMode stops the demo processor, logs "Entering
-        /// Online mode" and starts the network processor. API_EXEC_SUPERVISOR_MODE turns the static
-        /// DataItemBase.AutoCommit on when entered and off when left, which affects every data
-        /// item. Other modes do nothing on either side.
+        /// example, going from API_EXEC_LOCAL_MODE to API_EXEC_LIVE_MODE stops the demo processor,
+        /// logs "Entering Online mode" and starts the network processor. API_EXEC_SUPERVISOR_MODE
+        /// turns the static DataItemBase.AutoCommit on when entered and off when left, which
+        /// affects every data item. Other modes do nothing on either side.
         /// </summary>
         private static void execModeChanged(IDataItem di, IDataItemChangeEventArgs e)
         {

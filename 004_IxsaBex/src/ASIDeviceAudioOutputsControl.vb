@@ -14,8 +14,6 @@ Public Class ASIDeviceAudioOutputsControl
         InitializeComponent()
 
         Me.channelGainColumn.Visible = False
-        Me.Width = Me.Width - Me.channelGainColumn.Width
-        Me.outputsTableLabel.Width = Me.Width
     End Sub
 
     ''' <summary>

@@ -45,24 +45,22 @@ Partial Public Class AllFrameDeviceOverviewControl
 
 
     'List of labels to update for channel set controls
-    Private inputStatusLabelList As System.Collections.Generic.List(Of Label)
+    Private inputStatusLabelList As New System.Collections.Generic.List(Of Label)
     ''' <summary>
-    ''' These lists are declared without New, so each stays Nothing until it is assigned, and an
-    ''' Add, Count or index on it before then throws NullReferenceException. The channel lists come
-    ''' in status/ID pairs per direction. When a pair is read with a shared index i, both lists must
-    ''' hold their labels in the same channel order so entry i refers to the same channel.
+    ''' The channel lists come in status/ID pairs per direction. When a pair is read with a
+    ''' shared index i, both lists must hold their labels in the same channel order so entry i
+    ''' refers to the same channel.
     ''' </summary>
-    Private inputIDLabelList As System.Collections.Generic.List(Of Label)
-    Private outputStatusLabelList As System.Collections.Generic.List(Of Label)
-    Private outputIDLabelList As System.Collections.Generic.List(Of Label)
+    Private inputIDLabelList As New System.Collections.Generic.List(Of Label)
+    Private outputStatusLabelList As New System.Collections.Generic.List(Of Label)
+    Private outputIDLabelList As New System.Collections.Generic.List(Of Label)
 
     ''' <summary>
-    ''' Like the channel lists, these module lists are Nothing until assigned. One entry per module
-    ''' gives six entries, indices 0 to 5 if filled in letter order A to F. The ID and type lists
-    ''' must follow the same order to be read by a shared index.
+    ''' One entry per module gives six entries, indices 0 to 5 if filled in letter order A to F.
+    ''' The ID and type lists must follow the same order to be read by a shared index.
     ''' </summary>
-    Private moduleIDLabelList As System.Collections.Generic.List(Of Label)
-    Private moduleTypeLabelList As System.Collections.Generic.List(Of Label)
+    Private moduleIDLabelList As New System.Collections.Generic.List(Of Label)
+    Private moduleTypeLabelList As New System.Collections.Generic.List(Of Label)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

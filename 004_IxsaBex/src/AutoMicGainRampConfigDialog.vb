@@ -35,6 +35,10 @@ Public Class AutoMicGainRampConfigDialog
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
         myNMI = IxsaBexMDIParent.NMI
         Me.NMIAudioSlotInfoListBindingSource.DataSource = myNMI.AudioSlotList
+        ' The grid binds its columns to the list's properties only when its own DataSource is set,
+        ' so it is set again now that the binding source holds the list.
+        Me._AudioSlotOwnerListDataGridView.DataSource = Nothing
+        Me._AudioSlotOwnerListDataGridView.DataSource = Me.NMIAudioSlotInfoListBindingSource
         MyBase.OnLoad(e)
 
         With Me

@@ -1808,8 +1808,14 @@ ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs)
     ''' 
     ''' <param name="e">Contains the event parameters.</param>
     Private Sub lineInputsDataGridView_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
-        ' Every selection change re-applies the rule in focusSelectedControl.
-        focusSelectedControl()
+        ' Every selection change re-applies the rule in focusSelectedControl, once the grid has
+        ' finished moving: Mono raises this event between clearing the old row and selecting the
+        ' new one, when no row is selected yet.
+        If Me.IsHandleCreated Then
+            Me.BeginInvoke(New MethodInvoker(AddressOf focusSelectedControl))
+        Else
+            focusSelectedControl()
+        End If
     End Sub
     ''' <summary>Handles parent Activated events in order to set the input focus
     ''' on the currently selected control object.</summary>

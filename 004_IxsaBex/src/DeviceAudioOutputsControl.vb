@@ -81,6 +81,15 @@ Public Class DeviceAudioOutputsControl
                 SetChannelRange()
                 Me.outputsDataGridView.Rows.Add(chanRowCt)
 
+                ' The control, the grid and the title are as wide as the visible columns.
+                Dim viewWidth As Integer = 1
+                For Each column As DataGridViewColumn In outputsDataGridView.Columns
+                    If column.Visible Then viewWidth += column.Width
+                Next
+                Me.Width = viewWidth
+                Me.outputsDataGridView.Width = viewWidth
+                Me.outputsTableLabel.Width = viewWidth
+
                 ' Center the control in its panel, or widen the panel when it is narrower.
                 If Me.Parent.Width < Me.Width Then
                     Me.Parent.Width = Me.Width + 6

@@ -161,8 +161,9 @@ Module DeviceDetailsUtil
                 Dim newUserLabel As String = textboxControl.Text
                 Dim storedUserLabel As String = deviceDataSource.UserLabel
                 ' Visual Basic string equality treats Nothing and an empty string as equal. So an
-                ' empty box for a device whose label is Nothing writes nothing.
-                If Not (newUserLabel = storedUserLabel) Then
+                ' empty box for a device whose label is Nothing writes nothing. The prompt shown
+                ' for an unlabeled device is never written as its label.
+                If Not (newUserLabel = storedUserLabel) AndAlso newUserLabel <> IxsaBexConstants.DEVICE_DETAILS_USER_LABEL_EMPTY_STRING Then
                     deviceDataSource.UserLabel = newUserLabel
                 End If
             End If

@@ -298,10 +298,10 @@ Module IxsaBexMDIParentStatusBarUtil
         ' Search for any sample rate flag set to "True";
         ' a single match means that the Clock Master has capabilities to run at the specified sample rate.
         With IxsaBexMDIParent
-            Dim sampleRateFlag As SampleRateCapableFlagID = SampleRateCapableFlagID.SAMPLE_RATE_048_0K_CAPABLE
+            Dim sampleRateFlag As SampleRateCapableFlagID = SampleRateCapableFlagID.SAMPLE_RATE_044_1K_CAPABLE
             Do
                 ' Flags are indexed by the enum's byte value in nimClockMasterDeviceData. The scan
-                ' starts at the 48 kHz flag and stops after the flag whose byte value is 5.
+                ' starts at the first flag (byte value 0) and stops after the flag whose byte value is 5.
                 If .nimClockMasterDeviceData.SampleRateCapableFlags(CByte(sampleRateFlag)) = True Then
                     hasCapabilities = True
                     Exit Do
@@ -432,7 +432,7 @@ Module IxsaBexMDIParentStatusBarUtil
 
             ' Then order the sample rates in ascending order and only add the sample rates the clock master
             ' is capable of running at onto the drop-down list.
-            Dim sampleRateFlag As SampleRateCapableFlagID = SampleRateCapableFlagID.SAMPLE_RATE_048_0K_CAPABLE
+            Dim sampleRateFlag As SampleRateCapableFlagID = SampleRateCapableFlagID.SAMPLE_RATE_044_1K_CAPABLE
             Dim sampleRateId As SampleRateId
             Do
                 If (.nimClockMasterDeviceData.SampleRateCapableFlags(CByte(sampleRateFlag)) = True) Then

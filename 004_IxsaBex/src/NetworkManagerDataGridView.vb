@@ -47,6 +47,17 @@ Public Class NetworkManagerDataGridView
     Public Sub New()
     End Sub
 
+    ''' <summary>
+    ''' A disposed grid lets go of its data source, so a change to the list after its window has
+    ''' closed no longer reaches it.
+    ''' </summary>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            Me.DataSource = Nothing
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
 #Region "Events"
     Public Event ProcDataGridViewKey(ByVal sender As Object, ByRef e As KeyEventArgs)
     Public Event ProcDialogKey(ByVal sender As Object, ByRef e As KeyEventArgs)

@@ -70,6 +70,10 @@ Partial Public Class NetworkOverview1ChildForm
         Me.NetworkManagerInterfaceBindingSource.DataSource = myNIMNetworkManagerInterfaceData
         myNIMDeviceListData = myNIMNetworkManagerInterfaceData.FilteredDeviceList
         Me.NMIDeviceListBindingSource.DataSource = myNIMDeviceListData
+        ' The grid binds its columns to the list's properties only when its own DataSource is set,
+        ' so it is set again now that the binding source holds the list.
+        Me.networkOverview1DataGridView.DataSource = Nothing
+        Me.networkOverview1DataGridView.DataSource = Me.NMIDeviceListBindingSource
 
         'Configure Filter and Sort List
         With myNIMDeviceListData

@@ -129,7 +129,9 @@ Public Class DGV_AudioInSlotSelectionComboBoxCell
             renderingBitmap.Dispose()
             renderingBitmap = New Bitmap(cellBounds.Width, cellBounds.Height)
         End If
-        ' The picker is a child of the grid, placed above its visible area.
+        ' The picker is a child of the grid, placed above its visible area. Closing that grid's
+        ' window disposes it, so another grid then gets a new one.
+        If paintingSlotSelectionComboBox.IsDisposed Then paintingSlotSelectionComboBox = New AudioInSlotSelectionComboBox()
         If paintingSlotSelectionComboBox.Parent Is Nothing OrElse Not paintingSlotSelectionComboBox.Parent.Visible Then
             paintingSlotSelectionComboBox.Parent = DataGridView
         End If

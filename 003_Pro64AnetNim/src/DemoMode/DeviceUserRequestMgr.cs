@@ -103,9 +103,9 @@ namespace Pro64AnetNim.DemoMode
             bool newValue = (bool)e.PendingValue;
             DeviceData device = (DeviceData)di.Parent.Device;
 
-            // A76N devices always accept this flag, and DEVICE_TYPE_ALLFRAME_0 devices accept it
-            // only while a mic module is present. Any other type leaves the flag as it is without
-            // raising an error.
+            // DEVICE_TYPE_MIC_IN_0 devices always accept this flag, and DEVICE_TYPE_ALLFRAME_0
+            // devices accept it only while a mic module is present. Any other type leaves the flag
+            // as it is without raising an error.
             if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MIC_IN_0) ||
                 ((device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_ALLFRAME_0) && device.Standard.isAnyMicModulePresent()))
             {
@@ -203,8 +203,8 @@ namespace Pro64AnetNim.DemoMode
             {
                 // The bound comes from the network's audio slot count rather than the device's own
                 // module slots. With 64 slots, 63 is accepted and 64 is rejected with
-                // API_ERROR_CHANGE_DENIED unless it equals Unavailable. Non-
-                // DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0 devices ignore the request silently.
+                // API_ERROR_CHANGE_DENIED unless it equals Unavailable. Devices of other types
+                // ignore the request silently.
                 if (newValue >= SlotUtil.getAudioSlotCount((RootDataStore)di.Parent.Root) &&
                     (newValue != (Byte)AudioDataConst.INVALID_AUDIO_SLOT))
                 {
@@ -221,7 +221,7 @@ namespace Pro64AnetNim.DemoMode
             RemoteCtrlGroupId newValue = (RemoteCtrlGroupId)e.PendingValue;
             DeviceData device = (DeviceData)di.Parent.Device;
 
-            // Four device types accept a remote control group, and an DEVICE_TYPE_ALLFRAME_0
+            // Four device types accept a remote control group, and a DEVICE_TYPE_ALLFRAME_0
             // qualifies only while a mic module is present, the same rule as the input meter flag.
             // Other types drop the request without an error.
             if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0) ||
@@ -253,8 +253,8 @@ namespace Pro64AnetNim.DemoMode
 
             if (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_MIC_IN_0)
             {
-                // Preset ids 0 to 15 are accepted on A76N devices; other types ignore the request
-                // without an error.
+                // Preset ids 0 to 15 are accepted on DEVICE_TYPE_MIC_IN_0 devices; other types
+                // ignore the request without an error.
                 if (newValue >= 16)
                 {
                     di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
@@ -310,7 +310,7 @@ namespace Pro64AnetNim.DemoMode
             bool newValue = (bool)e.PendingValue;
             DeviceData device = (DeviceData)di.Parent.Device;
 
-            // All the Y2 control flags share this gate: only A72M and A86T devices change them,
+            // All the Y2 control flags share this gate: only the two Y2 card types change them,
             // and other types drop the request silently.
             if ((device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0) ||
                 (device.Standard.TypeId.CurrentValue == DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1))
@@ -397,8 +397,8 @@ namespace Pro64AnetNim.DemoMode
 
                 // Becoming clock master is granted at once to the control master. Otherwise the
                 // device must have ClkMasterAllowedFlag set and the control master must not be an
-                // A86T or A72M. If neither branch applies, isSuccessful stays false and the
-                // request is dropped without an error.
+                // one of the two Y2 card types. If neither branch applies, isSuccessful stays false
+                // and the request is dropped without an error.
                 if (newValue)  //Request to change to clock master
                 {
                     if (device.Standard.CtrlMasterFlag.CurrentValue)

@@ -84,8 +84,8 @@ namespace Pro64AnetNim.DemoMode
         /// <summary>
         /// The order of steps matters: capability check, then removal on 255, then range and
         /// ownership checks, then the move of an active transmission. Example: an active port on
-        /// slot 3 that asks for unowned slot 7 frees slot 3 (UNDEFINED_SERIAL_PORT_TYPE, no device or port) and fills
-        /// slot 7 with its PortType, device and port before TxSlot becomes 7.
+        /// slot 3 that asks for unowned slot 7 frees slot 3 (UNDEFINED_SERIAL_PORT_TYPE, no device
+        /// or port) and fills slot 7 with its PortType, device and port before TxSlot becomes 7.
         /// </summary>
         private static void txSlotChangeRequest(IDataItem di, IDataItemChangeEventArgs e)
         {

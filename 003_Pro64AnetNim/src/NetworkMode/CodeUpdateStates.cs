@@ -262,8 +262,7 @@ namespace Pro64AnetNim.NetworkMode
             DS.Local.LogInfoMsg.CurrentValue = StringTable.GetString(StringId.STRING_CODE_UPDATE_BEGIN)
                 + DS.CodeUpdate.UpdatingDevice.CurrentValue.Standard.DeviceLabel.CurrentValue;
 
-            // ** Change the application process priority to high to try to keep
-            // LOCAL_UPDATE_DEVICE_CONNECTED communications open **
+            // ** Change the application process priority to high to try to keep RS232 communications open **
             System.Diagnostics.Process.GetCurrentProcess().PriorityClass = System.Diagnostics.ProcessPriorityClass.High;
             // The priority is read back after setting it, so the log shows the value actually in
             // effect.

@@ -145,8 +145,8 @@ namespace Pro64AnetNim.NetworkMode {
       if (momData.ComPortOpenFlag.CurrentValue) {
         bool absoluteAddress = false;
 
-        // Only a broadcast SET of PARAM_ID_CORE_CODE_UPDATE_PREPARE uses absolute addressing; all
-        // other messages, including those whose upcast is null, stay relative.
+        // Only a broadcast core write of PARAM_ID_CORE_CODE_UPDATE_PREPARE uses absolute
+        // addressing; all other messages, including those whose upcast is null, stay relative.
         CoreCtrlBusMsg coreCtrlBusMsg = msg.CoreCtrlBusMsgUpcast;
         if (coreCtrlBusMsg != null && coreCtrlBusMsg.SrcDestId == 65535 
           && coreCtrlBusMsg.CmdId == CtrlBusMsgCmdId.CMD_ID_CORE_WRITE && coreCtrlBusMsg.CoreParamId ==  CoreCtrlBusMsgParamId.PARAM_ID_CORE_CODE_UPDATE_PREPARE)  {
@@ -168,9 +168,9 @@ namespace Pro64AnetNim.NetworkMode {
           if (!((RootDataStore) ((IDataNode) di).Parent.Root).CodeUpdate.UpdateInProgress.CurrentValue ) {
             ComInterface.SendCtrlBusMsg(momData.ComPortName.CurrentValue, msg, absoluteAddress);
 
-            // Sent status requests are kept for retry: CMD_ID_CORE_STATUS_REQ always, GET only
-            // while its age is within MSG_RETRY_TIMETOUT_SECONDS, so a GET resent at age 4 is not
-            // tracked again.
+            // Sent status requests are kept for retry: core requests always, app requests only
+            // while their age is within MSG_RETRY_TIMETOUT_SECONDS, so an app request resent at
+            // age 4 is not tracked again.
             if ((msg.MessageAge.Seconds <= MSG_RETRY_TIMETOUT_SECONDS
                 && msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ)
                   || msg.CmdId == CtrlBusMsgCmdId.CMD_ID_CORE_STATUS_REQ )  {

@@ -1,10 +1,11 @@
 /*
- * On entry, sends an app-continue code update message to each non-functional device that is
- * allowed to run and whose app revision is compatible with the control master's. Nothing is sent
- * if the last code update succeeded or failed, or if startup is turned off by environment variable
- * or command-line switch. The state then waits at least LIST_READY_DELAY_SEC ticks with an empty
- * transmit queue before setting NetworkPresent to NETWORK_INFO_READY and progress to 100. Disconnect,
- * connection reset and device entry/exit checks run first on every pass and leave the state.
+ * On entry, sends an app-continue code update message to each non-functional device that is allowed
+ * to run and whose app revision is compatible with the control master's. Nothing is sent if the
+ * last code update succeeded or failed, or if startup is turned off by environment variable or
+ * command-line switch. The state then waits at least LIST_READY_DELAY_SEC ticks with an empty
+ * transmit queue before setting NetworkPresent to NETWORK_INFO_READY and progress to 100.
+ * Disconnect, connection reset and device entry/exit checks run first on every pass and leave the
+ * state.
  */
 namespace Pro64AnetNim.NetworkMode
 {

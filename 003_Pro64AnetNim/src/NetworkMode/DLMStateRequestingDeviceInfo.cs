@@ -272,7 +272,7 @@ namespace Pro64AnetNim.NetworkMode
             {
                 // The handler stores nothing itself; it only starts a processing pass. The pass
                 // runs on a PARAM_ID_APP_DEVICE_UNIQUE_ID response in network-manager mode and on
-                // an PARAM_ID_APP_REVISION response otherwise.
+                // a PARAM_ID_APP_REVISION response otherwise.
                 if (this.DS.Network.NetworkManagerCompatible.CurrentValue)
                 {
                     if (ctrlBusMsg.AppParamId == AppCtrlBusMsgParamId.PARAM_ID_APP_DEVICE_UNIQUE_ID)

@@ -1,8 +1,8 @@
 /*
- * Finds the network id and firmware revision of the device on the NETWORK_DEVICE_CONNECTED port. Both requests go
- * out on entry and again every second until both answers arrive. The revision decides whether the
- * network manager protocol and port CRC are used. All network data is then cleared before the
- * supported device count is requested.
+ * Finds the network id and firmware revision of the device on the NETWORK_DEVICE_CONNECTED port.
+ * Both requests go out on entry and again every second until both answers arrive. The revision
+ * decides whether the network manager protocol and port CRC are used. All network data is then
+ * cleared before the supported device count is requested.
  */
 using Pro64ANetUtil;
 using Pro64ANetCom.CtrlBusMsg;

@@ -1,11 +1,11 @@
 /*
- * Identifies the single device on a direct LOCAL_UPDATE_DEVICE_CONNECTED COM connection. Entry clears network
- * settings and both device lists, then sends a device info request and arms a 5-second timer. Each
- * one-second tick counts the timer down, and a processing pass resends the request at zero, with
- * no retry limit. A status reply builds a one-entry connection list and a DeviceData record at
- * network id 0, then starts a pass. When exactly one device exists, the pass reports it resolved
- * and moves to StateLocalDeviceSyncComplete; a change of connection type moves to
- * StateNoDevicePresent instead.
+ * Identifies the single device on a direct LOCAL_UPDATE_DEVICE_CONNECTED COM connection. Entry
+ * clears network settings and both device lists, then sends a device info request and arms a
+ * 5-second timer. Each one-second tick counts the timer down, and a processing pass resends the
+ * request at zero, with no retry limit. A status reply builds a one-entry connection list and a
+ * DeviceData record at network id 0, then starts a pass. When exactly one device exists, the pass
+ * reports it resolved and moves to StateLocalDeviceSyncComplete; a change of connection type moves
+ * to StateNoDevicePresent instead.
  */
 namespace Pro64AnetNim.NetworkMode
 {

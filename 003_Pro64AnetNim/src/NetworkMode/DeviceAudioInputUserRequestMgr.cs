@@ -372,8 +372,8 @@ namespace Pro64AnetNim.NetworkMode
 
     /// <summary>
     /// The four mic flag handlers and the gain handler share one layout. Each fills only entry 0 of
-    /// the settings array, sets RemoteGroup to REMOTE_GROUP_OFF and AudioType to 1, and clears all setting
-    /// flags before setting their own bits.
+    /// the settings array, sets RemoteGroup to REMOTE_GROUP_OFF and AudioType to 1, and clears all
+    /// setting flags before setting their own bits.
     /// </summary>
     private static void micPhaseFlagChangeRequest(IDataItem di, IDataItemChangeEventArgs e)
     {

@@ -127,9 +127,9 @@ namespace Pro64AnetNim.NetworkMode
         /// Handles a pending ManualAnetRxCfg change by sending a manual mode Rx/Tx request that
         /// carries only the receive port setting. The pending value is cast to AnetPortConfigId
         /// only after validation, so any change the validator makes to it is what gets sent.
-        /// TxPortCfg is set to AnetPortConfigId.ANET_PORT_CFG_INVALID so that the one message type can carry an
-        /// Rx-only update. Nothing is sent if the flag is false or validation clears the pending
-        /// change.
+        /// TxPortCfg is set to AnetPortConfigId.ANET_PORT_CFG_INVALID so that the one message type
+        /// can carry an Rx-only update. Nothing is sent if the flag is false or validation clears
+        /// the pending change.
         /// </summary>
         private static void manualAnetRxCfgChangeRequest (IDataItem di, IDataItemChangeEventArgs e)
         {

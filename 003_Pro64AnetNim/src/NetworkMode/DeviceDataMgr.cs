@@ -509,7 +509,7 @@ namespace Pro64AnetNim.NetworkMode
                     root.Local.TxCtrlBusMsg.CurrentValue = ctrlmsg;
                 }
 
-                // request DIGIMAX or DEVICE_TYPE_ASI_0 meter values
+                // request meter values
                 if (flags[(int) DeviceDataChangedFlagId.DEVICE_DATA_FLAG_METER_FLAGS] &&
                     ByteArrayUtil.UnicodeToFloat(dev.Standard.FirmwareRevList[(int) FirmwareRevId.APP_FIRMWARE_REV])
                     >= 4.0)
@@ -1101,7 +1101,8 @@ namespace Pro64AnetNim.NetworkMode
                     // update VDC labels if needed
                     for (byte i = 0; i < dev.Vdc.PortList.Count; ++i)
                     {
-                        // Ports 0 and 1 are the UARTs (labels after the GPI label) and port 2 is the GPIO.
+                        // Ports 0 and 1 are the UARTs (labels after the GPI label) and port 2 is
+                        // the GPIO.
                         if (((VDCPortData) dev.Vdc.PortList[i]).Label.IsChangePending)
                         {
                             var labelmsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);

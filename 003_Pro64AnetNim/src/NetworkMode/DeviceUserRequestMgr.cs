@@ -948,8 +948,8 @@ namespace Pro64AnetNim.NetworkMode
             // Internal clock source
             if (newClkSrc == DeviceClkSource.CLK_SRC_PRO64)
             {
-              // For DEVICE_TYPE_ALLFRAME_0 devices, INTERNAL is always accepted, whatever modules
-              // are fitted.
+              // For DEVICE_TYPE_ALLFRAME_0 devices, CLK_SRC_PRO64 is always accepted, whatever
+              // modules are fitted.
               allowedSrc = true;
             }
             // PTP AoIP source
@@ -992,8 +992,7 @@ namespace Pro64AnetNim.NetworkMode
           }
           else
           {
-            // A source that fails its rule is refused with API_ERROR_CHANGE_DENIED, which differs
-            // from the error codes the other checks in this class use.
+            // A source that fails its rule is refused with API_ERROR_CHANGE_DENIED.
             di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
           }
         }

@@ -46,8 +46,8 @@ namespace Pro64AnetNim.NetworkMode
             if (dev.AllowUserChangeProcessing.CurrentValue)
             {
                 // The item's parent must be a VDC port. Its Id selects the label id, and any id
-                // other than A, B or C gives INVALID_LABEL_ID and a API_ERROR_CHANGE_DENIED without
-                // sending anything.
+                // other than A, B or C gives INVALID_LABEL_ID and an API_ERROR_CHANGE_DENIED
+                // without sending anything.
                 var port = (VDCPortData)di.Parent;
                 var outMsg = new AppDeviceLabelsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE);
 

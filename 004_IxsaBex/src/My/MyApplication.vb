@@ -70,9 +70,13 @@ Namespace My
             Dim dumpFileNamePrefix As String = My.Computer.FileSystem.SpecialDirectories.Temp & IO.Path.DirectorySeparatorChar & "GarvavikIxsaBexException-" & DateTime.Now.ToString("yyyyMMddHHmmss")
 
             ' The error text is written before the state dump, so it is kept even if the dump
-            ' fails.
+            ' fails. The state is dumped only from a main form that was made and got its NMI; the
+            ' default instance is not read here, since a failed main form would be made again.
             My.Computer.FileSystem.WriteAllText(dumpFileNamePrefix & ".txt", e.Exception.ToString(), False)
-            IxsaBexMDIParent.NMI.DumpStateToXmlFile(dumpFileNamePrefix & ".xml")
+            Dim mainWindow As IxsaBexMDIParent = TryCast(Me.MainForm, IxsaBexMDIParent)
+            If mainWindow IsNot Nothing AndAlso mainWindow.NMI IsNot Nothing Then
+                mainWindow.NMI.DumpStateToXmlFile(dumpFileNamePrefix & ".xml")
+            End If
 
             Throw e.Exception
         End Sub

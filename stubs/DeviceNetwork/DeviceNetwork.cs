@@ -1,0 +1,572 @@
+/*
+ * Stands for the network of audio devices that the program reaches through its serial port: the
+ * locally connected device, the control master (id 0) and the devices behind it. It sits on the
+ * far end of a pseudo-terminal pair, whose path is given on the command line, and speaks the link
+ * the program's com layer speaks: zero-delimited COBS frames, a clear-to-send after every data
+ * frame, the connection query, control-bus messages on pipes 03/04 and bootloader messages on
+ * pipes 05/06. Each device keeps its own state (type, place in the tree, firmware revision,
+ * mutes, labels, slot maps, flags, clock source, sample rate); every reply is built from what is
+ * asked and what is held. The devices run legacy firmware (application revision below 3.0), so
+ * the link runs without checksummed frames and each write is answered by the status reply the
+ * device would push. A device told to prepare for a code update drops into its bootloader, takes
+ * the image frame by frame (one OK per frame) and, once the frames stop, restarts with its type.
+ *
+ * Usage: mono DeviceNetwork.exe <pty path> [host id] [-v]
+ */
+using System;
+using System.Collections.Generic;
+using System.IO;
+using System.Linq;
+using System.Threading;
+
+namespace DeviceNetwork
+{
+    /// <summary>One device on the network and the settings it holds.</summary>
+    class Device
+    {
+        public ushort Id;
+        public byte Type;
+        public byte Inputs, Outputs, InBase, OutBase;  // channel counts, first slots
+        public ushort Parent;
+        public byte Port;
+        public byte AppMajor = 2, AppMinor = 10;
+        public bool Boot;               // running its bootloader (not functional, type unknown)
+        public bool Updating;           // a begin-update came: image frames follow
+        public readonly List<byte> Image = new List<byte>();
+        public int Frames;
+        public DateTime LastFrame;
+        public readonly Dictionary<ushort, byte[]> Param = new Dictionary<ushort, byte[]>();
+        public readonly Dictionary<byte, byte[]> Labels = new Dictionary<byte, byte[]>();
+
+        public Device(ushort id, byte type, ushort parent, byte port, byte ins, byte inBase, byte outs, byte outBase)
+        {
+            Id = id; Type = type; Parent = parent; Port = port;
+            Inputs = ins; InBase = inBase; Outputs = outs; OutBase = outBase;
+            Reset();
+        }
+
+        /// <summary>Factory settings.</summary>
+        public void Reset()
+        {
+            Param.Clear();
+            Labels.Clear();
+            Param[0x03] = new byte[] { (byte)(Id + 1), 0 };          // app id
+            Param[0x0A] = new byte[] { 0 };                          // beacon
+            Param[0x0B] = new byte[] { (byte)(Id == 0 ? 1 : 0) };    // clock master flag
+            Param[0x0D] = new byte[] { 0, 0 };                       // clock master id
+            Param[0x15] = new byte[] { 0 };                          // user network mute
+            Param[0x09] = new byte[] { 2 };                          // sample rate 48 kHz
+            Param[0x38] = new byte[] { 0, 0 };                       // clock source actual, desired
+            Param[0x4E] = new byte[] { 0 };                          // edit lock
+            Param[0x3E] = new byte[8];                               // active inputs
+            Param[0x42] = new byte[8];                               // input mutes
+            Param[0x44] = new byte[4];                               // input stereo links
+            Param[0x46] = new byte[8];                               // active outputs
+            Param[0x40] = Enumerable.Repeat((byte)0xFF, 64).ToArray(); // input slot map: slot -> channel
+            Param[0x48] = Enumerable.Repeat((byte)0xFF, 64).ToArray(); // output slot map: channel -> slot
+            for (int i = 0; i < Inputs && InBase + i < 64; i++) Param[0x40][InBase + i] = (byte)i;
+            for (int i = 0; i < Outputs && OutBase + i < 64; i++) Param[0x48][i] = (byte)(OutBase + i);
+            // Capabilities: channel counts, no mic inputs, two network ports, clock sources,
+            // all six sample rates, no data ports; the control master may be control and clock
+            // master.
+            byte[] caps = new byte[17];
+            caps[0] = Inputs; caps[1] = Outputs; caps[3] = 2;
+            caps[6] = (byte)(Id == 0 ? 0x0F : 0x01);
+            caps[14] = 0x3F;
+            caps[16] = (byte)(Id == 0 ? 0x06 : 0x00);
+            Param[0x34] = caps;
+            if (Type == 13)
+                Param[0x59] = new byte[] { 0, 0, 0 };                // standby, read-only, no modules
+            Labels[0] = Text("Device " + Id);
+        }
+
+        public static byte[] Text(string s)
+        {
+            byte[] b = new byte[16];
+            for (int i = 0; i < s.Length && i < 16; i++) b[i] = (byte)s[i];
+            return b;
+        }
+
+        public ushort AppCrc { get { return (ushort)(0x4100 + Type * 16 + AppMinor); } }
+    }
+
+    static class Program
+    {
+        const byte CONNECTED = 0x01, READY_CTS = 0x02, LOCAL_USE = 0x03, CTRL_BUS = 0x04;
+        const byte FROM_BOOT = 0x05, TO_BOOT = 0x06, ECHO_REQ = 0x88, ECHO_GOOD = 0x89, ECHO_BAD = 0x8A;
+        const ushort MAX_DEVICES = 8;
+        const int RESTART_AFTER_MS = 3000;   // quiet time after the last image frame
+
+        static readonly object _lock = new object();
+        static Stream _tx;
+        static bool _verbose;
+        static ushort _host;
+        static readonly List<Device> _devs = new List<Device>
+        {
+            new Device(0, 5, 0, 0xFF, 16, 0, 16, 16),  // digital in/out, control and clock master (no parent port)
+            new Device(1, 0, 0, 1, 16, 16, 0, 0),   // analog in
+            new Device(2, 1, 0, 2, 0, 0, 16, 0),    // analog out
+            new Device(3, 13, 1, 1, 24, 32, 24, 0), // frame with modules, behind device 1
+        };
+
+        static int Main(string[] args)
+        {
+            if (args.Length < 1)
+            {
+                Console.Error.WriteLine("usage: DeviceNetwork.exe <pty path> [host id] [-v]");
+                return 2;
+            }
+            _verbose = args.Contains("-v");
+            ushort h;
+            if (args.Length > 1 && ushort.TryParse(args[1], out h) && h < _devs.Count) _host = h;
+
+            Stream rx = new FileStream(args[0], FileMode.Open, FileAccess.Read, FileShare.ReadWrite, 1);
+            _tx = new FileStream(args[0], FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1);
+            Console.WriteLine("device network on " + args[0] + ": " + _devs.Count + " devices, host " + _host);
+
+            new Thread(Restarts) { IsBackground = true }.Start();
+
+            List<byte> chunk = new List<byte>();
+            byte[] buf = new byte[512];
+            int n;
+            while ((n = rx.Read(buf, 0, buf.Length)) > 0)
+            {
+                for (int i = 0; i < n; i++)
+                {
+                    lock (_lock)
+                    {
+                        if (_devs[_host].Boot) { Raw(buf[i]); continue; }
+                        if (buf[i] != 0) { chunk.Add(buf[i]); continue; }
+                        if (chunk.Count > 0) Frame(chunk);
+                        chunk.Clear();
+                    }
+                }
+            }
+            return 0;
+        }
+
+        /// <summary>One zero-delimited chunk from the program.</summary>
+        static void Frame(List<byte> chunk)
+        {
+            // The connection query is written raw, not as a COBS frame.
+            if (chunk.Count == 2 && chunk[0] == 0x01 && chunk[1] == 0x09)
+            {
+                Log("query -> connected");
+                Send(new byte[] { CONNECTED });
+                return;
+            }
+            byte[] f = Unstuff(chunk);
+            if (f == null || f.Length < 1)
+            {
+                Log("refused malformed frame of " + chunk.Count + " bytes");
+                return;
+            }
+            switch (f[0])
+            {
+                case LOCAL_USE:
+                    if (f.Length >= 3 + 5) CtrlBus(_devs[_host], f.Skip(3).ToArray());
+                    break;
+                case CTRL_BUS:
+                    if (f.Length >= 3 + 5) CtrlBus(Find(Get16(f, 1)), f.Skip(3).ToArray());
+                    break;
+                case TO_BOOT:
+                    if (f.Length >= 4) Bootloader(Find(Get16(f, 1)), f.Skip(3).ToArray());
+                    break;
+                case ECHO_REQ:
+                    Echo(f);
+                    break;
+                default:
+                    Log("ignored pipe " + f[0].ToString("X2"));
+                    return;
+            }
+            Send(new byte[] { READY_CTS });
+        }
+
+        static Device Find(ushort id)
+        {
+            return id < _devs.Count ? _devs[id] : null;
+        }
+
+        // ---- control bus ----
+
+        static void CtrlBus(Device d, byte[] m)
+        {
+            byte cmd = m[0];
+            ushort len = Get16(m, 1), pid = Get16(m, 3);
+            byte[] data = m.Skip(5).Take(Math.Max(0, len - 2)).ToArray();
+            if (d == null || d.Boot)
+            {
+                Log("no answer from " + (d == null ? "absent device" : "device " + d.Id + " (bootloader)"));
+                return;
+            }
+            Log("dev " + d.Id + " cmd " + cmd.ToString("X2") + " param " + pid.ToString("X2") + " [" + Hex(data) + "]");
+            switch (cmd)
+            {
+                case 0x81:
+                    if (pid == 0x01)
+                        Reply(d, 0x82, pid, new byte[] { (byte)d.Id, (byte)(d.Id >> 8), 0 });
+                    else if (pid == 0x02)
+                        Reply(d, 0x82, pid, new byte[] { 0xFF, 0xFF, (byte)_devs.Count, 0, (byte)MAX_DEVICES, 0 });
+                    break;
+                case 0x83:
+                    if (pid == 0x0A && data.Length >= 3)
+                    {
+                        // Code-update prepare: the device restarts into its bootloader, leaves the
+                        // network as a functional device and comes back non-functional.
+                        d.Boot = true;
+                        d.Updating = false;
+                        _rawQueried = false;
+                        if (d.Id != _host) NetworkChanged();
+                    }
+                    break;
+                case 0x01:
+                    byte[] status = Status(d, pid, data);
+                    if (status != null) Reply(d, 0x02, pid, status);
+                    // Legacy firmware has no change flags to poll: once asked for its revision, a
+                    // device tells its capabilities and settings itself.
+                    if (pid == 0x22)
+                        foreach (ushort p in new ushort[] { 0x34, 0x0D, 0x09, 0x38, 0x3E, 0x42, 0x40, 0x46, 0x48 })
+                            Reply(d, 0x02, p, d.Param[p]);
+                    break;
+                case 0x03:
+                    foreach (KeyValuePair<ushort, byte[]> r in Write(d, pid, data))
+                        Reply(d, 0x02, r.Key, r.Value);
+                    break;
+            }
+        }
+
+        /// <summary>The data of a status reply, or null when the device has none.</summary>
+        static byte[] Status(Device d, ushort pid, byte[] q)
+        {
+            ushort start = q.Length >= 2 ? Get16(q, 0) : (ushort)0;
+            int end = Math.Min(_devs.Count, start + 124);
+            List<byte> r = new List<byte> { (byte)start, (byte)(start >> 8) };
+            switch (pid)
+            {
+                case 0x22:  // revision: boot 1.05, app, chips
+                    return new byte[] { 1, 5, 0x34, 0x12, d.AppMajor, d.AppMinor, (byte)d.AppCrc, (byte)(d.AppCrc >> 8),
+                                        0x11, 0x21, 0, 0, 0 };
+                case 0x1C:  // parent ids
+                    for (int i = start; i < end; i++) { r.Add((byte)_devs[i].Parent); r.Add((byte)(_devs[i].Parent >> 8)); }
+                    return r.ToArray();
+                case 0x27:  // parent ports
+                    for (int i = start; i < end; i++) r.Add(_devs[i].Port);
+                    return r.ToArray();
+                case 0x1D:  // device types, unknown while in the bootloader
+                    for (int i = start; i < end; i++) r.Add(_devs[i].Boot ? (byte)0xFF : _devs[i].Type);
+                    return r.ToArray();
+                case 0x25:  // non-functional bitmap
+                case 0x24:  // communication-error bitmap
+                    byte[] bits = new byte[(MAX_DEVICES + 7) / 8];
+                    for (int i = start; i < end; i++)
+                        if (pid == 0x25 && _devs[i].Boot) bits[(i - start) / 8] |= (byte)(1 << ((i - start) % 8));
+                    r.AddRange(bits);
+                    return r.ToArray();
+                case 0x36:  // one label
+                    if (q.Length < 1) return null;
+                    byte[] text;
+                    if (!d.Labels.TryGetValue(q[0], out text)) text = new byte[16];
+                    return new[] { q[0] }.Concat(text).ToArray();
+            }
+            byte[] v;
+            return d.Param.TryGetValue(pid, out v) ? v : null;
+        }
+
+        /// <summary>Applies a write and returns the status replies it causes.</summary>
+        static List<KeyValuePair<ushort, byte[]>> Write(Device d, ushort pid, byte[] w)
+        {
+            List<KeyValuePair<ushort, byte[]>> r = new List<KeyValuePair<ushort, byte[]>>();
+            switch (pid)
+            {
+                case 0x3F: SetBit(d, 0x3E, w, r); break;    // one input active -> active inputs
+                case 0x43: SetBit(d, 0x42, w, r); break;    // one input mute -> input mutes
+                case 0x45: SetBit(d, 0x44, w, r); break;    // one stereo link -> stereo links
+                case 0x47: SetBit(d, 0x46, w, r); break;    // one output active -> active outputs
+                case 0x41:                                  // input slot: slot (255 none), channel
+                    if (w.Length < 2) break;
+                    byte[] inMap = d.Param[0x40];
+                    for (int s = 0; s < inMap.Length; s++)
+                        if (inMap[s] == w[1]) inMap[s] = 0xFF;
+                    if (w[0] < inMap.Length) inMap[w[0]] = w[1];
+                    r.Add(Pair(0x40, inMap));
+                    break;
+                case 0x49:                                  // output slot: channel, slot
+                    if (w.Length < 2 || w[0] >= 64) break;
+                    d.Param[0x48][w[0]] = w[1];
+                    r.Add(Pair(0x48, d.Param[0x48]));
+                    break;
+                case 0x36:                                  // label: id, 16 bytes
+                    if (w.Length < 1) break;
+                    d.Labels[w[0]] = w.Skip(1).Concat(new byte[16]).Take(16).ToArray();
+                    r.Add(Pair(0x36, new[] { w[0] }.Concat(d.Labels[w[0]]).ToArray()));
+                    break;
+                case 0x38:                                  // desired clock source; it locks at once
+                    if (w.Length < 1) break;
+                    d.Param[0x38] = new byte[] { w[0], w[0] };
+                    r.Add(Pair(0x38, d.Param[0x38]));
+                    break;
+                case 0x39:                                  // device sample rate
+                    if (w.Length < 1) break;
+                    d.Param[0x09] = new byte[] { w[0] };
+                    r.Add(Pair(0x39, d.Param[0x09]));
+                    break;
+                case 0x59:                                  // frame standby
+                    if (w.Length < 1 || !d.Param.ContainsKey(0x59)) break;
+                    d.Param[0x59][0] = (byte)(w[0] != 0 ? 1 : 0);
+                    r.Add(Pair(0x59, d.Param[0x59]));
+                    break;
+                case 0x51:                                  // restore factory defaults
+                    d.Reset();
+                    foreach (ushort p in new ushort[] { 0x0A, 0x4E, 0x3E, 0x42, 0x40, 0x46, 0x48 })
+                        r.Add(Pair(p, d.Param[p]));
+                    r.Add(Pair(0x36, new byte[] { 0 }.Concat(d.Labels[0]).ToArray()));
+                    break;
+                default:                                    // a plain setting: held as written
+                    if (w.Length == 0) break;
+                    d.Param[pid] = w;
+                    r.Add(Pair(pid, w));
+                    break;
+            }
+            return r;
+        }
+
+        static void SetBit(Device d, ushort plural, byte[] w, List<KeyValuePair<ushort, byte[]>> r)
+        {
+            byte[] bits = d.Param[plural];
+            if (w.Length < 2 || w[0] >= bits.Length * 8) return;
+            if (w[1] != 0) bits[w[0] / 8] |= (byte)(1 << (w[0] % 8));
+            else bits[w[0] / 8] &= (byte)~(1 << (w[0] % 8));
+            r.Add(Pair(plural, bits));
+        }
+
+        static KeyValuePair<ushort, byte[]> Pair(ushort pid, byte[] data)
+        {
+            return new KeyValuePair<ushort, byte[]>(pid, (byte[])data.Clone());
+        }
+
+        static void Reply(Device d, byte cmd, ushort pid, byte[] data)
+        {
+            int len = 2 + data.Length;
+            byte[] f = new byte[3 + 5 + data.Length];
+            f[0] = CTRL_BUS;
+            Set16(f, 1, d.Id);
+            f[3] = cmd;
+            Set16(f, 4, (ushort)len);
+            Set16(f, 6, pid);
+            data.CopyTo(f, 8);
+            Log("  dev " + d.Id + " reply " + cmd.ToString("X2") + " param " + pid.ToString("X2") + " [" + Hex(data) + "]");
+            Send(f);
+        }
+
+        /// <summary>The control master tells that devices left and joined.</summary>
+        static void NetworkChanged()
+        {
+            Reply(_devs[0], 0x02, 0x26, new byte[] { 0x0C, 0x00 });
+        }
+
+        // ---- bootloader ----
+
+        static void Bootloader(Device d, byte[] m)
+        {
+            if (d == null || !d.Boot) return;
+            if (d.Updating)
+            {
+                Image(d, m, ok => BootReply(d, ok));
+                return;
+            }
+            Log("dev " + d.Id + " bootloader msg " + m[0].ToString("X2"));
+            switch (m[0])
+            {
+                case 0x01:  // device info request
+                    BootReply(d, InfoStatus(d));
+                    break;
+                case 0x03:  // begin update
+                    d.Updating = true;
+                    d.Image.Clear();
+                    d.Frames = 0;
+                    d.LastFrame = DateTime.Now;
+                    Log("  dev " + d.Id + " begin update");
+                    break;
+                case 0x04:  // run the application
+                    d.Boot = false;
+                    if (d.Id != _host) NetworkChanged();
+                    break;
+            }
+        }
+
+        /// <summary>Image frames: [length BE][length bytes]; each whole frame is acknowledged.</summary>
+        static void Image(Device d, byte[] m, Action<byte[]> ack)
+        {
+            d.Image.AddRange(m);
+            while (d.Image.Count >= 2 && d.Image.Count >= 2 + (d.Image[0] << 8 | d.Image[1]))
+            {
+                d.Image.RemoveRange(0, 2 + (d.Image[0] << 8 | d.Image[1]));
+                d.Frames++;
+                d.LastFrame = DateTime.Now;
+                Log("  dev " + d.Id + " image frame " + d.Frames + " ok");
+                ack(new byte[] { 0x11 });
+            }
+        }
+
+        /// <summary>The bootloader's 18-byte device-info status.</summary>
+        static byte[] InfoStatus(Device d)
+        {
+            byte[] s = new byte[18];
+            s[0] = 0x02; s[1] = d.Type; s[2] = 1; s[3] = 5; s[4] = 0x34; s[5] = 0x12;
+            s[6] = d.AppMajor; s[7] = d.AppMinor; s[8] = (byte)d.AppCrc; s[9] = (byte)(d.AppCrc >> 8);
+            s[10] = (byte)((d.Id + 1) >> 8); s[11] = (byte)(d.Id + 1); s[12] = 0x01; s[13] = 0x11; s[14] = 0x21;
+            return s;
+        }
+
+        static readonly List<byte> _raw = new List<byte>();
+        static readonly byte[] QUERY = { 0x00, 0x01, 0x09, 0x00 };
+        static bool _rawQueried;
+
+        /// <summary>
+        /// The locally connected device in its bootloader speaks raw bytes, not frames: the
+        /// connection query or a device-info request gets the 18-byte status, 03 begins an update
+        /// (image frames follow, each answered by 11) and 04 starts the application.
+        /// </summary>
+        static void Raw(byte b)
+        {
+            Device d = _devs[_host];
+            if (d.Updating)
+            {
+                Image(d, new[] { b }, m => Send(m, false));
+                return;
+            }
+            // Until the program has asked with the query, what comes is the rest of its framed
+            // traffic and is not read as commands.
+            _raw.Add(b);
+            if (_raw.Count > 4) _raw.RemoveAt(0);
+            if (_raw.SequenceEqual(QUERY))
+            {
+                _rawQueried = true;
+                Send(InfoStatus(d), false);
+                _raw.Clear();
+            }
+            else if (!_rawQueried || _raw[0] == 0x00) { }
+            else if (_raw[0] == 0x01 && _raw.Count == 2)
+            {
+                Send(InfoStatus(d), false);
+                _raw.Clear();
+            }
+            else if (_raw[0] == 0x03 || _raw[0] == 0x04)
+            {
+                Bootloader(d, _raw.ToArray());
+                _raw.Clear();
+            }
+            else if (_raw[0] != 0x01)
+                _raw.Clear();
+        }
+
+        static void BootReply(Device d, byte[] msg)
+        {
+            byte[] f = new byte[3 + msg.Length];
+            f[0] = FROM_BOOT;
+            Set16(f, 1, d.Id);
+            msg.CopyTo(f, 3);
+            Send(f);
+        }
+
+        /// <summary>A device whose image frames have stopped restarts into its new application.</summary>
+        static void Restarts()
+        {
+            while (true)
+            {
+                Thread.Sleep(200);
+                lock (_lock)
+                {
+                    foreach (Device d in _devs)
+                    {
+                        if (d.Updating && d.Frames > 0 && (DateTime.Now - d.LastFrame).TotalMilliseconds > RESTART_AFTER_MS)
+                        {
+                            d.Updating = false;
+                            d.Boot = false;
+                            Log("dev " + d.Id + " update complete after " + d.Frames + " frames; restarting");
+                            if (d.Id != _host) NetworkChanged();
+                        }
+                    }
+                }
+            }
+        }
+
+        // ---- echo (com test) ----
+
+        static void Echo(byte[] f)
+        {
+            bool good = f.Length >= 5 && Sum(f, f.Length - 2) == Get16(f, f.Length - 2);
+            byte[] r = (byte[])f.Clone();
+            r[0] = good ? ECHO_GOOD : ECHO_BAD;
+            if (r.Length >= 5) Set16(r, r.Length - 2, Sum(r, r.Length - 2));
+            Send(r);
+        }
+
+        // ---- framing ----
+
+        static void Send(byte[] payload, bool framed = true)
+        {
+            byte[] enc = framed ? Stuff(payload) : payload;
+            _tx.Write(enc, 0, enc.Length);
+            _tx.Flush();
+        }
+
+        /// <summary>COBS with a zero on each side.</summary>
+        static byte[] Stuff(byte[] d)
+        {
+            List<byte> o = new List<byte> { 0 };
+            int codeAt = o.Count;
+            o.Add(0);
+            byte code = 1;
+            foreach (byte b in d)
+            {
+                if (b != 0)
+                {
+                    o.Add(b);
+                    if (++code < 0xFF) continue;
+                }
+                o[codeAt] = code;
+                codeAt = o.Count;
+                o.Add(0);
+                code = 1;
+            }
+            o[codeAt] = code;
+            o.Add(0);
+            return o.ToArray();
+        }
+
+        static byte[] Unstuff(List<byte> c)
+        {
+            List<byte> o = new List<byte>();
+            int i = 0;
+            while (i < c.Count)
+            {
+                int code = c[i++];
+                if (i + code - 1 > c.Count) return null;
+                for (int k = 1; k < code; k++) o.Add(c[i++]);
+                if (code < 0xFF && i < c.Count) o.Add(0);
+            }
+            return o.ToArray();
+        }
+
+        static ushort Get16(IList<byte> b, int i) { return (ushort)(b[i] | b[i + 1] << 8); }
+        static void Set16(byte[] b, int i, ushort v) { b[i] = (byte)v; b[i + 1] = (byte)(v >> 8); }
+
+        static ushort Sum(byte[] b, int n)
+        {
+            ushort s = 0;
+            for (int i = 0; i < n; i++) s += b[i];
+            return s;
+        }
+
+        static string Hex(byte[] b)
+        {
+            return BitConverter.ToString(b.Take(24).ToArray()) + (b.Length > 24 ? "..." : "");
+        }
+
+        static void Log(string s)
+        {
+            if (_verbose) Console.WriteLine(DateTime.Now.ToString("HH:mm:ss.fff ") + s);
+        }
+    }
+}
