@@ -113,10 +113,11 @@ Public Class AllFrameStandbyControl
                 Return
             End If
 
-            ' Clicking the button that is already checked writes nothing, and neither does any
-            ' mode other than ManualMode; a hard standby also blocks this path because disabled
-            ' buttons raise no Click.
-            If deviceForm.NimNMI.ExecMode <> Pro64ANetUtil.ApiExecMode.API_EXEC_MODE_NONE AndAlso rdoBtn.Checked = False Then
+            ' Clicking the button that matches the device's state writes nothing, and neither does
+            ' any mode other than ManualMode; a hard standby also blocks this path because disabled
+            ' buttons raise no Click. The device's flag is compared, not Checked, because Mono's
+            ' click flips Checked of a button with AutoCheck off before this handler runs.
+            If deviceForm.NimNMI.ExecMode <> Pro64ANetUtil.ApiExecMode.API_EXEC_MODE_NONE AndAlso (rdoBtn Is OnRadioButton) <> deviceForm.NimDevice.StandbySoftFlag Then
 
                 Dim newstate = True
 

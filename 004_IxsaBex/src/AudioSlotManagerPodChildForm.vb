@@ -911,8 +911,10 @@ Public Class AudioSlotManagerPodChildForm
     Private Sub _AudioSlotOwnerListDataGridView_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles _AudioSlotOwnerListDataGridView.Enter
         ' On entering any grid, the current cells of the other two are cleared, so only the
         ' focused grid shows its selection colours. Clearing the slot grid's cell does not raise
-        ' RowEnter, so _DisplayedSlotId and the channel grids are unchanged.
-        _PossibleInputChansDataGridView.CurrentCell = Nothing
+        ' RowEnter, so _DisplayedSlotId and the channel grids are unchanged. Under Mono the focus
+        ' passes to the next grid while the input grid's name editor is being removed, so the
+        ' input grid keeps its cell while it still has an editor: the closing edit needs it.
+        If _PossibleInputChansDataGridView.EditingControl Is Nothing Then _PossibleInputChansDataGridView.CurrentCell = Nothing
         _PossibleOutputChansDataGridView.CurrentCell = Nothing
     End Sub
 
@@ -923,7 +925,7 @@ Public Class AudioSlotManagerPodChildForm
 
     Private Sub _PossibleOutputChansDataGridView_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles _PossibleOutputChansDataGridView.Enter
         _AudioSlotOwnerListDataGridView.CurrentCell = Nothing
-        _PossibleInputChansDataGridView.CurrentCell = Nothing
+        If _PossibleInputChansDataGridView.EditingControl Is Nothing Then _PossibleInputChansDataGridView.CurrentCell = Nothing
     End Sub
 
     ' When a grid is "left", detach any editing control that is still attached to its current cell.

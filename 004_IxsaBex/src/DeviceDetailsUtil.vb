@@ -684,9 +684,10 @@ Module DeviceDetailsUtil
 
                 For i As Integer = 0 To device.AudioOutChannelCt - 1
 
-                    ' Merger, AXP and VDC devices have all outputs switched on by the reset. Every
-                    ' other device type has them switched off.
-                    If device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0 Or device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1 Or device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MERGER_1 Or device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MERGER_0 Then
+                    ' Merger, AXP and VDC devices have all outputs switched on by the reset, and so
+                    ' do ASI and RCI devices, whose output "Active" status is read-only and on.
+                    ' Every other device type has them switched off.
+                    If device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0 Or device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1 Or device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MERGER_1 Or device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MERGER_0 Or device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ASI_0 Or device.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_REMOTE_CONTROL_INTERFACE_0 Then
                         device.AudioOutChans.Item(i).ActiveFlag = True
                     Else
                         device.AudioOutChans.Item(i).ActiveFlag = False

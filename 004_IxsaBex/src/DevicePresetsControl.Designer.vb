@@ -149,7 +149,7 @@ Partial Class DevicePresetsControl
         Me.presetNameColumn4.HeaderText = "Preset Name"
         Me.presetNameColumn4.MaxInputLength = 16
         Me.presetNameColumn4.Name = "presetNameColumn4"
-        Me.presetNameColumn4.ReadOnly = True
+        Me.presetNameColumn4.ReadOnly = False
         Me.presetNameColumn4.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
         Me.presetNameColumn4.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.presetNameColumn4.ToolTipText = "Preset Name - Click to edit text."
@@ -220,7 +220,7 @@ Partial Class DevicePresetsControl
         Me.presetNameColumn3.HeaderText = "Preset Name"
         Me.presetNameColumn3.MaxInputLength = 16
         Me.presetNameColumn3.Name = "presetNameColumn3"
-        Me.presetNameColumn3.ReadOnly = True
+        Me.presetNameColumn3.ReadOnly = False
         Me.presetNameColumn3.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
         Me.presetNameColumn3.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.presetNameColumn3.ToolTipText = "Preset Name - Click to edit text."
@@ -291,7 +291,7 @@ Partial Class DevicePresetsControl
         Me.presetNameColumn2.HeaderText = "Preset Name"
         Me.presetNameColumn2.MaxInputLength = 16
         Me.presetNameColumn2.Name = "presetNameColumn2"
-        Me.presetNameColumn2.ReadOnly = True
+        Me.presetNameColumn2.ReadOnly = False
         Me.presetNameColumn2.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
         Me.presetNameColumn2.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.presetNameColumn2.ToolTipText = "Preset Name - Click to edit text."
@@ -362,7 +362,7 @@ Partial Class DevicePresetsControl
         Me.presetNameColumn1.HeaderText = "Preset Name"
         Me.presetNameColumn1.MaxInputLength = 16
         Me.presetNameColumn1.Name = "presetNameColumn1"
-        Me.presetNameColumn1.ReadOnly = True
+        Me.presetNameColumn1.ReadOnly = False
         Me.presetNameColumn1.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
         Me.presetNameColumn1.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.presetNameColumn1.ToolTipText = "Preset Name - Click to edit text."

@@ -490,8 +490,14 @@ Partial Public Class DevicePresetsControl
         Dim dgv As DataGridView = CType(sender, DataGridView)
         ' Each grid holds four presets; selection changes raised while it has any other row count,
         ' such as during loading, are ignored.
+        ' The rule runs once the grid has finished moving: Mono raises this event between
+        ' clearing the old row and selecting the new one, when no row is selected yet.
         If (dgv.Rows.Count = 4) Then
-            focusSelectedControl(dgv)
+            If Me.IsHandleCreated Then
+                Me.BeginInvoke(New Action(Of DataGridView)(AddressOf focusSelectedControl), dgv)
+            Else
+                focusSelectedControl(dgv)
+            End If
         End If
     End Sub
 

@@ -99,6 +99,9 @@ Public Class EditNumericIDDialog
 
     Private Sub numericIDTextBox_Invalidated(ByVal sender As System.Object, ByVal e As System.Windows.Forms.InvalidateEventArgs) Handles numericIDTextBox.Invalidated
         Dim retStr As String = String.Empty
+        ' The box is filled once: setting its Text invalidates it again, and so does every repaint
+        ' while the user types, which must not put the stored ID back.
+        RemoveHandler numericIDTextBox.Invalidated, AddressOf numericIDTextBox_Invalidated
         If myNIMDeviceData Is Nothing = False Then
             Dim appId As UShort = myNIMDeviceData.AppId
             ' Only IDs 1 to 999 are shown. Any other value, such as the 65535 stored for a blank

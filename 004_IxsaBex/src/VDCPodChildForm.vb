@@ -129,10 +129,10 @@ Public Class VDCPodChildForm
   Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
     If e.CloseReason = CloseReason.UserClosing Then
 
-      ' Both lists were hooked to the same handler in OnLoad, so the same method is removed from
-      ' each.
+      ' The handlers hooked in OnLoad are removed from each list.
       RemoveHandler myNIMVDCSerialSlotInfoListData.ListChanged, AddressOf myNIMVDCSerialSlotInfoListData_ListChanged
       RemoveHandler myNIMVDCCapableDeviceListData.ListChanged, AddressOf myNIMVDCSerialSlotInfoListData_ListChanged
+      RemoveHandler myNIMVDCCapableDeviceListData.ListChanged, AddressOf myNIMVDCCapableDeviceListData_ListChanged
 
       VDCSlotInfoArray = Nothing
     Else
@@ -165,6 +165,8 @@ Public Class VDCPodChildForm
     ' The device list shares the slot list handler, so devices being added or deleted also trigger
     ' a full rebuild.
     AddHandler myNIMVDCCapableDeviceListData.ListChanged, AddressOf myNIMVDCSerialSlotInfoListData_ListChanged
+    ' A device's AppId change renames it in the Source and Rx rows.
+    AddHandler myNIMVDCCapableDeviceListData.ListChanged, AddressOf myNIMVDCCapableDeviceListData_ListChanged
     ' The base Load event fires only after the grid has been populated and the handlers attached.
     MyBase.OnLoad(e)
   End Sub

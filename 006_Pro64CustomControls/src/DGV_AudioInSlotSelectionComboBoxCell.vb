@@ -124,6 +124,16 @@ Public Class DGV_AudioInSlotSelectionComboBoxCell
         If (paintParts And DataGridViewPaintParts.ContentForeground) = 0 Then
             Return
         End If
+        ' A row without a channel ("n/a") is drawn as text alone: painting it through the picker
+        ' would hide and show the picker's button on every pass, and Mono repaints the grid for
+        ' each such change, so a grid with such rows never stopped painting.
+        If Me.ChannelIndex = INVALID_AUDIO_CHAN_VALUE Then
+            Using b As New SolidBrush(If((cellState And DataGridViewElementStates.Selected) <> 0, cellStyle.SelectionBackColor, cellStyle.BackColor))
+                graphics.FillRectangle(b, cellBounds)
+            End Using
+            TextRenderer.DrawText(graphics, If(formattedValue, String.Empty).ToString(), cellStyle.Font, cellBounds, cellStyle.ForeColor)
+            Return
+        End If
 
         If renderingBitmap.Width < cellBounds.Width OrElse renderingBitmap.Height < cellBounds.Height Then
             renderingBitmap.Dispose()

@@ -1,17 +1,22 @@
 /*
- * Stands for the network of audio devices that the program reaches through its serial port: the
- * locally connected device, the control master (id 0) and the devices behind it. It sits on the
- * far end of a pseudo-terminal pair, whose path is given on the command line, and speaks the link
- * the program's com layer speaks: zero-delimited COBS frames, a clear-to-send after every data
- * frame, the connection query, control-bus messages on pipes 03/04 and bootloader messages on
- * pipes 05/06. Each device keeps its own state (type, place in the tree, firmware revision,
- * mutes, labels, slot maps, flags, clock source, sample rate); every reply is built from what is
- * asked and what is held. The devices run legacy firmware (application revision below 3.0), so
- * the link runs without checksummed frames and each write is answered by the status reply the
- * device would push. A device told to prepare for a code update drops into its bootloader, takes
- * the image frame by frame (one OK per frame) and, once the frames stop, restarts with its type.
+ * Stands for the network of audio devices that the program reaches through its serial port: four
+ * devices of different types (a digital in/out unit, id 0, the control and clock master; an
+ * analog input unit; an analog output unit; a frame with modules), one of them connected to the
+ * port. It sits on the far end of a pseudo-terminal pair, whose path is given on the command line,
+ * and speaks the link the program's com layer speaks: zero-delimited COBS frames, a clear-to-send
+ * after every data frame, the connection query, control-bus messages on pipes 03/04, bootloader
+ * messages on pipes 05/06 and the echo of the com test. Each device keeps its own state (type,
+ * place in the tree, firmware revision, capabilities, mutes, labels, slot maps, flags, clock
+ * source, sample rate); every reply is built from what is asked and what is held. The devices run
+ * network-manager firmware (5.10): the program's frames carry checksums and are acknowledged, and
+ * after each write the control master tells which data changed, so the program asks for it. With
+ * -legacy they run 2.10 firmware instead: no checksums, a device tells its settings once the
+ * program has asked for its revision, and each write is answered by the status reply the device
+ * pushes. A device told to prepare for a code update drops into its bootloader (the connected one
+ * then speaks raw bytes instead of frames), takes the image frame by frame (one OK per frame) and,
+ * once the frames stop, restarts into its application.
  *
- * Usage: mono DeviceNetwork.exe <pty path> [host id] [-v]
+ * Usage: mono DeviceNetwork.exe <pty path> [connected device id] [-legacy] [-v]
  */
 using System;
 using System.Collections.Generic;
@@ -29,7 +34,7 @@ namespace DeviceNetwork
         public byte Inputs, Outputs, InBase, OutBase;  // channel counts, first slots
         public ushort Parent;
         public byte Port;
-        public byte AppMajor = 2, AppMinor = 10;
+        public byte AppMajor = 2, AppMinor = 10;   // legacy; 5.10 with network-manager firmware
         public bool Boot;               // running its bootloader (not functional, type unknown)
         public bool Updating;           // a begin-update came: image frames follow
         public readonly List<byte> Image = new List<byte>();
@@ -64,6 +69,15 @@ namespace DeviceNetwork
             Param[0x46] = new byte[8];                               // active outputs
             Param[0x40] = Enumerable.Repeat((byte)0xFF, 64).ToArray(); // input slot map: slot -> channel
             Param[0x48] = Enumerable.Repeat((byte)0xFF, 64).ToArray(); // output slot map: channel -> slot
+            Param[0x3D] = new byte[] { InBase, OutBase }.Concat(new byte[16]).ToArray(); // base slots, extensions
+            Param[0x3B] = new byte[] { 3, 1 };                       // manual mode: send on A or B, receive on A
+            Param[0x3A] = new byte[] { 1 };                          // auto mode
+            Param[0x3C] = new byte[] { 1 };                          // managed mode
+            Param[0x31] = new byte[] { 0 };                          // managing program connected (0x30 sets it)
+            Param[0x2B] = new byte[] { 0 };                          // no stored SA values
+            Param[0x16] = new byte[16];                              // serial slot data types
+            Param[0x4A] = new byte[4];                               // output stereo links
+            Param[0x5E] = new byte[4];                               // AES clock slip errors
             for (int i = 0; i < Inputs && InBase + i < 64; i++) Param[0x40][InBase + i] = (byte)i;
             for (int i = 0; i < Outputs && OutBase + i < 64; i++) Param[0x48][i] = (byte)(OutBase + i);
             // Capabilities: channel counts, no mic inputs, two network ports, clock sources,
@@ -76,16 +90,14 @@ namespace DeviceNetwork
             caps[16] = (byte)(Id == 0 ? 0x06 : 0x00);
             Param[0x34] = caps;
             if (Type == 13)
-                Param[0x59] = new byte[] { 0, 0, 0 };                // standby, read-only, no modules
+            {
+                Param[0x58] = new byte[] { 6, 3, 3, 3, 1, 1, 1 };    // six cards: 3 analog in, 3 analog out
+                Param[0x59] = new byte[] { 0, 0, 6, 0, 0, 0, 0, 0, 0 }; // standby, read-only, card switches
+            }
             Labels[0] = Text("Device " + Id);
         }
 
-        public static byte[] Text(string s)
-        {
-            byte[] b = new byte[16];
-            for (int i = 0; i < s.Length && i < 16; i++) b[i] = (byte)s[i];
-            return b;
-        }
+        public static byte[] Text(string s) { return s.Select(c => (byte)c).Concat(new byte[16]).Take(16).ToArray(); }
 
         public ushort AppCrc { get { return (ushort)(0x4100 + Type * 16 + AppMinor); } }
     }
@@ -101,6 +113,7 @@ namespace DeviceNetwork
         static Stream _tx;
         static bool _verbose;
         static ushort _host;
+        static bool _nm;        // network-manager firmware: checksummed frames, change flags
         static readonly List<Device> _devs = new List<Device>
         {
             new Device(0, 5, 0, 0xFF, 16, 0, 16, 16),  // digital in/out, control and clock master (no parent port)
@@ -113,12 +126,15 @@ namespace DeviceNetwork
         {
             if (args.Length < 1)
             {
-                Console.Error.WriteLine("usage: DeviceNetwork.exe <pty path> [host id] [-v]");
+                Console.Error.WriteLine("usage: DeviceNetwork.exe <pty path> [connected device id] [-legacy] [-v]");
                 return 2;
             }
             _verbose = args.Contains("-v");
             ushort h;
             if (args.Length > 1 && ushort.TryParse(args[1], out h) && h < _devs.Count) _host = h;
+            _nm = !args.Contains("-legacy");
+            if (_nm)
+                foreach (Device d in _devs) { d.AppMajor = 5; d.AppMinor = 10; }
 
             Stream rx = new FileStream(args[0], FileMode.Open, FileAccess.Read, FileShare.ReadWrite, 1);
             _tx = new FileStream(args[0], FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1);
@@ -161,6 +177,21 @@ namespace DeviceNetwork
                 Log("refused malformed frame of " + chunk.Count + " bytes");
                 return;
             }
+            if (f[0] > 0x40 && f[0] < 0x58 && f.Length > 4)
+            {
+                // Checksummed frame: [pipe + 40][payload][sequence 2][sum 2]; acknowledged with
+                // [81][sequence 2][sum 2], refused without a word when the sum is wrong.
+                if (Sum(f, f.Length - 2) != Get16(f, f.Length - 2))
+                {
+                    Log("refused frame with a wrong checksum");
+                    return;
+                }
+                byte[] ack = { 0x81, f[f.Length - 4], f[f.Length - 3], 0, 0 };
+                Set16(ack, 3, Sum(ack, 3));
+                Send(ack);
+                Array.Resize(ref f, f.Length - 4);
+                f[0] -= 0x40;
+            }
             switch (f[0])
             {
                 case LOCAL_USE:
@@ -182,10 +213,7 @@ namespace DeviceNetwork
             Send(new byte[] { READY_CTS });
         }
 
-        static Device Find(ushort id)
-        {
-            return id < _devs.Count ? _devs[id] : null;
-        }
+        static Device Find(ushort id) { return id < _devs.Count ? _devs[id] : null; }
 
         // ---- control bus ----
 
@@ -224,13 +252,17 @@ namespace DeviceNetwork
                     if (status != null) Reply(d, 0x02, pid, status);
                     // Legacy firmware has no change flags to poll: once asked for its revision, a
                     // device tells its capabilities and settings itself.
-                    if (pid == 0x22)
+                    if (pid == 0x22 && !_nm)
                         foreach (ushort p in new ushort[] { 0x34, 0x0D, 0x09, 0x38, 0x3E, 0x42, 0x40, 0x46, 0x48 })
                             Reply(d, 0x02, p, d.Param[p]);
                     break;
                 case 0x03:
-                    foreach (KeyValuePair<ushort, byte[]> r in Write(d, pid, data))
-                        Reply(d, 0x02, r.Key, r.Value);
+                    List<KeyValuePair<ushort, byte[]>> replies = Write(d, pid, data);
+                    if (_nm)
+                        Changed(d, pid, data);      // the program asks for what changed
+                    else
+                        foreach (KeyValuePair<ushort, byte[]> r in replies)
+                            Reply(d, 0x02, r.Key, r.Value);
                     break;
             }
         }
@@ -262,6 +294,28 @@ namespace DeviceNetwork
                         if (pid == 0x25 && _devs[i].Boot) bits[(i - start) / 8] |= (byte)(1 << ((i - start) % 8));
                     r.AddRange(bits);
                     return r.ToArray();
+                case 0x35:  // unique id (16 bytes) and time stamp (8 bytes)
+                    byte[] uid = new byte[24];
+                    System.Text.Encoding.ASCII.GetBytes("DeviceNetwork").CopyTo(uid, 0);
+                    uid[14] = d.Type;
+                    uid[15] = (byte)d.Id;
+                    return uid;
+                case 0x1F:  // audio slot owners: the device whose active input channel sits in the slot
+                    byte[] own = Enumerable.Repeat((byte)0xFF, 128).ToArray();
+                    foreach (Device o in _devs)
+                        for (int s = 0; s < 64; s++)
+                        {
+                            int ch = o.Param[0x40][s];
+                            if (ch < 64 && (o.Param[0x3E][ch / 8] & 1 << ch % 8) != 0) { own[2 * s] = (byte)o.Id; own[2 * s + 1] = (byte)(o.Id >> 8); }
+                        }
+                    r.AddRange(own);
+                    return r.ToArray();
+                case 0x1E:  // serial slot owners: no device here has data ports
+                    return new[] { (byte)start }.Concat(Enumerable.Repeat((byte)0xFF, 32)).ToArray();
+                case 0x50:  // network ports: port 0 faces the parent (control and clock master), children on theirs
+                    byte up = d.Parent == d.Id ? (byte)0xFF : (byte)0;
+                    int links = (up == 0 ? 1 : 0) | _devs.Where(c => c.Parent == d.Id && c.Id != d.Id).Aggregate(0, (a, c) => a | 1 << c.Port);
+                    return new byte[] { up, up, up, 0xFF, (byte)links, (byte)(links >> 8) };
                 case 0x36:  // one label
                     if (q.Length < 1) return null;
                     byte[] text;
@@ -301,19 +355,18 @@ namespace DeviceNetwork
                     r.Add(Pair(0x36, new[] { w[0] }.Concat(d.Labels[w[0]]).ToArray()));
                     break;
                 case 0x38:                                  // desired clock source; it locks at once
-                    if (w.Length < 1) break;
-                    d.Param[0x38] = new byte[] { w[0], w[0] };
-                    r.Add(Pair(0x38, d.Param[0x38]));
+                    if (w.Length > 0) r.Add(Pair(0x38, d.Param[0x38] = new byte[] { w[0], w[0] }));
                     break;
                 case 0x39:                                  // device sample rate
-                    if (w.Length < 1) break;
-                    d.Param[0x09] = new byte[] { w[0] };
-                    r.Add(Pair(0x39, d.Param[0x09]));
+                    if (w.Length > 0) r.Add(Pair(0x39, d.Param[0x09] = new byte[] { w[0] }));
                     break;
                 case 0x59:                                  // frame standby
                     if (w.Length < 1 || !d.Param.ContainsKey(0x59)) break;
                     d.Param[0x59][0] = (byte)(w[0] != 0 ? 1 : 0);
                     r.Add(Pair(0x59, d.Param[0x59]));
+                    break;
+                case 0x30:                                  // the managing program connects
+                    d.Param[0x31] = new byte[] { 1 };
                     break;
                 case 0x51:                                  // restore factory defaults
                     d.Reset();
@@ -346,16 +399,50 @@ namespace DeviceNetwork
 
         static void Reply(Device d, byte cmd, ushort pid, byte[] data)
         {
-            int len = 2 + data.Length;
-            byte[] f = new byte[3 + 5 + data.Length];
-            f[0] = CTRL_BUS;
-            Set16(f, 1, d.Id);
-            f[3] = cmd;
-            Set16(f, 4, (ushort)len);
-            Set16(f, 6, pid);
-            data.CopyTo(f, 8);
             Log("  dev " + d.Id + " reply " + cmd.ToString("X2") + " param " + pid.ToString("X2") + " [" + Hex(data) + "]");
+            byte[] m = new byte[5 + data.Length];
+            m[0] = cmd;
+            Set16(m, 1, (ushort)(2 + data.Length));
+            Set16(m, 3, pid);
+            data.CopyTo(m, 5);
+            SendFrom(CTRL_BUS, d, m);
+        }
+
+        /// <summary>A frame from a device: [pipe][sender id 2][message].</summary>
+        static void SendFrom(byte pipe, Device d, byte[] msg)
+        {
+            byte[] f = new byte[3 + msg.Length];
+            f[0] = pipe;
+            Set16(f, 1, d.Id);
+            msg.CopyTo(f, 3);
             Send(f);
+        }
+
+        /// <summary>Device change flag for each written setting (bit numbers as the program's).</summary>
+        static readonly Dictionary<ushort, int> DeviceFlag = new Dictionary<ushort, int> {
+            { 0x03, 2 }, { 0x3B, 3 }, { 0x3D, 4 }, { 0x0A, 5 }, { 0x38, 6 }, { 0x0B, 9 }, { 0x3F, 10 }, { 0x41, 11 },
+            { 0x43, 12 }, { 0x45, 13 }, { 0x47, 14 }, { 0x49, 15 }, { 0x4E, 28 }, { 0x59, 38 } };
+        /// <summary>Network change flag for each network-wide setting.</summary>
+        static readonly Dictionary<ushort, int> NetworkFlag = new Dictionary<ushort, int> { { 0x04, 0 }, { 0x09, 1 }, { 0x39, 1 }, { 0x15, 5 } };
+
+        /// <summary>The control master tells which of a device's data changed.</summary>
+        static void Changed(Device d, ushort pid, byte[] w)
+        {
+            byte[] flags = new byte[8];
+            Action<int> set = n => flags[2 + n / 8] |= (byte)(1 << (n % 8));
+            int bit;
+            if (NetworkFlag.TryGetValue(pid, out bit))
+            {
+                Reply(_devs[0], 0x02, 0x26, new[] { (byte)(1 << bit), (byte)0 });
+                return;
+            }
+            if (DeviceFlag.TryGetValue(pid, out bit)) set(bit);
+            else if (pid == 0x36 && w.Length > 0) set(w[0] < 2 ? 20 : 21);
+            else if (pid == 0x51) foreach (int b in new[] { 5, 10, 11, 12, 14, 15, 20, 21, 28 }) set(b);
+            else return;
+            flags[0] = (byte)d.Id;
+            flags[1] = (byte)(d.Id >> 8);
+            Reply(_devs[0], 0x02, 0x33, flags);
         }
 
         /// <summary>The control master tells that devices left and joined.</summary>
@@ -371,14 +458,14 @@ namespace DeviceNetwork
             if (d == null || !d.Boot) return;
             if (d.Updating)
             {
-                Image(d, m, ok => BootReply(d, ok));
+                Image(d, m, ok => SendFrom(FROM_BOOT, d, ok));
                 return;
             }
             Log("dev " + d.Id + " bootloader msg " + m[0].ToString("X2"));
             switch (m[0])
             {
                 case 0x01:  // device info request
-                    BootReply(d, InfoStatus(d));
+                    SendFrom(FROM_BOOT, d, InfoStatus(d));
                     break;
                 case 0x03:  // begin update
                     d.Updating = true;
@@ -460,15 +547,6 @@ namespace DeviceNetwork
                 _raw.Clear();
         }
 
-        static void BootReply(Device d, byte[] msg)
-        {
-            byte[] f = new byte[3 + msg.Length];
-            f[0] = FROM_BOOT;
-            Set16(f, 1, d.Id);
-            msg.CopyTo(f, 3);
-            Send(f);
-        }
-
         /// <summary>A device whose image frames have stopped restarts into its new application.</summary>
         static void Restarts()
         {
@@ -476,18 +554,14 @@ namespace DeviceNetwork
             {
                 Thread.Sleep(200);
                 lock (_lock)
-                {
-                    foreach (Device d in _devs)
+                    foreach (Device d in _devs.Where(x => x.Updating && x.Frames > 0
+                                                          && (DateTime.Now - x.LastFrame).TotalMilliseconds > RESTART_AFTER_MS))
                     {
-                        if (d.Updating && d.Frames > 0 && (DateTime.Now - d.LastFrame).TotalMilliseconds > RESTART_AFTER_MS)
-                        {
-                            d.Updating = false;
-                            d.Boot = false;
-                            Log("dev " + d.Id + " update complete after " + d.Frames + " frames; restarting");
-                            if (d.Id != _host) NetworkChanged();
-                        }
+                        d.Updating = false;
+                        d.Boot = false;
+                        Log("dev " + d.Id + " update complete after " + d.Frames + " frames; restarting");
+                        if (d.Id != _host) NetworkChanged();
                     }
-                }
             }
         }
 
@@ -514,9 +588,8 @@ namespace DeviceNetwork
         /// <summary>COBS with a zero on each side.</summary>
         static byte[] Stuff(byte[] d)
         {
-            List<byte> o = new List<byte> { 0 };
-            int codeAt = o.Count;
-            o.Add(0);
+            List<byte> o = new List<byte> { 0, 0 };
+            int codeAt = 1;
             byte code = 1;
             foreach (byte b in d)
             {
@@ -525,7 +598,7 @@ namespace DeviceNetwork
                     o.Add(b);
                     if (++code < 0xFF) continue;
                 }
-                o[codeAt] = code;
+                o[codeAt] = code;       // a zero, or a full block of 254, ends the block
                 codeAt = o.Count;
                 o.Add(0);
                 code = 1;
@@ -552,17 +625,8 @@ namespace DeviceNetwork
         static ushort Get16(IList<byte> b, int i) { return (ushort)(b[i] | b[i + 1] << 8); }
         static void Set16(byte[] b, int i, ushort v) { b[i] = (byte)v; b[i + 1] = (byte)(v >> 8); }
 
-        static ushort Sum(byte[] b, int n)
-        {
-            ushort s = 0;
-            for (int i = 0; i < n; i++) s += b[i];
-            return s;
-        }
-
-        static string Hex(byte[] b)
-        {
-            return BitConverter.ToString(b.Take(24).ToArray()) + (b.Length > 24 ? "..." : "");
-        }
+        static ushort Sum(byte[] b, int n) { return (ushort)b.Take(n).Sum(x => x); }
+        static string Hex(byte[] b) { return BitConverter.ToString(b.Take(24).ToArray()) + (b.Length > 24 ? "..." : ""); }
 
         static void Log(string s)
         {

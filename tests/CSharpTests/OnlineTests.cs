@@ -1,11 +1,13 @@
 using System;
 using System.Collections.Concurrent;
+using System.Collections.Generic;
 using System.Diagnostics;
 using System.IO;
-using System.Collections.Generic;
 using System.Linq;
 using System.Threading;
+using System.Windows.Forms;
 using System.Windows.Threading;
+using Pro64_A_Net_File_IO;
 using Pro64ANetCom;
 using Pro64ANetCom.CtrlBusMsg;
 using Pro64AnetNim.DataInterface.NetworkManager;
@@ -57,10 +59,10 @@ static class Online
     public sealed class StandIn : IDisposable
     {
         readonly Process _p;
-        public StandIn(string far)
+        public StandIn(string far, string options = "")
         {
             string exe = Path.Combine(Path.GetDirectoryName(typeof(Online).Assembly.Location), "DeviceNetwork.exe");
-            _p = Process.Start(new ProcessStartInfo("mono", "\"" + exe + "\" \"" + far + "\"")
+            _p = Process.Start(new ProcessStartInfo("mono", "\"" + exe + "\" \"" + far + "\" " + options)
                 { UseShellExecute = false, RedirectStandardOutput = true, RedirectStandardError = true });
             _p.OutputDataReceived += (s, e) => { };
             _p.ErrorDataReceived += (s, e) => { };
@@ -213,11 +215,12 @@ static class Online
 [Collection("Online")]
 public class OnlineLinkTests
 {
+    /// <summary>Legacy firmware: the device answers a write with its status reply itself.</summary>
     [Fact]
-    public void ComLayer_StandIn_AnswersHostQueryAndConfirmsMute()
+    public void ComLayer_LegacyStandIn_AnswersHostQueryAndConfirmsMute()
     {
         using (Online.PtyPair pty = new Online.PtyPair())
-        using (new Online.StandIn(pty.Far))
+        using (new Online.StandIn(pty.Far, "-legacy"))
         using (Online.Com com = new Online.Com(pty.Pc))
         {
             Assert.NotNull(com.Wait(Online.Network, 8));
@@ -409,7 +412,7 @@ public class OnlineTests : IClassFixture<OnlineNetwork>
                      net.On(() => Enumerable.Range(0, 4).Select(i => net.Dev(i).TypeId).ToArray()));
         Assert.Equal(100, net.On(() => net.Nmi.NetworkSyncProgress));
         Assert.Equal(0, net.On(() => net.Nmi.ControlMasterDev.NetworkId));
-        Assert.Equal("2.10", net.On(() => net.Dev(3).AppFirmwareRev));
+        Assert.Equal("5.10", net.On(() => net.Dev(3).AppFirmwareRev));
     }
 
     [Fact]
@@ -485,6 +488,58 @@ public class OnlineTests : IClassFixture<OnlineNetwork>
         Assert.True(net.Until(() => net.Nmi.MuteAllFlag, 10));
         net.Do(() => net.Nmi.MuteAllFlag = false);
         Assert.True(net.Until(() => !net.Nmi.MuteAllFlag, 10));
+    }
+
+    /// <summary>
+    /// As the Scene Manager saves and recalls: the scene read from the network and written to a
+    /// file, a setting changed, the file loaded, validated and sent; the setting comes back.
+    /// </summary>
+    [Fact]
+    public void Job33_SceneSavedOnline_RecalledOnline()
+    {
+        string file = Path.GetTempFileName();
+        try
+        {
+            Scene_XML_Class scene = new Scene_XML_Class();
+            string saved = net.On(() => In(1, 6).Label);
+            net.Do(() =>
+            {
+                FileIOUtil.File_IO_DLL_Init(net.Nmi);
+                new UI_Device_Class().Init();       // each device's user data, as the program links it
+                scene.TransferSceneFromNIM<Scene_XML_Class>(false);
+                scene.SaveToXML(file);
+                In(1, 6).Label = "Changed";
+            });
+            Assert.True(net.Until(() => In(1, 6).Label == "Changed", 10));
+
+            DeviceTransferStatusType? result = null;
+            net.Do(() =>
+            {
+                scene = scene.LoadFromXml<Scene_XML_Class>(file);
+                Assert.Equal(ValidationStsType.VALIDATION_SUCCESS, scene.ValidateScene(false));
+                scene.TransferSceneToNIMEvent += (sts, err) => result = sts;
+                scene.TransferSceneToNIM(false);
+            });
+            // The transfer steps on a Windows Forms timer of the interface's thread.
+            Assert.True(net.Until(() => { Application.DoEvents(); return result.HasValue; }, 60));
+            Assert.Equal(DeviceTransferStatusType.TRANSFER_SUCCESS, result);
+            Assert.True(net.Until(() => In(1, 6).Label == saved, 10));
+        }
+        finally
+        {
+            File.Delete(file);
+        }
+    }
+
+    [Fact]
+    public void Job46_ComTest_EchoesCountedWithoutErrors()
+    {
+        net.Do(() => net.Nmi.ComTestActive = true);
+        Assert.True(net.Until(() => net.Nmi.ComTestPacketsReceived >= 5, 15));
+        net.Do(() => net.Nmi.ComTestActive = false);
+        Assert.True(net.On(() => net.Nmi.ComTestPacketsSent >= net.Nmi.ComTestPacketsReceived));
+        Assert.Equal(0, net.On(() => net.Nmi.ComTestFarEndRxError + net.Nmi.ComTestNearEndRxError));
+        net.Ready();
     }
 
     /// <summary>

@@ -40,6 +40,10 @@ Public Class FileIOTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Directory.Delete(dir, True)
+        ' A running program gets its own interface back in the library, as its start gave it.
+        For Each f As Form In Application.OpenForms
+            If TypeOf f Is IxsaBex.IxsaBexMDIParent Then File_IO_DLL_Init(CType(f, IxsaBex.IxsaBexMDIParent).NMI)
+        Next
     End Sub
 
     ''' <summary>

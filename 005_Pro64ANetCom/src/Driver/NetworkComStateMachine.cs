@@ -23,8 +23,8 @@ namespace Pro64ANetCom.Driver
     static class ComTestPattern
     {
         /// <summary>
-        /// Thirty-five identical 12-byte rows, 420 bytes in all; TestPacket is built from this
-        /// array and its full length.
+        /// Thirty-five identical 12-byte rows, 420 bytes in all; TestPacket takes the first 24 rows
+        /// (288 bytes), so the packet with header and checksum fits the link's 300-byte frames.
         /// </summary>
         public static Byte[] TEST_PATTERN_DATA = {
                                     0x00, 0x01, 0x02, 0x04, 0x08, 0x10, 0x20, 0x40, 0x80, 0xa5, 0x5a, 0xff,
@@ -67,7 +67,7 @@ namespace Pro64ANetCom.Driver
         /// Static field initializers run in textual order, so TEST_PATTERN_DATA is already filled
         /// when this packet is built from it.
         /// </summary>
-        public static EchoManagedPkt TestPacket = new EchoManagedPkt(ManagedPktDataPipeId.COM_PORT_ECHO_REQUEST, TEST_PATTERN_DATA, TEST_PATTERN_DATA.Length);
+        public static EchoManagedPkt TestPacket = new EchoManagedPkt(ManagedPktDataPipeId.COM_PORT_ECHO_REQUEST, TEST_PATTERN_DATA, 24 * 12);
     }
 
     /// <summary>
