@@ -9,8 +9,14 @@ passed=0; failed=0; status=0
 for dll in tests/*/bin/Debug/*Tests.dll; do
   [ -f "$dll" ] || continue
   xml="$(dirname "$dll")/result.xml"
-  rm -f "$xml"
-  timeout 1500 xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none -xml "$xml" || status=1
+  # libgdiplus can abort the runtime while it frees fonts; a run that ends without a result is run once more.
+  for try in 1 2; do
+    rm -f "$xml"
+    MONO_DEBUG=no-gdb-backtrace timeout 900 xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none -xml "$xml"
+    rc=$?
+    [ -f "$xml" ] && break
+  done
+  [ "$rc" -eq 0 ] || status=1
   [ -f "$xml" ] || { status=1; failed=$((failed + 1)); continue; }
   p=$(grep -o '<assembly [^>]*' "$xml" | grep -o ' passed="[0-9]*"' | grep -o '[0-9]*')
   f=$(grep -o '<assembly [^>]*' "$xml" | grep -o ' failed="[0-9]*"' | grep -o '[0-9]*')
