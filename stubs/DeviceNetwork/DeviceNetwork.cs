@@ -360,17 +360,49 @@ namespace DeviceNetwork
                 case 0x39:                                  // device sample rate
                     if (w.Length > 0) r.Add(Pair(0x39, d.Param[0x09] = new byte[] { w[0] }));
                     break;
+                case 0x3D:                                  // base slots: input, output; 255 leaves that one as it is
+                    for (int i = 0; i < 2 && i < w.Length; i++)
+                        if (w[i] != 0xFF) d.Param[0x3D][i] = w[i];
+                    r.Add(Pair(0x3D, d.Param[0x3D]));
+                    break;
                 case 0x59:                                  // frame standby
                     if (w.Length < 1 || !d.Param.ContainsKey(0x59)) break;
                     d.Param[0x59][0] = (byte)(w[0] != 0 ? 1 : 0);
                     r.Add(Pair(0x59, d.Param[0x59]));
+                    break;
+                case 0x60:                                  // bulk configuration: the sections its applicability flags name
+                    if (w.Length < 191) break;
+                    if ((w[1] & 1) != 0)                    // edit lock, app id, clock source, manual-mode send and receive ports
+                    {
+                        d.Param[0x4E] = new[] { w[2] };
+                        d.Param[0x03] = new[] { w[3], w[4] };
+                        d.Param[0x38] = new[] { w[5], w[5] };
+                        d.Param[0x3B] = new[] { w[7], w[93] };
+                    }
+                    if ((w[1] & 2) != 0)                    // input base slot, active flags, slot map, mutes, stereo links
+                    {
+                        d.Param[0x3D][0] = w[8];
+                        Array.Copy(w, 9, d.Param[0x3E], 0, 8);
+                        Array.Copy(w, 17, d.Param[0x40], 0, 64);
+                        Array.Copy(w, 81, d.Param[0x42], 0, 8);
+                        Array.Copy(w, 89, d.Param[0x44], 0, 4);
+                    }
+                    if ((w[1] & 4) != 0)                    // output base slot, active flags, channel map
+                    {
+                        d.Param[0x3D][1] = w[94];
+                        Array.Copy(w, 95, d.Param[0x46], 0, 8);
+                        Array.Copy(w, 103, d.Param[0x48], 0, 64);
+                    }
+                    for (int s = 0; s < 3; s++)
+                        if ((w[1] & 1 << s) != 0)
+                            foreach (ushort p in BulkParams[s]) r.Add(Pair(p, d.Param[p]));
                     break;
                 case 0x30:                                  // the managing program connects
                     d.Param[0x31] = new byte[] { 1 };
                     break;
                 case 0x51:                                  // restore factory defaults
                     d.Reset();
-                    foreach (ushort p in new ushort[] { 0x0A, 0x4E, 0x3E, 0x42, 0x40, 0x46, 0x48 })
+                    foreach (ushort p in new ushort[] { 0x03, 0x3B, 0x3D, 0x0A, 0x38, 0x4E, 0x3E, 0x42, 0x44, 0x40, 0x46, 0x48 })
                         r.Add(Pair(p, d.Param[p]));
                     r.Add(Pair(0x36, new byte[] { 0 }.Concat(d.Labels[0]).ToArray()));
                     break;
@@ -422,6 +454,11 @@ namespace DeviceNetwork
         static readonly Dictionary<ushort, int> DeviceFlag = new Dictionary<ushort, int> {
             { 0x03, 2 }, { 0x3B, 3 }, { 0x3D, 4 }, { 0x0A, 5 }, { 0x38, 6 }, { 0x0B, 9 }, { 0x3F, 10 }, { 0x41, 11 },
             { 0x43, 12 }, { 0x45, 13 }, { 0x47, 14 }, { 0x49, 15 }, { 0x4E, 28 }, { 0x59, 38 } };
+        /// <summary>The settings of each bulk configuration section (misc, inputs, outputs).</summary>
+        static readonly ushort[][] BulkParams = {
+            new ushort[] { 0x4E, 0x03, 0x38, 0x3B }, new ushort[] { 0x3D, 0x3E, 0x40, 0x42, 0x44 }, new ushort[] { 0x3D, 0x46, 0x48 } };
+        /// <summary>Device change flags of each bulk configuration section.</summary>
+        static readonly int[][] BulkFlags = { new[] { 2, 3, 6, 28 }, new[] { 4, 10, 11, 12, 13 }, new[] { 4, 14, 15 } };
         /// <summary>Network change flag for each network-wide setting.</summary>
         static readonly Dictionary<ushort, int> NetworkFlag = new Dictionary<ushort, int> { { 0x04, 0 }, { 0x09, 1 }, { 0x39, 1 }, { 0x15, 5 } };
 
@@ -438,7 +475,16 @@ namespace DeviceNetwork
             }
             if (DeviceFlag.TryGetValue(pid, out bit)) set(bit);
             else if (pid == 0x36 && w.Length > 0) set(w[0] < 2 ? 20 : 21);
-            else if (pid == 0x51) foreach (int b in new[] { 5, 10, 11, 12, 14, 15, 20, 21, 28 }) set(b);
+            else if (pid == 0x51)
+            {
+                foreach (int b in new[] { 2, 3, 4, 5, 6, 10, 11, 12, 13, 14, 15, 20, 21, 28, 38 }) set(b);
+                if (d.Id == 0) Reply(_devs[0], 0x02, 0x26, new byte[] { 0x22, 0 });   // the master's sample rate and network mute
+            }
+            else if (pid == 0x60 && w.Length >= 191)
+            {
+                for (int s = 0; s < 3; s++)
+                    if ((w[1] & 1 << s) != 0) foreach (int b in BulkFlags[s]) set(b);
+            }
             else return;
             flags[0] = (byte)d.Id;
             flags[1] = (byte)(d.Id >> 8);

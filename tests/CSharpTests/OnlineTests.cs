@@ -475,10 +475,11 @@ public class OnlineTests : IClassFixture<OnlineNetwork>
     [Fact]
     public void Job29_RestoreDefaults_ClearsTheDevicesSettings()
     {
-        net.Do(() => In(0, 7).MuteFlag = true);
-        Assert.True(net.Until(() => In(0, 7).MuteFlag, 10));
+        net.Do(() => { In(0, 7).MuteFlag = true; net.Dev(0).AudioInBaseSlot = 254; });
+        Assert.True(net.Until(() => In(0, 7).MuteFlag && net.Dev(0).AudioInBaseSlot == 254, 10));
+        Assert.Equal(16, net.On(() => net.Dev(0).AudioOutBaseSlot));
         net.Do(() => net.Dev(0).RestoreFactoryDefaults());
-        Assert.True(net.Until(() => !In(0, 7).MuteFlag, 10));
+        Assert.True(net.Until(() => !In(0, 7).MuteFlag && net.Dev(0).AudioInBaseSlot == 0, 10));
     }
 
     [Fact]
@@ -502,6 +503,8 @@ public class OnlineTests : IClassFixture<OnlineNetwork>
         {
             Scene_XML_Class scene = new Scene_XML_Class();
             string saved = net.On(() => In(1, 6).Label);
+            net.Do(() => In(1, 6).ActiveFlag = true);
+            Assert.True(net.Until(() => In(1, 6).ActiveFlag, 10));
             net.Do(() =>
             {
                 FileIOUtil.File_IO_DLL_Init(net.Nmi);
@@ -509,8 +512,9 @@ public class OnlineTests : IClassFixture<OnlineNetwork>
                 scene.TransferSceneFromNIM<Scene_XML_Class>(false);
                 scene.SaveToXML(file);
                 In(1, 6).Label = "Changed";
+                In(1, 6).ActiveFlag = false;
             });
-            Assert.True(net.Until(() => In(1, 6).Label == "Changed", 10));
+            Assert.True(net.Until(() => In(1, 6).Label == "Changed" && !In(1, 6).ActiveFlag, 10));
 
             DeviceTransferStatusType? result = null;
             net.Do(() =>
@@ -523,7 +527,7 @@ public class OnlineTests : IClassFixture<OnlineNetwork>
             // The transfer steps on a Windows Forms timer of the interface's thread.
             Assert.True(net.Until(() => { Application.DoEvents(); return result.HasValue; }, 60));
             Assert.Equal(DeviceTransferStatusType.TRANSFER_SUCCESS, result);
-            Assert.True(net.Until(() => In(1, 6).Label == saved, 10));
+            Assert.True(net.Until(() => In(1, 6).Label == saved && In(1, 6).ActiveFlag, 10));
         }
         finally
         {
