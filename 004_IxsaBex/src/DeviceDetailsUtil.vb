@@ -1,5 +1,5 @@
 Option Explicit On
-Option Strict Off
+Option Strict On
 
 Imports System
 Imports System.DateTime
@@ -42,7 +42,7 @@ Module DeviceDetailsUtil
 
             If deviceDataSource IsNot Nothing Then
 
-                Dim devTypeId As DeviceTypeUtil.DeviceTypeId = deviceDataSource.TypeId
+                Dim devTypeId As DeviceTypeUtil.DeviceTypeId = CType(deviceDataSource.TypeId, DeviceTypeUtil.DeviceTypeId)
 
                 ' The title is the unique id, a space, then the type's display text. For example,
                 ' id 12 gives "12 " followed by that text.
@@ -300,7 +300,7 @@ Module DeviceDetailsUtil
             If (networkManagerInterfaceData.AutoModeFlag) Then
                 newDisplayString = IxsaBex.ANetModeUtil_GetANetModeDisplayText(networkManagerInterfaceData)
             Else
-                newDisplayString = IxsaBex.ANetModeUtil_GetTwoPortDeviceANetManualModeDisplayText(deviceDataSource.AudioInManualAnetTxCfg)
+                newDisplayString = IxsaBex.ANetModeUtil_GetTwoPortDeviceANetManualModeDisplayText(CType(deviceDataSource.AudioInManualAnetTxCfg, TwoPortDevicePortCfgId))
             End If
         End If
 
@@ -325,7 +325,7 @@ Module DeviceDetailsUtil
             If (networkManagerInterfaceData.AutoModeFlag) Then
                 newDisplayString = IxsaBex.ANetModeUtil_GetANetModeDisplayText(networkManagerInterfaceData)
             Else
-                newDisplayString = IxsaBex.ANetModeUtil_GetTwoPortDeviceANetManualModeDisplayText(deviceDataSource.AudioOutManualAnetRxCfg)
+                newDisplayString = IxsaBex.ANetModeUtil_GetTwoPortDeviceANetManualModeDisplayText(CType(deviceDataSource.AudioOutManualAnetRxCfg, TwoPortDevicePortCfgId))
             End If
         End If
 
@@ -347,7 +347,7 @@ Module DeviceDetailsUtil
             If (networkManagerInterfaceData.AutoModeFlag) Then
                 newDisplayString = IxsaBex.ANetModeUtil_GetANetModeDisplayText(networkManagerInterfaceData)
             Else
-                newDisplayString = IxsaBex.ANetModeUtil_GetMergerDeviceANetManualModeDisplayText(deviceDataSource.MergerPortCfg)
+                newDisplayString = IxsaBex.ANetModeUtil_GetMergerDeviceANetManualModeDisplayText(CType(deviceDataSource.MergerPortCfg, MergerPortCfgId))
             End If
         End If
 

@@ -1,5 +1,5 @@
 Option Explicit On
-Option Strict Off
+Option Strict On
 Imports IxsaBex.NetworkManagerCatchHandlerUtil
 Imports IxsaBex.PrintUtil
 
@@ -361,7 +361,7 @@ Partial Public Class FirmwareUpdateChildForm
             ' The user field is always printed as "Internal" and does not depend on any device or
             ' network value.
             User = "Internal"
-            SampRate = SampleRateUtil.SampleRateUtil_GetSampleRateDisplayStringFromID(Me.nimNmi.SampleRate)
+            SampRate = SampleRateUtil.SampleRateUtil_GetSampleRateDisplayStringFromID(CType(Me.nimNmi.SampleRate, SampleRateId))
 
             prFirmUpdateHdrLeft(setting, User, SampRate)
             prCRLF()

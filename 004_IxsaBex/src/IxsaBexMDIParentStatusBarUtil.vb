@@ -1,5 +1,5 @@
 Option Explicit On
-Option Strict Off
+Option Strict On
 
 Imports Pro64AnetNim.DataInterface.NetworkManager
 Imports Pro64ANetUtil
@@ -355,7 +355,7 @@ Module IxsaBexMDIParentStatusBarUtil
             Dim sampleRateText As String = String.Empty
             ' The display string comes from NMI.SampleRate, not from the combo box selection. The
             ' same string therefore also resets the combo box after a declined change.
-            sampleRateText = SampleRateUtil.SampleRateUtil_GetSampleRateDisplayStringFromID(.NMI.SampleRate)
+            sampleRateText = SampleRateUtil.SampleRateUtil_GetSampleRateDisplayStringFromID(CType(.NMI.SampleRate, SampleRateId))
             If .ParentSystemToolStrip.Items(sampleRateLabelToolStripIndex) Is .sampleRateToolStripLabel Then
                 .sampleRateToolStripLabel.Text = sampleRateText
             ElseIf .ParentSystemToolStrip.Items(sampleRateLabelToolStripIndex) Is sampleRateToolStripComboBox Then
@@ -376,7 +376,7 @@ Module IxsaBexMDIParentStatusBarUtil
 
         With IxsaBexMDIParent
             Dim clockMasterDev As NMIDevice = .NMI.ClockMasterDev
-            Dim sampleRateId As SampleRateId = .NMI.SampleRate
+            Dim sampleRateId As SampleRateId = CType(.NMI.SampleRate, SampleRateId)
 
             ' If a Clock Master has been set and its sample rate is controllable...
             If clockMasterDev.UniqueId <> Guid.Empty AndAlso IxsaBexMDIParentStatusBarUtil_DoesClockMasterHaveAnySampleRateCapabilities() Then
@@ -388,7 +388,7 @@ Module IxsaBexMDIParentStatusBarUtil
                     ' ...and the Clock Master is using its internal clock source, then do NOT allow changes to the sample rate...
                     If clockMasterDev.ActualClkSource = DeviceClkSource.CLK_SRC_PRO64 Then
                         ' If the clock master is actually a 9988 console, return that the sample rate is not controllable.
-                        Select Case clockMasterDev.TypeId
+                        Select Case CInt(clockMasterDev.TypeId)
                             ' This empty case leaves controllable False for both console card
                             ' types.
                             Case DeviceTypeUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_0, DeviceTypeUtil.DeviceTypeId.DEVICE_TYPE_CONSOLE_CARD_1
@@ -477,10 +477,11 @@ Module IxsaBexMDIParentStatusBarUtil
                         If messageBoxDiagResult = Windows.Forms.DialogResult.Yes Then
                             ' The network rate changes only on an explicit Yes. Any other result,
                             ' including a dismissed dialog, falls to the reset branch.
-                            .NMI.SampleRate = CType(CByte(sampleRateToolStripComboBox.SelectedIndex + 1), SampleRateId)
+                            .NMI.SampleRate = CType(CByte(sampleRateToolStripComboBox.SelectedIndex + 1), Pro64ANetUtil.SampleRateId)
                         Else
-                            ' Reset the highlighted item and re-select it.
-                            IxsaBexMDIParentStatusBarUtil_SampleRateToolStripItemRefreshText()
+                            ' Reset the highlighted item and re-select it, once the selection change has
+                            ' finished, so that the change cannot raise this question a second time.
+                            .BeginInvoke(New MethodInvoker(AddressOf IxsaBexMDIParentStatusBarUtil_SampleRateToolStripItemRefreshText))
                             ' Focus and SelectAll return the user to the combo box after its text
                             ' has been reset to the network rate.
                             sampleRateToolStripComboBox.Focus()

@@ -139,6 +139,15 @@ Public Class DeviceEditTests
         Assert.Equal(SampleRateId.SAMPLE_RATE_048_0, nmi.SampleRate)
         Assert.Contains("Do you want to change the network sample rate?", Confirm("sample rate", "Yes", Sub() cb.SelectedIndex = cb.Items.IndexOf("96kHz")))
         Assert.Equal(SampleRateId.SAMPLE_RATE_096_0, nmi.SampleRate)
+        ' Answering No asks once and keeps the rate.
+        Dim shown As New List(Of String)
+        Using t As Timer = AnswerBox("sample rate", "No", shown, True)
+            cb.SelectedIndex = cb.Items.IndexOf("44.1kHz")
+            Pump()
+        End Using
+        Assert.Equal(1, shown.Count)
+        Assert.Equal("96kHz", cb.Text)
+        Assert.Equal(SampleRateId.SAMPLE_RATE_096_0, nmi.SampleRate)
         ChooseSampleRate(p, "48kHz")
     End Sub
 
