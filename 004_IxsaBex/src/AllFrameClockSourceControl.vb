@@ -124,17 +124,17 @@ Public Class AllFrameClockSourceControl
             If selectedDeviceClkValue >= DeviceClkSource.CLK_SRC_AES3_CH_01_02 And selectedDeviceClkValue <= DeviceClkSource.CLK_SRC_AES3_CH_21_22 Then
                 ' Check if you are trying to Sync Master Clock to an AES range ClkSrc that without an SRC on the associated Audio Stream - Disallow without SRC 
                 Dim moduleSlotNumber As Byte
-                ' Turns the AES source back into the first of two AudioInChans indices. For A to C
-                ' the index is the offset from SlotA times 4. For D to F it is the offset from
-                ' SlotD times 4 plus 2. A source one above SlotA gives 4, so channels 4 and 5 are
-                ' checked; SlotD itself gives 2, so channels 2 and 3 are checked.
+                ' Turns the AES source back into the first of the two AudioInChans indices the device
+                ' maps it to. For A to C the index is the offset from SlotA times 4. For D to F it is
+                ' the offset from SlotD times 4 plus 12. A source one above SlotA gives 4, so channels
+                ' 4 and 5 are checked; SlotD itself gives 12, so channels 12 and 13 are checked.
                 If selectedDeviceClkValue <= DeviceClkSource.CLK_SRC_AES3_CH_09_10 Then
                     moduleSlotNumber = selectedDeviceClkValue - DeviceClkSource.CLK_SRC_AES3_CH_01_02
                     moduleSlotNumber *= 4
                 Else
                     moduleSlotNumber = selectedDeviceClkValue - DeviceClkSource.CLK_SRC_AES3_CH_13_14
                     moduleSlotNumber *= 4
-                    moduleSlotNumber += 2
+                    moduleSlotNumber += 12
                 End If
                 ' If either channel of the pair has SampleRateConverterFlag set, the pick is
                 ' refused. The shown text goes back to the current source, and the user is warned

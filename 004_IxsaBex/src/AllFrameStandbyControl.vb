@@ -102,8 +102,8 @@ Public Class AllFrameStandbyControl
     ''' When the user clicks on the button, enter standby
     ''' </summary>
     Private Sub RadioButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OffRadioButton.Click, OnRadioButton.Click
-        ' The designer sets AutoCheck False, so a click never changes Checked by itself; the
-        ' buttons only follow the device flag when UpdateAppearance runs after PropertyChanged.
+        ' The designer sets AutoCheck False, yet Mono's click still flips Checked, so the buttons
+        ' are set back from the device flag below; they change only after PropertyChanged.
         Dim rdoBtn As RadioButton = CType(sender, RadioButton)
 
         If deviceForm.NimNMI IsNot Nothing AndAlso deviceForm.NimDevice IsNot Nothing Then
@@ -130,6 +130,7 @@ Public Class AllFrameStandbyControl
                 ' StandbySoftFlag.
                 deviceForm.NimDevice.StandbySoftFlag = newstate
             End If
+            UpdateAppearance()
         End If
     End Sub
 End Class

@@ -194,4 +194,33 @@ Public Class AppMenuTests
         Assert.Equal({max, 5, 500}, {CInt(s.AutoMicGainRampMax), CInt(s.AutoMicGainRampMin), s.AutoMicGainRampUpdateFreq})
     End Sub
 
+    <Fact>
+    Public Sub AutoMicGainRampSlotTickedOnFreshSettingsIsKept()
+        Dim p As IxsaBexMDIParent = Launch()
+        ' The service starts as on fresh settings, with the slot's default value.
+        Dim s As IxsaBex.My.MySettings = IxsaBex.My.MySettings.Default
+        s.AutoMicGainRampSlot = CInt(s.Properties("AutoMicGainRampSlot").DefaultValue)
+        p.MicGainRampingService = New AutoMicGainRampService()
+        p.MicGainRampingService.AutoMicGainRampServiceInit()
+        Dim ticked As Boolean
+        Using Answer(Function(f) TypeOf f Is AutoMicGainRampConfigDialog,
+                     Function(f)
+                         Dim d As AutoMicGainRampConfigDialog = CType(f, AutoMicGainRampConfigDialog)
+                         ' Activated as a window manager does, then a click on a slot's Ramping box.
+                         DeviceEditTests.Raise(d, "OnActivated", EventArgs.Empty)
+                         DeviceEditTests.Raise(d._AudioSlotOwnerListDataGridView, "OnCellContentClick", New DataGridViewCellEventArgs(d.Ramping.Index, 63))
+                         ticked = CBool(d._AudioSlotOwnerListDataGridView(d.Ramping.Index, 63).Value)
+                         ' Off, so no channel ramps while the other tests run.
+                         d.updatePeriodTrackBar.Value = AutoMicGainRampService.UpdateFreq.MS_OFF
+                         Return d.OK_Button
+                     End Function)
+            IxsaBex.My.MyProject.Forms.AutoMicGainRampConfigDialog.ShowDialog()
+        End Using
+        Assert.True(ticked)
+        Assert.Equal(63, p.MicGainRampingService.ActiveRampingSlot)
+        ' No slot is left in the settings for the tests that follow.
+        p.MicGainRampingService.PendingRampingSlot = -1
+        p.MicGainRampingService.StartRampingThread()
+    End Sub
+
 End Class

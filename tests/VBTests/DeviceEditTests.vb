@@ -397,4 +397,31 @@ Public Class DeviceEditTests
         Toggle(ic.lineInputsDataGridView, ic.channelSRCFlagColumn, 12)
         Assert.NotEqual(src, dev.AudioInChans(12).SampleRateConverterFlag)
     End Sub
+
+    <Fact>
+    Public Sub AllFrameAesClockSourceIsRefusedWhileItsCardHasConverters()
+        Dim f As DevicePodChildForm = CType(OpenWindow(p, DeviceTypeId.DEVICE_TYPE_ALLFRAME_0), DevicePodChildForm)
+        Dim dev As NMIDevice = f.NimDevice
+        ' Card D's inputs are channels 13-16; the first of them takes a converter.
+        dev.AudioInChans(12).SampleRateConverterFlag = True
+        Assert.True(Settle(Function() dev.AudioInChans(12).SampleRateConverterFlag))
+        Dim was As DeviceClkSource = dev.DesiredClkSource
+        Dim cb As ComboBox = CType(f.DeviceOverviewCtrl, AllFrameDeviceOverviewControl).AllFrameClockSourceControl1.audioClockSourceComboBox
+        cb.SelectedIndex = cb.Items.IndexOf("AES :D")
+        ' The change is refused with the program's warning, not offered for confirmation.
+        Dim shown As String = Confirm("not permitted", "OK", Sub() Confirm("Are you sure", "No", Sub() Raise(cb, "OnDropDownClosed", EventArgs.Empty)))
+        Assert.Equal(MessageBoxConstants.AESClkSrcDisallowedMessage, shown)
+        Assert.Equal(was, dev.DesiredClkSource)
+    End Sub
+
+    <Fact>
+    Public Sub AllFrameStandbyOffClickedWhileOffStaysChecked()
+        Dim f As DevicePodChildForm = CType(OpenWindow(p, DeviceTypeId.DEVICE_TYPE_ALLFRAME_0), DevicePodChildForm)
+        Dim sb As AllFrameStandbyControl = CType(f.DeviceOverviewCtrl, AllFrameDeviceOverviewControl).AllFrameStandbyControl1
+        If f.NimDevice.StandbySoftFlag Then sb.OffRadioButton.PerformClick()
+        Assert.True(Settle(Function() Not f.NimDevice.StandbySoftFlag AndAlso sb.OffRadioButton.Checked))
+        sb.OffRadioButton.PerformClick()
+        Pump()
+        Assert.True(sb.OffRadioButton.Checked AndAlso Not sb.OnRadioButton.Checked)
+    End Sub
 End Class

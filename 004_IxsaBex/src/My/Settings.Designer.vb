@@ -138,7 +138,7 @@ Namespace My
 
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("255")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("-1")>  _
         Public Property AutoMicGainRampSlot() As Integer
             Get
                 Return CType(Me("AutoMicGainRampSlot"),Integer)
