@@ -139,6 +139,15 @@ Public Class DeviceEditTests
         Assert.Equal(SampleRateId.SAMPLE_RATE_048_0, nmi.SampleRate)
         Assert.Contains("Do you want to change the network sample rate?", Confirm("sample rate", "Yes", Sub() cb.SelectedIndex = cb.Items.IndexOf("96kHz")))
         Assert.Equal(SampleRateId.SAMPLE_RATE_096_0, nmi.SampleRate)
+        ' Answering No asks once and keeps the rate.
+        Dim shown As New List(Of String)
+        Using t As Timer = AnswerBox("sample rate", "No", shown, True)
+            cb.SelectedIndex = cb.Items.IndexOf("44.1kHz")
+            Pump()
+        End Using
+        Assert.Equal(1, shown.Count)
+        Assert.Equal("96kHz", cb.Text)
+        Assert.Equal(SampleRateId.SAMPLE_RATE_096_0, nmi.SampleRate)
         ChooseSampleRate(p, "48kHz")
     End Sub
 
@@ -396,5 +405,32 @@ Public Class DeviceEditTests
         Dim src As Boolean = dev.AudioInChans(12).SampleRateConverterFlag
         Toggle(ic.lineInputsDataGridView, ic.channelSRCFlagColumn, 12)
         Assert.NotEqual(src, dev.AudioInChans(12).SampleRateConverterFlag)
+    End Sub
+
+    <Fact>
+    Public Sub AllFrameAesClockSourceIsRefusedWhileItsCardHasConverters()
+        Dim f As DevicePodChildForm = CType(OpenWindow(p, DeviceTypeId.DEVICE_TYPE_ALLFRAME_0), DevicePodChildForm)
+        Dim dev As NMIDevice = f.NimDevice
+        ' Card D's inputs are channels 13-16; the first of them takes a converter.
+        dev.AudioInChans(12).SampleRateConverterFlag = True
+        Assert.True(Settle(Function() dev.AudioInChans(12).SampleRateConverterFlag))
+        Dim was As DeviceClkSource = dev.DesiredClkSource
+        Dim cb As ComboBox = CType(f.DeviceOverviewCtrl, AllFrameDeviceOverviewControl).AllFrameClockSourceControl1.audioClockSourceComboBox
+        cb.SelectedIndex = cb.Items.IndexOf("AES :D")
+        ' The change is refused with the program's warning, not offered for confirmation.
+        Dim shown As String = Confirm("not permitted", "OK", Sub() Confirm("Are you sure", "No", Sub() Raise(cb, "OnDropDownClosed", EventArgs.Empty)))
+        Assert.Equal(MessageBoxConstants.AESClkSrcDisallowedMessage, shown)
+        Assert.Equal(was, dev.DesiredClkSource)
+    End Sub
+
+    <Fact>
+    Public Sub AllFrameStandbyOffClickedWhileOffStaysChecked()
+        Dim f As DevicePodChildForm = CType(OpenWindow(p, DeviceTypeId.DEVICE_TYPE_ALLFRAME_0), DevicePodChildForm)
+        Dim sb As AllFrameStandbyControl = CType(f.DeviceOverviewCtrl, AllFrameDeviceOverviewControl).AllFrameStandbyControl1
+        If f.NimDevice.StandbySoftFlag Then sb.OffRadioButton.PerformClick()
+        Assert.True(Settle(Function() Not f.NimDevice.StandbySoftFlag AndAlso sb.OffRadioButton.Checked))
+        sb.OffRadioButton.PerformClick()
+        Pump()
+        Assert.True(sb.OffRadioButton.Checked AndAlso Not sb.OnRadioButton.Checked)
     End Sub
 End Class
