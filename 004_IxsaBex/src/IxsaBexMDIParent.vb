@@ -281,6 +281,10 @@ Public Class IxsaBexMDIParent
 
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
         MyBase.OnLoad(e)
+        ' Enabled again once loaded: under Mono the window of a form run by Application.Run takes
+        ' the form's Enabled state only as it is made, just after OnLoad, so a form still disabled
+        ' here would never take a mouse click. OnShown disables it again at once.
+        Me.Enabled = True
 
         Try
 
@@ -298,6 +302,7 @@ Public Class IxsaBexMDIParent
     ''' </summary>
     Protected Overrides Sub OnShown(ByVal e As EventArgs)
         MyBase.OnShown(e)
+        Me.Enabled = False
 
         Try
             ' This method is called when the form is shown to the operator.
@@ -354,7 +359,7 @@ Public Class IxsaBexMDIParent
             Throw ex
 
         Finally
-            ' Pairs with the constructor's Enabled = False, so the window becomes usable on every
+            ' Pairs with the Enabled = False above, so the window becomes usable on every
             ' exit from this method.
             Me.Enabled = True
         End Try
