@@ -151,7 +151,7 @@ Module IxsaBexMDIChildFormsUtil
                 If (Not loadedChildForm Is Nothing) Then
                     '  After boot up condition, call form restore function that accounts for specific state data... 
                     loadedChildForm.Visible = True
-                    loadedChildForm.Focus()
+                    loadedChildForm.Activate()
                     ' An existing window is always put back to Normal, even if it was minimised or
                     ' maximised.
                     loadedChildForm.WindowState = FormWindowState.Normal

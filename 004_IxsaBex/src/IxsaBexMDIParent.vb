@@ -234,7 +234,7 @@ Public Class IxsaBexMDIParent
 
     ''' <summary>
     ''' Final shutdown step: disposes every MDI child, records the window bounds and state in
-    ''' My.Settings, which initSystem reads on the next start, and then disposes this form.
+    ''' My.Settings, which OnLoad reads on the next start, and then disposes this form.
     ''' </summary>
     Friend Sub Pro64CtrlAppMDIParent_AppClose()
 
@@ -283,6 +283,23 @@ Public Class IxsaBexMDIParent
         MyBase.OnLoad(e)
 
         Try
+            ' Set up window size from previous session or from defaults. This runs before the
+            ' window is on screen: Mono's X11 driver does not apply a state set after that.
+            ' Could not figure out how to get tabbed window addition to
+            ' maintain beginning size of NetworkOverview window so 
+            ' took out tabbed window support
+            If My.Settings.FullScreenStartMode Then
+                ' FullScreenStartMode wins over the stored state, and the stored bounds are applied
+                ' only for a start in Normal state.
+                Me.WindowState = FormWindowState.Maximized
+            Else
+                If My.Settings.MainWindowState = FormWindowState.Maximized Then
+                    Me.WindowState = FormWindowState.Maximized
+                Else
+                    Me.WindowState = FormWindowState.Normal
+                    Me.DesktopBounds = My.Settings.MainWindowBounds
+                End If
+            End If
 
         Catch ex As Exception
             NetworkManagerCatchHandlerUtil_PostExceptionMessage(CatchHandlerTypeId.UNHANDLED_EXCEPTION, EventLogBrevityId.VERBOSE, ex)
@@ -1091,7 +1108,9 @@ Public Class IxsaBexMDIParent
         Dim counter As Integer
         Dim form As Form = Nothing
 
-        If e.ItemRef Is Nothing Then
+        ' At exit the list is cleared from the finalizer thread, after this window is disposed;
+        ' forms are then left alone.
+        If e.ItemRef Is Nothing OrElse Me.IsDisposed OrElse Me.InvokeRequired Then
             Return
         End If
 
@@ -1677,7 +1696,7 @@ Public Class IxsaBexMDIParent
 
     ''' <summary>
     ''' Builds every service in dependency order: NMI first, since the file IO, error handler,
-    ''' aliases and event log take it or read from it; then window bounds, catch handler and event
+    ''' aliases and event log take it or read from it; then catch handler and event
     ''' log before the first log entry, the helper utilities, scene table and status bar, and
     ''' finally the overview parent and menus. Assigning the WithEvents fields here is what
     ''' subscribes this class's handlers.
@@ -1714,23 +1733,6 @@ Public Class IxsaBexMDIParent
 
         ' Initialize the epr file name and regular File IO for projects & scenes.
         File_IO_DLL_Init(NMI)
-
-        ' Set up window size from previous session or from defaults
-        ' Could not figure out how to get tabbed window addition to
-        ' maintain beginning size of NetworkOverview window so 
-        ' took out tabbed window support
-        If My.Settings.FullScreenStartMode Then
-            ' FullScreenStartMode wins over the stored state, and the stored bounds are applied
-            ' only for a start in Normal state.
-            Me.WindowState = FormWindowState.Maximized
-        Else
-            If My.Settings.MainWindowState = FormWindowState.Maximized Then
-                Me.WindowState = FormWindowState.Maximized
-            Else
-                Me.WindowState = FormWindowState.Normal
-                Me.DesktopBounds = My.Settings.MainWindowBounds
-            End If
-        End If
 
         'setup catch handler
         NetworkManagerCatchHandlerUtil_Initialize()

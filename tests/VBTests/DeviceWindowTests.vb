@@ -43,7 +43,8 @@ Public Class DeviceWindowTests
             Dim f As Form = OpenWindow(o, pair.Key)
             Assert.IsType(pair.Value, f)
             Assert.Equal(DeviceOf(o, pair.Key).DeviceLabel, f.Text)
-            ' Asked again, the program brings the same window forward.
+            ' Asked again with the overview in front, the program brings the same window forward.
+            o.Activate()
             Assert.Same(f, OpenWindow(o, pair.Key))
             f.Close()
         Next
