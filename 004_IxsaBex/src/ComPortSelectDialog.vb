@@ -150,8 +150,7 @@ Public Class ComPortSelectDialog
         Else
             ' If no port is selected, show an error
             NetworkManagerMessageBox.ShowMB(Me, "Please select Com Port")
-            ' This runs after the button has set OK, and None overrides it so the dialog stays
-            ' open.
+            ' None keeps the dialog open for another choice.
             Me.DialogResult = Windows.Forms.DialogResult.None
         End If
     End Sub

@@ -416,8 +416,8 @@ Partial Public Class NetworkOverview1ChildForm
 
 
     ''' <summary>
-    ''' Records the clicked cell. A left click on a header goes to the sort helper, and a right
-    ''' click fixes the selection and shows the context menu with freshly computed Enabled states.
+    ''' Records the clicked cell. A right click fixes the selection and shows the context menu
+    ''' with freshly computed Enabled states.
     ''' </summary>
     Private Sub networkOverview1DataGridView_CellMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles networkOverview1DataGridView.CellMouseClick
         ' identify clicked cell in case it is used by the sender
@@ -428,13 +428,6 @@ Partial Public Class NetworkOverview1ChildForm
         End If
 
         Select Case e.Button
-            Case MouseButtons.Left
-                If e.RowIndex < 0 Then
-                    ' Columns use Programmatic SortMode, which stops the grid from sorting on
-                    ' header clicks, so the sort request is passed to NetworkOverviewSortUtil.
-                    Call NetworkOverviewSortUtil_HandleSortRequest(e.ColumnIndex)
-                End If
-
             Case MouseButtons.Right
                 If e.RowIndex >= 0 Then
                     ' A right click on an already selected row keeps a multi-row selection, so
@@ -476,6 +469,17 @@ Partial Public Class NetworkOverview1ChildForm
                     End With
                 End If
         End Select
+    End Sub
+
+    ''' <summary>
+    ''' A left click on a column header goes to the sort helper.
+    ''' </summary>
+    Private Sub networkOverview1DataGridView_ColumnHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles networkOverview1DataGridView.ColumnHeaderMouseClick
+        If e.Button = MouseButtons.Left Then
+            ' Columns use Programmatic SortMode, which stops the grid from sorting on
+            ' header clicks, so the sort request is passed to NetworkOverviewSortUtil.
+            Call NetworkOverviewSortUtil_HandleSortRequest(e.ColumnIndex)
+        End If
     End Sub
 
     ''' <summary>

@@ -88,12 +88,15 @@ Public Class DGV_AudioInSlotSelectionComboBoxCell
         RemoveHandler ctl.SlotSelected, AddressOf EditingControlSlotIdChanged
         ctl.Cleanup()
         MyBase.DetachEditingControl()
+        ' Mono's base leaves the editor on the grid over the cell; hidden, the cell shows its value.
+        ctl.Visible = False
     End Sub
 
     Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
         MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
         Dim editingBox As AudioInSlotSelectionComboBox = TryCast(DataGridView.EditingControl, AudioInSlotSelectionComboBox)
         If editingBox IsNot Nothing Then
+            editingBox.Visible = True
             editingBox.ChannelIndex = Me.ChannelIndex
             editingBox.DeviceResources = Me.DeviceResources
             editingBox.Text = If(initialFormattedValue, String.Empty).ToString()
@@ -118,7 +121,7 @@ Public Class DGV_AudioInSlotSelectionComboBoxCell
         End If
         Dim currentCell As Point = DataGridView.CurrentCellAddress
         Dim isCurrent As Boolean = currentCell.X = ColumnIndex AndAlso currentCell.Y = rowIndex
-        If isCurrent AndAlso DataGridView.EditingControl IsNot Nothing Then
+        If isCurrent AndAlso DataGridView.IsCurrentCellInEditMode Then
             Return
         End If
         If (paintParts And DataGridViewPaintParts.ContentForeground) = 0 Then

@@ -174,6 +174,8 @@ Public Class DGV_AudioOutSlotSelectionComboBoxCell
     RemoveHandler ctl.SlotSelected, AddressOf EditingControlSlotIdChanged
     ctl.Cleanup()
     MyBase.DetachEditingControl()
+    ' Mono's base leaves the editor on the grid over the cell; hidden, the cell shows its value.
+    ctl.Visible = False
   End Sub
 
   ''' <summary>
@@ -189,6 +191,7 @@ Public Class DGV_AudioOutSlotSelectionComboBoxCell
     Dim editingTextBox As AudioOutSlotSelectionComboBox = CType(DataGridView.EditingControl, AudioOutSlotSelectionComboBox)
 
     If editingTextBox IsNot Nothing Then
+      editingTextBox.Visible = True
       editingTextBox.ChannelIndex = Me.ChannelIndex
 
       editingTextBox.BorderStyle = BorderStyle.None
@@ -248,12 +251,12 @@ Public Class DGV_AudioOutSlotSelectionComboBoxCell
       Return
     End If
 
-    ' Edit mode is taken as true only for the current cell while the grid hosts an editing
-    ' control. In that case this method draws nothing, because the live control covers the cell.
+    ' Edit mode is taken as true only for the current cell while the grid is editing it. In
+    ' that case this method draws nothing, because the live control covers the cell.
     Dim inEditMode As Boolean
     Dim currentCell As Point = DataGridView.CurrentCellAddress
     Dim cellCurrent As Boolean = (currentCell.X = ColumnIndex) And (currentCell.Y = rowIndex)
-    inEditMode = cellCurrent And (DataGridView.EditingControl IsNot Nothing)
+    inEditMode = cellCurrent And DataGridView.IsCurrentCellInEditMode
 
     Dim cellSelected As Boolean = (cellState And DataGridViewElementStates.Selected) <> 0
     If Not inEditMode Then

@@ -63,6 +63,30 @@ Public Class AppMenuTests
     End Sub
 
     <Fact>
+    Public Sub WorkOnlineWithNoPortChosenKeepsThePortDialogOpen()
+        Dim p As IxsaBexMDIParent = Launch()
+        ' A project just opened has no unsaved work, so going online asks first for the port.
+        Assert.True(IxsaBexMDIParentUtil.OpenProject(DemoCopy()))
+        Assert.True(Loaded())
+        Dim shown As New List(Of String)
+        Dim presses As Integer = 0
+        ' OK with no port chosen; once the message is answered, Cancel if the dialog is still open.
+        Using AnswerBox("Please select Com Port", "OK", shown)
+            Using Answer(Function(f) TypeOf f Is ComPortSelectDialog,
+                         Function(f)
+                             Dim d As ComPortSelectDialog = CType(f, ComPortSelectDialog)
+                             presses += 1
+                             d.comportIDComboBox.Text = ""
+                             Return If(presses = 1, d.OK_Button, d.Cancel_Button)
+                         End Function, True)
+                p.appWorkOnlineToolStripMenuItem.PerformClick()
+            End Using
+        End Using
+        Assert.Single(shown)
+        Assert.Equal(2, presses)
+    End Sub
+
+    <Fact>
     Public Sub PreferencesAreKeptInSettings()
         Dim p As IxsaBexMDIParent = Launch()
         Dim s As IxsaBex.My.MySettings = IxsaBex.My.MySettings.Default

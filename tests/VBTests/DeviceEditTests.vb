@@ -191,9 +191,18 @@ Public Class DeviceEditTests
 
         g.CurrentCell = g.Item(ic.anetSlotIdColumn.Index, 1)
         Pump()
-        Dim shown As String = Confirm("already active", "OK", Sub() g.CurrentCell.Value = (slot + 1).ToString())
+        ' The slot is typed into the cell's editor and committed, as a user does.
+        g.BeginEdit(True)
+        Dim box As Pro64CustomControls.AudioInSlotSelectionComboBox = CType(g.EditingControl, Pro64CustomControls.AudioInSlotSelectionComboBox)
+        Dim shown As String = Confirm("already active", "OK", Sub()
+                                                                  box.Text = (slot + 1).ToString()
+                                                                  box.CommitText()
+                                                              End Sub)
         Assert.Contains("already active on this device on Channel #1", shown)
         Assert.NotEqual(slot, CInt(dev.AudioInChans(1).AnetSlot))
+        ' Once the edit ends the cell shows the channel's slot, not an editor left over it.
+        Dim seen As String = If(box.Visible AndAlso box.Parent Is g, box.Text, CStr(g.CurrentCell.FormattedValue))
+        Assert.Equal(CStr(dev.AudioInChans(1).AnetSlot + 1), seen)
     End Sub
 
     <Fact>

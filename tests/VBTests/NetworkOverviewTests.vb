@@ -134,10 +134,12 @@ Public Class NetworkOverviewTests
             d.UserLabel = label
             Assert.True(Settle(Function() d.UserLabel = label))
         Next
-        ' A header click goes through the grid's CellMouseClick handler to the sort utility.
-        NetworkOverviewSortUtil.NetworkOverviewSortUtil_HandleSortRequest(o.userLabelNetworkOverview1Column.Index)
+        ' A left click on the header, as the grid receives it from the mouse.
+        Dim r As Drawing.Rectangle = g.GetCellDisplayRectangle(o.userLabelNetworkOverview1Column.Index, -1, False)
+        Dim click As Action = Sub() GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New MouseEventArgs(MouseButtons.Left, 1, r.X + 5, r.Y + 5, 0)})
+        click()
         Assert.Equal({"", "", "", "", "", "", "Amp", "Bass", "Drums"}, Column(g, o.userLabelNetworkOverview1Column))
-        NetworkOverviewSortUtil.NetworkOverviewSortUtil_HandleSortRequest(o.userLabelNetworkOverview1Column.Index)
+        click()
         Assert.Equal({"Drums", "Bass", "Amp", "", "", "", "", "", ""}, Column(g, o.userLabelNetworkOverview1Column))
         Dim saved As Project_XML_Class = ProjectAsSaved()
         Assert.Equal("UserLabel", saved.SortPropertyNameTag)
