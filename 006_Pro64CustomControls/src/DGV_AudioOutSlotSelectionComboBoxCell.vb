@@ -448,12 +448,12 @@ Public Class DGV_AudioOutSlotSelectionComboBoxCell
   ''' </summary>
   ''' 
   Protected Overrides Sub OnMouseClick(ByVal e As DataGridViewCellMouseEventArgs)
-    ' Editing starts only on a left click, on an editable current cell, and when no editing
-    ' control is open yet. BeginEdit(True) selects all of the text.
+    ' Editing starts only on a left click, on an editable current cell, and when the cell is not
+    ' being edited yet. BeginEdit(True) selects all of the text.
     MyBase.OnMouseClick(e)
 
     If e.Button = System.Windows.Forms.MouseButtons.Left AndAlso _
- Not Me.DataGridView.CurrentCell.ReadOnly AndAlso Me.DataGridView.EditingControl Is Nothing Then
+ Not Me.DataGridView.CurrentCell.ReadOnly AndAlso Not Me.DataGridView.IsCurrentCellInEditMode Then
 
       ' Open the cell's editing control.
       DataGridView.BeginEdit(True)

@@ -68,6 +68,9 @@ Public Class AppMenuTests
         ' A project just opened has no unsaved work, so going online asks first for the port.
         Assert.True(IxsaBexMDIParentUtil.OpenProject(DemoCopy()))
         Assert.True(Loaded())
+        ' OK is offered only while a port is listed; a plain file under a port's name is listed.
+        Dim port As String = "/dev/ttyUSB8" & New Random().Next(10)
+        File.WriteAllText(port, "")
         Dim shown As New List(Of String)
         Dim presses As Integer = 0
         ' OK with no port chosen; once the message is answered, Cancel if the dialog is still open.
@@ -82,6 +85,7 @@ Public Class AppMenuTests
                 p.appWorkOnlineToolStripMenuItem.PerformClick()
             End Using
         End Using
+        File.Delete(port)
         Assert.Single(shown)
         Assert.Equal(2, presses)
     End Sub

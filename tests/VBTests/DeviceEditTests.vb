@@ -292,6 +292,13 @@ Public Class DeviceEditTests
         Dim wasActive As Boolean = chan.ActiveFlag
         Toggle(g, oc.channelActiveFlagColumn, 3)
         Assert.NotEqual(wasActive, chan.ActiveFlag)
+        ' A click on a slot cell opens its editor, again after an edit has ended.
+        For Each row As Integer In {1, 2}
+            g.CurrentCell = g.Item(oc.anetSlotIdColumn.Index, row)
+            Raise(g, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(oc.anetSlotIdColumn.Index, row, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)))
+            Assert.True(g.IsCurrentCellInEditMode)
+            g.EndEdit()
+        Next
         ' Output gain is offered only where the device reports it can take one, which offline
         ' devices do not.
     End Sub
