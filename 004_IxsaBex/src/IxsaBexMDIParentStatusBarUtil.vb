@@ -481,11 +481,13 @@ Module IxsaBexMDIParentStatusBarUtil
                         Else
                             ' Reset the highlighted item and re-select it, once the selection change has
                             ' finished, so that the change cannot raise this question a second time.
-                            .BeginInvoke(New MethodInvoker(AddressOf IxsaBexMDIParentStatusBarUtil_SampleRateToolStripItemRefreshText))
-                            ' Focus and SelectAll return the user to the combo box after its text
-                            ' has been reset to the network rate.
-                            sampleRateToolStripComboBox.Focus()
-                            sampleRateToolStripComboBox.SelectAll()
+                            .BeginInvoke(New MethodInvoker(Sub()
+                                                               IxsaBexMDIParentStatusBarUtil_SampleRateToolStripItemRefreshText()
+                                                               ' Focus and SelectAll return the user to the combo box after its text
+                                                               ' has been reset to the network rate.
+                                                               sampleRateToolStripComboBox.Focus()
+                                                               sampleRateToolStripComboBox.SelectAll()
+                                                           End Sub))
                         End If
                     End If
                 End If

@@ -136,7 +136,7 @@ Public Class NetworkOverviewTests
         Next
         ' A left click on the header, as the grid receives it from the mouse.
         Dim r As Drawing.Rectangle = g.GetCellDisplayRectangle(o.userLabelNetworkOverview1Column.Index, -1, False)
-        Dim click As Action = Sub() GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New MouseEventArgs(MouseButtons.Left, 1, r.X + 5, r.Y + 5, 0)})
+        Dim click As Action = Sub() DeviceEditTests.Raise(g, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, r.X + 5, r.Y + 5, 0))
         click()
         Assert.Equal({"", "", "", "", "", "", "Amp", "Bass", "Drums"}, Column(g, o.userLabelNetworkOverview1Column))
         click()
