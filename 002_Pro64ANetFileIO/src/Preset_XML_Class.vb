@@ -383,6 +383,9 @@ Public Class Preset_XML_Class
 
             ' Records one module type per slot 0..15 in the UI list. Slots past the device's
             ' count get 255; a device with 4 slots gives types for 0..3 and 255 for 4..15.
+            If (UI_Device.ModuleList.Count > 0) Then
+                UI_Device.ModuleList.Clear()
+            End If
             For j = 0 To 15
                 UI_Device.ModuleList.Add(New ModuleListClass)
                 If (j < device.AllFrameModuleSlots.Count) Then
