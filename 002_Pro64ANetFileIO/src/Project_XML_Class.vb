@@ -431,18 +431,18 @@ skipdev:
 
                         ' When the named folder is absent, the entries of the Device Presets
                         ' folder are scanned for one whose name starts with the type and ends
-                        ' with "_" and the unique index. DirectoryInfo.GetFiles throws if the
+                        ' with "_" and the unique index. DirectoryInfo.GetDirectories throws if the
                         ' Device Presets folder itself is absent, which lands in the Catch
                         ' below.
                         presetdir = New DirectoryInfo(project_presets_directory)
 
-                        Dim files() As FileInfo = presetdir.GetFiles
+                        Dim files() As DirectoryInfo = presetdir.GetDirectories
 
                         For Each singlefile In files
                             If singlefile.Name.StartsWith(nimdevtypestring & "_") And _
                                  singlefile.Name.EndsWith("_" & uniqueidxstring) Then
                                 dirExists = True
-                                presetpath = singlefile.Name
+                                presetpath = singlefile.FullName
                                 Exit For
                             End If
                         Next
