@@ -567,8 +567,8 @@ Public Class SceneTransfer_Class
     ''' <summary>
     ''' Starts the state machine for the NIM's mode and hooks the matching tick handler. Online, the
     ''' first dealloc step runs now with initFlag True. Offline, all deallocations are sent now, and
-    ''' later ticks only confirm them. If the online call returns anything other than MOVING or
-    ''' REMOVED, TransferState keeps the value it already had.
+    ''' later ticks only confirm them. Any online result other than REMOVED starts the state
+    ''' machine in DEALLOC_CONTENTIONS.
     ''' </summary>
     Private Sub TransferSceneToNIM_StateMachineInit()
         Dim contentionSts As SceneContentionStsType
@@ -577,7 +577,7 @@ Public Class SceneTransfer_Class
         If FileIOUtil.myNim.ExecMode = ApiExecMode.API_EXEC_LIVE_MODE Then
             ' Attempt to dealloc the contentions -- State Machine exit will be controlled by event handler
             contentionSts = DeallocOnlineResourceContentions(resourceTbl, True)
-            If (contentionSts = SceneContentionStsType.CONTENTION_REMOVAL_MOVING) Then
+            If (contentionSts <> SceneContentionStsType.CONTENTION_REMOVED) Then
                 TransferState = StateType.DEALLOC_CONTENTIONS
                 FileIOUtilLogDebug("FIO Removing resource contentions...")
             ElseIf (contentionSts = SceneContentionStsType.CONTENTION_REMOVED) Then
