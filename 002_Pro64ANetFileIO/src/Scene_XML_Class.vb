@@ -437,7 +437,7 @@ Public Class Scene_XML_Class
                     Else
                         ' Compares the module type in each slot with the saved one. Every mismatch
                         ' is logged, and any of them sets the slot-configuration error.
-                        For k = 0 To currNimDev.AllFrameModuleSlots.Count - 1 Step 1
+                        For k = 0 To Math.Min(currNimDev.AllFrameModuleSlots.Count, currPrjDev.AllFrameModuleSlots.Count) - 1 Step 1
 
                             With currPrjDev.AllFrameModuleSlots.Item(k)
                                 If Not (.ModuleTypeTag = currNimDev.AllFrameModuleSlots.Item(k).ModuleType) Then
@@ -460,7 +460,7 @@ Public Class Scene_XML_Class
                 End If
 
                 ' Applies only in auto mode. A saved output base slot equal to ASI_SUPPORTED_IDX
-                ' needs the device's firmware revision text to compare at or above "4.42", or the
+                ' needs the device's firmware revision to be numerically at or above 4.42, or the
                 ' check ends with the unsupported-matrixing error.
                 If (devType = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ASI_0) Then
                     If (myNim.ExecMode = Pro64ANetUtil.ApiExecMode.API_EXEC_LIVE_MODE) Then
@@ -471,7 +471,7 @@ Public Class Scene_XML_Class
                         If (currPrjDev.AudioOutBaseSlotTag = ASI_SUPPORTED_IDX) Then
                             With myNim.DeviceList.Item(i)
 
-                                If .AppFirmwareRev < 4.42F.ToString() Then
+                                If .AppFirmwareRevFloat < 4.42F Then
                                     sts = ValidationStsType.VALIDATION_ERROR_ASI_MATRIXING_UNSUPPORTED
                                     Exit For
                                 End If
@@ -890,9 +890,9 @@ Public Class Scene_XML_Class
             ' map must already pair devices, as it does after validation or a rebuild.
             idx = myNim.DeviceList.IndexOf(myNim.ClockMasterDev)
 
-            proj_idx = SceneToNimMap(idx).SceneDevIndex
+            If idx >= 0 Then proj_idx = SceneToNimMap(idx).SceneDevIndex
 
-            If SceneDevices(proj_idx).ClkMasterFlagTag Then
+            If idx >= 0 AndAlso SceneDevices(proj_idx).ClkMasterFlagTag Then
 
                 If (myNim.DeviceList(idx).DesiredClkSource <> SceneDevices(proj_idx).ClkSourceTag) Then
                     FileIOUtilLogDebug("Compare: Clock Source differs.")
