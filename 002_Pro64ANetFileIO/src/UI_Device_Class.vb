@@ -438,7 +438,7 @@ Public Class UI_Device_Class
     End Sub
 
     ''' <summary>
-    ''' Returns False only when the fix-up pass meets a NIM device with no unique ID. It returns
+    ''' Returns False when the fix-up pass meets a NIM device with no unique ID or fails. It returns
     ''' True when counts match and every entry has an ID, and also when the pass finds that every
     ''' NIM device carries one.
     ''' </summary>
@@ -482,7 +482,7 @@ Public Class UI_Device_Class
                     nimuid = myNim.DeviceList.Item(i).UniqueId
                     If nimuid <> Guid.Empty Then
                         ' Relies on each NIM device with an ID being linked; an exception here is
-                        ' caught below, ends the pass early and keeps ret as set so far.
+                        ' caught below, ends the pass early and sets ret to False.
                         uiDev = myNim.DeviceList.Item(i).UserData
                         uiuid = uiDev.UniqueID
                         If uiuid = Nothing Or uiuid = Guid.Empty Then
@@ -497,6 +497,7 @@ Public Class UI_Device_Class
 
         Catch ex As Exception
             Console.WriteLine("UI_Device_Class.UpdateAll Exception 1")
+            ret = False
 
         End Try
 
@@ -737,14 +738,14 @@ Public Class UI_Device_Class
                     End If
                 End If
                 If Compare = FileIOCompareSts.IDENTICAL Then
-                    If nDev.PresetList.Count > 0 Then
+                    If tmpDev.PresetList.Count > 0 Then
                         'Unlikely case.  This is a hack fix for a problem where the tmp SceneZero device presets have not been populated for 
                         ' "blank" devices during a scene add. 
                         'This should not actually break anything 
                         j = 0
-                        ' Compares names by index, so the saved preset list needs at least as many
-                        ' items as the current one.
-                        Do While Compare = FileIOCompareSts.IDENTICAL And j < nDev.PresetList.Count
+                        ' Compares names by index, up to the length of the shorter of the two
+                        ' lists.
+                        Do While Compare = FileIOCompareSts.IDENTICAL And j < nDev.PresetList.Count And j < tmpDev.PresetList.Count
                             If nDev.PresetList.Item(j).PresetName <> tmpDev.PresetList.Item(j).PresetName Then
                                 FileIOUtilLogDebug("Compare: Pset Names differ.")
                                 Compare = FileIOCompareSts.DIFFERENT
