@@ -116,7 +116,7 @@ Module XMLUtil
                 Case FileFormatVersionStatusType.FILE_FORMAT_UNDEFINED
 
                 Case FileFormatVersionStatusType.FILE_FORMAT_OLDER_THAN_DLL
-                    If FileformatVersion.ToString < New Version(3, 0, 0, 8).ToString Then
+                    If New Version(FileformatVersion.ToString).CompareTo(New Version(3, 0, 0, 8)) < 0 Then
 
                         If TypeOf LoadedObject Is Scene_XML_Class OrElse _
                            TypeOf LoadedObject Is Project_XML_Class Then
