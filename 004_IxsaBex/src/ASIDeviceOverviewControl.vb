@@ -395,8 +395,8 @@ Partial Public Class ASIDeviceOverviewControl
 #Region " Parent Messaging "
 
     ''' <summary>
-    '''     releases the event handling when the user closes the parent form;
-    '''     any other close request is cancelled
+    '''     releases the event handling when the parent form closes; a close
+    '''     request that is already cancelled keeps the event handling
     ''' </summary>
     ''' <param name="sender">the DevicePodChildForm instance</param>
     ''' <param name="e">a FormClosingEventArgs instance</param>
@@ -409,9 +409,10 @@ Partial Public Class ASIDeviceOverviewControl
     Private Sub parentForm_FormClosing(ByVal sender As Object, _
                                        ByVal e As FormClosingEventArgs)
 
-        ' Only a user-initiated close detaches the handlers. Any other close reason falls to the
-        ' Else branch and is cancelled, so the form stays open with its handlers in place.
-        If e.CloseReason = CloseReason.UserClosing Then
+        ' Any close that is going ahead detaches the handlers, whatever its reason. A close that
+        ' is already cancelled falls to the Else branch, so the form stays open with its handlers
+        ' in place.
+        If Not e.Cancel Then
 
             ' release the data object event handling
             '
@@ -545,8 +546,7 @@ Partial Public Class ASIDeviceOverviewControl
 
         Else
 
-            ' Cancelling here keeps the parent form open for every close reason other than
-            ' UserClosing.
+            ' The close is already cancelled; it stays cancelled and the parent form stays open.
             e.Cancel = True
 
         End If
