@@ -47,6 +47,8 @@ Public Class ASIDevicePodChildForm
         ' set above, not below the last printed content.
         locOffset.Y = 1000
         prDeviceDetailFooter(locOffset)
+        myFont.Dispose()
+        myPen.Dispose()
     End Sub
 
 End Class
