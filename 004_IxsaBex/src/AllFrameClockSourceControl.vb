@@ -59,12 +59,12 @@ Public Class AllFrameClockSourceControl
     End Sub
 
     ''' <summary>
-    ''' Tears down everything OnLoad attached, but only for UserClosing. Any other close reason
-    ''' cancels the close, and all handlers stay attached.
+    ''' Tears down everything OnLoad attached whenever the close goes ahead. A close already
+    ''' cancelled elsewhere stays cancelled, and all handlers stay attached.
     ''' </summary>
     Private Sub parentForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
         'Remove Property Change Handlers
-        If e.CloseReason = CloseReason.UserClosing Then
+        If Not e.Cancel Then
             ' These must match the AddHandler calls in OnLoad exactly, or the device keeps a
             ' reference to this control.
             RemoveHandler deviceForm.NimDevice.PropertyChanged, AddressOf nimDeviceData_PropertyChanged
@@ -84,7 +84,7 @@ Public Class AllFrameClockSourceControl
             Me.clkSourceCrossReference.Clear()
             Me.clkSourceCrossReference = Nothing
         Else
-            ' Any close reason other than UserClosing cancels the form's close entirely.
+            ' A close already cancelled elsewhere stays cancelled.
             e.Cancel = True
         End If
     End Sub
@@ -111,6 +111,9 @@ Public Class AllFrameClockSourceControl
 
         ' SelectedIndex works as a dictionary key because item i of the combo box was added from
         ' key i. This needs an item to be selected, since -1 is never a key.
+        If Me.audioClockSourceComboBox.SelectedIndex < 0 Then
+            Return
+        End If
         Dim selectedDeviceClkValue As DeviceClkSource = Me.clkSourceDictionary.Item(Me.audioClockSourceComboBox.SelectedIndex).deviceClkSrcValue
         Dim currentClkSourceValue As DeviceClkSource = deviceForm.NimDevice.DesiredClkSource
 
@@ -390,8 +393,8 @@ Public Class AllFrameClockSourceControl
                     End If
                 Case Keys.Escape
                     If comboBox.DroppedDown = True Then
-                        comboBox.DroppedDown = False
                         refreshComboBoxText()
+                        comboBox.DroppedDown = False
                         e.Handled = True
                     End If
             End Select
