@@ -329,8 +329,8 @@ Partial Public Class AllFrameDeviceOverviewControl
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub parentForm_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
-        ' Handlers are removed only when the user closes the form.
-        If e.CloseReason = CloseReason.UserClosing Then
+        ' Handlers are removed whenever the close goes ahead, whatever its reason.
+        If Not e.Cancel Then
             ' Unhooking the device, NMI and list events stops the device data from keeping
             ' references to this control and calling into it after close.
             RemoveHandler deviceForm.NimDevice.PropertyChanged, AddressOf nimDeviceData_PropertyChanged
@@ -354,24 +354,30 @@ Partial Public Class AllFrameDeviceOverviewControl
                 RemoveHandler lbl.MouseHover, AddressOf outputChannelStatusLabel_MouseHover
             Next
 
+            For Each lbl As Label In moduleTypeLabelList
+                RemoveHandler lbl.Paint, AddressOf allFrameModuleTypeLabel_Paint
+                RemoveHandler lbl.Click, AddressOf allFrameModuleTypeLabel_Click
+                RemoveHandler lbl.MouseHover, AddressOf allFrameModuleTypeLabel_MouseHover
+            Next
+
             RemoveHandler userLabelTextBox.Enter, AddressOf userLabelTextBox_Enter
             RemoveHandler userLabelTextBox.KeyPress, AddressOf userLabelTextBox_KeyPress
             RemoveHandler userLabelTextBox.Leave, AddressOf userLabelTextBox_Leave
 
-            RemoveHandler inputSlotRangeComboBox.SelectionChangeCommitted, AddressOf inputSlotRangeComboBox_SelectionChangeCommitted
+            RemoveHandler inputSlotRangeComboBox.DropDownClosed, AddressOf inputSlotRangeComboBox_SelectionChangeCommitted
             RemoveHandler inputSlotRangeComboBox.KeyDown, AddressOf comboBox_KeyDown
             RemoveHandler inputSlotRangeComboBox.Leave, AddressOf comboBox_Leave
 
-            RemoveHandler outputSlotRangeComboBox.SelectionChangeCommitted, AddressOf outputSlotRangeComboBox_SelectionChangeCommitted
+            RemoveHandler outputSlotRangeComboBox.DropDownClosed, AddressOf outputSlotRangeComboBox_SelectionChangeCommitted
             RemoveHandler outputSlotRangeComboBox.KeyDown, AddressOf comboBox_KeyDown
             RemoveHandler outputSlotRangeComboBox.Leave, AddressOf comboBox_Leave
 
-            RemoveHandler remoteControlGroupComboBox.SelectionChangeCommitted, AddressOf remoteControlGroupComboBox_SelectionChangeCommitted
+            RemoveHandler remoteControlGroupComboBox.DropDownClosed, AddressOf remoteControlGroupComboBox_SelectionChangeCommitted
             RemoveHandler remoteControlGroupComboBox.KeyDown, AddressOf comboBox_KeyDown
             RemoveHandler remoteControlGroupComboBox.Leave, AddressOf comboBox_Leave
         Else
-            ' Any other close reason, such as a shutdown or an owner closing, is cancelled. The
-            ' form stays open and every handler stays attached.
+            ' A close that is already cancelled stays cancelled. The form stays open and every
+            ' handler stays attached.
             e.Cancel = True
         End If
     End Sub
