@@ -17,6 +17,7 @@ Public Class AutoMicGainRampConfigDialog
     Private myNMI As NetworkManagerInterface
     Private myAudioSlotList As NMIAudioSlotInfoList
     Private myRampingSlot As Integer = -1
+    Private mySettingsLoaded As Boolean = False
 
     Public Sub New()
 
@@ -49,13 +50,18 @@ Public Class AutoMicGainRampConfigDialog
     End Sub
 
     ''' <summary>
-    ''' Runs on every activation, not just the first, so the controls and the ramping row are
-    ''' reloaded from the service's active settings each time the dialog regains focus.
+    ''' Runs on every activation, but the controls and the ramping row are loaded from the
+    ''' service's active settings only on the first activation after the dialog is shown.
     ''' ActiveGainMax and ActiveGainMin must fall within 0 to 55, and ActiveUpdatePeriod within 250
     ''' to 2250, or the Value setters throw.
     ''' </summary>
     Protected Overrides Sub OnActivated(ByVal e As System.EventArgs)
         MyBase.OnActivated(e)
+
+        If mySettingsLoaded Then
+            Return
+        End If
+        mySettingsLoaded = True
 
         With IxsaBexMDIParent.MicGainRampingService
             micGainMaxNumericUpDown.Value = .ActiveGainMax
@@ -67,6 +73,9 @@ Public Class AutoMicGainRampConfigDialog
 
     Protected Overrides Sub OnFormClosing(ByVal e As System.Windows.Forms.FormClosingEventArgs)
         MyBase.OnFormClosing(e)
+        If Not e.Cancel Then
+            mySettingsLoaded = False
+        End If
     End Sub
 
     ''' <summary>
@@ -172,7 +181,7 @@ Public Class AutoMicGainRampConfigDialog
     ''' click on row 7 pushes False for row 3 and then True for row 7, which leaves 7.
     ''' </summary>
     Private Sub _AudioSlotOwnerListDataGridView_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles _AudioSlotOwnerListDataGridView.CellContentClick
-        If e.ColumnIndex = Ramping.Index Then
+        If e.ColumnIndex = Ramping.Index AndAlso e.RowIndex >= 0 Then
             'toggle value is selected new value is opposite of old value 
             Dim newVal As Boolean = Not CType(_AudioSlotOwnerListDataGridView(e.ColumnIndex, e.RowIndex).Value, Boolean)
 
