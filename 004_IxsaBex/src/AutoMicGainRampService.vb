@@ -129,9 +129,9 @@ Public Class AutoMicGainRampService
 
     Public WriteOnly Property PendingUpdatePeriod() As Integer
         Set(value As Integer)
-            ' Only 250 through 1250 ms are kept; anything else, including the 1500 to 2000 enum
-            ' values, becomes 2250, which turns the service off on the next start.
-            If value < 250 OrElse value > 1250 Then
+            ' Only 250 through 2000 ms are kept; anything else becomes 2250, which turns the
+            ' service off on the next start.
+            If value < 250 OrElse value > 2000 Then
                 value = DEFAULT_UPDATEFREQ_SETTING
             End If
             pendUpdatePeriod = value
