@@ -859,6 +859,7 @@ Partial Class CommonDeviceOverviewControl
         'outputChannelStatusLabel10
         '
         Me.outputChannelStatusLabel10.BackColor = System.Drawing.Color.Gray
+        Me.outputChannelStatusLabel10.Enabled = False
         Me.outputChannelStatusLabel10.Location = New System.Drawing.Point(34, 78)
         Me.outputChannelStatusLabel10.Name = "outputChannelStatusLabel10"
         Me.outputChannelStatusLabel10.Size = New System.Drawing.Size(10, 10)
