@@ -333,9 +333,9 @@ Public Class CommonDeviceOverviewControl
     End Sub
 
     Private Sub parentForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
-        ' Handlers are removed only when the user closes the form. Any other close reason is
-        ' cancelled, so while this handler is attached the form can only be closed by the user.
-        If e.CloseReason = CloseReason.UserClosing Then
+        ' Handlers are removed whenever the close goes ahead, whatever its reason. A close that
+        ' has already been cancelled is left cancelled.
+        If Not e.Cancel Then
             RemoveHandler Me.deviceForm.NimDevice.PropertyChanged, AddressOf Me.nimDeviceData_PropertyChanged
             RemoveHandler deviceForm.FormClosing, AddressOf parentForm_FormClosing
             RemoveHandler deviceForm.NimNMI.PropertyChanged, AddressOf Me.nimNMI_PropertyChanged
@@ -362,15 +362,15 @@ Public Class CommonDeviceOverviewControl
             RemoveHandler userLabelTextBox.KeyPress, AddressOf userLabelTextBox_KeyPress
             RemoveHandler userLabelTextBox.Leave, AddressOf userLabelTextBox_Leave
 
-            RemoveHandler inputSlotRangeComboBox.SelectionChangeCommitted, AddressOf inputSlotRangeComboBox_SelectionChangeCommitted
+            RemoveHandler inputSlotRangeComboBox.DropDownClosed, AddressOf inputSlotRangeComboBox_SelectionChangeCommitted
             RemoveHandler inputSlotRangeComboBox.KeyDown, AddressOf comboBox_KeyDown
             RemoveHandler inputSlotRangeComboBox.Leave, AddressOf comboBox_Leave
 
-            RemoveHandler outputSlotRangeComboBox.SelectionChangeCommitted, AddressOf outputSlotRangeComboBox_SelectionChangeCommitted
+            RemoveHandler outputSlotRangeComboBox.DropDownClosed, AddressOf outputSlotRangeComboBox_SelectionChangeCommitted
             RemoveHandler outputSlotRangeComboBox.KeyDown, AddressOf comboBox_KeyDown
             RemoveHandler outputSlotRangeComboBox.Leave, AddressOf comboBox_Leave
 
-            RemoveHandler remoteControlGroupComboBox.SelectionChangeCommitted, AddressOf remoteControlGroupComboBox_SelectionChangeCommitted
+            RemoveHandler remoteControlGroupComboBox.DropDownClosed, AddressOf remoteControlGroupComboBox_SelectionChangeCommitted
             RemoveHandler remoteControlGroupComboBox.KeyDown, AddressOf comboBox_KeyDown
             RemoveHandler remoteControlGroupComboBox.Leave, AddressOf comboBox_Leave
         Else
@@ -426,8 +426,8 @@ Public Class CommonDeviceOverviewControl
     End Sub
 
     ''' <summary>
-    ''' Works like the input handler for ActiveFlag item changes, but has no Reset branch, so a
-    ''' reset of the output list repaints nothing here.
+    ''' Works like the input handler for ActiveFlag item changes and for a reset of the output
+    ''' list.
     ''' </summary>
     Private Sub deviceAudioOutputChannelListData_ListChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs)
         ' handle the output channels 
@@ -439,6 +439,11 @@ Public Class CommonDeviceOverviewControl
                         outputStatusLabelList(e.NewIndex).Refresh()
                 End Select
             End If
+        ElseIf e.ListChangedType = System.ComponentModel.ListChangedType.Reset Then
+            ' refresh the entire list of Labels by triggering the paint event on each item
+            For n As Integer = 0 To deviceForm.NimDevice.AudioOutChans.Count - 1
+                outputStatusLabelList(n).Refresh()
+            Next
         End If
     End Sub
 
