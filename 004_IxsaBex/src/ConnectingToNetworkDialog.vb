@@ -160,6 +160,14 @@ Public Class ConnectingToNetworkDialog
     ''' </summary>
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
         Try
+            ' A cancel during the "Network Ready" display undoes the success so the dialog reports Abort.
+            If searchState = State.STATE_GATHERINGCOMPLETE Then
+                searchState = State.STATE_NOT_FOUND
+                With IxsaBexMDIParent
+                    .appSaveProjectToolStripMenuItem.Enabled = False
+                    .appSaveProjectAsToolStripMenuItem.Enabled = False
+                End With
+            End If
             With myNIMNetworkManagerInterfaceData
                 .ComPortOpenFlag = False
                 .ExecMode = ApiExecMode.API_EXEC_MODE_NONE
@@ -226,10 +234,12 @@ Public Class ConnectingToNetworkDialog
                             searchState = State.STATE_NOT_FOUND
                             myString = "A Pro64 Network cannot be found." & vbLf & vbCr & _
                                        "Check cables and connections, clear any RS-232/422 VDC on the Control Master, and then try again."
+                            .Timer1.Enabled = False
                             Call NetworkManagerMessageBox.ShowMB(Me, myString, "Network Not Found", NMMessageBoxButtons.OK, NMMessageBoxIcon.Warning)
                             GoOfflineAfterTemporarilyBeingOnline()
                             ' Calibrate speed
                             .Timer1.Interval = NETWORK_STATUS_CHECK_MILLISECONDS_INTEGER
+                            .Timer1.Enabled = True
                             EventLogUtil_WriteToLog(eventlogCategoryEnum.DEBUG_TYPE, "Network not Found")
                         Else
                             ' Spin the progress bar back and forth.
