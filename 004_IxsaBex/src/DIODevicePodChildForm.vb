@@ -45,5 +45,8 @@ Public Class DIODevicePodChildForm
 
         prDeviceDetailFooter(myPoint)
 
+        myFont.Dispose()
+        mypen.Dispose()
+
     End Sub
 End Class
