@@ -390,23 +390,21 @@ Module DataGridViewUtil
         Dim boxOriginY As Integer = 0
         Dim boxWidth As Integer = BOOLEAN_BOX_WIDTH_INTEGER
         Dim boxHeight As Integer = BOOLEAN_BOX_HEIGHT_INTEGER
-        Dim barnumFont As Font
         Dim componentSize As SizeF
         Dim adjustedCellBounds As Rectangle
 
         Try
-            barnumFont = New Font("Arial", 8)
             componentSize = New SizeF
             ' The cell size is passed as the layout area, so the measured width never exceeds the
             ' cell width; text too long for one line is measured as wrapped, which raises the
             ' height instead.
             componentSize = e.CellBounds.Size
-            componentSize = e.Graphics.MeasureString(displayString, barnumFont, componentSize)
+            componentSize = e.Graphics.MeasureString(displayString, e.CellStyle.Font, componentSize)
 
             ' Both tests must pass: the cell must be wider than the box plus the text width and
-            ' taller than the box plus the text height, otherwise nothing is drawn.
+            ' taller than the box and the text, whichever is higher, otherwise nothing is drawn.
             If e.CellBounds.Width > boxWidth + componentSize.Width Then
-                If e.CellBounds.Height > boxHeight + componentSize.Height Then
+                If e.CellBounds.Height > Math.Max(boxHeight, componentSize.Height) Then
 
                     adjustedCellBounds = DataGridViewUtil_GetAdjustedCellBounds(e.CellBounds)
 
