@@ -296,11 +296,12 @@ Public Class DeviceAudioLineInputsControl
         MyBase.OnParentChanged(e)
     End Sub
     ''' <summary>
-    ''' Everything is unhooked only when the user closes the form. For any other CloseReason the
-    ''' close is cancelled, which keeps this control, the form and all the handlers alive together.
+    ''' Everything is unhooked whenever the close goes ahead, whatever its reason. A close that is
+    ''' already cancelled stays cancelled, which keeps this control, the form and all the handlers
+    ''' alive together.
     ''' </summary>
     Private Sub parentForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
-        If (e.CloseReason = CloseReason.UserClosing) Then
+        If Not e.Cancel Then
 
             ' Unhook AudioPanelInputs DataGridView event handlers.
             RemoveHandler lineInputsDataGridView.CellValueNeeded, AddressOf Me.lineInputsDataGridView_CellValueNeeded
@@ -339,7 +340,7 @@ Public Class DeviceAudioLineInputsControl
             RemoveHandler Me.ParentForm.Activated, AddressOf Me.parentForm_Activated
 
         Else
-            ' Cancel Form object close event.  Control objects are instantiated once in 
+            ' The close is already cancelled and stays so.  Control objects are instantiated once in 
             ' a life-cycle and disposed once, the device form panels in the life-cycle. 
             ' Each time a new device form is instantiated, the control objects and their
             ' event handlers are re-instantiated once again. 
@@ -1310,7 +1311,7 @@ ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs)
     Public Sub PrintInputsData()
 
         ' Create drawing Pen object.
-        Dim pen As New System.Drawing.Pen(Color.Black, 1)
+        Dim pen As System.Drawing.Pen
 
         ' Set the printer graphics to use the print Pen object.
         pen = New System.Drawing.Pen(Color.Black, 1)
@@ -1339,6 +1340,8 @@ ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs)
                 PrintUtil.prInputsToNetwork(startPoint)
 
         End Select
+
+        pen.Dispose()
 
     End Sub
     ''' <summary>Resets the DeviceDataGridView control into an unselected state
