@@ -408,6 +408,7 @@ Public Class DeviceMenuControl
         cardConfigDialog.Owner = Me.ParentForm
         ' Modal; the click handler blocks until the dialog closes.
         cardConfigDialog.ShowDialog()
+        cardConfigDialog.Dispose()
     End Sub
 
     '******************************** View Menu Routines ********************************
