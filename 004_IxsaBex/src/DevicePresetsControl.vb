@@ -456,7 +456,7 @@ Partial Public Class DevicePresetsControl
         Dim dgv As DataGridView = CType(sender, DataGridView)
 
         ' select row and set current cell if user clicks with the right mouse button
-        If (e.Button = Windows.Forms.MouseButtons.Right) Then
+        If (e.Button = Windows.Forms.MouseButtons.Right) AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
             dgv.ClearSelection()
             dgv.Rows(e.RowIndex).Selected = True
             dgv.CurrentCell = dgv(e.ColumnIndex, e.RowIndex)
@@ -646,7 +646,7 @@ Partial Public Class DevicePresetsControl
                 ' Only the cell's own text is copied, and an empty preset clears the clipboard;
                 ' Handled stops the grid's copy, which with this ClipboardCopyMode would add
                 ' header text.
-                If dgv.CurrentCell.FormattedValue.ToString <> " - Empty - " Then
+                If dgv.CurrentCell.FormattedValue.ToString <> " - Empty - " AndAlso dgv.CurrentCell.FormattedValue.ToString <> "" Then
                     Clipboard.SetText(dgv.CurrentCell.FormattedValue.ToString)
                 Else
                     Clipboard.Clear()
