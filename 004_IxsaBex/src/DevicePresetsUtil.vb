@@ -937,8 +937,8 @@ Module DevicePresetsUtil
     ''' <summary>
     ''' Returns SUCCESS unless a rule fails. A Y2 or Y2v2 preset needs its MY 16-channel flag to
     ''' equal the device's current flag. An ASI preset is checked only when the interface runs in
-    ''' Live mode: one with AudioOutBaseSlotTag 254 fails when the device firmware revision text
-    ''' sorts before "4.42". Each preset has one type tag, so at most one rule applies.
+    ''' Live mode: one with AudioOutBaseSlotTag 254 fails when the device firmware revision reads
+    ''' as a number below 4.42. Each preset has one type tag, so at most one rule applies.
     ''' </summary>
     Friend Function CheckPresetLoadable(ByVal presetFileContent As Preset_XML_Class, ByVal deviceForm As DevicePodChildForm) As PresetVerificationType
         Dim nmi As Pro64AnetNim.DataInterface.NetworkManager.NetworkManagerInterface = deviceForm.NimNMI
@@ -969,9 +969,8 @@ Module DevicePresetsUtil
         '
         ' If preset has maanged slots, and current device does not support it -- Error
         If ((presetFileContent.TypeIdTag = DeviceTypeId.DEVICE_TYPE_ASI_0) AndAlso (nmi.ExecMode = ApiExecMode.API_EXEC_LIVE_MODE)) Then
-            ' 4.42F.ToString() gives the number's text in the current culture's format, and <
-            ' compares the two strings as text, character by character, not as numbers.
-            If ((presetFileContent.AudioOutBaseSlotTag = 254) AndAlso (device.AppFirmwareRev < 4.42F.ToString())) Then
+            ' The revision is compared as a number, whatever the current culture.
+            If ((presetFileContent.AudioOutBaseSlotTag = 254) AndAlso (device.AppFirmwareRevFloat < 4.42F)) Then
                 verificationResult = PresetVerificationType.ASI_MAXTRIX_INCAPABLE
             End If
         End If
