@@ -380,9 +380,11 @@ Partial Public Class FirmwareUpdateChildForm
             Const DivWidth As Single = 700
             ' The box outline is drawn with a 3-unit pen. The 1-unit pen is restored right after,
             ' so the table lines stay thin.
+            myPen.Dispose()
             myPen = New Pen(Color.FromKnownColor(KnownColor.Black), 3)
             prSetPen(myPen)
             prRectRel(0, 0, DivWidth, DivHgt)
+            myPen.Dispose()
             myPen = New Pen(Color.FromKnownColor(KnownColor.Black), 1)
             prSetPen(myPen)
             ' The table starts 30 units below the header box, measured from the top margin of 100.
@@ -436,6 +438,8 @@ Partial Public Class FirmwareUpdateChildForm
         ' The increment must follow the footer, which shows the current page number. The next call
         ' then takes the subsequent-page branch.
         firmwareUpdatePageCntInt += 1
+        myPen.Dispose()
+        fntFn16std.Dispose()
     End Sub
 
     '==========================================================================
@@ -738,10 +742,12 @@ Partial Public Class FirmwareUpdateChildForm
 
     'Deal with combobox drop down closing
     Private Sub firmwareUpdateDataGridView_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles firmwareUpdateDataGridView.EditingControlShowing
-        ' The grid reuses its editing control, so handlers are added each time it is shown. They
-        ' are removed only from inside the two handlers below, once they act in edit mode.
+        ' The grid reuses its editing control, so handlers are added each time it is shown. Any
+        ' left from an earlier edit are removed first, as are those in the two handlers below.
         If TypeOf e.Control Is DataGridViewComboBoxEditingControl Then
             Me.combBoxUnderEdit = DirectCast(e.Control, ComboBox)
+            RemoveHandler Me.combBoxUnderEdit.DropDownClosed, AddressOf Me.combBoxUnderEdit_DropDownClosed
+            RemoveHandler Me.combBoxUnderEdit.LostFocus, AddressOf Me.combBoxUnderEdit_LostFocus
             AddHandler Me.combBoxUnderEdit.DropDownClosed, AddressOf Me.combBoxUnderEdit_DropDownClosed
             AddHandler Me.combBoxUnderEdit.LostFocus, AddressOf Me.combBoxUnderEdit_LostFocus
         End If
