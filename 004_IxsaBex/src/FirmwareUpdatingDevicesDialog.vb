@@ -209,7 +209,9 @@ Public Class FirmwareUpdatingDevicesDialog
     ''' </summary>
     Private Sub handleCodeUpdateEstTimeRemaining()
         'Setup estimated remaining time
-        Me._DeviceUpdateStatusLabel.Text = _NMI.CodeUpdateEstTimeRemaining.Minutes.ToString & ":" & _NMI.CodeUpdateEstTimeRemaining.Seconds.ToString("D2") & " Remaining"
+        If (_NMI.CodeUpdateStatus = Pro64ANetUtil.CodeUpdateStateIdEnum.STATE_UPDATE_DEVICE) Then
+            Me._DeviceUpdateStatusLabel.Text = _NMI.CodeUpdateEstTimeRemaining.Minutes.ToString & ":" & _NMI.CodeUpdateEstTimeRemaining.Seconds.ToString("D2") & " Remaining"
+        End If
     End Sub
     ''' <summary>
     ''' Only the label is set here. The overall progress bar follows the same property through its
