@@ -70,5 +70,8 @@ Public Class InputDevicePodChildForm
         ' margin values above.
         PrintUtil.prDeviceDetailFooter(footerPt)
 
+        bulletPen.Dispose()
+        printFont.Dispose()
+
     End Sub
 End Class
