@@ -421,6 +421,7 @@ Public Class MH10DevicePodChildForm
 
         ' A fresh pen is set after the header is drawn, so the port-name table draws with a known
         ' black 1-unit pen.
+        MyPen.Dispose()
         MyPen = New Pen(Color.Black, 1)
         PrintUtil.prSetPen(MyPen)
 
@@ -436,6 +437,9 @@ Public Class MH10DevicePodChildForm
         MyXY.Y = 1000.0F
 
         PrintUtil.prDeviceDetailFooter(MyXY)
+
+        MyPen.Dispose()
+        MyFont.Dispose()
 
     End Sub
 
