@@ -101,15 +101,21 @@ Public Class NetworkManagerDataGridView
     Public Shadows Sub EndEdit()
         If Not leaveEditModeInProgress Then
             leaveEditModeInProgress = True
-            MyBase.EndEdit()
-            leaveEditModeInProgress = False
+            Try
+                MyBase.EndEdit()
+            Finally
+                leaveEditModeInProgress = False
+            End Try
         End If
     End Sub
     Public Shadows Sub CancelEdit()
         If Not leaveEditModeInProgress Then
             leaveEditModeInProgress = True
-            MyBase.CancelEdit()
-            leaveEditModeInProgress = False
+            Try
+                MyBase.CancelEdit()
+            Finally
+                leaveEditModeInProgress = False
+            End Try
         End If
     End Sub
 #End Region
