@@ -274,7 +274,7 @@ Public Class NetworkManagerMessageBox
     dialog.DisplayedText = text
 
     ' Assign the caption text
-    If (caption IsNot "") Then
+    If (Not String.IsNullOrEmpty(caption)) Then
       dialog.Text = caption
     Else
       ' Pad the text so that the form doesn't stay blank
@@ -312,6 +312,9 @@ Public Class NetworkManagerMessageBox
 
     DisplayedMessageBoxes.Remove(dialog)
 
+    If (dialog.NMMBIcon.Image IsNot Nothing) Then
+      dialog.NMMBIcon.Image.Dispose()
+    End If
     dialog.Dispose()
 
     Return dialogResult
