@@ -14,7 +14,7 @@ Public Class NetworkManagerSplashScreen
 
         ' Sleeps in 1 ms steps while My.Application is Nothing, so the Info reads below have an
         ' object.
-        While My.Application Is Nothing OrElse imCrazyTimeLoop > 1000
+        While My.Application Is Nothing AndAlso imCrazyTimeLoop < 1000
             System.Threading.Thread.Sleep(1)
             imCrazyTimeLoop += 1
         End While
