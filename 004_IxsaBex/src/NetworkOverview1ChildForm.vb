@@ -206,7 +206,7 @@ Partial Public Class NetworkOverview1ChildForm
         Try
             Dim activeDevice As NMIDevice
 
-            If (e.RowIndex >= 0) And (e.RowIndex < myNIMDeviceListData.Count) Then
+            If (e.RowIndex >= 0) AndAlso (e.RowIndex < myNIMDeviceListData.Count) Then
                 activeDevice = Me.myNIMDeviceListData(e.RowIndex)
 
                 ' Devices whose UniqueId is Guid.Empty are skipped, so no details window opens for
@@ -254,7 +254,7 @@ Partial Public Class NetworkOverview1ChildForm
         Dim deviceEntry As UI_Device_Entry_Class
 
         With Me
-            If e.RowIndex < myNIMDeviceListData.Count Then
+            If (e.RowIndex >= 0) AndAlso (e.RowIndex < myNIMDeviceListData.Count) Then
 
                 Select Case e.ColumnIndex
                     Case .statusNetworkOverview1Column.Index
@@ -503,9 +503,9 @@ Partial Public Class NetworkOverview1ChildForm
            (Not (e.PropertyDescriptor Is Nothing)) Then
 
             Select Case e.PropertyDescriptor.Name
-                ' RowPostPaint draws the clock indicator from ClkMasterFlag, so the whole row is
-                ' reset to repaint it along with the cells.
-                Case "AppId", "ClkMasterFlag"
+                ' RowPostPaint draws the indicators from ClkMasterFlag and CtrlMasterFlag, so the
+                ' whole row is reset to repaint them along with the cells.
+                Case "AppId", "ClkMasterFlag", "CtrlMasterFlag"
                     ' Refresh the entire row to update the row decoration bound to these properties
                     Me.NMIDeviceListBindingSource.ResetItem(e.NewIndex)
 
@@ -919,9 +919,11 @@ Partial Public Class NetworkOverview1ChildForm
             headerHeightM = headerHeightD
             recWidth = 700
             recHeight = headerHeightM
+            myPen.Dispose()
             myPen = New System.Drawing.Pen(Color.Black, 3)
             PrintUtil.prSetPen(myPen)
             PrintUtil.prRectRel(0, 0, recWidth, recHeight)
+            myPen.Dispose()
             myPen = New System.Drawing.Pen(Color.Black, 1)
             PrintUtil.prSetPen(myPen)
             ' The table on page 1 starts 30 units below the header box, which itself starts at the
@@ -963,6 +965,8 @@ Partial Public Class NetworkOverview1ChildForm
         ' The footer is drawn at y 1000 with the current page number and the total page count.
         PrintUtil.prNetOverviewFooter(tableStart, networkOverviewPageCntInt, physicalHeightInt)
         networkOverviewPageCntInt = networkOverviewPageCntInt + 1
+        myPen.Dispose()
+        printFont.Dispose()
     End Sub
 
     ''' <summary>
@@ -1005,7 +1009,7 @@ Partial Public Class NetworkOverview1ChildForm
         Try
             ' The range check guards against the grid asking for a row that the list no longer
             ' has.
-            If (e.RowIndex >= 0) And (e.RowIndex < myNIMDeviceListData.Count) Then
+            If (e.RowIndex >= 0) AndAlso (e.RowIndex < myNIMDeviceListData.Count) Then
                 Select Case e.ColumnIndex
                     Case Me.commentsNetworkOverview1Column.Index
                         deviceEntry = DirectCast(myNIMDeviceListData(e.RowIndex).UserData, UI_Device_Entry_Class)
@@ -1034,7 +1038,7 @@ Partial Public Class NetworkOverview1ChildForm
         Dim deviceEntry As UI_Device_Entry_Class
 
         Try
-            If (e.RowIndex >= 0) And (e.RowIndex < myNIMDeviceListData.Count) Then
+            If (e.RowIndex >= 0) AndAlso (e.RowIndex < myNIMDeviceListData.Count) Then
                 Select Case e.ColumnIndex
                     Case Me.commentsNetworkOverview1Column.Index
                         deviceEntry = DirectCast(myNIMDeviceListData(e.RowIndex).UserData, UI_Device_Entry_Class)
