@@ -218,7 +218,7 @@ Module NetworkOverviewSortUtil
                 'Determine whether this column is already the one being sorted.
                 'If it is already being sorted, reverse the sort direction.
                 '
-                If .Index = sortedColumn.Index Then
+                If sortedColumn IsNot Nothing AndAlso .Index = sortedColumn.Index Then
                     sortingOccurring = True
                 End If
 
