@@ -93,6 +93,7 @@ Public Class PrintService
             ' while a dialog is open.
             printThread = New Thread(AddressOf doPrintOperation)
             printThread.IsBackground = True
+            printThread.SetApartmentState(ApartmentState.STA)
             ' Must be set before Start, because doPrintOperation reads it to choose between
             ' printing and preview.
             operation = PrintOperation.PRINT
@@ -121,6 +122,7 @@ Public Class PrintService
             documentSource = sender
             printThread = New Thread(AddressOf doPrintOperation)
             printThread.IsBackground = True
+            printThread.SetApartmentState(ApartmentState.STA)
             operation = PrintOperation.PRINT
             printThread.Start()
         End If
@@ -143,6 +145,7 @@ Public Class PrintService
             documentSource = docSource
             printThread = New Thread(AddressOf doPrintOperation)
             printThread.IsBackground = True
+            printThread.SetApartmentState(ApartmentState.STA)
 
             ' The only difference from PrintDocument: the worker opens the preview dialog
             ' instead of the print dialog.
@@ -167,6 +170,7 @@ Public Class PrintService
             documentSource = sender
             printThread = New Thread(AddressOf doPrintOperation)
             printThread.IsBackground = True
+            printThread.SetApartmentState(ApartmentState.STA)
 
             operation = PrintOperation.PRINT_PREVIEW
 
@@ -185,8 +189,8 @@ Public Class PrintService
 
         Dim myPrintDocument As PrintDocument = New PrintDocument
 
-        Dim printDialogClass As PrintDialog
-        Dim printPreviewClass As PrintPreviewDialog
+        Dim printDialogClass As PrintDialog = Nothing
+        Dim printPreviewClass As PrintPreviewDialog = Nothing
 
         Dim dlgRsltValue As DialogResult
 
@@ -251,6 +255,10 @@ Public Class PrintService
         ' and the stored references change only on the thread that owns the service.
         RemoveHandler myPrintDocument.BeginPrint, AddressOf documentSource.BeginPrintEventHandler
         RemoveHandler myPrintDocument.PrintPage, AddressOf documentSource.PrintPageEventHandler
+
+        If printDialogClass IsNot Nothing Then printDialogClass.Dispose()
+        If printPreviewClass IsNot Nothing Then printPreviewClass.Dispose()
+        myPrintDocument.Dispose()
 
         ' OK - Change state back to idle
         '------------------------------
