@@ -80,6 +80,7 @@ Module PrintUtil
     ''' </summary>
     Private curFont As Font
     Private curPen As Pen
+    Private ownsFont, ownsPen As Boolean
     Private curBrushes As SolidBrush
     Private textString As String
 
@@ -161,8 +162,12 @@ Module PrintUtil
         Next ii
 
         local_e = e
+        If ownsFont Then curFont.Dispose()
+        If ownsPen Then curPen.Dispose()
         curFont = prFont
         curPen = prPen
+        ownsFont = False
+        ownsPen = False
 
         ' Only the full step is set here; until prSetFont runs, prVertHalfLine and
         ' prVertQuarterLine use the steps from the previous font.
@@ -176,7 +181,9 @@ Module PrintUtil
     ''' </summary>
     Public Sub prSetFont(ByVal fontName As String, ByVal fontSize As Integer, Optional ByVal fontStyle As FontStyle = FontStyle.Regular)
 
+        If ownsFont Then curFont.Dispose()
         curFont = New Font(fontName, fontSize, fontStyle)
+        ownsFont = True
 
         lineHeightSingle = curFont.GetHeight
         lineHeightHalf = lineHeightSingle / 2
@@ -184,7 +191,9 @@ Module PrintUtil
     End Sub
 
     Public Sub prSetPen(ByVal prPen As Pen)
+        If ownsPen Then curPen.Dispose()
         curPen = prPen
+        ownsPen = False
     End Sub
 
     ''' <summary>
@@ -1696,14 +1705,14 @@ Module PrintUtil
             Else
                 prColText(0, grid.Rows(rr).Cells(1).FormattedValue.ToString, 3.0F)
             End If
-            ' Location, user label and comments come from Value rather than FormattedValue, so a
-            ' cell whose Value is Nothing raises an exception here.
-            prColText(1, grid.Rows(rr).Cells(2).Value.ToString, 4.0F)
-            prColText(2, grid.Rows(rr).Cells(3).Value.ToString, 4.0F)
+            ' Location, user label and comments come from Value rather than FormattedValue; a
+            ' cell whose Value is Nothing prints as an empty string.
+            prColText(1, Convert.ToString(grid.Rows(rr).Cells(2).Value), 4.0F)
+            prColText(2, Convert.ToString(grid.Rows(rr).Cells(3).Value), 4.0F)
             prColTextCenter(4, grid.Rows(rr).Cells(4).FormattedValue.ToString)
             prColTextCenter(5, grid.Rows(rr).Cells(5).FormattedValue.ToString)
             prColTextCenter(6, grid.Rows(rr).Cells(6).FormattedValue.ToString)
-            prColText(6, grid.Rows(rr).Cells(7).Value.ToString, 4.0F)
+            prColText(6, Convert.ToString(grid.Rows(rr).Cells(7).Value), 4.0F)
             prCRLF()
 
             prVertHalfLine()
@@ -1984,10 +1993,12 @@ Module PrintUtil
                     printRectHeightSingle = curTabSingle
                     ' 700 equals RIGHT_PRINT_MARGIN minus LEFT_PRINT_MARGIN (770 - 70).
                     printRectWidthSingle = 700
+                    curPen.Dispose()
                     curPen = New Pen(Color.Black, 3)
                     ' prSetPen makes the 3-unit pen current for the module, so later rules and
                     ' column lines draw with it until prSetPen or prSetPrintInit sets another.
                     prSetPen(curPen)
+                    ownsPen = True
                     prRectRel(0, 0, printRectWidthSingle, printRectHeightSingle)
                 End With
             End If
