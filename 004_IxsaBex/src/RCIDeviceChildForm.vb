@@ -183,7 +183,7 @@ Public Class RCIDeviceChildForm
     End Sub
 
     ''' <summary>
-    ''' Selects the combo entry for the device's RemoteCtrlGroup; ids outside 0 to 4 leave the box
+    ''' Selects the combo entry for the device's RemoteCtrlGroup; ids outside 1 to 4 leave the box
     ''' unchanged.
     ''' </summary>
     Private Sub RCIControlGroupComboBox_RefreshText()
@@ -193,7 +193,7 @@ Public Class RCIDeviceChildForm
         If Not (myNIMDeviceData Is Nothing) Then
             controlGroupId = myNIMDeviceData.RemoteCtrlGroup
             With Me
-                If ((controlGroupId >= 0) AndAlso (controlGroupId <= 4)) Then
+                If ((controlGroupId >= 1) AndAlso (controlGroupId <= 4)) Then
                     With .RCIControlGroupComboBox
                         ' Id 4 maps to the last entry ("Control Group Off"); the other ids use the
                         ' entry at id - 1, e.g. id 2 shows "Control Group 2".
@@ -560,6 +560,9 @@ Public Class RCIDeviceChildForm
         myFooterPoint.X = 70
         myFooterPoint.Y = 1000
         PrintUtil.prDeviceDetailFooter(myFooterPoint)
+
+        myFont.Dispose()
+        myPen.Dispose()
 
 
         Return
