@@ -23,8 +23,8 @@ Public Class SaveSaveAsDialog
     Friend Enum SaveSaveAsDialogResult As Integer
         ''' <summary>
         ''' Only the click handlers change localDialogResult, so closing the form another way, such
-        ''' as with the title bar button, returns the value it already held: CANCEL on a fresh
-        ''' instance.
+        ''' as with the title bar button, returns CANCEL, which ShowDialog sets before each
+        ''' display.
         ''' </summary>
         CANCEL
         SAVE
@@ -93,6 +93,7 @@ Public Class SaveSaveAsDialog
         End If
 
         ' Display Dialogue
+        localDialogResult = SaveSaveAsDialogResult.CANCEL
         MyBase.ShowDialog()
 
         ' Return result code when dialog is closed
