@@ -440,11 +440,13 @@ Public Class SceneManagerChildForm
                     ' current name. The list entry is then updated to that name so that later
                     ' lookups build the same file name.
                     SaveCurrentScene()
-                    IxsaBexMDIParent.Scene_List.ProjScenes(GetSceneIndex()).SceneName = GetSceneName
-                    ' The scene is marked valid at once, because it was just captured from the
-                    ' network it will be checked against.
-                    IxsaBexMDIParent.Scene_List.ProjScenes(GetSceneIndex()).SceneValidStatus = True
-                    sceneManagerDataGridView(sceneManagerSceneValidColumn.Index, Me.sceneManagerDataGridView.CurrentRow.Index).Value = My.Resources.Ok_icon
+                    If Not sceneSaveFailed Then
+                        IxsaBexMDIParent.Scene_List.ProjScenes(GetSceneIndex()).SceneName = GetSceneName
+                        ' The scene is marked valid at once, because it was just captured from the
+                        ' network it will be checked against.
+                        IxsaBexMDIParent.Scene_List.ProjScenes(GetSceneIndex()).SceneValidStatus = True
+                        sceneManagerDataGridView(sceneManagerSceneValidColumn.Index, Me.sceneManagerDataGridView.CurrentRow.Index).Value = My.Resources.Ok_icon
+                    End If
                 End If
             Else
                 Dim saveAsMsgBoxDialogResponse As Boolean
@@ -856,7 +858,13 @@ Public Class SceneManagerChildForm
     ' 
     ' Acts on the Scene Manager Save Scene command.
     '
+    ''' <summary>
+    ''' Set by SaveCurrentScene when the last capture or write did not complete.
+    ''' </summary>
+    Private sceneSaveFailed As Boolean = False
+
     Private Sub SaveCurrentScene()
+        sceneSaveFailed = False
         Try
             ' Clearing first means the saved file holds only what TransferSceneFromNIM captures
             ' now.
@@ -871,6 +879,7 @@ Public Class SceneManagerChildForm
             ' Any failure, whether capturing or writing, is logged and shown as a save problem.
             ' Nothing is thrown to the caller.
             EventLogUtil_WriteToLog(eventlogCategoryEnum.ERROR_TYPE, "Corrupt Scene file: " & GetSceneFileName)
+            sceneSaveFailed = True
             NetworkManagerMessageBox.ShowMB(Me, "Unable to save the Scene file.  Make sure the file is not Read-only", "Scene Save Status", NMMessageBoxButtons.OK, NMMessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
@@ -942,6 +951,16 @@ Public Class SceneManagerChildForm
             NetworkManagerMessageBox.ShowMB(Me, "Invalid Scene file. Choose a valid Scene." & ex.Message, "Scene Recall Status", NMMessageBoxButtons.OK, NMMessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             EventLogUtil_WriteToLog(eventlogCategoryEnum.ERROR_TYPE, "Invalid Scene file: " & GetExistingSceneListFileName)
             EnableOrDisableSaveClearRecallLockValidateUnlockSceneCommands()
+            If loadingSceneFlag Then
+                loadingSceneFlag = False
+                With IxsaBexMDIParent
+                    .appSaveProjectToolStripMenuItem.Enabled = True
+                    .appSaveProjectAsToolStripMenuItem.Enabled = True
+                    .appOpenProjectToolStripMenuItem.Enabled = True
+                    .appNewProjectToolStripMenuItem.Enabled = True
+                    .appCloseProjectToolStripMenuItem.Enabled = True
+                End With
+            End If
             EnableAllChildFormsDuringLoad()
             Windows.Forms.Application.UseWaitCursor = False
             Me.Cursor = Cursors.Arrow   ' default
@@ -993,7 +1012,7 @@ Public Class SceneManagerChildForm
             Try
                 ' File.Delete does not throw for a missing file. The Catch therefore handles
                 ' access or path errors, such as a read-only file.
-                System.IO.File.Delete(GetSceneDirectory() & GetSceneFileName())
+                System.IO.File.Delete(GetSceneDirectory() & GetExistingSceneListFileName())
                 ' The slot is reset to empty in both the list and the grid. The lock status is not
                 ' changed here.
                 IxsaBexMDIParent.Scene_List.ProjScenes(GetSceneIndex()).SceneName = emptyString
@@ -1192,7 +1211,7 @@ Public Class SceneManagerChildForm
         Dim sceneFile As String = ""
 
         ' The name is built from the grid's number and name cells. For example, "03" and "Intro"
-        ' give "Scene_03_Intro.nms". Save, clear and rename targets use this form.
+        ' give "Scene_03_Intro.nms". Save and rename targets use this form.
         sceneFile = "Scene_" & Me.GetSceneNumberString() & "_" & Me.GetSceneName() & ".nms"
         Return sceneFile
     End Function
@@ -1212,8 +1231,8 @@ Public Class SceneManagerChildForm
         Dim sceneFile As String = ""
 
         ' The name is built from the list's stored name, which is what the file on disk is called
-        ' until a save or rename updates it. Existence checks, rename sources and log messages use
-        ' this form.
+        ' until a save or rename updates it. Existence checks, rename sources, clear targets and log
+        ' messages use this form.
         sceneFile = "Scene_" & Me.GetSceneNumberString() & "_" & IxsaBexMDIParent.Scene_List.ProjScenes(GetSceneIndex).SceneName & ".nms"
         Return sceneFile
     End Function
@@ -1361,7 +1380,7 @@ Public Class SceneManagerChildForm
                 End If
             End If
         Catch     ' If a file is either missing or potentially corrupt
-            EventLogUtil_WriteToLog(eventlogCategoryEnum.ERROR_TYPE, "Missing/corrupt Scene file: " & GetExistingSceneListFileName)
+            EventLogUtil_WriteToLog(eventlogCategoryEnum.ERROR_TYPE, "Missing/corrupt Scene file: " & fileName)
         End Try
 
         Return resp
@@ -1778,8 +1797,8 @@ Public Class SceneManagerChildForm
     Private Function sceneFirstSave() As Boolean
         Dim saveDlgResult As DialogResult
         Dim localFileName As String = ""
-        ' This returns True when nothing was saved, either because the user answered No or because
-        ' no project directory exists. Callers then restore the stored name.
+        ' This returns True when nothing was saved, because the user answered No, the save failed,
+        ' or no project directory exists. Callers then restore the stored name.
         Dim sceneSaveFirstCaller As Boolean = False
         Dim msgBoxInfo As String = ""
         Dim sceneName As String = ""
@@ -1798,13 +1817,17 @@ Public Class SceneManagerChildForm
                 ' After saving, the slot takes the new name, becomes valid, and gets writable
                 ' notes and enabled Lock commands. The rest is refreshed by the caller.
                 Me.SaveCurrentScene()
-                IxsaBexMDIParent.Scene_List.ProjScenes(GetSceneIndex()).SceneName = sceneName
-                IxsaBexMDIParent.Scene_List.ProjScenes(GetSceneIndex()).SceneValidStatus = True
-                sceneManagerDataGridView(sceneManagerSceneValidColumn.Index, sceneManagerDataGridView.CurrentRow.Index).Value = My.Resources.Ok_icon
-                sceneManagerDataGridView(Me.sceneManagerSceneNotesColumn.Index, sceneManagerDataGridView.CurrentRow.Index).ReadOnly = False
+                If sceneSaveFailed Then
+                    sceneSaveFirstCaller = True
+                Else
+                    IxsaBexMDIParent.Scene_List.ProjScenes(GetSceneIndex()).SceneName = sceneName
+                    IxsaBexMDIParent.Scene_List.ProjScenes(GetSceneIndex()).SceneValidStatus = True
+                    sceneManagerDataGridView(sceneManagerSceneValidColumn.Index, sceneManagerDataGridView.CurrentRow.Index).Value = My.Resources.Ok_icon
+                    sceneManagerDataGridView(Me.sceneManagerSceneNotesColumn.Index, sceneManagerDataGridView.CurrentRow.Index).ReadOnly = False
 
-                sceneManagerLockContextMenuItem.Enabled = True
-                sceneManagerLockSceneToolStripMenuItem.Enabled = True
+                    sceneManagerLockContextMenuItem.Enabled = True
+                    sceneManagerLockSceneToolStripMenuItem.Enabled = True
+                End If
 
 
             ElseIf saveDlgResult = Windows.Forms.DialogResult.No Then
