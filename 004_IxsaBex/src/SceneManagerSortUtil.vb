@@ -40,7 +40,7 @@ Module SceneManagerSortUtil
     ''' </summary>
     Friend Sub SceneManagerSortUtil_GetSortParametersFromGrid()
 
-        sceneManager_SortName = SceneManagerSortUtil_GetSortColumnFromGrid()
+        sceneManager_SortName = If(SceneManagerSortUtil_GetSortColumnFromGrid(), SceneManagerChildForm.sceneManagerNumberColumn)
 
         Select Case SceneManagerSortUtil_GetSortDirectionFromGrid()
 
@@ -81,7 +81,7 @@ Module SceneManagerSortUtil
     Friend Sub SceneManagerSortUtil_LoadSortPropertiesFromProjectFile(projectObject As Project_XML_Class)
 
         ' Just Load the Sort Name and Direction Properies from the XML file
-        Select Case (IxsaBexMDIParent.myProject.SceneSortPropertyNameTag & "").ToUpper()
+        Select Case (projectObject.SceneSortPropertyNameTag & "").ToUpper()
 
             Case "SceneNumber".ToUpper()
 
@@ -98,7 +98,7 @@ Module SceneManagerSortUtil
         End Select
 
         ' Restores the direction exactly as the save routine stored it, as a ListSortDirection.
-        sceneManager_SortDirection = IxsaBexMDIParent.myProject.SceneSortDirectionTag
+        sceneManager_SortDirection = projectObject.SceneSortDirectionTag
 
     End Sub
 
