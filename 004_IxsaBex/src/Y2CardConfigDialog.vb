@@ -26,10 +26,8 @@ Public Class Y2CardConfigDialog
 
     Public Sub New(ByVal nimNMIDataSource As NetworkManagerInterface, ByVal deviceDataSource As NMIDevice)
         InitializeComponent()
-        If (deviceDataSource Is Nothing) Then
-            Me.Close()
-        Else
-            Me.nimNMI = nimNMIDataSource
+        Me.nimNMI = nimNMIDataSource
+        If Not (deviceDataSource Is Nothing) Then
             Me.nimDevice = deviceDataSource
             ' This subscription is paired with the RemoveHandler in OnFormClosing. Without that
             ' removal, the device's event would keep calling into a closed form.
@@ -40,7 +38,9 @@ Public Class Y2CardConfigDialog
         MyBase.OnFormClosing(e)
         ' RemoveHandler must name the same method passed to AddHandler, or the handler stays
         ' attached.
-        RemoveHandler Me.nimDevice.PropertyChanged, AddressOf myNIMDeviceData_PropertyChanged
+        If Not (Me.nimDevice Is Nothing) Then
+            RemoveHandler Me.nimDevice.PropertyChanged, AddressOf myNIMDeviceData_PropertyChanged
+        End If
     End Sub
 
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
