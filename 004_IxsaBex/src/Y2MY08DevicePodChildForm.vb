@@ -52,5 +52,7 @@ Public Class Y2MY08DevicePodChildForm
         ' needs the same change here.
         Dim myPt As New PointF(70, 1000)
         Call PrintUtil.prDeviceDetailFooter(myPt)
+        myPen.Dispose()
+        myFont.Dispose()
     End Sub
 End Class
