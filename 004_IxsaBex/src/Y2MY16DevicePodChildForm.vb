@@ -52,5 +52,7 @@ Public Class Y2MY16DevicePodChildForm
         ' prSetMyMargins above.
         Dim myPt As New PointF(70, 1000)
         Call PrintUtil.prDeviceDetailFooter(myPt)
+        myFont.Dispose()
+        myPen.Dispose()
     End Sub
 End Class
