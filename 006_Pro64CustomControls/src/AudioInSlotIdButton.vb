@@ -11,6 +11,7 @@ Public Class AudioInSlotIdButton
     Private _slotInUse As Boolean = False
     Private _slotOwnerDescription As String = ""    ' Data to identify owner of this slot 
     Private _toolTip As New ToolTip
+    Private _slotFont As Font = Nothing
 
     ''' <summary>
     ''' The properties are assigned through their setters so the regular black font and the
@@ -65,15 +66,18 @@ Public Class AudioInSlotIdButton
             ' Only the text style and colour change. Each set builds a new Font from the current
             ' one, italic and grey when in use and regular and black otherwise, and Invalidate
             ' forces the repaint.
+            Dim oldFont As Font = _slotFont
             If _slotInUse Then
                 'if we are in use, display area should be italic text with a gray background
-                Me.Font = New Font(Me.Font, FontStyle.Italic)
+                _slotFont = New Font(Me.Font, FontStyle.Italic)
                 Me.ForeColor = Drawing.Color.Gray
             Else
                 'if not in-use, revert font to regular and text background to black
-                Me.Font = New Font(Me.Font, FontStyle.Regular)
+                _slotFont = New Font(Me.Font, FontStyle.Regular)
                 Me.ForeColor = Drawing.Color.Black
             End If
+            Me.Font = _slotFont
+            If oldFont IsNot Nothing Then oldFont.Dispose()
 
             Me.Invalidate()
         End Set
