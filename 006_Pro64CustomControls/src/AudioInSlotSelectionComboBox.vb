@@ -149,9 +149,9 @@ Public Class AudioInSlotSelectionComboBox
 
         Dim ctlLocation As Point = Me.Parent.PointToScreen(Me.Location)
         Dim dropDownLocation As Point = Me.Parent.PointToScreen(Me.Location)
-        ' Takes the control's top edge in screen coordinates, so the panel is vertically centred
-        ' on that edge.
-        Dim ctlMiddle As Integer = ctlLocation.Y
+        ' Takes the control's vertical middle in screen coordinates, so the panel is vertically
+        ' centred on the control.
+        Dim ctlMiddle As Integer = ctlLocation.Y + (Me.Height \ 2)
 
 
         dropDownLocation.X += Me.Width
@@ -169,7 +169,7 @@ Public Class AudioInSlotSelectionComboBox
         End If
 
         ' The bottom is clamped to the form's client bottom first, then the top clamp wins if the
-        ' panel is taller than the form. Example: top 500, height 300 gives Y 350, but with the
+        ' panel is taller than the form. Example: middle 500, height 300 gives Y 350, but with the
         ' form bottom at 600 it becomes 300.
         If (ctlMiddle + _slotSelectionPanel.Height \ 2) > formEndPoint.Y Then
             dropDownLocation.Y = formEndPoint.Y - _slotSelectionPanel.Height
@@ -197,6 +197,12 @@ Public Class AudioInSlotSelectionComboBox
     End Sub
     Private Sub TextEntryBox_SlotSelected(sender As Object, e As SlotSelectedEventArgs) Handles _SlotTextEntryBox.SlotSelected
         OnSlotSelected(e.SlotValue)
+    End Sub
+
+    Private Sub unhookDevice_Disposed(sender As Object, e As EventArgs) Handles MyBase.Disposed
+        If _resources IsNot Nothing Then
+            RemoveHandler _resources.NMIDevice.PropertyChanged, AddressOf handleDeviceChange
+        End If
     End Sub
 
     Private Sub handleDeviceChange(sender As Object, e As PropertyChangedEventArgs)
