@@ -125,7 +125,7 @@ Partial Public Class AudioOutSlotSelectionComboBox
         End Get
         Set(ByVal chanIndex As Integer)
             ' Changing the channel re-evaluates only the fly-out button. The source labels
-            ' stay as they are until the text or the matching list entry changes.
+            ' stay as they are until the text changes.
             _channelIndex = chanIndex
             handleFlyOutButtonState()
         End Set
@@ -333,9 +333,9 @@ Partial Public Class AudioOutSlotSelectionComboBox
     Private Sub handleOutChanChange( _
             ByVal sender As Object, _
             ByVal e As System.ComponentModel.ListChangedEventArgs)
-        ' Only a change to this control's own channel entry refreshes the labels.
+        ' Only a change to this control's own channel entry re-evaluates the fly-out button.
         If e.NewIndex = ChannelIndex Then
-            updateAudioLabels()
+            handleFlyOutButtonState()
         End If
 
     End Sub
