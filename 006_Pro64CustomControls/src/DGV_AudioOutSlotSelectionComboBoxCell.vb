@@ -48,9 +48,6 @@ Public Class DGV_AudioOutSlotSelectionComboBoxCell
         AddHandler DirectCast(_resources.NMIDevice, NMIBase).PropertyChanged, AddressOf handleDeviceChange
         AddHandler _resources.NMIDevice.AudioOutChans.ListChanged, AddressOf handleOutChanChange
       End If
-
-      ' update slotSelectionComboBox
-      paintingSlotSelectionComboBox.DeviceResources = _resources
     End Set
   End Property
 
@@ -89,14 +86,14 @@ Public Class DGV_AudioOutSlotSelectionComboBoxCell
   Private Const defaultRenderingBitmapHeight As Integer = 20
 
   <ThreadStatic()> _
-  Private renderingBitmap As Bitmap
+  Private Shared renderingBitmap As Bitmap
 
   ''' <summary>
   ''' A picker used only to render the cell's image in Paint. It is parented to the grid but
   ''' placed above its visible area, so it is never seen directly.
   ''' </summary>
   <ThreadStatic()> _
-  Private paintingSlotSelectionComboBox As AudioOutSlotSelectionComboBox
+  Private Shared paintingSlotSelectionComboBox As AudioOutSlotSelectionComboBox
 
   ''' <summary>
   ''' Initializes a new instance of the DGV_AudioOutSlotSelectionComboBoxCell class.
@@ -270,17 +267,23 @@ Public Class DGV_AudioOutSlotSelectionComboBoxCell
           renderingBitmap = New Bitmap(valBounds.Width, valBounds.Height)
         End If
 
+        ' A grid that is disposed disposes the shared combobox with it, so a new one is made.
+        If paintingSlotSelectionComboBox.IsDisposed Then
+          paintingSlotSelectionComboBox = New AudioOutSlotSelectionComboBox()
+          paintingSlotSelectionComboBox.BorderStyle = BorderStyle.None
+        End If
         'Make sure the combobox is a child of the data grid view because that makes it theme right.
         If paintingSlotSelectionComboBox.Parent Is Nothing OrElse _
            Not paintingSlotSelectionComboBox.Parent.Visible Then
           paintingSlotSelectionComboBox.Parent = DataGridView
         End If
         paintingSlotSelectionComboBox.ChannelIndex = Me.ChannelIndex
+        paintingSlotSelectionComboBox.DeviceResources = Me.DeviceResources
 
         paintingSlotSelectionComboBox.ForeColor = cellStyle.ForeColor
         ' This row-based colour only remains when paintParts lacks Background. Otherwise the
         ' cell-selection colour chosen below replaces it.
-        If Not DataGridView.Rows(Me.RowIndex).Selected Then
+        If (DataGridView.Rows.GetRowState(rowIndex) And DataGridViewElementStates.Selected) = 0 Then
           paintingSlotSelectionComboBox.BackColor = cellStyle.BackColor
         Else
           paintingSlotSelectionComboBox.BackColor = cellStyle.SelectionBackColor
