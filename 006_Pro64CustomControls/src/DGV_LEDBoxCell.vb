@@ -7,9 +7,9 @@ Imports System.Windows.Forms
 
 ''' <summary>
 ''' Cell that draws its Boolean value as a small LED square centred in the content area, with fill
-''' and border colours taken from the on, off and disabled settings. Clicking or pressing space
-''' toggles the grid's current cell. The channel number and link flag come from a DGV_LEDBoxCellTag
-''' stored in Tag.
+''' and border colours taken from the on, off and disabled settings. Clicking or pressing space on
+''' an enabled cell toggles the grid's current cell. The channel number and link flag come from a
+''' DGV_LEDBoxCellTag stored in Tag.
 ''' </summary>
 Public Class DGV_LEDBoxCell
     Inherits DataGridViewCell
@@ -410,6 +410,11 @@ Public Class DGV_LEDBoxCell
             Return
         End If
 
+        ' A read-only or disabled cell keeps its value.
+        If Not Me.Enabled Then
+            Return
+        End If
+
         Me.DataGridView.CurrentCell.Value = Not CType(Me.DataGridView.CurrentCell.Value, Boolean)
 
     End Sub
@@ -428,6 +433,11 @@ Public Class DGV_LEDBoxCell
 
             ' If the current cell is null then exit.
             If Me.DataGridView.CurrentCell Is Nothing Then
+                Return
+            End If
+
+            ' A read-only or disabled cell keeps its value.
+            If Not Me.Enabled Then
                 Return
             End If
 
