@@ -105,9 +105,9 @@ Public Class DGV_LEDBoxColumn
             Return
         End If
 
-        ' SharedRow reads the row without unsharing it, so the flag is set on whatever cell
-        ' instance that row index currently resolves to.
-        Dim dataGridViewRow As DataGridViewRow = dataGridViewRows.SharedRow(row)
+        ' The indexer unshares the row, so the flag is set on the cell instance that belongs
+        ' to that row index alone.
+        Dim dataGridViewRow As DataGridViewRow = dataGridViewRows(row)
         Dim dataGridViewCell As DGV_LEDBoxCell = CType(dataGridViewRow.Cells(Index), DGV_LEDBoxCell)
         If dataGridViewCell Is Nothing Then
             Return
