@@ -154,13 +154,13 @@ Public Class DGV_NumericUpDownEditingControl
             If Me.DecimalPlaces > 0 AndAlso Not String.IsNullOrEmpty(decimalSeparator) AndAlso decimalSeparator.Length = 1 Then
                 ' The decimal separator key is considered only when DecimalPlaces is greater
                 ' than 0.
-                isValidInput = decimalSeparator(0) = e.KeyChar
+                isValidInput = isValidInput OrElse decimalSeparator(0) = e.KeyChar
             End If
 
             ' only allow separator when thousands separator is set to true
             If Me.ThousandsSeparator AndAlso Not String.IsNullOrEmpty(groupSeparator) AndAlso groupSeparator.Length = 1 Then
                 ' The group separator key is considered only when ThousandsSeparator is on.
-                isValidInput = groupSeparator(0) = e.KeyChar
+                isValidInput = isValidInput OrElse groupSeparator(0) = e.KeyChar
             End If
 
             ' accept - only if the minimum is negative or maximum is negative
@@ -168,7 +168,7 @@ Public Class DGV_NumericUpDownEditingControl
                 If Not String.IsNullOrEmpty(negativeSign) AndAlso negativeSign.Length = 1 Then
                     ' The minus key is considered only when the range reaches below zero, for
                     ' example with Minimum -10.
-                    isValidInput = negativeSign(0) = e.KeyChar
+                    isValidInput = isValidInput OrElse negativeSign(0) = e.KeyChar
                 End If
             End If
         End If
@@ -437,8 +437,7 @@ Public Class DGV_NumericUpDownEditingControl
 
 
         ' A translucent back color is made opaque and also given to the editing panel.
-        ' ForeColor is copied only in the opaque branch, so with a translucent style the
-        ' editor keeps its previous ForeColor.
+        ' ForeColor is copied from the style in both cases.
         If dataGridViewCellStyle.BackColor.A < 255 Then
             ' The NumericUpDown control does not support transparent back colors
             Dim opaqueBackColor As Color = Color.FromArgb(255, dataGridViewCellStyle.BackColor)
@@ -446,8 +445,8 @@ Public Class DGV_NumericUpDownEditingControl
             dataGridView.EditingPanel.BackColor = opaqueBackColor
         Else
             Me.BackColor = dataGridViewCellStyle.BackColor
-            Me.ForeColor = dataGridViewCellStyle.ForeColor
         End If
+        Me.ForeColor = dataGridViewCellStyle.ForeColor
 
     End Sub
     Public Function GetEditingControlFormattedValue(ByVal context As System.Windows.Forms.DataGridViewDataErrorContexts) As Object Implements System.Windows.Forms.IDataGridViewEditingControl.GetEditingControlFormattedValue
