@@ -116,6 +116,22 @@ Public Class DGV_SLM6Cell
 
 #End Region
 
+#Region "M - OnDataGridViewChanged() - override"
+
+    ''' <summary>
+    ''' When the cell leaves its grid, the hidden control that Paint parented to that grid is
+    ''' released and replaced by an unparented one, which Paint parents again if needed.
+    ''' </summary>
+    Protected Overrides Sub OnDataGridViewChanged()
+        MyBase.OnDataGridViewChanged()
+        If Me.DataGridView Is Nothing AndAlso Me.paintingSLMBox IsNot Nothing AndAlso Me.paintingSLMBox.Parent IsNot Nothing Then
+            Me.paintingSLMBox.Dispose()
+            Me.paintingSLMBox = New DGV_SLM6Control()
+        End If
+    End Sub
+
+#End Region
+
 #Region "M - Paint() - override"
 
     ''' <summary>
