@@ -102,12 +102,14 @@ Public Class DGV_SLM6Column
                 dataGridViewCell = CType(dataGridViewRow.Cells(Me.Index), DGV_SLM6Cell)
 
                 If Not dataGridViewCell Is Nothing Then
-                    ' Nothing here invalidates the grid, so cells show the new mode the next
-                    ' time they paint.
+                    ' The column is invalidated after the loop, so visible cells repaint
+                    ' in the new mode.
                     dataGridViewCell.DeviceIs6416m = value
                 End If
 
             Next rowIndex
+
+            Me.DataGridView.InvalidateColumn(Me.Index)
 
         End Set
 
