@@ -38,7 +38,7 @@ Public Class FlyOutButton
     <System.Diagnostics.DebuggerNonUserCode()> _
     Public Sub New()
         MyBase.New()
-
+        InitializeComponent()
     End Sub
 #End Region
 
