@@ -451,6 +451,10 @@ namespace Pro64ANetUtil
 
                     int intVal = 0;
                     int.TryParse(fractionalParts[0], out intVal);
+                    if (fractionalParts[0].TrimStart().StartsWith("-"))
+                    {
+                        currentValue = -currentValue;
+                    }
                     currentValue += intVal;
                 }
                 else
