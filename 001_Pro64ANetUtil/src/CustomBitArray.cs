@@ -284,7 +284,15 @@ namespace Pro64ANetUtil
 		/// </summary>
 		public override int GetHashCode()
 		{
-			return base.GetHashCode();
+			unchecked
+			{
+				int hash = Count;
+				for (int i = 0; i < Count; i++)
+				{
+					hash = hash * 31 + (this[i] ? 1 : 0);
+				}
+				return hash;
+			}
 		}
 
         /// <summary>
