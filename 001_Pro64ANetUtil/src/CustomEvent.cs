@@ -62,7 +62,14 @@ public class CustomEvent
             {
                 for (int handler = 0; handler < _eventHandlers.Count; ++handler)
                 {
-                    _eventHandlers[handler].HandleEvent(sender, data);
+                    ICustomEventHandler current = _eventHandlers[handler];
+                    current.HandleEvent(sender, data);
+
+                    // A handler that removed itself shifts the later entries down one place.
+                    if (handler >= _eventHandlers.Count || !ReferenceEquals(_eventHandlers[handler], current))
+                    {
+                        --handler;
+                    }
                 }
             }
             else
