@@ -118,8 +118,9 @@ namespace Pro64ANetUtil
                 _disposed = true;
                 AutoResetEvent resetEvent = new AutoResetEvent(false); //Timer.Dispose() called with a wait handle will block
                 // until the timer has been fully disposed.
-                _timer.Dispose(resetEvent);
-                resetEvent.WaitOne();
+                if (_timer.Dispose(resetEvent))
+                    resetEvent.WaitOne();
+                resetEvent.Close();
                 _timer = null;
             }
         }
