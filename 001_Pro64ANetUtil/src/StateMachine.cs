@@ -116,11 +116,11 @@ namespace Pro64ANetUtil
             if (CurrentState != null)
             {
                 CurrentState.Abort();
-                if (_enableTimer)
-                {
-                    _timer.Dispose();
-                    _timer = null;
-                }
+            }
+            if (_enableTimer && (_timer != null))
+            {
+                _timer.Dispose();
+                _timer = null;
             }
         }
 
@@ -164,7 +164,9 @@ namespace Pro64ANetUtil
                 {
                     // Once no state is current the timer is left unarmed, and ticks stop until
                     // StartProcessing creates a new timer.
-                    me._timer.ReArmTimer();
+                    OneShotTimer timer = me._timer;
+                    if (timer != null)
+                        timer.ReArmTimer();
                 }
             }
         }
