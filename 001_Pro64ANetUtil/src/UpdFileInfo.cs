@@ -500,6 +500,10 @@ namespace Pro64ANetUtil
             }
             catch
             {
+                if (fs != null)
+                {
+                    fs.Close();
+                }
                 // Any failure discards every frame in the list, including frames from an earlier
                 // load into the same list.
                 frameList.Clear();
@@ -661,6 +665,7 @@ namespace Pro64ANetUtil
                 if (readLen == UpdFileInfo.UPD_FILE_ASCII_HEX_HEADER_LENGTH)
                 {
                     this.path = fileLoc;
+                    this.app0ImagePresent = this.chip0ImagePresent = this.chip1ImagePresent = this.chip2ImagePresent = this.chip3ImagePresent = this.chip4ImagePresent = this.resetImagePresent = false;
                     Byte[] aHeader = ByteArrayUtil.AsciiHexToByteArray(header);
                     this.updFileHeaderVersion = aHeader[UpdFileInfo.UPD_FILE_VERSION_OFFSET];
                     this.swDeviceType = (DeviceTypeId)aHeader[UpdFileInfo.UPD_FILE_DEVICE_TYPE_OFFSET];
@@ -763,6 +768,10 @@ namespace Pro64ANetUtil
             {
                 // Clears the validity flag, path, device type, checksum and the APP0 and CHIP0 to
                 // CHIP4 header fields after any failure during parsing.
+                if (fs != null)
+                {
+                    fs.Close();
+                }
                 this.isFileValid = false;
                 this.swDeviceType = DeviceTypeId.DEVICE_TYPE_UNDEFINED;
                 this.path = "";
