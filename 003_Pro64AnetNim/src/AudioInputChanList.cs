@@ -98,15 +98,13 @@ namespace Pro64AnetNim
         /// <param name="e">Information about the event.</param>
         private void DeviceList_CollectionChanged(object sender, NotifyCollectionChangedEventArgs e)
         {
-            // Additions are handled before removals, so a replacement adds the new device's
-            // channels and then removes the old device's channels. A Reset notification carries
-            // neither list, so it changes nothing here.
-            if (e.NewItems != null)
+            // Removals are handled before additions, so a replacement removes the old device's
+            // channels and then adds the new device's channels. A Reset notification carries
+            // neither list, so the list is rebuilt from the device list.
+            if (e.Action == NotifyCollectionChangedAction.Reset)
             {
-                foreach (DeviceData d in e.NewItems)
-                {
-                    AddDeviceEntries(d);
-                }
+                PopulateEntries();
+                return;
             }
 
             if (e.OldItems != null)
@@ -114,6 +112,14 @@ namespace Pro64AnetNim
                 foreach (DeviceData d in e.OldItems)
                 {
                     RemoveDeviceEntries(d);
+                }
+            }
+
+            if (e.NewItems != null)
+            {
+                foreach (DeviceData d in e.NewItems)
+                {
+                    AddDeviceEntries(d);
                 }
             }
         }
