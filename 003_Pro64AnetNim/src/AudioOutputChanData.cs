@@ -95,10 +95,10 @@ namespace Pro64AnetNim
             }
             set
             {
-                // The range test uses the value truncated toward zero to sbyte. So -10.5 passes as
-                // -10 and then stores 21. A channel that is not gain-capable, or a value outside 0
-                // to -127 after truncation, stores 0.
-                if ((gainCapableFlag.Value == true) && (((sbyte)value) <= 0 && ((sbyte)value) >= -127)) {
+                // The range test uses the value as given. So -10.5 passes and then stores 21. A
+                // channel that is not gain-capable, or a value above 0 or at -127.5 and below,
+                // stores 0.
+                if ((gainCapableFlag.Value == true) && (value <= 0.0f && value > -127.5f)) {
                     this.AttenVal.Value = (byte)(-(value*2.0f));
                 } else {
                     this.AttenVal.Value = 0;
@@ -127,7 +127,7 @@ namespace Pro64AnetNim
                 // The setter is the inverse of the getter. 10 dB stores 64 - 20 = 44, which reads
                 // back as 32 - 22 = 10, and -30 dB stores 124. If the channel is not gain-capable
                 // or the value is outside the accepted range, it stores 98 instead.
-                if ((gainCapableFlag.Value == true) && (((sbyte)value) > -96 && ((sbyte)value) < 33)) {
+                if ((gainCapableFlag.Value == true) && (((sbyte)value) > -96 && value < 32.5f)) {
                     this.GainLevelVal.Value = (byte)(64-((sbyte)(value * 2.0f)));
                 } else {
                     this.GainLevelVal.Value = 96 + 2;
