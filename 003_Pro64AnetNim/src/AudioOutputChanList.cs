@@ -89,18 +89,23 @@ namespace Pro64AnetNim
         {
             // the device list notified us of changes to the list
             // Update our list accordingly
-            if (e.NewItems != null)
+            if (e.Action == NotifyCollectionChangedAction.Reset)
             {
-                foreach (DeviceData device in e.NewItems)
-                {
-                    AddDeviceEntries(device);
-                }
+                PopulateEntries();
+                return;
             }
             if (e.OldItems != null)
             {
                 foreach (DeviceData device in e.OldItems)
                 {
                     RemoveDeviceEntries(device);
+                }
+            }
+            if (e.NewItems != null)
+            {
+                foreach (DeviceData device in e.NewItems)
+                {
+                    AddDeviceEntries(device);
                 }
             }
 
