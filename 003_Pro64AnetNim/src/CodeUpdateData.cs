@@ -606,7 +606,7 @@ namespace Pro64AnetNim
                 {
                     // Percent is bytes sent times 100 divided by the image size. For example,
                     // 50,000 bytes of a 200,000-byte image gives 5,000,000 / 200,000 = 25.
-                    long percent = codeUpdt.BytesSent.CurrentValue * 100;
+                    long percent = (long)codeUpdt.BytesSent.CurrentValue * 100;
                     percent /= codeUpdt.updatingDevice.CurrentValue.Standard.UpdateFirmwareFile.CurrentValue.SwImageByteCt;
 
                     // A value of 100 or more is written only while Status is INIT or REFRESH.
