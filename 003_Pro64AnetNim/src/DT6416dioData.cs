@@ -133,10 +133,11 @@ namespace Pro64AnetNim
                 throw new DeviceDataValidationException(AudioOutput.ChannelCt, StringTable.GetString(StringId.STRING_AUDIO_OUT_CHAN_CT_INVALID));
             }
             // The reported clock source flags must equal this exact 64-bit pattern, with only bits
-            // 1 and 2 set. A device reporting any extra or missing bit fails.
+            // 0, 16 and 32 set. A device reporting any extra or missing bit fails.
             CustomBitArray validClkSources = new CustomBitArray(64);
-            validClkSources[1] = true;
-            validClkSources[2] = true;
+            validClkSources[0] = true;
+            validClkSources[16] = true;
+            validClkSources[32] = true;
             if (!validClkSources.Equals(Clock.ClkSourceCapableFlags.CurrentValue))
             {
                 retFlag = false;
