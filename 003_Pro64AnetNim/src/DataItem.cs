@@ -212,7 +212,7 @@ namespace Pro64AnetNim
                     {
                         // if item is already at the desired value there is nothing to do.
                         // Otherwise, signal an error.
-                        if (!PendingValue.Equals(value))
+                        if (!Object.Equals(PendingValue, value))
                         {
                             OnError(ApiErrorId.API_ERROR_VALUE_IS_READ_ONLY);
                         }
