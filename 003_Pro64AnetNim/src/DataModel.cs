@@ -132,9 +132,9 @@ namespace Pro64AnetNim
                 // data store references are treated differently from standard data items.
                 // instead of writing the value of the data store, its fully qualified name 
                 // is written.
-                if (oVal.GetType().IsSubclassOf(typeof(IDataStore)))
+                if (oVal is IDataStore)
                 {
-                    node.InnerText = ((IDataNode)oVal).FQName;
+                    node.InnerText = ((IDataStore)oVal).FQName;
                 }
                 else
                 {
