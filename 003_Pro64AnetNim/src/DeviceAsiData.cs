@@ -40,6 +40,7 @@ namespace Pro64AnetNim
                 // Only the low four nibbles are decoded, for ports 0 to 3, and all higher bits are
                 // ignored. An INVALID nibble drops that port's pending change instead of
                 // overwriting its current slot.
+                if (portList.Count < 1) return;
                 baseSlot = (AsiPortBaseSlot)((byte)(value & 0x000F));
                 if (baseSlot != AsiPortBaseSlot.ASI_PORT_BASE_SLOT_INVALID) {
                     ((AsiPortData)portList[0]).BaseSlot.CurrentValue = baseSlot;
@@ -47,6 +48,7 @@ namespace Pro64AnetNim
                     ((AsiPortData)portList[0]).BaseSlot.ClearPendingChange();
                 }
 
+                if (portList.Count < 2) return;
                 baseSlot = (AsiPortBaseSlot)((byte)((value & 0x00F0) >> 4));
                 if (baseSlot != AsiPortBaseSlot.ASI_PORT_BASE_SLOT_INVALID) {
                     ((AsiPortData)portList[1]).BaseSlot.CurrentValue = baseSlot;
@@ -54,6 +56,7 @@ namespace Pro64AnetNim
                     ((AsiPortData)portList[1]).BaseSlot.ClearPendingChange();
                 }
 
+                if (portList.Count < 3) return;
                 baseSlot = (AsiPortBaseSlot)((byte)((value & 0x0F00) >> 8));
                 if (baseSlot != AsiPortBaseSlot.ASI_PORT_BASE_SLOT_INVALID) {
                     ((AsiPortData)portList[2]).BaseSlot.CurrentValue = baseSlot;
@@ -61,6 +64,7 @@ namespace Pro64AnetNim
                     ((AsiPortData)portList[2]).BaseSlot.ClearPendingChange();
                 }
 
+                if (portList.Count < 4) return;
                 baseSlot = (AsiPortBaseSlot)((byte)((value & 0xF000) >> 12));
                 if (baseSlot != AsiPortBaseSlot.ASI_PORT_BASE_SLOT_INVALID) {
                     ((AsiPortData)portList[3]).BaseSlot.CurrentValue = baseSlot;
