@@ -110,7 +110,11 @@ namespace Pro64AnetNim
             // Grows by appending channels numbered by their index, and shrinking removes nothing
             // but only clears PresentFlag. Example: 16 channels and a new count of 8 leave 16
             // entries, with 8 to 15 marked not present. A later count of 12 adds no entry and
-            // leaves 8 to 11 still not present.
+            // marks 8 to 11 present again.
+            for (Int32 i = 0; i < this.ChannelCt.CurrentValue && i < this.channels.Count; i++)
+            {
+                ((AudioOutputChanData)this.channels[i]).PresentFlag.CurrentValue = true;
+            }
             if (this.ChannelCt.CurrentValue != this.channels.Count)
             {
                 //if new value is bigger, add
