@@ -105,7 +105,7 @@ namespace Pro64AnetNim
             List<ushort> peerIds = new List<ushort>();
 
             ushort maxNetworkId = FindLargestAssignedNetworkId();
-            if (givenNetworkId <= maxNetworkId)
+            if (maxNetworkId != 0xFFFF && givenNetworkId <= maxNetworkId)
             {
                 ushort parentId = this[givenNetworkId].ParentNetworkId;
                 if (parentId <= maxNetworkId)
