@@ -12,7 +12,7 @@ namespace Pro64AnetNim
     public class DeviceEventArgs : EventArgs
     {
         #region public properties
-        private DeviceData Device
+        public DeviceData Device
         {
             get { return device; }
         }
