@@ -128,6 +128,7 @@ namespace Pro64AnetNim
                 this.thread = new Thread(this.threadMain);
                 this.thread.Name = this.name;
                 this.thread.IsBackground = true;
+                threadBeginRaised = false;
                 this.thread.Start();
 
                 while (this.ThreadStarted == false)
@@ -228,8 +229,9 @@ namespace Pro64AnetNim
         {
             // Returns the DispatcherOperation from BeginInvoke and does not wait. Before the
             // thread starts, the work is dropped and null is returned.
-            if (ThreadStarted)
-                return (workerDispatcher.BeginInvoke(priority, methodName));
+            Dispatcher dispatcher = workerDispatcher;
+            if (ThreadStarted && (dispatcher != null))
+                return (dispatcher.BeginInvoke(priority, methodName));
             else
                 return (null);
         }
@@ -245,8 +247,9 @@ namespace Pro64AnetNim
         {
             // The optional args array is passed on as it is, alongside arg, in BeginInvoke's own
             // argument form.
-            if (ThreadStarted)
-                return (workerDispatcher.BeginInvoke(priority, methodName, arg, args));
+            Dispatcher dispatcher = workerDispatcher;
+            if (ThreadStarted && (dispatcher != null))
+                return (dispatcher.BeginInvoke(priority, methodName, arg, args));
             else
                 return (null);
         }
@@ -281,8 +284,9 @@ namespace Pro64AnetNim
         {
             // Dispatcher.Invoke waits for the delegate and returns its result. Null comes back
             // both when the thread is not started and when the delegate returns null.
-            if (ThreadStarted)
-                return (workerDispatcher.Invoke(priority, methodName));
+            Dispatcher dispatcher = workerDispatcher;
+            if (ThreadStarted && (dispatcher != null))
+                return (dispatcher.Invoke(priority, methodName));
             else
                 return (null);
         }
@@ -298,8 +302,9 @@ namespace Pro64AnetNim
         {
             // The variant with arguments; it returns null the same way when the thread is not
             // started.
-            if (ThreadStarted)
-                return (workerDispatcher.Invoke(priority, methodName, arg, args));
+            Dispatcher dispatcher = workerDispatcher;
+            if (ThreadStarted && (dispatcher != null))
+                return (dispatcher.Invoke(priority, methodName, arg, args));
             else
                 return (null);
         }
@@ -342,7 +347,7 @@ namespace Pro64AnetNim
             // callback is compared against the start time.
             if (!TimersStarted)
             {
-                last200MSecTick = DateTime.Now;
+                last200MSecTick = DateTime.UtcNow;
                 droppedTicks200MSec = 0;
                 timer200MSec = new System.Threading.Timer(
                     (new TimerCallback(this.process200MSec)),
@@ -361,9 +366,11 @@ namespace Pro64AnetNim
                 // Timer.Dispose(WaitHandle) signals the handle only once every callback already
                 // running has finished. Waiting here means process200MSec cannot run after the
                 // field is cleared. Work it has already posted may still run later.
-                AutoResetEvent waitHandle = new AutoResetEvent(false);
-                timer200MSec.Dispose(waitHandle);
-                waitHandle.WaitOne();
+                using (AutoResetEvent waitHandle = new AutoResetEvent(false))
+                {
+                    timer200MSec.Dispose(waitHandle);
+                    waitHandle.WaitOne();
+                }
                 timer200MSec = null;
             }
         }
@@ -391,7 +398,7 @@ namespace Pro64AnetNim
             // accepted, baseline becomes 230; next runs at 400 ms, only 170 ms later, and is
             // dropped; next at 600 ms (370 ms) is accepted. Dispatcher delays can therefore drop
             // ticks.
-            TimeSpan period = DateTime.Now - last200MSecTick;
+            TimeSpan period = DateTime.UtcNow - last200MSecTick;
 
             if (period.TotalMilliseconds >= 200)
             {
