@@ -102,7 +102,7 @@ namespace Pro64AnetNim.NetworkMode
             // the highest hop device first so that we don't get appended device exits.  Skip the
             // device runking with the CodeUpdater.
             if (   removeDev == null
-                || removeDev.Standard.HopsToCtrlMaster.CurrentValue > device.Standard.HopsToCtrlMaster.CurrentValue)
+                || removeDev.Standard.HopsToCtrlMaster.CurrentValue < device.Standard.HopsToCtrlMaster.CurrentValue)
             {
               if (device != DS.CodeUpdate.UpdatingDevice.CurrentValue)
               {
@@ -340,7 +340,7 @@ namespace Pro64AnetNim.NetworkMode
           if (!DS.CodeUpdate.DoUpdatesFlag.CurrentValue)
           {
             AppCommunicationErrDeviceListMsg commErrMsg = (AppCommunicationErrDeviceListMsg)rxMsg;
-            for (int i = 0; i < 128; i++)
+            for (int i = 0; i < 1984; i++)
             {
               int enumIndex = i + commErrMsg.EnumIdStart;
               if (enumIndex < DS.Network.DeviceConnectionList.Count)
