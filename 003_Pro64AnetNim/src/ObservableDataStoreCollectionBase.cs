@@ -212,8 +212,8 @@ namespace Pro64AnetNim
         }
 
         /// <summary>
-        /// Detaches this node. In observing mode it unsubscribes from each child and unlinks it
-        /// recursively. It then empties the lookup dictionary (but not Items), shuts down this
+        /// Detaches this node. In observing mode it unsubscribes from each child and unlinks owned
+        /// children recursively. It then empties the lookup dictionary (but not Items), shuts down this
         /// store's event, and clears the parent and root handle. _deviceHandle is left as it was.
         /// </summary>
         public void Unlink()
@@ -223,7 +223,8 @@ namespace Pro64AnetNim
                 foreach (IDataStore ds in _childDataStores.Values)
                 {
                     ds.DataItemChangedEvent.RemoveEventHandler(this);
-                    ds.Unlink();
+                    if (!_childrenAreSymbolicLinks)
+                        ds.Unlink();
                 }
             }
             _childDataStores.Clear();
