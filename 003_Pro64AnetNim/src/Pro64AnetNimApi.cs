@@ -51,6 +51,7 @@ namespace Pro64AnetNim
         public bool DumpStateToXmlFile(string filename)
         {
             bool isSuccess;
+            XmlWriter writer = null;
             try {
                 // Create xml writer.
                 XmlWriterSettings settings = new XmlWriterSettings();
@@ -59,7 +60,7 @@ namespace Pro64AnetNim
                 // XmlWriter.Create opens the file at once and overwrites any existing one. The
                 // document is then built fully in memory and written in a single WriteContentTo
                 // call.
-                XmlWriter writer = XmlWriter.Create(filename, settings);
+                writer = XmlWriter.Create(filename, settings);
                 // Create xml heirarchy black hole.
                 XmlDocument doc = new XmlDocument();
                 XmlElement root = doc.CreateElement("Pro64AnetNim");
@@ -93,6 +94,9 @@ namespace Pro64AnetNim
             } catch (Exception) {
                 // Any exception while building or writing becomes a false result, and the
                 // exception itself is discarded.
+                if (writer != null) {
+                    try { writer.Close(); } catch (Exception) { }
+                }
                 isSuccess = false;
             }
             return isSuccess;
