@@ -1,7 +1,7 @@
 /*
  * Holds one virtual data channel port and keeps the network's serial slot records in step with it.
  * Init builds the port's items. OnDataItemChanged then reacts to current-value changes of
- * RxActiveFlag, TxActiveFlag and RxSlot. The handlers register or remove this port as a slot's
+ * RxActiveFlag, TxActiveFlag, RxSlot and TxSlot. The handlers register or remove this port as a slot's
  * transmitter or as one of its receivers in the root's Network.SerialSlotList, indexed by slot
  * number, and mirror receive slots into the owning device's Vdc.RxSerialSlotList. After a change,
  * refreshSerialSlotInfoListPortStatusProps recomputes the Rx and Tx status of every port on every
@@ -102,6 +102,10 @@ namespace Pro64AnetNim
                 {
                     rxSlotChanged((byte)e.PreviousValue, (byte)e.CurrentValue);
                 }
+                else if (e.Name == "TxSlot")
+                {
+                    txSlotChanged((byte)e.PreviousValue, (byte)e.CurrentValue);
+                }
             }
             // The base always receives the event, after the slot bookkeeping above.
             base.OnDataItemChanged(di, e);
@@ -167,6 +171,28 @@ namespace Pro64AnetNim
                 rxStatus.CurrentValue = VdcPortStatusType.VDC_STATUS_INACTIVE;
             }
             refreshSerialSlotInfoListPortStatusProps();
+        }
+
+        private void txSlotChanged(byte prevValue, byte curValue)
+        {
+            // Transmit slot moves are tracked only while transmit is active.
+            if (TxActiveFlag.CurrentValue == true)
+            {
+                if (prevValue < 14 && ((SerialSlotInfo)((RootDataStore)Root).Network.SerialSlotList[prevValue]).TxPort.CurrentValue == this)
+                {
+                    ((SerialSlotInfo)((RootDataStore)Root).Network.SerialSlotList[prevValue]).TxPort.CurrentValue = null;
+                }
+                if (curValue < 14)
+                {
+                    ((SerialSlotInfo)((RootDataStore)Root).Network.SerialSlotList[curValue]).TxPort.CurrentValue = this;
+                    txStatus.CurrentValue = VdcPortStatusType.VDC_STATUS_ACTIVE;
+                }
+                else
+                {
+                    txStatus.CurrentValue = VdcPortStatusType.VDC_STATUS_INACTIVE;
+                }
+                refreshSerialSlotInfoListPortStatusProps();
+            }
         }
 
         private void rxSlotChanged(byte prevValue, byte curValue)
