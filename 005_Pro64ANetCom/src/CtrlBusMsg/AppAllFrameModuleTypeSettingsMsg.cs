@@ -83,6 +83,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP:
                     // The setter runs before the range check, so a rejected count has already
                     // replaced moduleType and Length when the exception is thrown.
+                    int receivedLength = Length;
                     NumModuleSlots = ByteArrayUtil.Get1ByteInt(data,(NUM_MODULE_SLOTS_OFFSET + offset));
                     Length = (UInt16)(3 + numModuleSlots);
                     if(numModuleSlots >= 1 && numModuleSlots <= AppAllFrameModuleTypeSettingsMsg.MAX_MODULE_SLOTS)
@@ -92,7 +93,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                         for(UInt16 i = 0; i <  numModuleSlots; i++)
                         {
                             //Only read in the module data if the length says it is sent
-                            if(Length < (3 + i + 1))
+                            if(receivedLength < (3 + i + 1))
                             {
                                 break;
                             }
