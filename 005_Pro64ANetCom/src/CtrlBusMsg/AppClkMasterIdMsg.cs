@@ -1,8 +1,8 @@
 /*
  * Represents the application-layer message that requests, writes or reports the 16-bit ID of the
- * clock master. The constructor picks Length from the command ID, and Serialize writes through the
- * base class. DeSerialize fills ClkMasterId from any message that is not a status request. Process
- * routes the message to AppCtrlBusMsgProcessor.
+ * clock master. The constructor picks Length from the command ID, and Serialize writes the ID for a
+ * write or a status reply. DeSerialize fills ClkMasterId from any message that is not a status
+ * request. Process routes the message to AppCtrlBusMsgProcessor.
  */
 using System;
 using Pro64ANetUtil;
@@ -76,8 +76,10 @@ namespace Pro64ANetCom.CtrlBusMsg
             switch (CmdId)
             {
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP:
-                case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ:
                 case CtrlBusMsgCmdId.CMD_ID_APP_WRITE:
+                    ByteArrayUtil.Set2ByteInt(buffer, CLK_MASTER_ID_OFFSET + offset, ClkMasterId);
+                    break;
+                case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ:
                 default:
                     // No data needed in message
                     break;
