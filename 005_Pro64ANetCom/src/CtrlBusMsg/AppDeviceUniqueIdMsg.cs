@@ -131,7 +131,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                 // DateTime rejects ticks outside 0 to DateTime.MaxValue.Ticks, so out-of-range
                 // values fall back to tick 0. This includes any value with the top bit of byte 7
                 // set, which comes out negative.
-                if ((timestampTicks >= 0) && (timestampTicks < DateTime.MaxValue.Ticks))
+                if ((timestampTicks >= 0) && (timestampTicks <= DateTime.MaxValue.Ticks))
                     this.TimeStamp = new DateTime(timestampTicks);
                 else
                     this.TimeStamp = new DateTime(0);
