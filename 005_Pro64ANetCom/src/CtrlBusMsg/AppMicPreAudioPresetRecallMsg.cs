@@ -1,9 +1,8 @@
 /*
  * Reports that a preset was recalled on the mic pre-stage for one remote control group. The
  * payload is two bytes after the header: the group ID and then the preset number. Length is 1 + 1
- * + 2 = 4 for every command. Serialize writes both bytes whatever the command. DeSerialize accepts
- * a status reply without reading any payload, so RemoteGroup and Preset keep their defaults on
- * received messages. Every other received command throws.
+ * + 2 = 4 for every command. Serialize writes both bytes whatever the command. DeSerialize reads
+ * both bytes from a status reply into RemoteGroup and Preset. Every other received command throws.
  */
 using System;
 using Pro64ANetUtil;
@@ -88,9 +87,11 @@ namespace Pro64ANetCom.CtrlBusMsg
             base.DeSerialize(data, length, offset);
             switch (this.CmdId)
             {
-                // A reply is accepted, but its payload is not read.
+                // A reply is accepted and its payload is read.
                 case CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP:
-                    // Request-only
+                    // Read remote group ID and preset number
+                    remoteGroup = (Pro64ANetUtil.RemoteCtrlGroupId)data[offset + REMOTE_CONTROL_GROUP_OFFSET];
+                    preset = data[offset + PRESET_OFFSET];
                     break;
                 default:
                     // Every other command, including a write, is refused on receive.
