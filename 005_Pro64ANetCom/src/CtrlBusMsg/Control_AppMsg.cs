@@ -569,7 +569,7 @@ namespace Pro64ANetCom.CtrlBusMsg
         public const ushort PORT_ID_OFFSET = 5;
 
         public const ushort LOCAL_TX_CLK_LENGTH = 1;
-        public const ushort LOCAL_TX_CLK_OFFSET = 2;
+        public const ushort LOCAL_TX_CLK_OFFSET = 6;
 
         #endregion Public constants and enums
 
