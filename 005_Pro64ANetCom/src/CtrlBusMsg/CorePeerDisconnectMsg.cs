@@ -1,8 +1,8 @@
 /*
  * Builds and reads the core control bus message that asks a peer device to disconnect. It carries
  * a one-byte port ID and a flag for rebooting after the disconnect. The constructor sets Length to
- * 5 - 1 = 4 for every command ID. Serialize lays the payload over the header written by the base
- * class, and DeSerialize reads it back. Process hands the message to CoreCtrlBusMsgProcessor,
+ * 5 - 1 = 4 for every command ID. Serialize writes the payload after the header written by the
+ * base class, and DeSerialize reads it back. Process hands the message to CoreCtrlBusMsgProcessor,
  * which picks its handler by this message type.
  */
 using System.Linq;
@@ -22,12 +22,12 @@ namespace Pro64ANetCom.CtrlBusMsg
         /// </summary>
         public const ushort PORT_ID_LENGTH = 1;
         /// <summary>
-        /// The port ID sits at absolute byte 5 and the reboot flag at absolute byte 2; both are
+        /// The port ID sits at absolute byte 5 and the reboot flag at absolute byte 6; both are
         /// added to the caller's offset when reading or writing.
         /// </summary>
         public const ushort PORT_ID_OFFSET = 5;       
         public const ushort REBOOT_FLAG_LENGTH = 1;
-        public const ushort REBOOT_FLAG_OFFSET = 2;
+        public const ushort REBOOT_FLAG_OFFSET = PORT_ID_OFFSET + PORT_ID_LENGTH;
 
         /// <summary>
         /// Class attribute that stores a peer's port ID.
@@ -87,7 +87,7 @@ namespace Pro64ANetCom.CtrlBusMsg
         {
             // The base header is written first. The payload writes that follow use the absolute
             // offsets plus offset, so serializing at offset 10 puts the port ID at byte 15 and the
-            // flag at byte 12.
+            // flag at byte 16.
             base.Serialize(buffer, offset);
 
             // It is assumed that buf.Length >= Length
