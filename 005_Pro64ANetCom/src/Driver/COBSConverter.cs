@@ -15,7 +15,7 @@ namespace Pro64ANetCom.Driver
         {
             // encodedData must be at least this long, because every one of these bytes is zeroed
             // first. That zeroing also supplies the leading and trailing frame zeros.
-            int maxOutLen = (inBuff1Length + (inBuff1Length / 255)) + (inBuff2Length + (inBuff2Length / 255)) + (3); // +3 is just a big hedge to size the array (algorithim is complex way to calc this)
+            int maxOutLen = (inBuff1Length + inBuff2Length) + ((inBuff1Length + inBuff2Length) / 254) + (3); // +3 is just a big hedge to size the array (algorithim is complex way to calc this)
             
             Byte pos = 1;
             // Index 0 holds the leading zero and index 1 the first code byte, so data starts at 2.
@@ -113,9 +113,8 @@ namespace Pro64ANetCom.Driver
                     else
                     {
                         // When a block's count runs out, the current byte is the next code, and a
-                        // zero is written unless that code is 255. For example, 02 11 02 22 00
-                        // decodes to 11 00 22, length 3.
-                        read1 = curByte;
+                        // zero is written unless the code just finished is 255. For example, 02 11
+                        // 02 22 00 decodes to 11 00 22, length 3.
                         buffLen = curByte;
                         buffLen--;
 
@@ -130,6 +129,7 @@ namespace Pro64ANetCom.Driver
                                 frameOverflow = true;
                             }
                         }
+                        read1 = curByte;
                     }
                 }                
 
