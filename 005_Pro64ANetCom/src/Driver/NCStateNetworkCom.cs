@@ -223,7 +223,7 @@ namespace Pro64ANetCom.Driver
                 if (!_connectionReset)
                 {
                     TimeSpan rxLatency = DateTime.Now - _lastRxMsgTime;
-                    int rxLatencySec = rxLatency.Seconds;
+                    int rxLatencySec = (int)rxLatency.TotalSeconds;
 
                     // On the last ack of the retry time, the connection is actually closed (the driver disconnects
                     // precisely when the first timeout is reached to give the maintain() some retries.  The math
@@ -324,7 +324,7 @@ namespace Pro64ANetCom.Driver
                 {
                     // Example: with ReconnectDelaySec = 2, the transition fires on the first pass
                     // where the elapsed-seconds value reaches 3.
-                    int waitTimeSec = (DateTime.Now - _exitRequestStartTime).Seconds;
+                    int waitTimeSec = (int)(DateTime.Now - _exitRequestStartTime).TotalSeconds;
 
                     if (waitTimeSec > NCParent.ReconnectDelaySec)
                     {
@@ -373,7 +373,7 @@ namespace Pro64ANetCom.Driver
             // processes at once instead of waiting for the 1 s tick.
             if (_rxCtsFlag && !_selfCtsFlag)
             {
-                _remainingInterPktDelayMsec -= (DateTime.Now - _rxCtsTimestamp).Milliseconds;
+                _remainingInterPktDelayMsec = NCParent.InterPktDelayMsec - (int)(DateTime.Now - _rxCtsTimestamp).TotalMilliseconds;
 
                 if (_remainingInterPktDelayMsec < 1)
                 {
