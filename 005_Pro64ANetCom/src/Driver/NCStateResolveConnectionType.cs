@@ -68,7 +68,7 @@ namespace Pro64ANetCom.Driver
                             Transition("StateCodeUpdateCom");
                         }
                     }
-                    else if (NCParent.RxDataAssemblyQueue.Count >= 4)
+                    if (NCParent.RxDataAssemblyQueue.Count >= 4)
                     {
                         // Resp pkt is {00 02 01 00} or {00 02 02 00}
                         if ((data[0] == 0x00) && (data[1] == 0x02))
