@@ -952,6 +952,11 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
 						OnPropertyValueChanged("AudioOut" + di.Name);
 					}
 				}
+				else if (di.Name == "RxSerialSlotList")
+				{
+					// The VDC serial slot list is exposed with the section prefix, as VdcRxSerialSlotList.
+					OnPropertyValueChanged("Vdc" + di.Name);
+				}
 				else
 				{
 					// Other store item names are raised unchanged, for example ClkMasterFlag. For
