@@ -1390,6 +1390,8 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
             _container = container;
             //Setup receive port list
             rxPortList = new NMIVdcPortList(_api, top, slotInfo.RxPortList, true);
+            TxDevice_CurrentChanged(null, null);
+            TxPort_CurrentChanged(null, null);
            
             //Setup store event handlers
             slotInfo.RxPortList.CollectionChanged += RxPortList_CollectionChanged;
@@ -1450,6 +1452,7 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
 
         private void TxPort_CurrentChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
+            if (txPort != NetworkManagerInterface.nullVdcPort) txPort.Unlink();
             if (slotInfo.TxPort.Value != null)
             {
                 txPort = new NMIVdcPort(_api, _top, slotInfo.TxPort.Value, null);
@@ -1476,6 +1479,8 @@ namespace Pro64AnetNim.DataInterface.NetworkManager
             {
                 //Cleanup store event handlers
                 slotInfo.RxPortList.CollectionChanged -= RxPortList_CollectionChanged;
+                rxPortList.Unlink();
+                if (txPort != NetworkManagerInterface.nullVdcPort) txPort.Unlink();
             }
             slotInfo.DataItemChangedEvent.RemoveEventHandler(this);
 
