@@ -11,13 +11,12 @@ public class Pro64ANetUtilTests
     // Version 0 update file: 16 hex characters of header (format 0, device type 1, version 2.05,
     // CRC 1A03, checksum), then the image as hex text; the checksum is the 16-bit sum of the
     // characters after the header.
-    private static string writeUpd(int checksumDelta)
+    private static string writeUpd(int checksumDelta, string format = "00", string body = "0102030405060708090A")
     {
-        string body = "0102030405060708090A";
         int sum = 0;
         foreach (char c in body)
             sum += c;
-        string header = "000102051A03" + ((sum + checksumDelta) & 0xFFFF).ToString("X4");
+        string header = format + "0102051A03" + ((sum + checksumDelta) & 0xFFFF).ToString("X4");
         string path = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".UPD");
         File.WriteAllText(path, header + body, Encoding.ASCII);
         return path;
@@ -51,6 +50,26 @@ public class Pro64ANetUtilTests
         Assert.Equal("", upd.Path);
         Assert.Equal(DeviceTypeId.DEVICE_TYPE_UNDEFINED, upd.SwDeviceType);
         Assert.False(upd.IsImagePresent(UpdFileInfo.IMAGE_ID_APP0));
+    }
+
+    [Fact]
+    public void UpdFile_NextFileWithoutChipImage_ChipImageNotPresent()
+    {
+        // Format 1: a CHP0 sub-header (name, a spare byte, size 2 big-endian, version 1.02, CRC
+        // ABCD) and its two image bytes.
+        string chipPath = writeUpd(0, "01", "43485030" + "00" + "00000002" + "0102" + "ABCD" + "0102");
+        string appPath = writeUpd(0);
+        UpdFileInfo upd = new UpdFileInfo();
+        upd.Path = chipPath;
+        Assert.True(upd.IsImagePresent(UpdFileInfo.IMAGE_ID_CHIP0));
+
+        upd.Path = appPath;
+        File.Delete(chipPath);
+        File.Delete(appPath);
+
+        Assert.True(upd.IsFileValid);
+        Assert.True(upd.IsImagePresent(UpdFileInfo.IMAGE_ID_APP0));
+        Assert.False(upd.IsImagePresent(UpdFileInfo.IMAGE_ID_CHIP0));
     }
 
     [Fact]
