@@ -73,6 +73,22 @@ public class Pro64ANetUtilTests
     }
 
     [Fact]
+    public void CustomEvent_HandlerRemovingItself_NextHandlerStillCalled()
+    {
+        CustomEvent ev = new CustomEvent();
+        int nextCalls = 0;
+        CustomEventHandlerProxy first = null;
+        first = new CustomEventHandlerProxy((s, a) => ev.RemoveEventHandler(first));
+        ev.AddEventHandler(first);
+        ev.AddEventHandler(new CustomEventHandlerProxy((s, a) => nextCalls++));
+
+        ev.RaiseEventHandlers(this, null);
+        ev.Shutdown();
+
+        Assert.Equal(1, nextCalls);
+    }
+
+    [Fact]
     public void OneShotTimer_FiresOnCreatingDispatcherThread()
     {
         int firedOn = 0;
