@@ -159,13 +159,14 @@ namespace Pro64ANetCom.CtrlBusMsg
                 // checked, so a rejected reply still leaves them changed.
                 this.outputGainSettings = new OutputGainStruct[numChans];
 
+                int receivedLength = this.Length;
                 this.Length = (UInt16)(2 + NUM_CHANS_LENGTH + START_CHAN_LENGTH + numChans * AUDIO_SETTINGS_LENGTH);
 
                 if (NumChanAndStartChanValid(numChans, startChan) == true)
                 {
                     for (byte i = 0; i < numChans; i++)
                     {
-                        if (this.Length < 2 + NUM_CHANS_LENGTH + START_CHAN_LENGTH + PRE_AUDIO_SETTINGS_LENGTH * (i + 1))
+                        if (receivedLength < 2 + NUM_CHANS_LENGTH + START_CHAN_LENGTH + PRE_AUDIO_SETTINGS_LENGTH * (i + 1))
                             return;
 
                         this.outputGainSettings[i].levelVal = ByteArrayUtil.Get1ByteInt(data, offset + AUDIO_SETTINGS_OFFSET + i * PRE_AUDIO_SETTINGS_LENGTH);

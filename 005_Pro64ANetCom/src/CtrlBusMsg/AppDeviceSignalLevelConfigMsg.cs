@@ -86,6 +86,7 @@ namespace Pro64ANetCom.CtrlBusMsg
 
                     // Length tracks the received count. For example, 3 levels give Length 7 and
                     // levels read from payload bytes 7, 8 and 9.
+                    int receivedLength = Length;
                     Length = (UInt16)(4 + numLevels);
 
                     // A count of 0 or above 15 reads no levels, yet still sets NumLevels and
@@ -94,7 +95,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                     {
                         for (Byte k = 0; k < numLevels; k++)
                         {
-                            if (Length < (4 + (k + 1)))
+                            if (receivedLength < (4 + (k + 1)))
                                 return;
 
                             signalLevel[k] = ByteArrayUtil.Get1ByteInt(data, offset + (int)SIGNAL_LEVEL_OFFSET + (int)k);

@@ -108,6 +108,7 @@ namespace Pro64ANetCom.CtrlBusMsg
 
                 // Length follows the count read: 5 channels need (5 + 1) / 2 = 3 level bytes, so
                 // Length becomes the parameter ID part plus 1 + 1 + 3.
+                int receivedLength = Length;
                 Length = (ushort)(APP_PARAM_ID_LENGTH + METER_FLAG_LENGTH +
                                     NUM_CHANS_LENGTH + (ushort)((numChans + 1)/ 2));
 
@@ -121,7 +122,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                         byte data_reg = 0;
                         // Stops before reading a byte that Length does not cover; pair i needs i /
                         // 2 + 1 level bytes, for example 3 when i is 4.
-                        if(Length < (APP_PARAM_ID_LENGTH + METER_FLAG_LENGTH +
+                        if(receivedLength < (APP_PARAM_ID_LENGTH + METER_FLAG_LENGTH +
                                     NUM_CHANS_LENGTH + (ushort)((i+1)/2 + 1)))
                         {
                             break;

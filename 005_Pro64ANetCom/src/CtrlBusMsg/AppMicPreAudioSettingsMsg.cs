@@ -314,6 +314,7 @@ namespace Pro64ANetCom.CtrlBusMsg
             base.DeSerialize(data, length, offset);
             if (CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP)
             {
+                int receivedLength = Length;
                 messageVersion = ByteArrayUtil.Get1ByteInt(data, MESSAGE_VERSION_OFFSET + offset);
                 remoteGroup = (RemoteCtrlGroupId)ByteArrayUtil.Get1ByteInt(data, offset + REMOTE_CONTROL_GROUP_OFFSET);
 
@@ -336,9 +337,9 @@ namespace Pro64ANetCom.CtrlBusMsg
                     {
                         for (byte i = 0; i < numSlots; i++)
                         {
-                            // Compares Length against the end of entry i and stops before reading
-                            // an entry that would lie past it.
-                            if (Length < APP_PARAM_ID_LENGTH + MESSAGE_VERSION_LENGTH + REMOTE_CONTROL_GROUP_LENGTH + AUDIO_TYPE_LENGTH + ALL_CHANNELS_REPORTED_LENGTH + NUM_SLOTS_LENGTH + (i + 1) * (AUDIO_SLOT_ID_LENGTH + AUDIO_SETTINGS_FLAGS_LENGTH + GAIN_LENGTH)) // if this element of the array doesnt exists
+                            // Compares the received Length against the end of entry i and stops
+                            // before reading an entry that would lie past it.
+                            if (receivedLength < APP_PARAM_ID_LENGTH + MESSAGE_VERSION_LENGTH + REMOTE_CONTROL_GROUP_LENGTH + AUDIO_TYPE_LENGTH + ALL_CHANNELS_REPORTED_LENGTH + NUM_SLOTS_LENGTH + (i + 1) * (AUDIO_SLOT_ID_LENGTH + AUDIO_SETTINGS_FLAGS_LENGTH + GAIN_LENGTH)) // if this element of the array doesnt exists
                             {
                                 return;
                             }
@@ -367,7 +368,7 @@ namespace Pro64ANetCom.CtrlBusMsg
                     {
                         for (byte i = 0; i < numSlots; i++)
                         {
-                            if (Length < APP_PARAM_ID_LENGTH + MESSAGE_VERSION_LENGTH + REMOTE_CONTROL_GROUP_LENGTH + NUM_SLOTS_LENGTH + (i + 1) * (AUDIO_SLOT_ID_LENGTH + AUDIO_SETTINGS_FLAGS_LENGTH + GAIN_LENGTH)) // if this element of the array doesnt exists
+                            if (receivedLength < APP_PARAM_ID_LENGTH + MESSAGE_VERSION_LENGTH + REMOTE_CONTROL_GROUP_LENGTH + NUM_SLOTS_LENGTH + (i + 1) * (AUDIO_SLOT_ID_LENGTH + AUDIO_SETTINGS_FLAGS_LENGTH + GAIN_LENGTH)) // if this element of the array doesnt exists
                             {
                                 return;
                             }
