@@ -14,8 +14,8 @@ namespace Pro64ANetCom.Driver
     {
         static Byte[] _queryData = { 0x00, 0x01, 0x09, 0x00 };
         /// <summary>
-        /// Checked with TimeSpan.Seconds &gt; 3, so 4 whole seconds without a recognized message
-        /// end this state.
+        /// Checked in whole seconds &gt; 3, so 4 whole seconds without a recognized message end
+        /// this state.
         /// </summary>
         const Int32 CONNECTION_TIMEOUT = 3;
 
@@ -45,7 +45,7 @@ namespace Pro64ANetCom.Driver
 
             TimeSpan elapsedTime = DateTime.Now - _lastRxMsgTime;
 
-            if (elapsedTime.Seconds > CONNECTION_TIMEOUT)
+            if ((int)elapsedTime.TotalSeconds > CONNECTION_TIMEOUT)
             {
                 Transition("StateResolveConnectionType");
             }
