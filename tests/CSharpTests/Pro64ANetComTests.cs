@@ -95,6 +95,31 @@ public class Pro64ANetComTests
     }
 
     [Fact]
+    public void Cobs_RunOf254NonZeroBytes_RoundTripsThroughAReusedBuffer()
+    {
+        byte[] data = new byte[254];
+        for (int i = 0; i < data.Length; i++)
+            data[i] = (byte)(i % 255 + 1);
+        byte[] enc = new byte[300];
+        for (int i = 0; i < enc.Length; i++)
+            enc[i] = 0xAA;                                // left from an earlier frame
+        object[] args = { data, data.Length, null, 0, enc, null };
+        call("Pro64ANetCom.Driver.COBSConverter", "COBSEncode",
+             new[] { typeof(byte[]), typeof(int), typeof(byte[]), typeof(int), typeof(byte[]), typeof(int).MakeByRefType() },
+             args);
+        int encLen = (int)args[5];
+        Assert.Equal(0, enc[encLen - 1]);
+
+        byte[] dec = new byte[300];
+        object[] dargs = { new Queue<byte>(new ArraySegment<byte>(enc, 0, encLen)), dec, null };
+        call("Pro64ANetCom.Driver.COBSConverter", "COBSDecode",
+             new[] { typeof(Queue<byte>), typeof(byte[]), typeof(int).MakeByRefType() }, dargs);
+
+        Assert.Equal(data.Length, (int)dargs[2]);
+        Assert.Equal(data, new ArraySegment<byte>(dec, 0, data.Length));
+    }
+
+    [Fact]
     public void LabelReply_TextWithoutTerminator_StopsAtMessageEnd()
     {
         // The receive buffer is larger than the frame and holds stale bytes after it.
