@@ -274,6 +274,21 @@ public class OnlineLinkTests
     }
 
     [Fact]
+    public void Link_QueryAnsweredWithFurtherPackets_SelectsNetworkMode()
+    {
+        using (Online.PtyPair pty = new Online.PtyPair())
+        using (Online.FarEnd far = new Online.FarEnd(pty.Far))
+        using (Online.Com com = new Online.Com(pty.Pc))
+        {
+            byte[] q;
+            Assert.True(far.Frames.TryTake(out q, 5000));
+            for (int i = 0; i < 5; i++)
+                far.Send(0x01);                          // 20 bytes queued before the next tick
+            Assert.NotNull(com.Wait(Online.Network, 3));
+        }
+    }
+
+    [Fact]
     public void Link_ChecksummedFrame_RefusedWhenSumIsWrong()
     {
         using (Online.PtyPair pty = new Online.PtyPair())
