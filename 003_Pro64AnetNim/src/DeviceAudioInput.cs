@@ -103,7 +103,11 @@ namespace Pro64AnetNim
 
             // Growing appends channels whose index is their position: going from empty to 8 adds
             // indexes 0 through 7. Shrinking never removes stores: going from 8 to 4 leaves
-            // channels 4 to 7 in the list with PresentFlag set to false.
+            // channels 4 to 7 in the list with PresentFlag set to false, and a later count of 8
+            // marks them present again.
+            for (int i = 0; i < ChannelCt.CurrentValue && i < channels.Count; i++) {
+                ((AudioInputChanData)channels[i]).PresentFlag.CurrentValue = true;
+            }
             if (ChannelCt.CurrentValue != channels.Count) {
                 // add channels if not enough
                 while (channels.Count < ChannelCt.CurrentValue) {
