@@ -407,7 +407,7 @@ Public Class DeviceAudioOutputsControl
                         ' dropped and the next repaint shows the device's gain again.
                         Dim gainDb As Single
                         If chan.GainCapableFlag AndAlso Not e.Value Is Nothing AndAlso _
-                           Single.TryParse(e.Value.ToString, gainDb) AndAlso gainDb > -96 AndAlso gainDb < 33 Then
+                           Single.TryParse(e.Value.ToString, gainDb) AndAlso gainDb > -96 AndAlso gainDb < 32.5 Then
                             chan.Gain_dB = gainDb
                         End If
                 End Select
