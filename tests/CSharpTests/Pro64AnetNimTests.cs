@@ -92,4 +92,37 @@ public class Pro64AnetNimTests
         Assert.Equal(ApiErrorId.API_ERROR_INVALID_SLOT, error);
         Assert.False(chan(dev1, 1).ActiveFlag.Value);
     }
+
+    [Fact]
+    public void ChannelCount_DropAndRise_ChannelsPresentAgain()
+    {
+        DeviceData dev1, dev2;
+        Pro64AnetNimApi api = offlineApi(out dev1, out dev2);
+        DeviceData dio = api.DS.DeviceList.AddDevice(DeviceTypeId.DEVICE_TYPE_DIGITAL_IN_OUT_0, "6416dio", Guid.NewGuid(), DateTime.UtcNow);
+
+        // As a device's status reply sets its channel counts: 16, then 8, then 16 again.
+        dio.AudioInput.ChannelCt.SetCurrentValue(8);
+        dio.AudioOutput.ChannelCt.SetCurrentValue(8);
+        dio.AudioInput.ChannelCt.SetCurrentValue(16);
+        dio.AudioOutput.ChannelCt.SetCurrentValue(16);
+
+        Assert.Equal(true, chan(dio, 12).PresentFlag.GetCurrentValue());
+        Assert.Equal(true, ((AudioOutputChanData)dio.AudioOutput.Channels[12]).PresentFlag.GetCurrentValue());
+    }
+
+    [Fact]
+    public void VdcPort_TransmitSlotMovedWhileTransmitting_SlotRecordsFollow()
+    {
+        DeviceData dev1, dev2;
+        Pro64AnetNimApi api = offlineApi(out dev1, out dev2);
+        VDCPortData port = (VDCPortData)dev1.Vdc.PortList[0];
+
+        // As a device's status reply reports the port: transmitting on slot 3, then on slot 5.
+        port.TxSlot.SetCurrentValue((byte)3);
+        port.TxActiveFlag.SetCurrentValue(true);
+        port.TxSlot.SetCurrentValue((byte)5);
+
+        Assert.Null(((SerialSlotInfo)api.DS.Network.SerialSlotList[3]).TxPort.GetCurrentValue());
+        Assert.Same(port, ((SerialSlotInfo)api.DS.Network.SerialSlotList[5]).TxPort.GetCurrentValue());
+    }
 }
