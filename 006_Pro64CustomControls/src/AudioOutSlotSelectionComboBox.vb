@@ -319,6 +319,16 @@ Partial Public Class AudioOutSlotSelectionComboBox
 
     End Sub
 
+    Private Sub unhookDevice_Disposed( _
+            ByVal sender As Object, _
+            ByVal e As System.EventArgs) Handles MyBase.Disposed
+        ' A disposed control leaves the device's events, so the device no longer calls into it.
+        If Not _resources Is Nothing Then
+            RemoveHandler _resources.NMIDevice.PropertyChanged, AddressOf handleDeviceChange
+            RemoveHandler _resources.NMIDevice.AudioOutChans.ListChanged, AddressOf handleOutChanChange
+        End If
+    End Sub
+
     Private Sub handleDeviceChange( _
             ByVal sender As Object, _
             ByVal e As System.ComponentModel.PropertyChangedEventArgs)
