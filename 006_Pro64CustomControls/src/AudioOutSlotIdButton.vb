@@ -25,6 +25,7 @@ Public Class AudioOutSlotIdButton
     ''' UpdateToolTip call.
     ''' </summary>
     Private _toolTip As New System.Windows.Forms.ToolTip()
+    Private _slotFont As Font = Nothing
 
     ''' <summary>
     ''' OnPaint draws its own one-pixel focus box in place of the suppressed cue.
@@ -45,8 +46,11 @@ Public Class AudioOutSlotIdButton
         Set(ByVal value As Boolean)
             _slotInUse = value
             ' Any assignment, True or False, resets the font to regular and the text to black
-            ' before repainting.
-            Me.Font = New Font(Me.Font, FontStyle.Regular)
+            ' before repainting. The font this setter made before is disposed once replaced.
+            Dim oldFont As Font = _slotFont
+            _slotFont = New Font(Me.Font, FontStyle.Regular)
+            Me.Font = _slotFont
+            If oldFont IsNot Nothing Then oldFont.Dispose()
             Me.ForeColor = Color.Black
             Me.Invalidate()
         End Set
