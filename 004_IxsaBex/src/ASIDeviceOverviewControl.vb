@@ -1346,9 +1346,9 @@ Partial Public Class ASIDeviceOverviewControl
         ' until the firmware is updated
         With Me
 
-            ' Compares the device's AppFirmwareRev with 4.42 rendered as text. The alert is shown
+            ' Compares the device's AppFirmwareRevFloat with 4.42. The alert is shown
             ' only while the NMI is in Connected mode; in any other mode the check is skipped.
-            If (Me.deviceForm.NimDevice.AppFirmwareRev < 4.42!.ToString()) AndAlso _
+            If (Me.deviceForm.NimDevice.AppFirmwareRevFloat < 4.42F) AndAlso _
                (Me.deviceForm.NimNMI.ExecMode = ApiExecMode.API_EXEC_LIVE_MODE) Then
 
                 ' warn the user of necessary retrofit and return to entry point 
