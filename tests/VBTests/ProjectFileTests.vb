@@ -169,6 +169,18 @@ Public Class ProjectFileTests
     End Sub
 
     <Fact>
+    Public Sub PresetFolderNamedForAnotherUserIdIsFound()
+        Dim projFile As String = OpenDemo()
+        Dim presets As String = Path.Combine(Path.GetDirectoryName(projFile), "Device Presets")
+        Directory.Move(Path.Combine(presets, "6416i_65535_1"), Path.Combine(presets, "6416i_7_1"))
+        File.Move(Path.Combine(presets, "6416i_7_1", "Preset_01_Demo.nmd"), Path.Combine(presets, "6416i_7_1", "Preset_01_Kit.nmd"))
+        Dim entry As UI_Device_Entry_Class = p.NMI.DeviceList.First(Function(d) d.TypeId = DeviceTypeId.DEVICE_TYPE_ANALOG_IN_0).UserData
+        p.myProject.VerifyPresets(p.UI_Dev_Table, Path.GetDirectoryName(projFile))
+        ' The slot takes the name of the preset file found in the device's folder.
+        Assert.Equal("Kit", entry.PresetList(0).PresetName)
+    End Sub
+
+    <Fact>
     Public Sub CloseProjectOffersToSaveAndClearsTheDevices()
         OpenDemo()
         Assert.True(SetInputLabel("Bass"))
