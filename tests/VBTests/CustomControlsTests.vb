@@ -100,4 +100,19 @@ Public Class CustomControlsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ClickOnReadOnlyLedCellKeepsItsValue()
+        Using form As New Form()
+            Dim g As New DataGridView() With {.AllowUserToAddRows = False, .Parent = form}
+            g.Columns.Add(New DGV_LEDBoxColumn())
+            g.Rows.Add(False)
+            form.Show()
+            Application.DoEvents()
+            g.Item(0, 0).ReadOnly = True
+            g.CurrentCell = g.Item(0, 0)
+            DeviceEditTests.Raise(g, "OnCellClick", New DataGridViewCellEventArgs(0, 0))
+            Assert.False(CBool(g.Item(0, 0).Value))
+        End Using
+    End Sub
+
 End Class
