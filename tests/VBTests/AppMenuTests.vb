@@ -223,6 +223,23 @@ Public Class AppMenuTests
     End Sub
 
     <Fact>
+    Public Sub AutoMicGainRampSlowPeriodIsKept()
+        Dim p As IxsaBexMDIParent = Launch()
+        Using Answer(Function(f) TypeOf f Is AutoMicGainRampConfigDialog,
+                     Function(f)
+                         Dim d As AutoMicGainRampConfigDialog = CType(f, AutoMicGainRampConfigDialog)
+                         d.updatePeriodTrackBar.Value = AutoMicGainRampService.UpdateFreq.MS_1750
+                         Return d.OK_Button
+                     End Function)
+            IxsaBex.My.MyProject.Forms.AutoMicGainRampConfigDialog.ShowDialog()
+        End Using
+        Assert.Equal(1750, p.MicGainRampingService.ActiveUpdatePeriod)
+        ' Off again, so no channel ramps while the other tests run.
+        p.MicGainRampingService.PendingUpdatePeriod = AutoMicGainRampService.UpdateFreq.MS_OFF
+        p.MicGainRampingService.StartRampingThread()
+    End Sub
+
+    <Fact>
     Public Sub AutoMicGainRampSlotTickedOnFreshSettingsIsKept()
         Dim p As IxsaBexMDIParent = Launch()
         ' The service starts as on fresh settings, with the slot's default value.
