@@ -440,6 +440,16 @@ Public Class DeviceEditTests
     End Sub
 
     <Fact>
+    Public Sub AllFrameClockSourceListClosedWithNoneChosenChangesNothing()
+        Dim f As DevicePodChildForm = CType(OpenWindow(p, DeviceTypeId.DEVICE_TYPE_ALLFRAME_0), DevicePodChildForm)
+        Dim was As DeviceClkSource = f.NimDevice.DesiredClkSource
+        Dim cb As ComboBox = CType(f.DeviceOverviewCtrl, AllFrameDeviceOverviewControl).AllFrameClockSourceControl1.audioClockSourceComboBox
+        cb.SelectedIndex = -1
+        Assert.Equal("", Confirm("Clock", "No", Sub() Raise(cb, "OnDropDownClosed", EventArgs.Empty)))
+        Assert.Equal(was, f.NimDevice.DesiredClkSource)
+    End Sub
+
+    <Fact>
     Public Sub AllFrameStandbyOffClickedWhileOffStaysChecked()
         Dim f As DevicePodChildForm = CType(OpenWindow(p, DeviceTypeId.DEVICE_TYPE_ALLFRAME_0), DevicePodChildForm)
         Dim sb As AllFrameStandbyControl = CType(f.DeviceOverviewCtrl, AllFrameDeviceOverviewControl).AllFrameStandbyControl1
