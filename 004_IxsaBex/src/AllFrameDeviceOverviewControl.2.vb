@@ -457,7 +457,8 @@ Partial Public Class AllFrameDeviceOverviewControl
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub deviceAudioOutputChannelListData_ListChanged(ByVal sender As Object, ByVal e As ListChangedEventArgs)
-        ' As with inputs, only an ActiveFlag item change repaints the one matching output label.
+        ' As with inputs, an ActiveFlag item change repaints the one matching output label and a
+        ' Reset repaints them all.
         If e.ListChangedType = ListChangedType.ItemChanged Then
             'if property is an audio output channel  parameter
             If e.PropertyDescriptor IsNot Nothing Then
@@ -467,6 +468,10 @@ Partial Public Class AllFrameDeviceOverviewControl
 
                 End Select
             End If
+        ElseIf e.ListChangedType = ListChangedType.Reset Then
+            For idx As Integer = 0 To deviceForm.NimDevice.AudioOutChans.Count - 1
+                outputStatusLabelList.Item(idx).Refresh()
+            Next
         End If
     End Sub
 
