@@ -901,7 +901,7 @@ Public Class SceneManagerChildForm
                 Try
                     ' LoadFromXml returns a new object. Assigning it to the WithEvents field moves
                     ' TransferSceneToNIMEvent onto that object.
-                    Me.mySceneContent = Me.mySceneContent.LoadFromXml(Of Scene_XML_Class)(GetSceneDirectory() & GetSceneFileName)
+                    Me.mySceneContent = Me.mySceneContent.LoadFromXml(Of Scene_XML_Class)(GetSceneDirectory() & GetExistingSceneListFileName)
                 Catch ex As Exception
                     EventLogUtil_WriteToLog(eventlogCategoryEnum.ERROR_TYPE, "Incompatible Scene format: " & GetExistingSceneListFileName)
                     ' The load failure is logged here and then passed to the outer Catch, which
@@ -1231,8 +1231,8 @@ Public Class SceneManagerChildForm
         Dim sceneFile As String = ""
 
         ' The name is built from the list's stored name, which is what the file on disk is called
-        ' until a save or rename updates it. Existence checks, rename sources, clear targets and log
-        ' messages use this form.
+        ' until a save or rename updates it. Existence checks, rename sources, recall and clear
+        ' targets and log messages use this form.
         sceneFile = "Scene_" & Me.GetSceneNumberString() & "_" & IxsaBexMDIParent.Scene_List.ProjScenes(GetSceneIndex).SceneName & ".nms"
         Return sceneFile
     End Function
