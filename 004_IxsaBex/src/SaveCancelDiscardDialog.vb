@@ -17,8 +17,8 @@ Public Class SaveCancelDiscardDialog
     End Enum
 
     ''' <summary>
-    ''' Starting value. Only the click handlers change it, and ShowDialog does not reset it between
-    ''' showings.
+    ''' Only the click handlers change it, and ShowDialog resets it to CANCEL before each showing,
+    ''' so closing the form another way returns CANCEL.
     ''' </summary>
     Dim localDialogResult As SaveCancelDiscardDialogResult = SaveCancelDiscardDialogResult.CANCEL
 
@@ -33,6 +33,7 @@ Public Class SaveCancelDiscardDialog
     Friend Overloads Function ShowDialog() As SaveCancelDiscardDialogResult
 
         ' Display Dialogue
+        localDialogResult = SaveCancelDiscardDialogResult.CANCEL
         MyBase.ShowDialog()
 
         ' Return result code when dialog is closed
