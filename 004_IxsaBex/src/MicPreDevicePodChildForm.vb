@@ -24,9 +24,11 @@ Public Class MicPreDevicePodChildForm
     '*************************************************************************************************************
     Protected Overrides Sub printPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         Dim footerPt As PointF
+        Dim printFont As New Font("Times New Roman", 10, FontStyle.Bold)
+        Dim bulletPen As New System.Drawing.Pen(Drawing.Color.Black, 1)
 
         ' Initialize the Print Util and the page size, with the cursor at the margin origin.
-        PrintUtil.prSetPrintInit(New Font("Times New Roman", 10, FontStyle.Bold), New System.Drawing.Pen(Drawing.Color.Black, 1), e)
+        PrintUtil.prSetPrintInit(printFont, bulletPen, e)
         PrintUtil.prSetMyMargins(70, 100, 770, 1000)
         PrintUtil.prSetXYMarginRel(0.0, 0.0)
 
@@ -39,5 +41,7 @@ Public Class MicPreDevicePodChildForm
         footerPt.X = 70
         footerPt.Y = 1000
         PrintUtil.prDeviceDetailFooter(footerPt)
+        bulletPen.Dispose()
+        printFont.Dispose()
     End Sub
 End Class

@@ -54,6 +54,8 @@ Public Class OutputDevicePodChildForm
         curXY.X = 70
         curXY.Y = 1000
         Call prDeviceDetailFooter(curXY)
+        hdrPen.Dispose()
+        hdrFont.Dispose()
 
     End Sub
 
