@@ -91,6 +91,27 @@ Public Class AppMenuTests
     End Sub
 
     <Fact>
+    Public Sub OnlinePromptClosedByItsTitleBarAnswersCancelAfterAnEarlierChoice()
+        Launch()
+        ' The prompt going online with unsaved work shows; it is the same window each time.
+        Dim dlg As SaveSaveAsDialog = IxsaBex.My.MyProject.Forms.SaveSaveAsDialog
+        Using Answer(Function(f) TypeOf f Is SaveSaveAsDialog, Function(f) CType(f, SaveSaveAsDialog).Discard_Button)
+            Assert.Equal(SaveSaveAsDialog.SaveSaveAsDialogResult.DISCARD, dlg.ShowDialog(SaveSaveAsDialog.SaveSaveAsDialogPromptType.NORMAL_TERSE_DIALOG))
+        End Using
+        ' Closed the next time as the title bar's close button does.
+        Using t As New Timer With {.Interval = 200}
+            AddHandler t.Tick, Sub()
+                                   If dlg.Visible Then
+                                       t.Stop()
+                                       dlg.Close()
+                                   End If
+                               End Sub
+            t.Start()
+            Assert.Equal(SaveSaveAsDialog.SaveSaveAsDialogResult.CANCEL, dlg.ShowDialog(SaveSaveAsDialog.SaveSaveAsDialogPromptType.NORMAL_TERSE_DIALOG))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PreferencesAreKeptInSettings()
         Dim p As IxsaBexMDIParent = Launch()
         Dim s As IxsaBex.My.MySettings = IxsaBex.My.MySettings.Default
