@@ -147,6 +147,30 @@ Public Class SceneTests
     End Sub
 
     <Fact>
+    Public Sub ClearAfterAFailedRenameDeletesTheScenesOwnFile()
+        Dim sm As SceneManagerChildForm = OpenScenes()
+        ' A file already under the new name stops the rename; the slot keeps its stored name.
+        File.WriteAllText(Path.Combine(SceneDir(), "Scene_01_Live.nms"), "another file")
+        Dim g As DataGridView = sm.sceneManagerDataGridView
+        g.CurrentCell = g(sm.sceneManagerSceneNameColumn.Index, 0)
+        Dim asked As New List(Of String)
+        Using AnswerBox("rename the Scene", "Yes", asked)
+            Assert.True(g.BeginEdit(True))
+            g.EditingControl.Text = "Live"
+            g.NotifyCurrentCellDirty(True)
+            g.EndEdit()
+            Settle(Function() asked.Count > 0)
+        End Using
+        Assert.Equal("Demo", Entry(1).SceneName)
+
+        Using AnswerBox("clear the Scene", "Yes", asked)
+            sm.sceneManagerClearButton.PerformClick()
+        End Using
+        Assert.False(File.Exists(Path.Combine(SceneDir(), "Scene_01_Demo.nms")))
+        Assert.True(File.Exists(Path.Combine(SceneDir(), "Scene_01_Live.nms")))
+    End Sub
+
+    <Fact>
     Public Sub ValidateMarksAGoodSceneOkAndABrokenOneAlert()
         Dim sm As SceneManagerChildForm = OpenScenes()
         SelectScene(1)
