@@ -395,8 +395,8 @@ Partial Public Class ASIDeviceOverviewControl
 #Region " Parent Messaging "
 
     ''' <summary>
-    '''     releases the event handling when the user closes the parent form;
-    '''     any other close request is cancelled
+    '''     releases the event handling when the parent form closes; a close
+    '''     request that is already cancelled keeps the event handling
     ''' </summary>
     ''' <param name="sender">the DevicePodChildForm instance</param>
     ''' <param name="e">a FormClosingEventArgs instance</param>
@@ -409,9 +409,10 @@ Partial Public Class ASIDeviceOverviewControl
     Private Sub parentForm_FormClosing(ByVal sender As Object, _
                                        ByVal e As FormClosingEventArgs)
 
-        ' Only a user-initiated close detaches the handlers. Any other close reason falls to the
-        ' Else branch and is cancelled, so the form stays open with its handlers in place.
-        If e.CloseReason = CloseReason.UserClosing Then
+        ' Any close that is going ahead detaches the handlers, whatever its reason. A close that
+        ' is already cancelled falls to the Else branch, so the form stays open with its handlers
+        ' in place.
+        If Not e.Cancel Then
 
             ' release the data object event handling
             '
@@ -545,8 +546,7 @@ Partial Public Class ASIDeviceOverviewControl
 
         Else
 
-            ' Cancelling here keeps the parent form open for every close reason other than
-            ' UserClosing.
+            ' The close is already cancelled; it stays cancelled and the parent form stays open.
             e.Cancel = True
 
         End If
@@ -1346,9 +1346,9 @@ Partial Public Class ASIDeviceOverviewControl
         ' until the firmware is updated
         With Me
 
-            ' Compares the device's AppFirmwareRev with 4.42 rendered as text. The alert is shown
+            ' Compares the device's AppFirmwareRevFloat with 4.42. The alert is shown
             ' only while the NMI is in Connected mode; in any other mode the check is skipped.
-            If (Me.deviceForm.NimDevice.AppFirmwareRev < 4.42!.ToString()) AndAlso _
+            If (Me.deviceForm.NimDevice.AppFirmwareRevFloat < 4.42F) AndAlso _
                (Me.deviceForm.NimNMI.ExecMode = ApiExecMode.API_EXEC_LIVE_MODE) Then
 
                 ' warn the user of necessary retrofit and return to entry point 
