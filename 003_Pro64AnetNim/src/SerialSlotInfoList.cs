@@ -23,7 +23,7 @@ namespace Pro64AnetNim
         public override void Init(IDataStore parentRef)
         {
             // All 16 entries are added before the base Init call runs.
-            for (int i = 0; i < 16; i++)
+            for (int i = 0; i < SerialSlotDataConst.MAX_SERIAL_SLOTS; i++)
             {
                 Add(new SerialSlotInfo(i));
             }
@@ -51,7 +51,7 @@ namespace Pro64AnetNim
         {
             // Indexing assumes all 16 entries from Init are present. With fewer, this throws
             // ArgumentOutOfRangeException.
-            for (int i = 0; i < 16; i++)
+            for (int i = 0; i < SerialSlotDataConst.MAX_SERIAL_SLOTS; i++)
             {
                 ((SerialSlotInfo) Items[i]).ResetData();
             }
@@ -59,14 +59,14 @@ namespace Pro64AnetNim
 
         public  void PopulateEntries()
         {
-            for (int i = 0; i < 16; i++)
+            for (int i = 0; i < SerialSlotDataConst.MAX_SERIAL_SLOTS; i++)
             {
                 ((SerialSlotInfo) Items[i]).PopulateData();
             }
         }
         public void RemoveDeviceEntries(DeviceData dev)
         {
-            for (int i = 0; i < 16; i++)
+            for (int i = 0; i < SerialSlotDataConst.MAX_SERIAL_SLOTS; i++)
             {
                 ((SerialSlotInfo) Items[i]).RemoveDeviceReferences(dev);
             }
