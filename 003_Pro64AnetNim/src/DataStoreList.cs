@@ -524,7 +524,7 @@ namespace Pro64AnetNim
             List<VDCPortData> owners = new List<VDCPortData>();
 
             // iterate over slots
-            if (slot < 14)
+            if (slot < SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS)
             {
                 // iterate over devices
                 foreach (DeviceData dev in ds.DeviceList)
@@ -556,7 +556,7 @@ namespace Pro64AnetNim
             List<VDCPortData> recps = new List<VDCPortData>();
 
             // iterate over slots
-            if (slot < 14)
+            if (slot < SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS)
             {
                 // iterate over devices
                 foreach (DeviceData dev in ds.DeviceList)
@@ -605,7 +605,7 @@ namespace Pro64AnetNim
         public static bool IsVdcSlotOwned(RootDataStore ds, int slot)
         {
             // A slot of 14 or more is reported as owned, so callers treat it as not free.
-            if (slot >= 14)
+            if (slot >= SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS)
             {
                 return true;
             }

@@ -192,7 +192,7 @@ namespace Pro64AnetNim
 
             // The VDC check runs in every mode, over serial slots 0 to 13, and raises on the first
             // port of any slot with two or more transmitters.
-            for (int iSlot = 0; iSlot < 14; ++iSlot)
+            for (int iSlot = 0; iSlot < SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS; ++iSlot)
             {
                 List<VDCPortData> owners = SlotUtil.FindVDCSlotOwners((RootDataStore)Root, (byte)iSlot);
                 if (owners.Count > 1)

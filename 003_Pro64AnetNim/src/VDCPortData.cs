@@ -119,7 +119,7 @@ namespace Pro64AnetNim
             // slot that names it, not just txSlot, and marks it Free.
             if (TxActiveFlag.CurrentValue == true)
             {
-                if (txSlot.CurrentValue < 14)
+                if (txSlot.CurrentValue < SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS)
                 {
                     ((SerialSlotInfo)((RootDataStore)Root).Network.SerialSlotList[txSlot.CurrentValue]).TxPort.CurrentValue = this;
                     txStatus.CurrentValue = VdcPortStatusType.VDC_STATUS_ACTIVE;
@@ -148,7 +148,7 @@ namespace Pro64AnetNim
             // every slot's RxPortList, clears its RxSerialSlotList entry and marks it Free.
             if (RxActiveFlag.CurrentValue == true)
             {
-                if (rxSlot.CurrentValue < 14)
+                if (rxSlot.CurrentValue < SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS)
                 {
                     SerialSlotInfo slotInfo = (SerialSlotInfo)((RootDataStore)Root).Network.SerialSlotList[rxSlot.CurrentValue];
                     if (slotInfo.RxPortList.Contains(this) == false)
@@ -164,7 +164,7 @@ namespace Pro64AnetNim
                 {
                     slotInfo.RxPortList.Remove(this);
                 }
-                if (rxSlot.CurrentValue < 14)
+                if (rxSlot.CurrentValue < SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS)
                 {
                     ((DeviceData)Device).Vdc.RxSerialSlotList[rxSlot.CurrentValue] = VDCPortId.UNDEFINED_VDC_SERIAL_PORT;
                 }
@@ -204,7 +204,7 @@ namespace Pro64AnetNim
             // is out of range.
             if (RxActiveFlag.CurrentValue == true)
             {
-                if (curValue < 14)
+                if (curValue < SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS)
                 {
                     if (((SerialSlotInfo)((RootDataStore)Root).Network.SerialSlotList[curValue]).RxPortList.Contains(this) == false)
                     {
@@ -212,7 +212,7 @@ namespace Pro64AnetNim
                     }
                     ((DeviceData)Device).Vdc.RxSerialSlotList[curValue] = Id;
                 }
-                if (prevValue < 14)
+                if (prevValue < SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS)
                 {
                     ((SerialSlotInfo)((RootDataStore)Root).Network.SerialSlotList[prevValue]).RxPortList.Remove(this);
                     ((DeviceData)Device).Vdc.RxSerialSlotList[prevValue] = VDCPortId.UNDEFINED_VDC_SERIAL_PORT;

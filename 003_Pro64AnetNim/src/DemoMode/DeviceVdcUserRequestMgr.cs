@@ -72,7 +72,7 @@ namespace Pro64AnetNim.DemoMode
                 di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
             }
-            if (newSlot >= 14)
+            if (newSlot >= SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS)
             {
                 di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                 return;
@@ -115,7 +115,7 @@ namespace Pro64AnetNim.DemoMode
             // An active port may only move to a free slot from 0 to 13.
             if (port.TxActiveFlag.CurrentValue)
             {
-                if (newSlot >= 14 || SlotUtil.IsVdcSlotOwned((RootDataStore)di.Parent.Root, newSlot))
+                if (newSlot >= SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS || SlotUtil.IsVdcSlotOwned((RootDataStore)di.Parent.Root, newSlot))
                 {
                     di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                     return;
@@ -123,7 +123,7 @@ namespace Pro64AnetNim.DemoMode
             }
             // For an inactive port, any slot from 0 to 13, or 255, is stored without touching the
             // serial slot list; ownership is checked later, when transmission is enabled.
-            if (newSlot >= 14 && newSlot != 255)
+            if (newSlot >= SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS && newSlot != SerialSlotDataConst.INVALID_SERIAL_SLOT)
             {
                di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                return;
@@ -131,7 +131,7 @@ namespace Pro64AnetNim.DemoMode
 
             SerialSlotInfoList list = ((RootDataStore)di.Parent.Root).Network.SerialSlotList;
             //If the transmit port is curently enabled, need to remove it from before, and distribute across new slots
-            if (port.TxActiveFlag.CurrentValue && port.TxSlot.CurrentValue < 14)
+            if (port.TxActiveFlag.CurrentValue && port.TxSlot.CurrentValue < SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS)
             {
                 ((SerialSlotInfo)list[port.TxSlot.CurrentValue]).DataType.CurrentValue = VDCDataType.UNDEFINED_SERIAL_PORT_TYPE;
                 ((SerialSlotInfo)list[port.TxSlot.CurrentValue]).TxDevice.CurrentValue = null;

@@ -123,7 +123,7 @@ namespace Pro64AnetNim.NetworkMode
                 }
 
                 // specified slot running on target?
-                if (slot >= 14)
+                if (slot >= SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS)
                 {
                     // Slots 14 and above are rejected without sending a message; for example, 13
                     // passes and 14 fails.
@@ -183,7 +183,7 @@ namespace Pro64AnetNim.NetworkMode
                 }
 
                 // specified slot running on target?
-                if (slot >= 14)
+                if (slot >= SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS)
                 {
                     di.OnError(ApiErrorId.API_ERROR_CHANGE_DENIED);
                     return;
@@ -269,7 +269,7 @@ namespace Pro64AnetNim.NetworkMode
                 }
 
                 // specified slot running on target?
-                if (port.TxSlot.CurrentValue >= 14)
+                if (port.TxSlot.CurrentValue >= SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS)
                 {
                     // Any flag change requires the stored Tx slot to be below 14, even when the
                     // flag is being cleared.
