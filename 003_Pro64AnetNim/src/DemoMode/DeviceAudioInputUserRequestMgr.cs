@@ -289,7 +289,7 @@ namespace Pro64AnetNim.DemoMode
             if (di.IsChangePending)
             {
                 byte gain = (byte)e.PendingValue;
-                DeviceData jiminy = (DeviceData)di.Parent.Device;
+                DeviceData devData = (DeviceData)di.Parent.Device;
                 AudioInputChanData audioInChanData = (AudioInputChanData)di.Parent;
                 AppMicPreAudioSettingsMsg msg = new AppMicPreAudioSettingsMsg(CtrlBusMsgCmdId.CMD_ID_APP_WRITE, 0, 0);
                 if (msg.GainValid((byte)(gain + 1)))
