@@ -63,8 +63,8 @@ namespace Pro64AnetNim.NetworkMode {
 
     private static void ComPortOpenFlag_PendingChanged(IDataItem di, IDataItemChangeEventArgs e) {
       bool pendingValue = (bool) e.PendingValue;
-      LocalData momData  = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
-      string portName    = momData.ComPortName.CurrentValue;
+      LocalData localData  = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
+      string portName    = localData.ComPortName.CurrentValue;
 
       // A true request opens the port; the open flag only becomes true when OpenPort does not
       // return -1, so a failed open leaves it false.
@@ -78,29 +78,29 @@ namespace Pro64AnetNim.NetworkMode {
         if (result != -1 ) {
           ComInterface.SetComPortEchoSettings(portName,
                                               new PortEchoSettingsData (
-                                              momData.ComPortDataEchoToUdpFlag.CurrentValue,
-                                              momData.ComPortRxDataEchoUdpPort.CurrentValue,
-                                              momData.ComPortTxDataEchoUdpPort.CurrentValue));
+                                              localData.ComPortDataEchoToUdpFlag.CurrentValue,
+                                              localData.ComPortRxDataEchoUdpPort.CurrentValue,
+                                              localData.ComPortTxDataEchoUdpPort.CurrentValue));
           // The open flag must be true before configureTxInterPktDelay runs, because that method
           // only pushes the delay to a port while the flag is set.
-          momData.ComPortOpenFlag.CurrentValue             = true;
+          localData.ComPortOpenFlag.CurrentValue             = true;
 
           configureTxInterPktDelay(((RootDataStore) ((IDataNode) di).Parent.Root));
 
           // Restarts the count of far-end resets that processComPortEventData increments on
           // CommOtherDevRst.
-          momData.ComPortFarEndConnectionResetCt.CurrentValue = 0;
+          localData.ComPortFarEndConnectionResetCt.CurrentValue = 0;
 
           // Each newly opened port starts with network CRC off; comPortCrcEnableFlagChanged
           // switches it later.
           ComInterface.SetNetworkCrcComFlag(portName, false);
         } else
-          momData.ComPortOpenFlag.CurrentValue = false;
+          localData.ComPortOpenFlag.CurrentValue = false;
 	  } else {
         // Closing also marks the connection type invalid so no stale connection state remains.
         ComInterface.ClosePort(portName);
-        momData.ComPortConnectionType.CurrentValue = ConnectionType.INVALID_CONNECTION;
-        momData.ComPortOpenFlag.CurrentValue       = false;
+        localData.ComPortConnectionType.CurrentValue = ConnectionType.INVALID_CONNECTION;
+        localData.ComPortOpenFlag.CurrentValue       = false;
       }
     }
 
@@ -117,9 +117,9 @@ namespace Pro64AnetNim.NetworkMode {
 
     private static void txCodeUpdateMsgChanged(IDataItem di, IDataItemChangeEventArgs e) {
       CodeUpdateMsgBase msg = (CodeUpdateMsgBase) e.CurrentValue;
-      LocalData momData     = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
+      LocalData localData     = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
 
-      if (momData.ComPortOpenFlag.CurrentValue) {
+      if (localData.ComPortOpenFlag.CurrentValue) {
         // Code update messages are always sent with relative addressing.
         bool absoluteAddress = false;
 
@@ -132,17 +132,17 @@ namespace Pro64AnetNim.NetworkMode {
               && ((RootDataStore) ((IDataNode) di).Parent.Root).Network.DeviceConnectionList[msg.SrcDestId].Present 
               && !((RootDataStore) ((IDataNode) di).Parent.Root).Network.DeviceConnectionList[msg.SrcDestId].Functional)  )  {
 
-          ComInterface.SendCodeUpdateMsg(momData.ComPortName.CurrentValue, msg, absoluteAddress);
+          ComInterface.SendCodeUpdateMsg(localData.ComPortName.CurrentValue, msg, absoluteAddress);
         } else
-          momData.LogDebugMsg.CurrentValue = "Dropping tx code update message - target not valid.";
+          localData.LogDebugMsg.CurrentValue = "Dropping tx code update message - target not valid.";
       }
     }
 
     private static void txCtrlBusMsgChanged(IDataItem di, IDataItemChangeEventArgs e) {
       CtrlBusMsgBase msg = (CtrlBusMsgBase) e.CurrentValue;
-      LocalData momData  = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
+      LocalData localData  = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
 
-      if (momData.ComPortOpenFlag.CurrentValue) {
+      if (localData.ComPortOpenFlag.CurrentValue) {
         bool absoluteAddress = false;
 
         // Only a broadcast core write of PARAM_ID_CORE_CODE_UPDATE_PREPARE uses absolute
@@ -166,7 +166,7 @@ namespace Pro64AnetNim.NetworkMode {
           // While a code update runs, messages are parked in PendingTxCtrlBusMsgs instead of sent;
           // updateInProgressChanged replays them when the update ends.
           if (!((RootDataStore) ((IDataNode) di).Parent.Root).CodeUpdate.UpdateInProgress.CurrentValue ) {
-            ComInterface.SendCtrlBusMsg(momData.ComPortName.CurrentValue, msg, absoluteAddress);
+            ComInterface.SendCtrlBusMsg(localData.ComPortName.CurrentValue, msg, absoluteAddress);
 
             // Sent status requests are kept for retry: core requests always, app requests only
             // while their age is within MSG_RETRY_TIMETOUT_SECONDS, so an app request resent at
@@ -174,19 +174,19 @@ namespace Pro64AnetNim.NetworkMode {
             if ((msg.MessageAge.Seconds <= MSG_RETRY_TIMETOUT_SECONDS
                 && msg.CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REQ)
                   || msg.CmdId == CtrlBusMsgCmdId.CMD_ID_CORE_STATUS_REQ )  {
-              momData.OutstandingStatusRequestMsgs.EnqueueCurrentUnique(msg);
+              localData.OutstandingStatusRequestMsgs.EnqueueCurrentUnique(msg);
             }
           } else {
-            momData.PendingTxCtrlBusMsgs.EnqueueCurrent(msg);
+            localData.PendingTxCtrlBusMsgs.EnqueueCurrent(msg);
           }
         } else
-          momData.LogDebugMsg.CurrentValue = "Dropping outstanding status request - target not valid. (Dest: " 
+          localData.LogDebugMsg.CurrentValue = "Dropping outstanding status request - target not valid. (Dest: " 
             + msg.SrcDestId.ToString("X2") + ", Cmd Id: " + msg.CmdId + ", Param Id: " + msg.ParamId.ToString("X2") + ")";
       }
     }
 
     private static void updateInProgressChanged(IDataItem di, IDataItemChangeEventArgs e) {
-      LocalData momData  = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
+      LocalData localData  = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
 
       // The delay is recomputed first, so messages drained below go out with the delay for the new
       // state.
@@ -195,8 +195,8 @@ namespace Pro64AnetNim.NetworkMode {
       if ((bool) e.CurrentValue == false) {
         // Each dequeued message is assigned to TxCtrlBusMsg, which runs txCtrlBusMsgChanged again;
         // with UpdateInProgress now false it is sent rather than parked.
-        while (momData.PendingTxCtrlBusMsgs.CurrentValue.Count > 0) {
-          ((RootDataStore) ((IDataNode) di).Parent.Root).Local.TxCtrlBusMsg.CurrentValue = momData.PendingTxCtrlBusMsgs.DequeueCurrent();
+        while (localData.PendingTxCtrlBusMsgs.CurrentValue.Count > 0) {
+          ((RootDataStore) ((IDataNode) di).Parent.Root).Local.TxCtrlBusMsg.CurrentValue = localData.PendingTxCtrlBusMsgs.DequeueCurrent();
         }
       }
     }
@@ -206,39 +206,39 @@ namespace Pro64AnetNim.NetworkMode {
     }
 
     private static void comPortCrcEnableFlagChanged(IDataItem di, IDataItemChangeEventArgs e) {
-      LocalData momData     = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
+      LocalData localData     = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
 
-      ComInterface.SetNetworkCrcComFlag(momData.ComPortName.CurrentValue, (bool) e.CurrentValue);
+      ComInterface.SetNetworkCrcComFlag(localData.ComPortName.CurrentValue, (bool) e.CurrentValue);
     }
 
     private static void oneSecondTickHandler(IDataItem di, IDataItemChangeEventArgs e) {
-      LocalData momData  = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
+      LocalData localData  = ((RootDataStore) ((IDataNode) di).Parent.Root).Local;
 
-      if (momData.ComTestActive.CurrentValue) {
-        PortTestStats testStats = ComInterface.GetComTestStats(momData.ComPortName.CurrentValue);
-        momData.ComTestDuration.CurrentValue          = testStats.ComTestDuration;
-        momData.ComTestPacketsFarEndRxError.CurrentValue = testStats.ComTestPktsFarEndRxErrors;
-        momData.ComTestPacketsNearEndRxError.CurrentValue = testStats.ComTestPktsNearEndRxErrors;
-        momData.ComTestPacketsReceived.CurrentValue   = testStats.ComTestPktsReceived;
-        momData.ComTestPacketsSent.CurrentValue       = testStats.ComTestPktsSent;
-        momData.ComTestStartTime.CurrentValue         = testStats.ComTestStartTime;
+      if (localData.ComTestActive.CurrentValue) {
+        PortTestStats testStats = ComInterface.GetComTestStats(localData.ComPortName.CurrentValue);
+        localData.ComTestDuration.CurrentValue          = testStats.ComTestDuration;
+        localData.ComTestPacketsFarEndRxError.CurrentValue = testStats.ComTestPktsFarEndRxErrors;
+        localData.ComTestPacketsNearEndRxError.CurrentValue = testStats.ComTestPktsNearEndRxErrors;
+        localData.ComTestPacketsReceived.CurrentValue   = testStats.ComTestPktsReceived;
+        localData.ComTestPacketsSent.CurrentValue       = testStats.ComTestPktsSent;
+        localData.ComTestStartTime.CurrentValue         = testStats.ComTestStartTime;
       }
 
-      if (momData.ComPortOpenFlag.CurrentValue) {
+      if (localData.ComPortOpenFlag.CurrentValue) {
 
         // Example with the 3-second limit: on a tick with an empty transmit queue, a request aged
         // 4 seconds is resent and one aged 2 seconds waits.
-        if (ComInterface.GetQueuedTxComPacketCt(momData.ComPortName.CurrentValue) == 0) { // nothing to send right now, check to retry outstanding updates.
+        if (ComInterface.GetQueuedTxComPacketCt(localData.ComPortName.CurrentValue) == 0) { // nothing to send right now, check to retry outstanding updates.
           // Walking from the end keeps RemoveAt from shifting entries not yet visited; each resend
           // passes through txCtrlBusMsgChanged before the old entry is removed.
-          for (int outStatusRequestIndex = momData.OutstandingStatusRequestMsgs.Value.Count - 1; outStatusRequestIndex >= 0; outStatusRequestIndex--) {
-            CtrlBusMsgBase msg = momData.OutstandingStatusRequestMsgs.Value[outStatusRequestIndex];
+          for (int outStatusRequestIndex = localData.OutstandingStatusRequestMsgs.Value.Count - 1; outStatusRequestIndex >= 0; outStatusRequestIndex--) {
+            CtrlBusMsgBase msg = localData.OutstandingStatusRequestMsgs.Value[outStatusRequestIndex];
 
             if (msg.MessageAge.Seconds > MSG_RETRY_TIMETOUT_SECONDS) {
-              momData.TxCtrlBusMsg.CurrentValue = msg;
-              momData.OutstandingStatusRequestMsgs.Value.RemoveAt(outStatusRequestIndex);
+              localData.TxCtrlBusMsg.CurrentValue = msg;
+              localData.OutstandingStatusRequestMsgs.Value.RemoveAt(outStatusRequestIndex);
 
-              momData.LogDebugMsg.CurrentValue = "Re-try outstanding status request. (Dest: " + msg.SrcDestId.ToString("X2") 
+              localData.LogDebugMsg.CurrentValue = "Re-try outstanding status request. (Dest: " + msg.SrcDestId.ToString("X2") 
                 + ", Cmd Id: " + msg.CmdId + ", Param Id: " + msg.ParamId.ToString("X2") + ")";
             }
           }
@@ -246,8 +246,8 @@ namespace Pro64AnetNim.NetworkMode {
 		  // Every tracked request gets a fresh timestamp, so time spent behind queued packets does
 		  // not count toward the retry limit.
 		  int outStatusRequestIndex = 0;
-		  while (outStatusRequestIndex < momData.OutstandingStatusRequestMsgs.Value.Count) {
-			momData.OutstandingStatusRequestMsgs.Value[outStatusRequestIndex].RefreshCreationTimeStamp();
+		  while (outStatusRequestIndex < localData.OutstandingStatusRequestMsgs.Value.Count) {
+			localData.OutstandingStatusRequestMsgs.Value[outStatusRequestIndex].RefreshCreationTimeStamp();
             outStatusRequestIndex++;
 		  }
         }
@@ -260,30 +260,30 @@ namespace Pro64AnetNim.NetworkMode {
     /// </summary>
     private static void processComPortEventData(object handle, PortEventData eventData) {
       try {
-        LocalData momData = ((RootDataStore) RootDataStore.DataStores[handle]).Local;
+        LocalData localData = ((RootDataStore) RootDataStore.DataStores[handle]).Local;
 
         // A communication error on an open port clears the open flag; an unplugged cable is
         // reported on that flag as a connection interruption.
-        if (momData.ComPortOpenFlag.CurrentValue && eventData.ConnectionType == ConnectionType.INVALID_CONNECTION) {
-          momData.ComPortOpenFlag.CurrentValue = false;
+        if (localData.ComPortOpenFlag.CurrentValue && eventData.ConnectionType == ConnectionType.INVALID_CONNECTION) {
+          localData.ComPortOpenFlag.CurrentValue = false;
 
           if (eventData.ErrorId == ErrorId.ERROR_CABLE_UNPLUGGED) {
-            momData.ComPortOpenFlag.OnError(ApiErrorId.API_ERROR_COM_PORT_CONNECTION_INTERRUPTED);
+            localData.ComPortOpenFlag.OnError(ApiErrorId.API_ERROR_COM_PORT_CONNECTION_INTERRUPTED);
           }
         }
 
 
-        momData.ComPortConnectionType.CurrentValue = eventData.ConnectionType;
+        localData.ComPortConnectionType.CurrentValue = eventData.ConnectionType;
 
         // At most one received message is published per event, and a code update message takes
         // precedence over a control bus message.
         if (eventData.RxCodeUpdateMsg != null) {
-          momData.RxCodeUpdateMsg.CurrentValue = eventData.RxCodeUpdateMsg;
+          localData.RxCodeUpdateMsg.CurrentValue = eventData.RxCodeUpdateMsg;
         } else if (eventData.RxCtrlBusMsg != null) {
-          momData.RxCtrlBusMsg.CurrentValue = eventData.RxCtrlBusMsg;
+          localData.RxCtrlBusMsg.CurrentValue = eventData.RxCtrlBusMsg;
         }
         if (eventData.ErrorId == ErrorId.ERROR_FAR_END_CONNECTION_RESET) {
-          momData.ComPortFarEndConnectionResetCt.CurrentValue++;
+          localData.ComPortFarEndConnectionResetCt.CurrentValue++;
         }
       } catch {
       }
@@ -295,20 +295,20 @@ namespace Pro64AnetNim.NetworkMode {
     /// </summary>
     private static void processComPortLoggingEvent(object handle, PortLogData logData) {
       try {
-        LocalData momData  = ((RootDataStore) RootDataStore.DataStores[handle]).Local;
+        LocalData localData  = ((RootDataStore) RootDataStore.DataStores[handle]).Local;
 
         switch (logData.Severity) {
           case LogInfoSeverity.SEVERITY_DEBUG:
-            momData.LogDebugMsg.CurrentValue = logData.Info;
+            localData.LogDebugMsg.CurrentValue = logData.Info;
             break;
           case LogInfoSeverity.SEVERITY_ERROR:
-            momData.LogErrMsg.CurrentValue   = logData.Info;
+            localData.LogErrMsg.CurrentValue   = logData.Info;
             break;
           case LogInfoSeverity.SEVERITY_INFO:
-            momData.LogInfoMsg.CurrentValue  = logData.Info;
+            localData.LogInfoMsg.CurrentValue  = logData.Info;
             break;
           case LogInfoSeverity.SEVERITY_WARNING:
-            momData.LogWarnMsg.CurrentValue  = logData.Info;
+            localData.LogWarnMsg.CurrentValue  = logData.Info;
             break;
         }
       } catch {
