@@ -22,8 +22,7 @@ namespace Pro64AnetNim.DemoMode
 
         public override void Initialize(Pro64AnetNimApi apiObj)
         {
-            DeviceVdcUserRequestMgr dThis = this;
-            dThis._includeAnyFilter = new string[] { "/Vdc/" };
+            this._includeAnyFilter = new string[] { "/Vdc/" };
             // Keys are data item names; each handler receives the item and the change arguments
             // that carry PendingValue.
             this._pendingChangeHandler.Add("Label", new DataItemBaseChangeEventHandler.OnDataItemBaseChangedDelegate(labelChangeRequest));
