@@ -284,13 +284,13 @@ namespace Pro64AnetNim
             // Messages are posted only in API_EXEC_LIVE_MODE mode and only for Syncing and
             // Synced; any other value, such as NO_DEVICE_PRESENT, logs nothing. The value is read
             // back from the item, not taken from the event arguments.
-            if((ApiExecMode) ((RootDataStore) di.Parent.Root).ExecMode.CurrentValue == ApiExecMode.API_EXEC_LIVE_MODE)
+            if(((RootDataStore) di.Parent.Root).ExecMode.CurrentValue == ApiExecMode.API_EXEC_LIVE_MODE)
             {
-                if((NetworkPresentId) ((RootDataStore) di.Parent.Root).Local._networkPresent.CurrentValue == NetworkPresentId.GATHERING_NETWORK_INFO)
+                if(((RootDataStore) di.Parent.Root).Local._networkPresent.CurrentValue == NetworkPresentId.GATHERING_NETWORK_INFO)
                 {
                     ((RootDataStore) di.Parent.Root).Local.LogInfoMsg.CurrentValue = "Gathering network data";
                 }
-                else if((NetworkPresentId) ((RootDataStore) di.Parent.Root).Local._networkPresent.CurrentValue == NetworkPresentId.NETWORK_INFO_READY)
+                else if(((RootDataStore) di.Parent.Root).Local._networkPresent.CurrentValue == NetworkPresentId.NETWORK_INFO_READY)
                 {
                     ((RootDataStore) di.Parent.Root).Local.LogInfoMsg.CurrentValue = "Synchronization with network data is complete.";
                 }
@@ -303,18 +303,18 @@ namespace Pro64AnetNim
             // Both the mode and an open port are required, so a connection-type change while the
             // port is closed posts nothing. No connection yet, network and local update each map to
             // one info message, and any other value logs nothing.
-            if ((ApiExecMode)((RootDataStore)di.Parent.Root).ExecMode.CurrentValue == ApiExecMode.API_EXEC_LIVE_MODE &&
+            if (((RootDataStore)di.Parent.Root).ExecMode.CurrentValue == ApiExecMode.API_EXEC_LIVE_MODE &&
                     ((RootDataStore) di.Parent.Root).Local.ComPortOpenFlag.CurrentValue)
             {
-                if ((ConnectionType)((RootDataStore)di.Parent.Root).Local._comPortConnectionType.CurrentValue == ConnectionType.NO_CONNECTION)
+                if (((RootDataStore)di.Parent.Root).Local._comPortConnectionType.CurrentValue == ConnectionType.NO_CONNECTION)
                 {
                     ((RootDataStore)di.Parent.Root).Local.LogInfoMsg.CurrentValue = "Detecting connection to network device";
                 }
-                else if ((ConnectionType)((RootDataStore)di.Parent.Root).Local._comPortConnectionType.CurrentValue == ConnectionType.NETWORK_DEVICE_CONNECTED)
+                else if (((RootDataStore)di.Parent.Root).Local._comPortConnectionType.CurrentValue == ConnectionType.NETWORK_DEVICE_CONNECTED)
                 {
                     ((RootDataStore)di.Parent.Root).Local.LogInfoMsg.CurrentValue = "Connected to Pro64 Network";
                 }
-                else if ((ConnectionType)((RootDataStore)di.Parent.Root).Local._comPortConnectionType.CurrentValue == ConnectionType.LOCAL_UPDATE_DEVICE_CONNECTED)
+                else if (((RootDataStore)di.Parent.Root).Local._comPortConnectionType.CurrentValue == ConnectionType.LOCAL_UPDATE_DEVICE_CONNECTED)
                 {
                     ((RootDataStore)di.Parent.Root).Local.LogInfoMsg.CurrentValue = "Connected to a Pro64 device awaiting firmware update";
                 }
