@@ -1064,7 +1064,7 @@ namespace Pro64AnetNim.NetworkMode
 
                         labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                         labelmsg.LabelId = DeviceLabelId.LABEL_ID_USER;
-                        labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) dev.Standard.UserLabel.BulkValue);
+                        labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray(dev.Standard.UserLabel.BulkValue);
                         root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
                     }
 
@@ -1076,7 +1076,7 @@ namespace Pro64AnetNim.NetworkMode
 
                         labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                         labelmsg.LabelId = DeviceLabelId.LABEL_ID_DEVICE_LOCATION;
-                        labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) dev.Standard.LocationLabel.BulkValue);
+                        labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray(dev.Standard.LocationLabel.BulkValue);
                         root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
                     }
 
@@ -1092,7 +1092,7 @@ namespace Pro64AnetNim.NetworkMode
 
                             labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                             labelmsg.LabelId = (DeviceLabelId) (DeviceLabelId.LABEL_ID_AUDIO_INPUT_CHANNEL_01 + i);
-                            labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) ((AudioInputChanData) dev.AudioInput.Channels[i])
+                            labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray(((AudioInputChanData) dev.AudioInput.Channels[i])
                                                                                                .Label.BulkValue);
                             root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
                         }
@@ -1109,7 +1109,7 @@ namespace Pro64AnetNim.NetworkMode
 
                             labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                             labelmsg.LabelId = (DeviceLabelId) (DeviceLabelId.LABEL_ID_GPI_INPUT_PORT + (byte) ((i + 1) % 3));
-                            labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) ((VDCPortData) dev.Vdc.PortList[i]).Label.BulkValue);
+                            labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray(((VDCPortData) dev.Vdc.PortList[i]).Label.BulkValue);
                             root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
                         }
                     }
@@ -1128,7 +1128,7 @@ namespace Pro64AnetNim.NetworkMode
 
                                 labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                                 labelmsg.LabelId = (DeviceLabelId) (DeviceLabelId.LABEL_ID_ANET_PORT_00 + i);
-                                labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) ((MergerPortData) dev.Merger.PortList[i]).Label.BulkValue);
+                                labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray(((MergerPortData) dev.Merger.PortList[i]).Label.BulkValue);
                                 root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
                             }
                         }
@@ -1147,7 +1147,7 @@ namespace Pro64AnetNim.NetworkMode
 
                                 labelmsg.SrcDestId = dev.Standard.NetworkId.CurrentValue;
                                 labelmsg.LabelId = (DeviceLabelId) (DeviceLabelId.LABEL_ID_ASI_G1_PORT_00 + i);
-                                labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray((string) ((AsiPortData) dev.Asi.PortList[i]).Label.BulkValue);
+                                labelmsg.LabelText = ByteArrayUtil.UnicodeToByteArray(((AsiPortData) dev.Asi.PortList[i]).Label.BulkValue);
                                 root.Local.TxCtrlBusMsg.CurrentValue = labelmsg;
                             }
                         }
