@@ -364,9 +364,9 @@ namespace Pro64ANetCom.CtrlBusMsg
                 PortId = (VDCPortId) ByteArrayUtil.Get1ByteInt(data, PORT_ID_OFFSET + offset);
                 PortType = (VDCDataType)ByteArrayUtil.Get1ByteInt(data, PORT_TYPE_OFFSET + offset);
                 BaudRateId = (UartBaudRateId)ByteArrayUtil.Get1ByteInt(data, BAUD_RATE_OFFSET + offset);
-                NumStopBits = (byte)ByteArrayUtil.Get1ByteInt(data, STOP_BITS_OFFSET + offset);
+                NumStopBits = ByteArrayUtil.Get1ByteInt(data, STOP_BITS_OFFSET + offset);
                 ParityId = (UartParityId)ByteArrayUtil.Get1ByteInt(data, PARITY_OFFSET + offset);
-                NumDataBits = (byte)ByteArrayUtil.Get1ByteInt(data, DATA_BITS_OFFSET + offset);
+                NumDataBits = ByteArrayUtil.Get1ByteInt(data, DATA_BITS_OFFSET + offset);
                 SignalInvertId = (UartSignalInvertId)ByteArrayUtil.Get1ByteInt(data, SIGNAL_INVERT_OFFSET + offset);
                 // Unlike the other fields, which are taken as whole bytes, the capable flag is
                 // byte 12 tested at bit 0.
@@ -537,10 +537,10 @@ namespace Pro64ANetCom.CtrlBusMsg
 			if (CmdId == CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP)
 			{
 				// Each port number is kept as a raw byte, with no range check.
-				ControlMasterFacingPort = (Byte) ByteArrayUtil.Get1ByteInt(data, CONTROL_MASTER_FACING_PORT_OFFSET + offset);
-				ClockMasterFacingPort = (Byte) ByteArrayUtil.Get1ByteInt(data, CLOCK_MASTER_FACING_PORT_OFFSET + offset);
-				DataRxPort = (Byte) ByteArrayUtil.Get1ByteInt(data, DATA_RX_PORT_OFFSET + offset);
-				PrimaryRedundantPort = (Byte) ByteArrayUtil.Get1ByteInt(data, PRIMARY_REDUNDANT_PORT_OFFSET + offset);
+				ControlMasterFacingPort = ByteArrayUtil.Get1ByteInt(data, CONTROL_MASTER_FACING_PORT_OFFSET + offset);
+				ClockMasterFacingPort = ByteArrayUtil.Get1ByteInt(data, CLOCK_MASTER_FACING_PORT_OFFSET + offset);
+				DataRxPort = ByteArrayUtil.Get1ByteInt(data, DATA_RX_PORT_OFFSET + offset);
+				PrimaryRedundantPort = ByteArrayUtil.Get1ByteInt(data, PRIMARY_REDUNDANT_PORT_OFFSET + offset);
 
                 // The 2 connected port flag bytes are copied into their own array, so the bitmap
                 // does not share the receive buffer.
@@ -628,10 +628,10 @@ namespace Pro64ANetCom.CtrlBusMsg
             base.DeSerialize(data, length, offset);
 
             // Port id
-            PortId = (byte)ByteArrayUtil.Get1ByteInt(data, PORT_ID_OFFSET + offset);
+            PortId = ByteArrayUtil.Get1ByteInt(data, PORT_ID_OFFSET + offset);
 
             // Local tx clk
-            LocalTxClk = (byte)ByteArrayUtil.Get1ByteInt(data, LOCAL_TX_CLK_OFFSET + offset);
+            LocalTxClk = ByteArrayUtil.Get1ByteInt(data, LOCAL_TX_CLK_OFFSET + offset);
         }
         
         #endregion Public methods
