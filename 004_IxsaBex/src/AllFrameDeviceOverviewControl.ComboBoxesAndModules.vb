@@ -415,21 +415,21 @@ Partial Public Class AllFrameDeviceOverviewControl
             ' if the text box has the focus and the user pressed shift+tab, send the focus
             ' to the Presets control list which is the last control group in the last box to
             ' have the focus before the text box.
-            If (deviceForm.DevicePanelList(3).Visible) Then
+            If (deviceForm.DevicePanelList(DEVPANID_PRESETS).Visible) Then
                 Dim presetsCtrl As DevicePresetsControl
                 ' The presets control is asked for its last stop (False) to match the reverse
                 ' direction.
                 presetsCtrl = deviceForm.DevicePresetsCtrl
                 presetsCtrl.SetInputFocus(False)
 
-            ElseIf (deviceForm.DevicePanelList(2).Visible) Then
+            ElseIf (deviceForm.DevicePanelList(DEVPANID_CHSET2).Visible) Then
                 ' Set focus to the last visible control in the Output subpanel going in
                 ' reverse priority order from right (last) to left.
                 Dim outputCtrl As DeviceAudioOutputsControl
                 outputCtrl = deviceForm.DeviceOutputsCtrl
                 outputCtrl.SetInputFocus(False)
 
-            ElseIf (deviceForm.DevicePanelList(1).Visible) Then
+            ElseIf (deviceForm.DevicePanelList(DEVPANID_CHSET1).Visible) Then
                 ' Set focus to the last visible control in the Input subpanel going in
                 ' reverse priority order from right (last) to left.
                 Dim inputCtrl As DeviceAudioLineInputsControl
@@ -478,13 +478,13 @@ Partial Public Class AllFrameDeviceOverviewControl
                 ' example, if but the user presses tab to shift the focus to the last 
                 ' control in the last panel. As long as there are more panels, move focus 
                 ' forward to the first control in the next panel.
-                If (deviceForm.DevicePanelList(1).Visible) Then
+                If (deviceForm.DevicePanelList(DEVPANID_CHSET1).Visible) Then
 
                     Dim inputCtrl As DeviceAudioLineInputsControl
                     inputCtrl = deviceForm.DeviceInputsCtrl
                     inputCtrl.SetInputFocus(True)
 
-                ElseIf (deviceForm.DevicePanelList(2).Visible) Then
+                ElseIf (deviceForm.DevicePanelList(DEVPANID_CHSET2).Visible) Then
 
                     Dim outputCtrl As DeviceAudioOutputsControl
                     outputCtrl = deviceForm.DeviceOutputsCtrl
@@ -577,7 +577,7 @@ Partial Public Class AllFrameDeviceOverviewControl
         Dim modType As ModuleTypeId
         Dim isInput As Boolean
 
-        modIdx = chanIdx \ 4
+        modIdx = chanIdx \ CHANS_PER_MODULE
         isInput = False
 
         modType = deviceForm.NimDevice.AllFrameModuleSlots(modIdx).ModuleType
@@ -612,7 +612,7 @@ Partial Public Class AllFrameDeviceOverviewControl
         Dim modType As ModuleTypeId
         Dim isOutput As Boolean
 
-        modIdx = chanIdx \ 4
+        modIdx = chanIdx \ CHANS_PER_MODULE
         isOutput = False
 
         modType = deviceForm.NimDevice.AllFrameModuleSlots(modIdx).ModuleType

@@ -710,9 +710,9 @@ Partial Public Class DevicePresetsControl
                 ElseIf deviceForm.NimDevice.TypeId <> Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ASI_0 Then
                     ' Outputs are preferred over inputs; if neither panel is visible no control
                     ' receives focus.
-                    If deviceForm.DevicePanelList(2).Visible Then 'Outputs
+                    If deviceForm.DevicePanelList(DEVPANID_CHSET2).Visible Then 'Outputs
                         deviceForm.DeviceOutputsCtrl.SetInputFocus(False)
-                    ElseIf deviceForm.DevicePanelList(1).Visible Then
+                    ElseIf deviceForm.DevicePanelList(DEVPANID_CHSET1).Visible Then
                         deviceForm.DeviceInputsCtrl.SetInputFocus(False)
                     End If
                 Else
