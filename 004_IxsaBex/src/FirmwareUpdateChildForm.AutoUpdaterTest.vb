@@ -109,7 +109,7 @@ Partial Public Class FirmwareUpdateChildForm
                         End If
                         ' Re-arming the delay here means the next round waits five live ticks
                         ' after the network comes back.
-                        autoUpdaterRestartDelaySecRemaining = 5
+                        autoUpdaterRestartDelaySecRemaining = AUTO_UPDATER_RESTART_DELAY_SEC
                     Else
                         If autoUpdaterRestartDelaySecRemaining = 0 Then
                             Dim updateRecordSet As Boolean = False
@@ -125,7 +125,7 @@ Partial Public Class FirmwareUpdateChildForm
 
                             ' Seeds are chosen so that the first file scanned lowers the
                             ' minimum and raises the maximum.
-                            minMajorRevAvailable = 5
+                            minMajorRevAvailable = MAX_MAJOR_REV
                             maxMajorRevAvailable = 0
                             majorRevAvailableCt = 0
 
@@ -148,7 +148,7 @@ Partial Public Class FirmwareUpdateChildForm
                                     End If
                                     ' Majors above 5 still widen the maximum but are not
                                     ' flagged or counted.
-                                    If i <= 5 Then
+                                    If i <= MAX_MAJOR_REV Then
                                         If isMajorRevAvailableArray(i) = False Then
                                             isMajorRevAvailableArray(i) = True
                                             majorRevAvailableCt += 1
@@ -250,7 +250,7 @@ Partial Public Class FirmwareUpdateChildForm
             Else
                 ' While a round runs the delay is held at 5, so the next round waits five
                 ' ticks after the update flag drops.
-                autoUpdaterRestartDelaySecRemaining = 5 ' Delay 5 secs
+                autoUpdaterRestartDelaySecRemaining = AUTO_UPDATER_RESTART_DELAY_SEC ' Delay 5 secs
 
                 If nimNmi.CodeUpdateDevicesUpdateFailed.Count > 0 Then
                     nimNmi.SystemEventLog.LogDebugEvent("FUT - Firmware update failure observed...")

@@ -73,7 +73,7 @@ Partial Public Class FirmwareUpdateChildForm
     ''' <summary>
     ''' VB array bounds are inclusive, so this holds six flags, indices 0 to 5.
     ''' </summary>
-    Public isMajorRevAvailableArray(5) As Boolean
+    Public isMajorRevAvailableArray(MAX_MAJOR_REV) As Boolean
 
     ''' <summary>
     ''' Starts at 1, while the row count below starts at 0.
