@@ -979,7 +979,7 @@ Partial Class AllFrameDeviceOverviewControl
         Me.inputChannelStatusLabel01.BackColor = System.Drawing.Color.Transparent
         Me.inputChannelStatusLabel01.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.inputChannelStatusLabel01.ForeColor = System.Drawing.Color.Black
-        Me.inputChannelStatusLabel01.Location = New System.Drawing.Point(ALLFRAME_CHAN_MAX, 37)
+        Me.inputChannelStatusLabel01.Location = New System.Drawing.Point(24, 37)
         Me.inputChannelStatusLabel01.Name = "inputChannelStatusLabel01"
         Me.inputChannelStatusLabel01.Size = New System.Drawing.Size(10, 10)
         Me.inputChannelStatusLabel01.TabIndex = 33
@@ -1015,7 +1015,7 @@ Partial Class AllFrameDeviceOverviewControl
         '
         Me.inputChannelStatusLabel05.BackColor = System.Drawing.Color.Transparent
         Me.inputChannelStatusLabel05.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.inputChannelStatusLabel05.Location = New System.Drawing.Point(ALLFRAME_CHAN_MAX, 74)
+        Me.inputChannelStatusLabel05.Location = New System.Drawing.Point(24, 74)
         Me.inputChannelStatusLabel05.Name = "inputChannelStatusLabel05"
         Me.inputChannelStatusLabel05.Size = New System.Drawing.Size(10, 10)
         Me.inputChannelStatusLabel05.TabIndex = 37
@@ -1052,7 +1052,7 @@ Partial Class AllFrameDeviceOverviewControl
         Me.inputChannelStatusLabel09.BackColor = System.Drawing.Color.Transparent
         Me.inputChannelStatusLabel09.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.inputChannelStatusLabel09.Enabled = False
-        Me.inputChannelStatusLabel09.Location = New System.Drawing.Point(ALLFRAME_CHAN_MAX, 111)
+        Me.inputChannelStatusLabel09.Location = New System.Drawing.Point(24, 111)
         Me.inputChannelStatusLabel09.Name = "inputChannelStatusLabel09"
         Me.inputChannelStatusLabel09.Size = New System.Drawing.Size(10, 10)
         Me.inputChannelStatusLabel09.TabIndex = 41
@@ -1661,7 +1661,7 @@ Partial Class AllFrameDeviceOverviewControl
         '
         Me.outputChannelStatusLabel01.BackColor = System.Drawing.Color.Transparent
         Me.outputChannelStatusLabel01.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.outputChannelStatusLabel01.Location = New System.Drawing.Point(ALLFRAME_CHAN_MAX, 37)
+        Me.outputChannelStatusLabel01.Location = New System.Drawing.Point(24, 37)
         Me.outputChannelStatusLabel01.Name = "outputChannelStatusLabel01"
         Me.outputChannelStatusLabel01.Size = New System.Drawing.Size(10, 10)
         Me.outputChannelStatusLabel01.TabIndex = 65
@@ -1697,7 +1697,7 @@ Partial Class AllFrameDeviceOverviewControl
         '
         Me.outputChannelStatusLabel05.BackColor = System.Drawing.Color.Transparent
         Me.outputChannelStatusLabel05.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.outputChannelStatusLabel05.Location = New System.Drawing.Point(ALLFRAME_CHAN_MAX, 74)
+        Me.outputChannelStatusLabel05.Location = New System.Drawing.Point(24, 74)
         Me.outputChannelStatusLabel05.Name = "outputChannelStatusLabel05"
         Me.outputChannelStatusLabel05.Size = New System.Drawing.Size(10, 10)
         Me.outputChannelStatusLabel05.TabIndex = 69
@@ -1734,7 +1734,7 @@ Partial Class AllFrameDeviceOverviewControl
         Me.outputChannelStatusLabel09.BackColor = System.Drawing.Color.Transparent
         Me.outputChannelStatusLabel09.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.outputChannelStatusLabel09.Enabled = False
-        Me.outputChannelStatusLabel09.Location = New System.Drawing.Point(ALLFRAME_CHAN_MAX, 111)
+        Me.outputChannelStatusLabel09.Location = New System.Drawing.Point(24, 111)
         Me.outputChannelStatusLabel09.Name = "outputChannelStatusLabel09"
         Me.outputChannelStatusLabel09.Size = New System.Drawing.Size(10, 10)
         Me.outputChannelStatusLabel09.TabIndex = 73
