@@ -179,7 +179,7 @@ Partial Public Class AllFrameDeviceOverviewControl
             ' translate the index from the combo box to a remote control ID value
             ' that can be assigned to the device.
             newRCGrpId = IxsaBex.MicPreRemoteControlGroupUtil.MicPreRemoteControlGroupUtil_GetRemoteControlGroupIdFromSelectedIndex( _
-                deviceForm.NimDevice.TypeId, (CType(remoteControlGroupComboBox, ComboBox).SelectedIndex))
+                deviceForm.NimDevice.TypeId, (remoteControlGroupComboBox.SelectedIndex))
 
 
             ' The current group is read from the device, not the box, so the comparison reflects

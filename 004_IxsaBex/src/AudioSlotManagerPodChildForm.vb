@@ -204,7 +204,7 @@ Public Class AudioSlotManagerPodChildForm
         If slot > -1 Then
 
             ' save the current slot to a temporary variable
-            Dim selectedSlot As Integer = CInt(slot)
+            Dim selectedSlot As Integer = slot
 
 
             '=== If the audio slot selected has changed ===

@@ -579,7 +579,7 @@ Partial Public Class FirmwareUpdateChildForm
                     ' Vetoes a tick on a row whose Available cell shows "n/a" by forcing the
                     ' parsed value to False. Clearing a tick is always accepted.
                     If Not Me.validateSelectedForUpdate(e.RowIndex, CBool(e.Value)) Then
-                        e.Value = DirectCast(False, Object)
+                        e.Value = False
                     End If
                     e.ParsingApplied = True
                     Me.ResetUpdateButtonMenuItemStatus()

@@ -496,7 +496,7 @@ Public Class DGV_AudioOutSlotSelectionComboBoxCell
     If e.PropertyName = "AudioOutBaseSlot" Then
       ' should only need to rebind to data set selected slot changes
       If (Me.DataGridView IsNot Nothing) AndAlso (Me.RowIndex > -1) AndAlso (Me.ColumnIndex > -1) Then
-        Me.DataGridView.InvalidateCell(DirectCast(Me, DataGridViewCell))
+        Me.DataGridView.InvalidateCell(Me)
       End If
     End If
   End Sub
@@ -508,7 +508,7 @@ Public Class DGV_AudioOutSlotSelectionComboBoxCell
     ' need to rebind to display slot ext number changes
     If (e.NewIndex = ChannelIndex) Then
       If (Me.DataGridView IsNot Nothing) AndAlso (Me.RowIndex > -1) AndAlso (Me.ColumnIndex > -1) Then
-        Me.DataGridView.InvalidateCell(DirectCast(Me, DataGridViewCell))
+        Me.DataGridView.InvalidateCell(Me)
       End If
     End If
   End Sub
