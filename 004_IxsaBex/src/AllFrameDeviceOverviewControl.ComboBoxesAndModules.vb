@@ -416,25 +416,19 @@ Partial Public Class AllFrameDeviceOverviewControl
             ' to the Presets control list which is the last control group in the last box to
             ' have the focus before the text box.
             If (deviceForm.DevicePanelList(DEVPANID_PRESETS).Visible) Then
-                Dim presetsCtrl As DevicePresetsControl
                 ' The presets control is asked for its last stop (False) to match the reverse
                 ' direction.
-                presetsCtrl = deviceForm.DevicePresetsCtrl
-                presetsCtrl.SetInputFocus(False)
+                deviceForm.DevicePresetsCtrl.SetInputFocus(False)
 
             ElseIf (deviceForm.DevicePanelList(DEVPANID_CHSET2).Visible) Then
                 ' Set focus to the last visible control in the Output subpanel going in
                 ' reverse priority order from right (last) to left.
-                Dim outputCtrl As DeviceAudioOutputsControl
-                outputCtrl = deviceForm.DeviceOutputsCtrl
-                outputCtrl.SetInputFocus(False)
+                deviceForm.DeviceOutputsCtrl.SetInputFocus(False)
 
             ElseIf (deviceForm.DevicePanelList(DEVPANID_CHSET1).Visible) Then
                 ' Set focus to the last visible control in the Input subpanel going in
                 ' reverse priority order from right (last) to left.
-                Dim inputCtrl As DeviceAudioLineInputsControl
-                inputCtrl = deviceForm.DeviceInputsCtrl
-                inputCtrl.SetInputFocus(False)
+                deviceForm.DeviceInputsCtrl.SetInputFocus(False)
 
             Else
 
@@ -480,15 +474,11 @@ Partial Public Class AllFrameDeviceOverviewControl
                 ' forward to the first control in the next panel.
                 If (deviceForm.DevicePanelList(DEVPANID_CHSET1).Visible) Then
 
-                    Dim inputCtrl As DeviceAudioLineInputsControl
-                    inputCtrl = deviceForm.DeviceInputsCtrl
-                    inputCtrl.SetInputFocus(True)
+                    deviceForm.DeviceInputsCtrl.SetInputFocus(True)
 
                 ElseIf (deviceForm.DevicePanelList(DEVPANID_CHSET2).Visible) Then
 
-                    Dim outputCtrl As DeviceAudioOutputsControl
-                    outputCtrl = deviceForm.DeviceOutputsCtrl
-                    outputCtrl.SetInputFocus(True)
+                    deviceForm.DeviceOutputsCtrl.SetInputFocus(True)
 
                 Else
 
