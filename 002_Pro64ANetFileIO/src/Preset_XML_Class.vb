@@ -156,8 +156,7 @@ Public Class Preset_XML_Class
     ''' through XMLUtil.
     ''' </summary>
     Public Sub SaveToXML(ByVal filepath As String)
-        Dim nat As Preset_XML_Class = Me
-        XMLUtil.XMLUtil_SaveToXML(nat, filepath)
+        XMLUtil.XMLUtil_SaveToXML(Me, filepath)
     End Sub
 
     ''' <summary>

@@ -1166,7 +1166,6 @@ Module IxsaBexMDIParentUtil
     Public Function GetModuleChangesString(ByVal nimIdx As Integer) As String
         ' Builds the same text as ReportModuleErrors but returns it instead of showing it, so the
         ' two slot loops must be kept in step when either changes.
-        Dim result As String
         Dim moduleScanResultMessage As String
         Dim nimDevice As NMIDevice
         Dim uiDeviceEntryRef As UI_Device_Entry_Class
@@ -1198,10 +1197,9 @@ Module IxsaBexMDIParentUtil
             End If
         Next
         moduleScanResultMessage &= vbCrLf & "Project Scenes and Device Presets may no longer be valid."
-        result = moduleScanResultMessage
         ' The returned text always contains the header and footer, so an empty string is never
         ' returned even when every slot matches.
-        Return result
+        Return moduleScanResultMessage
     End Function
 
     ''' <summary>

@@ -588,10 +588,7 @@ Public Class RCIDeviceChildForm
         '   3. Paste is enabled based on something having been added to the clipboard (not realated to the 
         '       general clipboard, but the softwares "copybuffer")
 
-        Dim localNetworkManagerInterface As RCIDeviceChildForm = Me
-        ' localNetworkManagerInterface is just this form, so the With block reads this form's own
-        ' items.
-        With localNetworkManagerInterface
+        With Me
             EditMenuUtil.EditMenuUtil_EnableSelections(.ActiveControl, _
                                                        .RCIUndoToolStripMenuItem, _
                                                        .RCICopyToolStripMenuItem, _
