@@ -247,7 +247,7 @@ Partial Public Class FirmwareUpdateChildForm
 
     '==========================================================================
     ' begin print options
-    Private Sub networkOverviewPrintToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles firmwareUpdatePrintToolStripMenuItem.Click
+    Private Sub firmwareUpdatePrintToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles firmwareUpdatePrintToolStripMenuItem.Click
         ' Hands the form itself to the shared print service as the IPrintDocEventHandler, so the
         ' two handlers below supply the pages. The print menu item is enabled only when the
         ' service is available and no update is running.
