@@ -108,7 +108,7 @@ Partial Public Class FirmwareUpdateChildForm
         MyBase.OnFormClosing(e)
     End Sub
 
-    Private Sub firmwareUpdateCancelButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _DoneButton.Click
+    Private Sub _DoneButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _DoneButton.Click
         Me.Close()
     End Sub
 
