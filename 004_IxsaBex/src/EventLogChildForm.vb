@@ -86,7 +86,7 @@ Public Class EventLogChildForm
         End Try
     End Sub
 
-    Private Sub outputDeviceEditToolStripDropDownButton_DropDownItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles EventLogEditToolStripDropDownButton.DropDownItemClicked
+    Private Sub EventLogEditToolStripDropDownButton_DropDownItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles EventLogEditToolStripDropDownButton.DropDownItemClicked
         Select Case e.ClickedItem.Name
             Case "eventLogCopyToolStripMenuItem"
                 ' Copy works on the control that has focus, which is not always LogListBox.
