@@ -48,48 +48,48 @@ Friend Module AudioPortConfigUtil
     'Audio TX Config Type to String Dictionary and Audio TX Config String to Type Dictionary
     '   Defines Dictionary to Translate Audio TX Config Type to String and Audio TX Config String to Type 
     '   Note, Auto Config Mode has No Board, Frame, or Junction Specifier
-    Friend audioTXConfigDictionary_1 As New Dictionary(Of AudioTxId, String)
+    Friend audioTXConfigStringDictionary As New Dictionary(Of AudioTxId, String)
     ''' <summary>
-    ''' This is the reverse of audioTXConfigDictionary_1. Init fills both, and every entry must
+    ''' This is the reverse of audioTXConfigStringDictionary. Init fills both, and every entry must
     ''' appear in both for round trips to hold.
     ''' </summary>
-    Friend audioTXConfigDictionary_2 As New Dictionary(Of String, AudioTxId)
+    Friend audioTXConfigTypeDictionary As New Dictionary(Of String, AudioTxId)
 
     'Audio RX Config Type to String Dictionary and Audio RX Config String to Type Dictionary
     '   Defines Dictionary to Translate Audio RX Config Type to String and Audio RX Config String to Type 
     '   Note, Auto Config Mode has No Board, Frame, or Junction Specifier
-    Friend audioRXConfigDictionary_1 As New Dictionary(Of AudioRxId, String)
-    Friend audioRXConfigDictionary_2 As New Dictionary(Of String, AudioRxId)
+    Friend audioRXConfigStringDictionary As New Dictionary(Of AudioRxId, String)
+    Friend audioRXConfigTypeDictionary As New Dictionary(Of String, AudioRxId)
 
     '--- Initialize Audio Port Config Dictionaries  ---------------------------------------------------------------------------
     Friend Sub audioPortConfigUtil_Init()
         'Audio TX Cfg 
-        audioTXConfigDictionary_1.Clear()
+        audioTXConfigStringDictionary.Clear()
         ' Clear runs before Add, so calling Init again does not throw on duplicate keys.
-        audioTXConfigDictionary_1.Add(AudioTxId.AUTO_MODE, AUTO_MODE_STRING)
-        audioTXConfigDictionary_1.Add(AudioTxId.MANUAL_A, MANUAL_MODE_A)
-        audioTXConfigDictionary_1.Add(AudioTxId.MANUAL_B, MANUAL_MODE_B)
-        audioTXConfigDictionary_1.Add(AudioTxId.MANUAL_AB, MANUAL_MODE_AB)
+        audioTXConfigStringDictionary.Add(AudioTxId.AUTO_MODE, AUTO_MODE_STRING)
+        audioTXConfigStringDictionary.Add(AudioTxId.MANUAL_A, MANUAL_MODE_A)
+        audioTXConfigStringDictionary.Add(AudioTxId.MANUAL_B, MANUAL_MODE_B)
+        audioTXConfigStringDictionary.Add(AudioTxId.MANUAL_AB, MANUAL_MODE_AB)
 
-        'Audio TX Cfg - this dictionary is the reverse of audioTXConfigDictionary_1, translates from string to audio tx config type
-        audioTXConfigDictionary_2.Clear()
-        audioTXConfigDictionary_2.Add(AUTO_MODE_STRING, AudioTxId.AUTO_MODE)
-        audioTXConfigDictionary_2.Add(MANUAL_MODE_A, AudioTxId.MANUAL_A)
-        audioTXConfigDictionary_2.Add(MANUAL_MODE_B, AudioTxId.MANUAL_B)
-        audioTXConfigDictionary_2.Add(MANUAL_MODE_AB, AudioTxId.MANUAL_AB)
+        'Audio TX Cfg - this dictionary is the reverse of audioTXConfigStringDictionary, translates from string to audio tx config type
+        audioTXConfigTypeDictionary.Clear()
+        audioTXConfigTypeDictionary.Add(AUTO_MODE_STRING, AudioTxId.AUTO_MODE)
+        audioTXConfigTypeDictionary.Add(MANUAL_MODE_A, AudioTxId.MANUAL_A)
+        audioTXConfigTypeDictionary.Add(MANUAL_MODE_B, AudioTxId.MANUAL_B)
+        audioTXConfigTypeDictionary.Add(MANUAL_MODE_AB, AudioTxId.MANUAL_AB)
 
         'Audio RX Cfg 
-        audioRXConfigDictionary_1.Clear()
+        audioRXConfigStringDictionary.Clear()
         ' Only three RX entries exist. "Manual Mode - Port A & B" is not a valid RX string.
-        audioRXConfigDictionary_1.Add(AudioRxId.AUTO_MODE, AUTO_MODE_STRING)
-        audioRXConfigDictionary_1.Add(AudioRxId.MANUAL_A, MANUAL_MODE_A)
-        audioRXConfigDictionary_1.Add(AudioRxId.MANUAL_B, MANUAL_MODE_B)
+        audioRXConfigStringDictionary.Add(AudioRxId.AUTO_MODE, AUTO_MODE_STRING)
+        audioRXConfigStringDictionary.Add(AudioRxId.MANUAL_A, MANUAL_MODE_A)
+        audioRXConfigStringDictionary.Add(AudioRxId.MANUAL_B, MANUAL_MODE_B)
 
-        'Audio RX Cfg - this dictionary is the reverse of audioRXConfigDictionary_1, translates from string to audio rx config type
-        audioRXConfigDictionary_2.Clear()
-        audioRXConfigDictionary_2.Add(AUTO_MODE_STRING, AudioRxId.AUTO_MODE)
-        audioRXConfigDictionary_2.Add(MANUAL_MODE_A, AudioRxId.MANUAL_A)
-        audioRXConfigDictionary_2.Add(MANUAL_MODE_B, AudioRxId.MANUAL_B)
+        'Audio RX Cfg - this dictionary is the reverse of audioRXConfigStringDictionary, translates from string to audio rx config type
+        audioRXConfigTypeDictionary.Clear()
+        audioRXConfigTypeDictionary.Add(AUTO_MODE_STRING, AudioRxId.AUTO_MODE)
+        audioRXConfigTypeDictionary.Add(MANUAL_MODE_A, AudioRxId.MANUAL_A)
+        audioRXConfigTypeDictionary.Add(MANUAL_MODE_B, AudioRxId.MANUAL_B)
     End Sub
 
     ''' <summary>
@@ -98,7 +98,7 @@ Friend Module AudioPortConfigUtil
     ''' </summary>
     Friend Function getAudioPortTXConfigStringFromType(ByVal audioTxConfig As AudioTxId) As String
         Dim audioTxConfigString As String = AudioTxId.UNDEFINED.ToString
-        If Not audioTXConfigDictionary_1.TryGetValue(audioTxConfig, audioTxConfigString) Then
+        If Not audioTXConfigStringDictionary.TryGetValue(audioTxConfig, audioTxConfigString) Then
             ' A failed TryGetValue overwrites the output with Nothing, so the fallback is set
             ' again here.
             audioTxConfigString = AudioTxId.UNDEFINED.ToString
@@ -113,7 +113,7 @@ Friend Module AudioPortConfigUtil
     Friend Function getAudioPortTXConfigTypeFromString(ByVal audioTxConfigString As String) As AudioTxId
         Dim audioTxConfigType As AudioTxId = AudioTxId.UNDEFINED
         Try
-            audioTxConfigType = audioTXConfigDictionary_2.Item(audioTxConfigString)
+            audioTxConfigType = audioTXConfigTypeDictionary.Item(audioTxConfigString)
         Catch e As Exception
             NetworkManagerCatchHandlerUtil.NetworkManagerCatchHandlerUtil_PostExceptionMessage(NetworkManagerCatchHandlerUtil.CatchHandlerTypeId.INTENTIONALLY_BLANK, NetworkManagerCatchHandlerUtil.EventLogBrevityId.VERBOSE, e)
         End Try
@@ -127,7 +127,7 @@ Friend Module AudioPortConfigUtil
     ''' </summary>
     Friend Function getAudioPortRXConfigStringFromType(ByVal audioRxConfig As AudioRxId) As String
         Dim audioRxConfigString As String = AudioRxId.UNDEFINED.ToString
-        If Not audioRXConfigDictionary_1.TryGetValue(audioRxConfig, audioRxConfigString) Then
+        If Not audioRXConfigStringDictionary.TryGetValue(audioRxConfig, audioRxConfigString) Then
             audioRxConfigString = AudioRxId.UNDEFINED.ToString
             EventLogUtil.EventLogUtil_WriteToLog(EventLogUtil.eventlogCategoryEnum.ERROR_TYPE, "Audio RX Cfg Invalid Dictionary Key: " & CUInt(audioRxConfig).ToString)
         End If
@@ -140,7 +140,7 @@ Friend Module AudioPortConfigUtil
     Friend Function getAudioPortRXConfigTypeFromString(ByVal audioRxConfigString As String) As AudioRxId
         Dim audioRxConfigType As AudioRxId = AudioRxId.UNDEFINED
         Try
-            audioRxConfigType = audioRXConfigDictionary_2.Item(audioRxConfigString)
+            audioRxConfigType = audioRXConfigTypeDictionary.Item(audioRxConfigString)
         Catch e As Exception
             NetworkManagerCatchHandlerUtil.NetworkManagerCatchHandlerUtil_PostExceptionMessage(NetworkManagerCatchHandlerUtil.CatchHandlerTypeId.INTENTIONALLY_BLANK, NetworkManagerCatchHandlerUtil.EventLogBrevityId.VERBOSE, e)
         End Try
