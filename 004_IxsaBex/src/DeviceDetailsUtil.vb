@@ -569,19 +569,19 @@ Module DeviceDetailsUtil
 
         ' Runs over the MDI parent's shared nimDeviceList, so every known device is reset, not
         ' just the one whose window is open.
-        For Each thing As NMIDevice In IxsaBex.IxsaBexMDIParent.nimDeviceList
+        For Each nimDevice As NMIDevice In IxsaBex.IxsaBexMDIParent.nimDeviceList
 
-            DeviceDetailsUtil_ClearDeviceChannelParams(thing)
+            DeviceDetailsUtil_ClearDeviceChannelParams(nimDevice)
 
             ' Beacon mode is turned off for every device. This includes mergers that
             ' DeviceDetailsUtil_ClearDeviceChannelParams leaves untouched.
-            thing.BeaconModeFlag = False
+            nimDevice.BeaconModeFlag = False
 
             Dim data As UI_Device_Entry_Class
             ' DirectCast requires UserData to hold a UI_Device_Entry_Class; any other type throws
             ' InvalidCastException. A Nothing UserData makes the next line throw. There is no Try
             ' here, so either exception stops the loop and reaches the caller.
-            data = DirectCast(thing.UserData, UI_Device_Entry_Class)
+            data = DirectCast(nimDevice.UserData, UI_Device_Entry_Class)
             data.DevComments = ""
 
         Next
