@@ -178,11 +178,11 @@ namespace Pro64AnetNim
             // Transmit slot moves are tracked only while transmit is active.
             if (TxActiveFlag.CurrentValue == true)
             {
-                if (prevValue < 14 && ((SerialSlotInfo)((RootDataStore)Root).Network.SerialSlotList[prevValue]).TxPort.CurrentValue == this)
+                if (prevValue < SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS && ((SerialSlotInfo)((RootDataStore)Root).Network.SerialSlotList[prevValue]).TxPort.CurrentValue == this)
                 {
                     ((SerialSlotInfo)((RootDataStore)Root).Network.SerialSlotList[prevValue]).TxPort.CurrentValue = null;
                 }
-                if (curValue < 14)
+                if (curValue < SerialSlotDataConst.MAX_USER_SELECTABLE_SERIAL_SLOTS)
                 {
                     ((SerialSlotInfo)((RootDataStore)Root).Network.SerialSlotList[curValue]).TxPort.CurrentValue = this;
                     txStatus.CurrentValue = VdcPortStatusType.VDC_STATUS_ACTIVE;
