@@ -259,6 +259,7 @@ namespace Pro64AnetNim
 
                 if (device.Standard.MicInputChannelCt.CurrentValue != msg.MicInputChannelCt)
                 {
+                    device.Standard.MicInputChannelCt.CurrentValue = msg.MicInputChannelCt;
                     dataChangedFlags[(int)DeviceDataChangedFlagId.DEVICE_DATA_FLAG_AUDIO_INPUT_SLOT_MAP] = true;
                 }
 

@@ -1,4 +1,5 @@
 using System;
+using Pro64ANetCom.CtrlBusMsg;
 using Pro64ANetUtil;
 using Pro64AnetNim;
 using Xunit;
@@ -108,6 +109,24 @@ public class Pro64AnetNimTests
 
         Assert.Equal(true, chan(dio, 12).PresentFlag.GetCurrentValue());
         Assert.Equal(true, ((AudioOutputChanData)dio.AudioOutput.Channels[12]).PresentFlag.GetCurrentValue());
+    }
+
+    [Fact]
+    public void CapabilitiesReply_MicInputCountDiffers_StoredCountFollows()
+    {
+        Pro64AnetNimApi api = new Pro64AnetNimApi();
+        api.ExecMode = ApiExecMode.API_EXEC_LIVE_MODE;
+        DeviceData mic = api.DS.DeviceList.AddDevice(DeviceTypeId.DEVICE_TYPE_MIC_IN_0, "6416m", Guid.NewGuid(), DateTime.UtcNow);
+        mic.Standard.NetworkId.SetCurrentValue((ushort)7);
+
+        // As received from device 7: 16 inputs, no outputs, 8 of them mic inputs, two ports.
+        byte[] raw = { 0x02, 0x13, 0x00, 0x34, 0x00, 16, 0, 8, 2, 0, 0, 1, 0, 0, 0, 0, 0, 0, 0, 0x3F, 0x07, 0x00 };
+        AppDeviceCapabilitiesMsg msg = new AppDeviceCapabilitiesMsg(CtrlBusMsgCmdId.CMD_ID_APP_STATUS_REP);
+        msg.DeSerialize(raw, raw.Length, 0);
+        msg.SrcDestId = 7;
+        api.DS.Local.RxCtrlBusMsg.SetCurrentValue(msg);
+
+        Assert.Equal((byte)8, mic.Standard.MicInputChannelCt.GetCurrentValue());
     }
 
     [Fact]
