@@ -232,6 +232,20 @@ namespace Pro64AnetNim
 
             // clock source capabilities
             CustomBitArray cbaCheck = new CustomBitArray(0x40);
+            // The expected set is the thirteen sources that InitComplete enables.
+            cbaCheck.Set((byte)DeviceClkSource.CLK_SRC_PRO64, true);
+            cbaCheck.Set((byte)DeviceClkSource.CLK_SRC_AES3_CH_01_02, true);
+            cbaCheck.Set((byte)DeviceClkSource.CLK_SRC_AES3_CH_05_06, true);
+            cbaCheck.Set((byte)DeviceClkSource.CLK_SRC_AES3_CH_09_10, true);
+            cbaCheck.Set((byte)DeviceClkSource.CLK_SRC_AES3_CH_13_14, true);
+            cbaCheck.Set((byte)DeviceClkSource.CLK_SRC_AES3_CH_17_18, true);
+            cbaCheck.Set((byte)DeviceClkSource.CLK_SRC_AES3_CH_21_22, true);
+            cbaCheck.Set((byte)DeviceClkSource.CLK_SRC_WCLK_MODULE_00, true);
+            cbaCheck.Set((byte)DeviceClkSource.CLK_SRC_WCLK_MODULE_01, true);
+            cbaCheck.Set((byte)DeviceClkSource.CLK_SRC_WCLK_MODULE_02, true);
+            cbaCheck.Set((byte)DeviceClkSource.CLK_SRC_WCLK_MODULE_03, true);
+            cbaCheck.Set((byte)DeviceClkSource.CLK_SRC_WCLK_MODULE_04, true);
+            cbaCheck.Set((byte)DeviceClkSource.CLK_SRC_WCLK_MODULE_05, true);
             if (!cbaCheck.Equals(Clock.ClkSourceCapableFlags.CurrentValue))
             {
                 validData = false;

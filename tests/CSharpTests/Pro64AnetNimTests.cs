@@ -130,6 +130,16 @@ public class Pro64AnetNimTests
     }
 
     [Fact]
+    public void ValidateData_FrameAsInitialised_Passes()
+    {
+        Pro64AnetNimApi api = new Pro64AnetNimApi();
+        api.ExecMode = ApiExecMode.API_EXEC_LOCAL_MODE;
+        api.DS.DeviceList.AddDevice(DeviceTypeId.DEVICE_TYPE_ALLFRAME_0, "AllFrame", Guid.NewGuid(), DateTime.UtcNow);
+
+        Assert.True(api.DS.ValidateData());
+    }
+
+    [Fact]
     public void VdcPort_TransmitSlotMovedWhileTransmitting_SlotRecordsFollow()
     {
         DeviceData dev1, dev2;
