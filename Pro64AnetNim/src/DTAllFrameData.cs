@@ -289,8 +289,8 @@ namespace Pro64AnetNim
             // example, with AESC selected, channel 9 (label C2) returns true and channel 10 (label
             // C3) returns false. The same pairs follow the "ABCDEF" grouping used for IdText in
             // InitComplete.
-            if (((chan.Device == this)
-                   && (Clock.DesiredClkSource.CurrentValue == DeviceClkSource.CLK_SRC_AES3_CH_01_02)
+            if ((chan.Device == this)
+               && (((Clock.DesiredClkSource.CurrentValue == DeviceClkSource.CLK_SRC_AES3_CH_01_02)
                    && ((chan.Id == 0) || (chan.Id == 1)))
                || ((Clock.DesiredClkSource.CurrentValue == DeviceClkSource.CLK_SRC_AES3_CH_05_06)
                    && ((chan.Id == 4) || (chan.Id == 5)))
@@ -302,7 +302,7 @@ namespace Pro64AnetNim
                    && ((chan.Id == 16) || (chan.Id == 17)))
                || ((Clock.DesiredClkSource.CurrentValue == DeviceClkSource.CLK_SRC_AES3_CH_21_22)
                    && ((chan.Id == 20) || (chan.Id == 21)))
-               )
+               ))
             {
                 return true;
             }
