@@ -249,8 +249,8 @@ namespace Pro64AnetNim
             }
         }//property UpdateInProgress
         /// <summary>
-        /// Written only by statusChanged: true when Status is FAULT and false for every other
-        /// status.
+        /// Written by statusChanged: true when Status is STATE_UPDATE_DEVICE and false for every
+        /// other status.
         /// </summary>
         private ReadOnlyDataItem<bool> updateInProgress;
 
@@ -813,7 +813,8 @@ namespace Pro64AnetNim
         }//cancelUpdatesFlagChanged()
 
         /// <summary>
-        /// Status FAULT sets UpdateInProgress to true; any other status sets it to false.
+        /// Status STATE_UPDATE_DEVICE sets UpdateInProgress to true; any other status sets it to
+        /// false.
         /// </summary>
         static private void statusChanged(IDataItem di, IDataItemChangeEventArgs e)
         {
