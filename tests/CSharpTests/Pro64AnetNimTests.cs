@@ -35,6 +35,19 @@ public class Pro64AnetNimTests
     }
 
     [Fact]
+    public void ExecMode_LiveThenLocal_PortManagerNoLongerActs()
+    {
+        Pro64AnetNimApi api = new Pro64AnetNimApi();
+        api.ExecMode = ApiExecMode.API_EXEC_LIVE_MODE;
+        api.ExecMode = ApiExecMode.API_EXEC_LOCAL_MODE;
+
+        // Offline the network port manager is stopped, so nothing takes up a com test request.
+        api.DS.Local.ComTestActive.Value = true;
+
+        Assert.False(api.DS.Local.ComTestActive.Value);
+    }
+
+    [Fact]
     public void DemoMode_PendingChange_BecomesCurrent()
     {
         DeviceData dev1, dev2;

@@ -51,7 +51,7 @@ namespace Pro64AnetNim.NetworkMode {
     }
 
     public override void StopProcessing() {
-      base.StartProcessing();
+      base.StopProcessing();
 
       ComInterface.CloseDll();
 
