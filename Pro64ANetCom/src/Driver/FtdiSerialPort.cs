@@ -83,11 +83,11 @@ namespace Pro64ANetCom.Driver
                             break;
 
                         case FTDI.FT_STATUS.FT_IO_ERROR:
-                            LastError = Pro64DeviceComErrorType.ERR_CABLE_UNPLUGGED;
                             if (IsPortOpen)
                             {
                                 SerialPortProvidersInterface.FtdiDll.CyclePort();
                             }
+                            LastError = Pro64DeviceComErrorType.ERR_CABLE_UNPLUGGED;
                             break;
 
                         // Other driver failures are logged only and reset LastError to ERR_NONE,
