@@ -273,6 +273,24 @@ public class OnlineLinkTests
         }
     }
 
+    /// <summary>A driver port whose driver is missing cannot tell its status: it reads as closed.</summary>
+    [Fact]
+    public void ComLayer_PortWithUnreadableStatus_ReadsClosed()
+    {
+        const string port = "Pro64 Device #1";
+        ComInterface.OpenDll();
+        try
+        {
+            Assert.Equal(-1, ComInterface.OpenPort(port, null, (h, e) => { }, (h, l) => { }));
+            Assert.False(ComInterface.IsPortOpen(port));
+        }
+        finally
+        {
+            ComInterface.ClosePort(port);
+            ComInterface.CloseDll();
+        }
+    }
+
     [Fact]
     public void Link_QueryAnsweredWithFurtherPackets_SelectsNetworkMode()
     {

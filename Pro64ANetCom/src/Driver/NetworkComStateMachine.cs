@@ -207,8 +207,8 @@ namespace Pro64ANetCom.Driver
         }
         
         /// <summary>
-        /// Any exception from the port's status query is treated as a lost port: the port is closed
-        /// through SetComPortOpenStatus and false is returned.
+        /// Any exception from the port's status query is treated as a lost port and false is
+        /// returned; SetComPortOpenStatus closes the port if its status then reads open.
         /// </summary>
         public Boolean IsPortOpen
         {
@@ -440,8 +440,18 @@ namespace Pro64ANetCom.Driver
         public Boolean SetComPortOpenStatus(Boolean open)
         {
             Boolean success = false;
+            // A status query that throws counts as a closed port, as IsPortOpen reports it, so
+            // asking it again here does not throw once more.
+            Boolean portOpen = false;
+            try
+            {
+                portOpen = _comPort.IsPortOpen;
+            }
+            catch (Exception)
+            {
+            }
 
-            if (open && !_comPort.IsPortOpen)
+            if (open && !portOpen)
             {
                 try
                 {
@@ -474,7 +484,7 @@ namespace Pro64ANetCom.Driver
                     PostPortError(ConnectionType.INVALID_CONNECTION, ErrorId.ERROR_PORT_NOT_AVAILABLE);
                 }
             }
-            else if (!open && _comPort.IsPortOpen)
+            else if (!open && portOpen)
             {
                 stopComPortOps();
                 // The port's last error decides which event goes out: cable-unplugged, or NO_ERROR
