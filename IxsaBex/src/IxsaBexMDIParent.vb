@@ -390,8 +390,8 @@ Public Class IxsaBexMDIParent
     Private Sub appOpenProjectToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles appOpenProjectToolStripMenuItem.Click
         Dim projPath As String = ""
         Dim userButtonResponse As DialogResult = DialogResult.None
-        ' Cleared only by Cancel or by a save that continues on its own thread; unlike the exit
-        ' and new-project paths, a non-success status from SaveProject does not block the open.
+        ' Cleared by Cancel, by a save that continues on its own thread, or, as on the exit and
+        ' new-project paths, by a non-success status from SaveProject.
         Dim allowOpenFlag = True
 
         ' An attempt is being made by the operator to open a project.
@@ -415,10 +415,10 @@ Public Class IxsaBexMDIParent
                     ' Handles the necessary processing to allow the user to specify a file name
                     'then execute "Save Project" code
                     FileSystemUtil.FileSystemUtilSaveThreadFlagInit()
-                    SaveProject(FileSystemUtil.SavePostProcessType.SAVE_THEN_OPEN)
-                    ' When the save continues on a background thread, the file browser is not
-                    ' shown from here.
-                    allowOpenFlag = Not FileSystemUtil.FileSystemUtilSaveThreadStarted()
+                    Dim sts As SaveCompletionStatusType = SaveProject(FileSystemUtil.SavePostProcessType.SAVE_THEN_OPEN)
+                    ' When the save continues on a background thread, or did not succeed, the
+                    ' file browser is not shown from here.
+                    allowOpenFlag = Not FileSystemUtil.FileSystemUtilSaveThreadStarted() And sts = SaveCompletionStatusType.SAVE_SUCCESS
                 Case DialogResult.No
 
                 Case Else

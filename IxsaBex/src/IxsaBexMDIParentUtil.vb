@@ -606,7 +606,7 @@ Module IxsaBexMDIParentUtil
 
         Dim retValue As SaveCompletionStatusType
         Dim copyFlag As Boolean
-        ' SAVE_SUCCESS is the starting value; only the unsupported-card check and the save-as
+        ' SAVE_SUCCESS is the starting value; a refused save, a cancelled prompt and the save-as
         ' branches assign anything else.
         retValue = SaveCompletionStatusType.SAVE_SUCCESS
 
@@ -620,6 +620,7 @@ Module IxsaBexMDIParentUtil
                 NetworkManagerMessageBox.ShowMB(IxsaBexMDIParent, "Saving a project in Manual Mode is not supported with this release." & vbCrLf & vbCrLf &
                                                 "Change network to Auto Mode in order to save project.",
                                                 "Project Save Error", NMMessageBoxButtons.OK, NMMessageBoxIcon._Error)
+                retValue = SaveCompletionStatusType.SAVE_ERROR
             Else
                 ' AnyNonSupportedModules writes one event-log line for each flagged card slot on
                 ' devices not in standby. The error text tells the user to read those lines, and
@@ -642,6 +643,7 @@ Module IxsaBexMDIParentUtil
                         attrValue = IO.File.GetAttributes(.CurrentProjectPath)
                         If (attrValue And FileAttributes.ReadOnly) = FileAttributes.ReadOnly Then
                             MsgBox("ERROR: Project file is Read Only.  Use Save As... command to save settings.")
+                            retValue = SaveCompletionStatusType.SAVE_ERROR
                         Else
                             'Test for a running scene - Who do you consult if there are none.
                             'If no Scene Running, do a standard save, we just asked a yes/no question as to whether they wanted to save at all
@@ -651,7 +653,8 @@ Module IxsaBexMDIParentUtil
                             .NMI.IgnoreNetworkChanges = True
                             ' A scene zero result from VALID up to, but not including,
                             ' TEST_FAILURE_BOUNDARY saves straight away. Any other result asks the
-                            ' user to save anyway or save as; any other answer saves nothing.
+                            ' user to save anyway or save as; any other answer saves nothing and
+                            ' returns SAVE_CANCEL.
                             If saveCode >= ValidationStsType.VALIDATION_SUCCESS And saveCode < ValidationStsType.VALIDATION_ERROR Then ' Will be scene running
                                 StandardSave()
                             Else
@@ -666,6 +669,8 @@ Module IxsaBexMDIParentUtil
                                     ' overwrite prompts say that scenes and presets are kept.
                                     retValue = NewSaveAsProjectCommon(localCopyFlag, postProcess)
 
+                                Else
+                                    retValue = SaveCompletionStatusType.SAVE_CANCEL
                                 End If
                             End If
                             .NMI.IgnoreNetworkChanges = False
@@ -988,8 +993,8 @@ Module IxsaBexMDIParentUtil
     ''' <remarks></remarks>
     Friend Sub CloseProject(ByVal SaveQueryNeeded As Boolean)
 
-        ' noSave True means close now. It becomes False when the user cancels, or when a save
-        ' thread was started by the Yes answer.
+        ' noSave True means close now. It becomes False when the user cancels, when a save
+        ' thread was started by the Yes answer, or when that save did not succeed.
         Dim noSave As Boolean = True
         Dim userChoice As DialogResult
         With IxsaBexMDIParent
@@ -1005,11 +1010,11 @@ Module IxsaBexMDIParentUtil
                     Case DialogResult.Yes
                         ' The thread flag is reset before the save, so the check afterwards
                         ' reflects only this call. If the save thread started, closing is not done
-                        ' here and SAVE_THEN_CLOSE goes with the save; otherwise the project is
-                        ' closed unsaved.
+                        ' here and SAVE_THEN_CLOSE goes with the save; a save that was refused,
+                        ' failed or cancelled keeps the project open, as on exit.
                         FileSystemUtil.FileSystemUtilSaveThreadFlagInit()
-                        SaveProject(FileSystemUtil.SavePostProcessType.SAVE_THEN_CLOSE)
-                        noSave = Not FileSystemUtil.FileSystemUtilSaveThreadStarted()
+                        Dim sts As SaveCompletionStatusType = SaveProject(FileSystemUtil.SavePostProcessType.SAVE_THEN_CLOSE)
+                        noSave = Not FileSystemUtil.FileSystemUtilSaveThreadStarted() And sts = SaveCompletionStatusType.SAVE_SUCCESS
                     Case DialogResult.No
                         'Do Nothing, don't save changes
                     Case Else
@@ -1021,8 +1026,8 @@ Module IxsaBexMDIParentUtil
             End If
 
             If noSave Then
-                ' Reached when no save was asked for, the user answered No, or a Yes answer did
-                ' not start a save thread.
+                ' Reached when no save was asked for, the user answered No, or a Yes answer
+                ' saved at once.
                 Pro64CtrlAppMDIParentUtil_CloseProjectProcess()
             End If
         End With

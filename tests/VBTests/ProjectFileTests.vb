@@ -193,6 +193,21 @@ Public Class ProjectFileTests
         Assert.Contains(p.nimEventLog.Contents, Function(l) l.EndsWith("Project Closed: Demo.nmp"))
     End Sub
 
+    <Fact>
+    Public Sub CloseWhoseSaveIsRefusedKeepsTheProjectOpen()
+        Dim projFile As String = OpenDemo()
+        Assert.True(SetInputLabel("Horn"))
+        File.SetAttributes(projFile, FileAttributes.ReadOnly)
+        ' Yes to saving first, then OK to the read-only refusal (a plain message box).
+        Using t1 As Timer = AnswerBox("save the project before closing", "Yes", shown),
+              t2 As Timer = Answer(Function(f) f.GetType().Name = "MessageBoxForm", Function(f) CType(Find(f, Function(c) TypeOf c Is Button), Button))
+            p.appCloseProjectToolStripMenuItem.PerformClick()
+        End Using
+        File.SetAttributes(projFile, FileAttributes.Normal)
+        Assert.Equal(projFile, p.CurrentProjectPath)
+        Assert.Equal("Horn", p.nimDeviceList(1).AudioInChans(0).Label)
+    End Sub
+
 End Class
 
 ''' <summary>
