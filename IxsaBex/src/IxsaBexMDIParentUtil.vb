@@ -146,6 +146,8 @@ Module IxsaBexMDIParentUtil
         Dim incorrectDevices As Boolean
         Dim openCancelledFlag As Boolean = False
         Dim loadSuccessful As Boolean = False
+        ' The open project, kept until the new one is accepted.
+        Dim prevProject As Project_XML_Class = IxsaBexMDIParent.myProject
 
         'Split the path into the directory, the file name with extension and the file name only
         Dim pos As Integer
@@ -167,10 +169,9 @@ Module IxsaBexMDIParentUtil
             SceneManagerChildForm.SceneManagerDisableSceneCommandsDuringProjectLoad()
 
             Try
-                ' The current project is cleared before LoadFromXml's result is assigned back to
-                ' myProject. If loading throws, the assignment never happens and the cleared
-                ' project object stays in place.
-                .myProject.ClearProject()
+                ' LoadFromXml's result is assigned to myProject; the previous project is cleared
+                ' only once the load completes. If loading throws, the assignment never happens
+                ' and the previous project stays in place.
                 .myProject = .myProject.LoadFromXml(Of Project_XML_Class)(pathName)
 
             Catch ex As Exception
@@ -492,6 +493,14 @@ Module IxsaBexMDIParentUtil
                     IxsaBexMDIParentStatusBarUtil.IxsaBexMDIParentStatusBarUtil_UpdateAllClockMasterItems()
 
                     loadSuccessful = True
+                End If
+                ' A declined, cancelled or failed load puts the previous project back and gives the
+                ' scene commands back; a completed one clears the project it replaced.
+                If loadSuccessful Then
+                    prevProject.ClearProject()
+                Else
+                    .myProject = prevProject
+                    SceneManagerChildForm.SceneManagerRestoreSceneCommands()
                 End If
                 ' Reached in both modes once the file was read; the read-failure path has already
                 ' restored the cursor in its catch block.

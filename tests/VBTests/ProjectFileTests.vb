@@ -94,6 +94,26 @@ Public Class ProjectFileTests
     End Sub
 
     <Fact>
+    Public Sub OnlineOpenDeclinedKeepsTheOpenProjectAndTheSceneCommands()
+        OpenDemo()
+        IxsaBexMDIChildFormsUtil.IxsaBexMDIChildFormsUtil_ApplicationSpecificChildWindow("SceneManagerChildForm")
+        Dim scenes As SceneManagerChildForm = IxsaBex.My.MyProject.Forms.SceneManagerChildForm
+        Assert.True(Settle(Function() scenes.Visible AndAlso scenes.sceneManagerSaveButton.Enabled))
+        Dim project As Project_XML_Class = p.myProject
+        ' Another project whose first device is another physical unit: online, its load warns.
+        Dim other As String = DemoCopy()
+        File.WriteAllText(other, File.ReadAllText(other).Replace("caa5d1ae-46be-4724-9c04-9acea3f4410a", "caa5d1ae-46be-4724-9c04-000000000000"))
+        p.NMI.ExecMode = ApiExecMode.API_EXEC_LIVE_MODE
+        Using t As Timer = AnswerBox("load the project anyway", "No", shown)
+            Assert.False(IxsaBexMDIParentUtil.OpenProject(other))
+        End Using
+        p.NMI.ExecMode = ApiExecMode.API_EXEC_LOCAL_MODE
+        Assert.Contains("Physical devices in the network differ", Assert.Single(shown))
+        Assert.Same(project, p.myProject)
+        Assert.True(scenes.sceneManagerSaveButton.Enabled)
+    End Sub
+
+    <Fact>
     Public Sub FileOfNewerFormatIsRefused()
         Dim projFile As String = DemoCopy()
         Dim newer As Version = GetCurrentDLLFileFormatVersionID()
