@@ -196,9 +196,10 @@ Module FileSystemUtil
                         Else
                             ' Example: 3 preset folders and 4 scene entries give 2 + 3 + 4 = 9.
                             ' The loop also runs 9 passes (start, 3 presets, 4 scenes, XML), so
-                            ' the last pass reports 100. GetFolderList and GetFileList lie outside
+                            ' the last pass reports 100. With no preset folders the presets phase
+                            ' still takes one pass. GetFolderList and GetFileList lie outside
                             ' the Try, so a missing folder reaches e.Error with its own message.
-                            totalSteps = 2 + GetFolderList(localDevPresetFolderPath).Count + GetFileList(localScenePresetFolderPath).Count
+                            totalSteps = 2 + Math.Max(GetFolderList(localDevPresetFolderPath).Count, 1) + GetFileList(localScenePresetFolderPath).Count
                         End If
                         ' Any exception from creating the directories or the first project file is
                         ' replaced by the fixed message below. The completion handler shows only
@@ -242,7 +243,8 @@ Module FileSystemUtil
                         destPresetFolder = projdir & IO.Path.DirectorySeparatorChar & "Device Presets"
                         ' GetDirectories returns full paths, so only the last path segment is kept
                         ' and joined again to both the source and the destination preset folders.
-                        Dim saveAsFolder As String = SubFolderList(saveCnt)
+                        ' With no preset folders nothing is copied and the pass goes on to the scenes.
+                        Dim saveAsFolder As String = If(saveCnt < SubFolderList.Count, SubFolderList(saveCnt), "")
                         Dim sIdx As Integer = saveAsFolder.LastIndexOf(IO.Path.DirectorySeparatorChar)
                         srcPresetFolder = saveAsFolder.Substring(sIdx + 1)
 
@@ -252,11 +254,13 @@ Module FileSystemUtil
                         destPresetFolderPath = destPresetFolder & IO.Path.DirectorySeparatorChar & srcPresetFolder
 
                         Try
-                            'Copy working project preset folder to new project preset folder
-                            Microsoft.VisualBasic.FileIO.FileSystem.CopyDirectory(srcPresetFolderPath, destPresetFolderPath, True)
-                            ' The counter advances only after a successful copy, so each pass
-                            ' copies exactly one folder.
-                            saveCnt += 1
+                            If saveAsFolder <> "" Then
+                                'Copy working project preset folder to new project preset folder
+                                Microsoft.VisualBasic.FileIO.FileSystem.CopyDirectory(srcPresetFolderPath, destPresetFolderPath, True)
+                                ' The counter advances only after a successful copy, so each pass
+                                ' copies exactly one folder.
+                                saveCnt += 1
+                            End If
                             'If all preset folders have been copied, go on to copy scenes or
                             'save project xml file.
                             If saveCnt = SubFolderList.Count Then

@@ -189,6 +189,22 @@ Public Class ProjectFileTests
     End Sub
 
     <Fact>
+    Public Sub SaveAsOfProjectWithoutPresetFoldersCopiesItsScenes()
+        Dim root As String = Path.GetDirectoryName(OpenDemo())
+        For Each folder As String In Directory.GetDirectories(Path.Combine(root, "Device Presets"))
+            Directory.Delete(folder, True)
+        Next
+        Dim target As String = Path.Combine(root, "Bare", "Bare.nmp")
+        ' A failed save shows its error in a plain message box, answered so the test goes on.
+        Using t1 As Timer = AnswerFileDialog(Path.Combine(root, "Bare.nmp")),
+              t2 As Timer = Answer(Function(f) f.GetType().Name = "MessageBoxForm", Function(f) CType(Find(f, Function(c) TypeOf c Is Button), Button))
+            p.appSaveProjectAsToolStripMenuItem.PerformClick()
+            Assert.True(Settle(Function() p.CurrentProjectPath = target AndAlso File.Exists(target)))
+        End Using
+        Assert.True(File.Exists(Path.Combine(root, "Bare", "Project Scenes", "Scene_01_Demo.nms")))
+    End Sub
+
+    <Fact>
     Public Sub PresetFolderNamedForAnotherUserIdIsFound()
         Dim projFile As String = OpenDemo()
         Dim presets As String = Path.Combine(Path.GetDirectoryName(projFile), "Device Presets")
