@@ -514,8 +514,9 @@ Public Class CommonDeviceOverviewControl
                         .Text = tmpText
                         .Visible = True
                     ElseIf deviceForm.NimDevice.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_MIC_IN_0 Then
-                        tmpText = .Items.Item(4).ToString
-                        .Text = tmpText
+                        ' The mic pre's list loses its "Control Group Off" entry when the control
+                        ' is set up, so no entry is selected.
+                        .SelectedIndex = -1
                         .Visible = True
                     End If
 

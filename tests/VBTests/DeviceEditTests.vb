@@ -131,6 +131,18 @@ Public Class DeviceEditTests
     End Sub
 
     <Fact>
+    Public Sub MicPreWithoutGroupShowsNoGroup()
+        Dim f As DevicePodChildForm = CType(OpenWindow(p, DeviceTypeId.DEVICE_TYPE_MIC_IN_0), DevicePodChildForm)
+        Dim ov As CommonDeviceOverviewControl = CType(f.DeviceOverviewCtrl, CommonDeviceOverviewControl)
+        f.NimDevice.RemoteCtrlGroup = RemoteCtrlGroupId.REMOTE_GROUP_OFF
+        Assert.True(Settle(Function() f.NimDevice.RemoteCtrlGroup = RemoteCtrlGroupId.REMOTE_GROUP_OFF))
+        ' Leaving the box redraws it from the device.
+        Raise(ov.remoteControlGroupComboBox, "OnLeave", EventArgs.Empty)
+        Assert.Equal(-1, ov.remoteControlGroupComboBox.SelectedIndex)
+        Assert.True(ov.remoteControlGroupComboBox.Visible)
+    End Sub
+
+    <Fact>
     Public Sub SampleRateChosenInStatusBarIsSetAfterConfirm()
         Dim cb As ToolStripComboBox = p.ParentSystemToolStrip.Items.OfType(Of ToolStripComboBox)().Single()
         ' The list holds the rates the clock master can run at, in order from 44.1kHz.
