@@ -323,6 +323,11 @@ Public Class VDCPodChildForm
         VDCSlotInfoArray(vdcSlotIndexInteger).vdcSlotTxOwnerString = newSettingsVDCSlotInfo.vdcSlotTxOwnerString
         VDCDataGridView.InvalidateRow(VDCTXRowId.VDCTXRowDevice)
       End If
+      ' The comment is drawn in the slot's listener cells, so the whole column is repainted.
+      If VDCSlotInfoArray(vdcSlotIndexInteger).vdcSlotCommentString <> newSettingsVDCSlotInfo.vdcSlotCommentString Then
+        VDCSlotInfoArray(vdcSlotIndexInteger).vdcSlotCommentString = newSettingsVDCSlotInfo.vdcSlotCommentString
+        VDCDataGridView.InvalidateColumn(vdcSlotIndexInteger + MINDATA_GRIDCOLUMN)
+      End If
     End If
 
     myNIMNetworkManagerInterfaceData.IgnoreNetworkChanges = False

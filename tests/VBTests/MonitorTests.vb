@@ -1,3 +1,4 @@
+Imports System.Linq
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports IxsaBex
@@ -104,6 +105,53 @@ Public Class MonitorTests
         Assert.Equal("VDC Type", vdc.VDCDataGridView(0, 0).Value)
         Assert.Equal(devices(0).DeviceLabel, vdc.VDCDataGridView(0, 2).Value)
         Assert.Equal(15, vdc.VDCDataGridView.ColumnCount)
+    End Sub
+
+    Private Shared Function Uart0(ByVal dev As NMIDevice) As NMIVdcPort
+        Return dev.VdcPorts.First(Function(v) v.Id = Pro64ANetUtil.VDCPortId.VDC_UART_0)
+    End Function
+
+    ''' <summary>
+    ''' Opens the VDC monitor and returns the pixels it draws in slot 1's cell of the device's row.
+    ''' </summary>
+    Private Shared Function FirstSlotCell(ByVal dev As NMIDevice) As String
+        Parent().VDCManagerToolStripMenuItem.PerformClick()
+        Dim vdc As VDCPodChildForm = IxsaBex.My.MyProject.Forms.VDCPodChildForm
+        Assert.True(Settle(Function() vdc.Visible))
+        Dim g As DataGridView = vdc.VDCDataGridView
+        Dim r As Drawing.Rectangle = g.GetCellDisplayRectangle(1, 2 + Parent().NMI.VdcCapableDeviceList.IndexOf(dev), False)
+        Dim pixels As New Text.StringBuilder()
+        Using bmp As New Drawing.Bitmap(g.Width, g.Height)
+            g.DrawToBitmap(bmp, New Drawing.Rectangle(0, 0, g.Width, g.Height))
+            For x As Integer = r.Left To r.Right - 1
+                For y As Integer = r.Top To r.Bottom - 1
+                    pixels.Append(bmp.GetPixel(x, y).ToArgb())
+                Next
+            Next
+        End Using
+        vdc.Close()
+        Return pixels.ToString()
+    End Function
+
+    <Fact>
+    Public Sub VdcMonitorShowsTheTransmitCommentToTheListener()
+        OpenProject()
+        Dim devices As NMIDeviceList = Parent().NMI.VdcCapableDeviceList
+        Dim listener As NMIDevice = devices.First(Function(d) d.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ANALOG_OUT_0)
+        Dim tx As NMIVdcPort = Uart0(devices.First(Function(d) d.TypeId = Pro64ANetUtil.DeviceTypeId.DEVICE_TYPE_ANALOG_IN_0))
+        Dim rx As NMIVdcPort = Uart0(listener)
+        tx.Label = "Desk"
+        tx.TxSlot = 0
+        rx.RxSlot = 0
+        Assert.True(Settle(Function() tx.TxSlot = 0 AndAlso rx.RxSlot = 0))
+        tx.TxActiveFlag = True
+        rx.RxActiveFlag = True
+        Assert.True(Settle(Function() tx.TxActiveFlag AndAlso rx.RxActiveFlag AndAlso tx.Label = "Desk"))
+        Dim desk As String = FirstSlotCell(listener)
+        tx.Label = "Stage"
+        Assert.True(Settle(Function() tx.Label = "Stage"))
+        ' The listener's cell shows the comment in place of the type name, so it follows the comment.
+        Assert.NotEqual(desk, FirstSlotCell(listener))
     End Sub
 
 End Class
