@@ -94,6 +94,26 @@ Public Class ProjectFileTests
     End Sub
 
     <Fact>
+    Public Sub OnlineOpenDeclinedKeepsTheOpenProjectAndTheSceneCommands()
+        OpenDemo()
+        IxsaBexMDIChildFormsUtil.IxsaBexMDIChildFormsUtil_ApplicationSpecificChildWindow("SceneManagerChildForm")
+        Dim scenes As SceneManagerChildForm = IxsaBex.My.MyProject.Forms.SceneManagerChildForm
+        Assert.True(Settle(Function() scenes.Visible AndAlso scenes.sceneManagerSaveButton.Enabled))
+        Dim project As Project_XML_Class = p.myProject
+        ' Another project whose first device is another physical unit: online, its load warns.
+        Dim other As String = DemoCopy()
+        File.WriteAllText(other, File.ReadAllText(other).Replace("caa5d1ae-46be-4724-9c04-9acea3f4410a", "caa5d1ae-46be-4724-9c04-000000000000"))
+        p.NMI.ExecMode = ApiExecMode.API_EXEC_LIVE_MODE
+        Using t As Timer = AnswerBox("load the project anyway", "No", shown)
+            Assert.False(IxsaBexMDIParentUtil.OpenProject(other))
+        End Using
+        p.NMI.ExecMode = ApiExecMode.API_EXEC_LOCAL_MODE
+        Assert.Contains("Physical devices in the network differ", Assert.Single(shown))
+        Assert.Same(project, p.myProject)
+        Assert.True(scenes.sceneManagerSaveButton.Enabled)
+    End Sub
+
+    <Fact>
     Public Sub FileOfNewerFormatIsRefused()
         Dim projFile As String = DemoCopy()
         Dim newer As Version = GetCurrentDLLFileFormatVersionID()
@@ -169,6 +189,22 @@ Public Class ProjectFileTests
     End Sub
 
     <Fact>
+    Public Sub SaveAsOfProjectWithoutPresetFoldersCopiesItsScenes()
+        Dim root As String = Path.GetDirectoryName(OpenDemo())
+        For Each folder As String In Directory.GetDirectories(Path.Combine(root, "Device Presets"))
+            Directory.Delete(folder, True)
+        Next
+        Dim target As String = Path.Combine(root, "Bare", "Bare.nmp")
+        ' A failed save shows its error in a plain message box, answered so the test goes on.
+        Using t1 As Timer = AnswerFileDialog(Path.Combine(root, "Bare.nmp")),
+              t2 As Timer = Answer(Function(f) f.GetType().Name = "MessageBoxForm", Function(f) CType(Find(f, Function(c) TypeOf c Is Button), Button))
+            p.appSaveProjectAsToolStripMenuItem.PerformClick()
+            Assert.True(Settle(Function() p.CurrentProjectPath = target AndAlso File.Exists(target)))
+        End Using
+        Assert.True(File.Exists(Path.Combine(root, "Bare", "Project Scenes", "Scene_01_Demo.nms")))
+    End Sub
+
+    <Fact>
     Public Sub PresetFolderNamedForAnotherUserIdIsFound()
         Dim projFile As String = OpenDemo()
         Dim presets As String = Path.Combine(Path.GetDirectoryName(projFile), "Device Presets")
@@ -191,6 +227,21 @@ Public Class ProjectFileTests
         Assert.Equal(0, p.nimDeviceList.Count)
         Assert.Equal("", p.CurrentProjectPath)
         Assert.Contains(p.nimEventLog.Contents, Function(l) l.EndsWith("Project Closed: Demo.nmp"))
+    End Sub
+
+    <Fact>
+    Public Sub CloseWhoseSaveIsRefusedKeepsTheProjectOpen()
+        Dim projFile As String = OpenDemo()
+        Assert.True(SetInputLabel("Horn"))
+        File.SetAttributes(projFile, FileAttributes.ReadOnly)
+        ' Yes to saving first, then OK to the read-only refusal (a plain message box).
+        Using t1 As Timer = AnswerBox("save the project before closing", "Yes", shown),
+              t2 As Timer = Answer(Function(f) f.GetType().Name = "MessageBoxForm", Function(f) CType(Find(f, Function(c) TypeOf c Is Button), Button))
+            p.appCloseProjectToolStripMenuItem.PerformClick()
+        End Using
+        File.SetAttributes(projFile, FileAttributes.Normal)
+        Assert.Equal(projFile, p.CurrentProjectPath)
+        Assert.Equal("Horn", p.nimDeviceList(1).AudioInChans(0).Label)
     End Sub
 
 End Class
